@@ -1,0 +1,72 @@
+Option Strict On
+Option Explicit On
+
+Imports System
+
+Namespace My.Resources
+    
+    '''<summary>
+    '''  A strongly-typed resource class, for looking up localized strings, etc.
+    '''</summary>
+    <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Resources.Tools.StronglyTypedResourceBuilder", "4.0.0.0"),  _
+     Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+    Friend Class MessageBoxExForm
+        
+        Private Shared resourceMan As Global.System.Resources.ResourceManager
+        
+        Private Shared resourceCulture As Global.System.Globalization.CultureInfo
+        
+        Friend Sub New()
+            MyBase.New()
+        End Sub
+        
+        '''<summary>
+        '''  Returns the cached ResourceManager instance used by this class.
+        '''</summary>
+        <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>  _
+        Friend Shared ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
+            Get
+                If Object.ReferenceEquals(resourceMan, Nothing) Then
+                    Dim temp As Global.System.Resources.ResourceManager = New Global.System.Resources.ResourceManager("UniverseSandbox.My.Resources.Resources", GetType(MessageBoxExForm).Assembly)
+                    resourceMan = temp
+                End If
+                Return resourceMan
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Overrides the current thread's CurrentUICulture property for all
+        '''  resource lookups using this strongly typed resource class.
+        '''</summary>
+        <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>  _
+        Friend Shared Property Culture() As Global.System.Globalization.CultureInfo
+            Get
+                Return resourceCulture
+            End Get
+            Set
+                resourceCulture = value
+            End Set
+        End Property
+        
+        Friend Shared ReadOnly Property buttonToolTip_TrayLocation() As Global.System.Drawing.Point
+            Get
+                Dim obj As Object = ResourceManager.GetObject("buttonToolTip.TrayLocation", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Point)
+            End Get
+        End Property
+        
+        Friend Shared ReadOnly Property imageListIcons_ImageStream() As Global.System.Windows.Forms.ImageListStreamer
+            Get
+                Dim obj As Object = ResourceManager.GetObject("imageListIcons.ImageStream", resourceCulture)
+                Return CType(obj,Global.System.Windows.Forms.ImageListStreamer)
+            End Get
+        End Property
+        
+        Friend Shared ReadOnly Property imageListIcons_TrayLocation() As Global.System.Drawing.Point
+            Get
+                Dim obj As Object = ResourceManager.GetObject("imageListIcons.TrayLocation", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Point)
+            End Get
+        End Property
+    End Class
+End Namespace

@@ -1,0 +1,10 @@
+Imports Microsoft.VisualBasic.ApplicationServices
+Imports System.Threading.Thread
+Imports MTV3D65
+
+Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
+Partial Public Class CBKJKDDABHIAFLJGOLJFKAGCIANNKEAMLJNE
+    Inherits IDIIPGHGPEFPGKEJMHEPFPNAOFLKGNEKAANI
+
+End Class
+End Namespace

@@ -1,0 +1,57 @@
+Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.PPPNAABHGEKDPEGDIIIJIJPMOGIKPFLNFNLC
+Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.BMCFHHGLKMIHDEDACACKELDMKLOBPOFALEB
+Imports PPAFGONJLFNLACJNIEIMHBOOKOONHBONPJJE.ABCNACAEFLJJCHGBNDJNIIOIJEMDICIJCJGD
+
+Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
+    Partial Public Class DHNHNOCLHMMDNDHAGFPFBHMEBMGCENEIHPFI
+
+        ''' <summary>
+        ''' NoInlining keeps the JIT from folding this method into its callers.
+        ''' </summary>
+        <System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)>
+        Public Sub NKLNFHOCCMAHNCCBDOLKNCEGKGFNIHDLKFAL()
+            ' When the preference is off, nothing below runs, so both lists keep whatever entries
+            ' they held before this call.
+            If Preferences.MeteorShowers = False Then Exit Sub
+
+            Me.CLGCAABEGHFMJGAFEKPIHOOLFIPPMFNHFJFF.PBLDFINPEMJLOCNCPDODKEFKCEHNBBNCKHOD()
+            ' Placeholder at position 0 with an empty description, added before the real showers.
+            Me.CLGCAABEGHFMJGAFEKPIHOOLFIPPMFNHFJFF.CBFBKBCBHHGBLBIAPJLLEOBJOIPBGOFCACNF(0, "NULL_OBJECT - INVISIBLE", "", 0, -20)
+
+
+            ' Arguments are position, name, description text and angle; the fifth is -20 for every
+            ' entry. Positions rise from 3 to 46 in call order.
+            Me.CLGCAABEGHFMJGAFEKPIHOOLFIPPMFNHFJFF.CBFBKBCBHHGBLBIAPJLLEOBJOIPBGOFCACNF(3, "Quadrantids", Text.text.Body_MeteorShowers(1), 45, -20)
+            Me.CLGCAABEGHFMJGAFEKPIHOOLFIPPMFNHFJFF.CBFBKBCBHHGBLBIAPJLLEOBJOIPBGOFCACNF(6, "Hydrids", Text.text.Body_MeteorShowers(2), 90, -20)
+            Me.CLGCAABEGHFMJGAFEKPIHOOLFIPPMFNHFJFF.CBFBKBCBHHGBLBIAPJLLEOBJOIPBGOFCACNF(9, "Perseids", Text.text.Body_MeteorShowers(3), 135, -20)
+            Me.CLGCAABEGHFMJGAFEKPIHOOLFIPPMFNHFJFF.CBFBKBCBHHGBLBIAPJLLEOBJOIPBGOFCACNF(12, "Orionides", Text.text.Body_MeteorShowers(4), 180, -20)
+            Me.CLGCAABEGHFMJGAFEKPIHOOLFIPPMFNHFJFF.CBFBKBCBHHGBLBIAPJLLEOBJOIPBGOFCACNF(16, "Leonids", Text.text.Body_MeteorShowers(5), 0, -20)
+            ' The F suffix makes 16.5 a Single, placing Geminids half a step after Leonids at 16.
+            Me.CLGCAABEGHFMJGAFEKPIHOOLFIPPMFNHFJFF.CBFBKBCBHHGBLBIAPJLLEOBJOIPBGOFCACNF(16.5F, "Geminids", Text.text.Body_MeteorShowers(6), 0, -20)
+            Me.CLGCAABEGHFMJGAFEKPIHOOLFIPPMFNHFJFF.CBFBKBCBHHGBLBIAPJLLEOBJOIPBGOFCACNF(19, "Ursids", Text.text.Body_MeteorShowers(7), 20, -20)
+            Me.CLGCAABEGHFMJGAFEKPIHOOLFIPPMFNHFJFF.CBFBKBCBHHGBLBIAPJLLEOBJOIPBGOFCACNF(23, "Eta Aquarids", Text.text.Body_MeteorShowers(8), 40, -20)
+            Me.CLGCAABEGHFMJGAFEKPIHOOLFIPPMFNHFJFF.CBFBKBCBHHGBLBIAPJLLEOBJOIPBGOFCACNF(29, "Imbrids", Text.text.Body_MeteorShowers(9), 40, -20)
+            ' The description comes from entry 18 of Body_MeteorShowers, not entry 10.
+            Me.CLGCAABEGHFMJGAFEKPIHOOLFIPPMFNHFJFF.CBFBKBCBHHGBLBIAPJLLEOBJOIPBGOFCACNF(46, "C/2007 W1", Text.text.Body_MeteorShowers(18), 360, -20)
+
+            'Frequent Meteor Shower 'data'
+            Me.EHIALEIDBNDLBFLANNKPCDJGNFFKDLNCJODL.PBLDFINPEMJLOCNCPDODKEFKCEHNBBNCKHOD()
+
+
+
+            Me.EHIALEIDBNDLBFLANNKPCDJGNFFKDLNCJODL.PBLDFINPEMJLOCNCPDODKEFKCEHNBBNCKHOD()
+            ' This list takes only a position and a name per entry, with no description or angle.
+            Me.EHIALEIDBNDLBFLANNKPCDJGNFFKDLNCJODL.CBFBKBCBHHGBLBIAPJLLEOBJOIPBGOFCACNF(0, "Monthly")
+
+
+            Me.EHIALEIDBNDLBFLANNKPCDJGNFFKDLNCJODL.CBFBKBCBHHGBLBIAPJLLEOBJOIPBGOFCACNF(9, "September Orionids")
+            Me.EHIALEIDBNDLBFLANNKPCDJGNFFKDLNCJODL.CBFBKBCBHHGBLBIAPJLLEOBJOIPBGOFCACNF(13, "October Draconids")
+            Me.EHIALEIDBNDLBFLANNKPCDJGNFFKDLNCJODL.CBFBKBCBHHGBLBIAPJLLEOBJOIPBGOFCACNF(20, "April Lyrids")
+            Me.EHIALEIDBNDLBFLANNKPCDJGNFFKDLNCJODL.CBFBKBCBHHGBLBIAPJLLEOBJOIPBGOFCACNF(30, "May Aquarids")
+            Me.EHIALEIDBNDLBFLANNKPCDJGNFFKDLNCJODL.CBFBKBCBHHGBLBIAPJLLEOBJOIPBGOFCACNF(42, "October Taurids")
+            Me.EHIALEIDBNDLBFLANNKPCDJGNFFKDLNCJODL.CBFBKBCBHHGBLBIAPJLLEOBJOIPBGOFCACNF(100, "November Leonids")
+        End Sub
+
+
+    End Class
+End Namespace

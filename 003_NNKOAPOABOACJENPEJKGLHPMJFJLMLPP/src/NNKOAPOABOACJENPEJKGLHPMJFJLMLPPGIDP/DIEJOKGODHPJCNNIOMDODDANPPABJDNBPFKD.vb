@@ -1,0 +1,36 @@
+Imports Squid
+Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
+''' <summary>
+''' Panel for player statistics and achievements whose five controls take captions from the text
+''' table.
+''' </summary>
+Public Class DIEJOKGODHPJCNNIOMDODDANPPABJDNBPFKD
+    Inherits BOPDHNKLHBKDFODMOLGPAHNJPLICANGOAPAI
+
+#Region "UI Entities"
+    Public WithEvents cmdClearAll As DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL
+    Public WithEvents cmdGiveAchie As DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL
+    Public WithEvents cmdGetAchie As DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL
+    Public WithEvents cmdUpdateStat As DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL
+    Public WithEvents ListStats As DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL
+#End Region
+
+    Dim blnLoaded As Boolean
+    Public Sub FCCCOKJJPAIPAPAGNGNBMOKPADCGKHNIGMME()
+
+        ' Each control is cast to Squid.Label, so one whose runtime type is not Squid.Label or
+        ' derived from it throws InvalidCastException. The fields must already be assigned: a
+        ' Nothing field casts to Nothing, and setting Text then throws NullReferenceException.
+        DirectCast(cmdClearAll, Squid.Label).Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(212576)
+        DirectCast(cmdGiveAchie, Squid.Label).Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(212598)
+        DirectCast(cmdGetAchie, Squid.Label).Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(212620)
+        DirectCast(cmdUpdateStat, Squid.Label).Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(212640)
+        DirectCast(ListStats, Squid.Label).Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(212666)
+
+    End Sub
+   
+    Public Sub INJEHHPLNAOBNPMJOCIJHAOOOGDKGKJMPMIC()
+    End Sub
+
+End Class
+End Namespace

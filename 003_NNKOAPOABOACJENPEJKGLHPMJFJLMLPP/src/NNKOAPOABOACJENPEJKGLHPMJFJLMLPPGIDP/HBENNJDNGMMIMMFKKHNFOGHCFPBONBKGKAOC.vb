@@ -1,0 +1,45 @@
+Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
+Partial Public Class HBENNJDNGMMIMMFKKHNFOGHCFPBONBKGKAOC
+    Inherits IDIIPGHGPEFPGKEJMHEPFPNAOFLKGNEKAANI
+
+    Private WithEvents cmdSaveFile As DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL
+
+    Sub New(ByVal name As String)
+        MyBase.New(name)
+        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
+        cmdSaveFile = New DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL()
+
+        Controls.Add(cmdSaveFile)
+
+        Me.Size = DBCAGHEIPCGHEJHBDBPNNFNEEHOKPDDEDBKB.AOGJJNDDGLNDDOOBEPIKIOKOHBIGAGGBGGDF(342, 530)
+        ' The button spans x 20 to 190 and y 235 to 265, inside the 342 by 530 panel.
+        cmdSaveFile.Position = DBCAGHEIPCGHEJHBDBPNNFNEEHOKPDDEDBKB.AOGJJNDDGLNDDOOBEPIKIOKOHBIGAGGBGGDF(20, 235)
+        cmdSaveFile.Size = DBCAGHEIPCGHEJHBDBPNNFNEEHOKPDDEDBKB.AOGJJNDDGLNDDOOBEPIKIOKOHBIGAGGBGGDF(170, 30)
+
+        AJMHMECDDIHHOHBANHPOEBLHHFIGMHBPMBGJ()
+    End Sub
+    Public Overrides Sub SetupLanguage()
+        cmdSaveFile.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(163480)
+
+    End Sub
+    Public Overrides Sub UpdateStatus()
+
+
+    End Sub
+
+    Public Overrides Sub Show()
+        MyBase.Show()
+    End Sub
+    Private Sub cmdSaveFile_Click(ByVal sender As Squid.Control) Handles cmdSaveFile.OnMouseClick
+        Try
+            ' Clipboard.SetText throws on a null or empty string, or when another process holds
+            ' the clipboard, so those cases land in the handler below.
+            Clipboard.SetText(DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HGLCMCAENNDAOIPMLMILLOCALMALCAHAKFPN)
+        Catch ex As Exception
+            ' The failure is reported with a localized message and the exception, so nothing
+            ' escapes the click handler.
+            DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.JKCMOBBIGCHNGJNKKPODGOIJPIENIOHOJENC.LHCFDOMEKBLGPKNLPFFGNHKNFMDDPDMCJKCA(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(163538), ex)
+        End Try
+    End Sub
+End Class
+End Namespace

@@ -1,0 +1,103 @@
+Imports System.Runtime.CompilerServices
+Imports MTV3D65
+Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
+Partial Public Class NDDFPMIOPKNEPMHENJIKJEKMECJBBPDGJBIC
+
+    <MethodImpl(MethodImplOptions.NoInlining)> _
+Public Sub MCAFAAPFNHNOAIJHANOGBLHEJBOPPJKICJEC(ByVal bodyIndex As Integer, ByVal radius As Integer, ByVal geoLevel As Integer)
+
+
+        Dim noLOD As Boolean
+
+
+        ' When this check with 2004 fails, nothing is sized, enabled or placed.
+        If OPAMBBLLGPCBLJICMCLHDCBANIHKILDNICHB.JDKAKJNJJAKPNAPHMANKMMDEMPDBMIBILMHI.ONDGPEKDOMILIIFBFNFKLBEIBNKCFIPDGLOL(2004) Then
+
+            If geoLevel = 3 Then noLOD = True
+
+            Dim faces, segLen, verts As Integer
+            If noLOD Then
+                ' With the detail setting at 3, the side count is the cube root of radius times
+                ' that setting. For example, 1000 gives segLen 10, verts 100 and faces 1000.
+                segLen = CInt(Math.Pow(radius, 1 / 3) * Math.Pow(DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.OEJJJHEBGCFGDBEDNHLPKCAGJDMJLKDNNMHC, 1 / 3))
+                verts = CInt(Math.Pow(segLen, 2))
+                faces = CInt(Math.Pow(segLen, 3))
+            Else
+                ' Otherwise the square root is used, so verts and faces are equal. For example,
+                ' 400 gives segLen 20, and 400 of each.
+                segLen = CInt(Math.Pow(radius, 1 / 2) * Math.Pow(DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.OEJJJHEBGCFGDBEDNHLPKCAGJDMJLKDNNMHC, 1 / 2))
+                verts = CInt(Math.Pow(segLen, 2))
+                faces = CInt(Math.Pow(segLen, 2))
+            End If
+
+            DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.GEFFDNINOGDEPPLLFPPDPNIBNKGIJLCKLEHP(CStr(faces))
+
+            Me.OMGCPAKIFOEAKEEHMCBMHKKPHJKIPHJEHPNJ(faces)
+            Me.MPFHDCGOGNGNADMIEOHLDPMKNAOCMBFBNGKM = False
+            Me.HLJMJBMOCMDKFNHFGLFAHOHDPLGHPKANGIIM = bodyIndex
+
+            ' The loop runs over the count held in this field, not over faces directly.
+            For i As Integer = 0 To Me.OMKEJKJLJAMDBOPEBAHHFLLFJMJLAPMFCNND - 1
+                Me.AHOGLCJCJBPPFEMBJKGINCBPBMCCPKBPGIHO.EnableMiniMesh(i, True)
+                Me.GBOOFFLPOPLGCPAELNMGHEILJLKFIHKCGCIL(i).HPMFAPGHKFJBLDHLKKOBNEDJALIGJDDMGCAK = _
+                    DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(bodyIndex).AGOFLFOLJIBBNHJOKEODAHIFOJMGDKFINMJN()
+                Me.GBOOFFLPOPLGCPAELNMGHEILJLKFIHKCGCIL(i).ADEAPCHNEJEAGAODNANOKMHMCOHNKHAECMDF = _
+                    DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(bodyIndex).AMCCBCEFOHCJBJEAALHDCEODJDIKDFEENKEK()
+                Me.GBOOFFLPOPLGCPAELNMGHEILJLKFIHKCGCIL(i).MDCECMDNCLCIHHOFNHDCDAFOFCMEEDLMGKMB = _
+                    PJGNOCIJHMKEIDCBDDNBJFGNCBLIFMLBEJBF(i)
+
+                Me.GBOOFFLPOPLGCPAELNMGHEILJLKFIHKCGCIL(i).BLBLFFANCPGALJCGOCKGAJLIGLADNKFBNEPL = 0.8F
+
+                If noLOD Then
+                    ' This branch passes verts, while the branch below passes faces.
+                    Me.GBOOFFLPOPLGCPAELNMGHEILJLKFIHKCGCIL(i).BKLEJBELHJKEEGCDMCNEPMAMDOJFNDAFLCKO = _
+                        GMEDFNMDNCGHKNBIEOLICAOOAJMCIEFELPKM(verts, i, True).AJDHMLBPDKEOKDOGINLFKGNBPLPIBFFPDAAL(1.274202E+09F) + DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(bodyIndex).OJOBEKOHCKMNMIJLDGIKFNKIBNCGBJCLCDDA()
+                Else
+                    Me.GBOOFFLPOPLGCPAELNMGHEILJLKFIHKCGCIL(i).BKLEJBELHJKEEGCDMCNEPMAMDOJFNDAFLCKO = _
+                        PPNIGAIGFBAFOFKFJJBBBHMIMDBMJLONJNLD(faces, i, True).AJDHMLBPDKEOKDOGINLFKGNBPLPIBFFPDAAL(1.274202E+09F) + DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(bodyIndex).OJOBEKOHCKMNMIJLDGIKFNKIBNCGBJCLCDDA()
+                End If
+
+                Me.GBOOFFLPOPLGCPAELNMGHEILJLKFIHKCGCIL(i).GLKMFJNEJEBPGNFFINKFMPHDMDKFMHNILFFI = _
+                    DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(bodyIndex).LHNGLOGCEFJAKCAIHFCDMMEGMFLJOJAGMNNP()
+
+                Me.GBOOFFLPOPLGCPAELNMGHEILJLKFIHKCGCIL(i).CMIJHLENBEJABAOEAIPICOAEOLKGOKKLGMKF = True
+
+                Dim v As TV_3DVECTOR = _
+                    DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.OKHCELLKBGOLBEHBMCAABGEIOGGKKGKGFPFM( _
+                    Me.GBOOFFLPOPLGCPAELNMGHEILJLKFIHKCGCIL(i).BKLEJBELHJKEEGCDMCNEPMAMDOJFNDAFLCKO)
+
+                ' The scale is uniform on all three axes: the call's result for v and 30 times the
+                ' 0.8 factor set above.
+                Dim r As Single = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.ACEOLEIPGDEGIBNAOHFGJEOCAJNAKDKEPLKF(v, 30.0F) * Me.GBOOFFLPOPLGCPAELNMGHEILJLKFIHKCGCIL(i).BLBLFFANCPGALJCGOCKGAJLIGLADNKFBNEPL
+                Me.AHOGLCJCJBPPFEMBJKGINCBPBMCCPKBPGIHO.SetScale(r, r, r, i)
+
+                Me.JFIHAPADOAGFACKHNKIIICEKJMBFNDIAGGLB(i)
+
+                Me.AHOGLCJCJBPPFEMBJKGINCBPBMCCPKBPGIHO.SetPosition(v.x, v.y, v.z, i)
+
+            Next
+
+        End If
+
+    End Sub
+
+    <MethodImpl(MethodImplOptions.NoInlining)> _
+    Public Function LAONDNIPAEAAEFCIHCDDJFFCPKCFPJGCMEFM(ByVal texName As String, ByVal value As Single, ByVal minValue As Single, ByVal maxValue As Single) As TV_COLOR
+
+        ' An unknown texture name returns the default TV_COLOR value.
+        If Not DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.FDGOLEHIEGDKFCELEEJLJJBKJGKMFPGLANBO.TextureExists(texName) Then
+            Exit Function
+        End If
+
+        Dim tex As Integer = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.CFFHFFIOELNALEBNOGEAFGODNOGLPFHOKFBJ.GetTex(texName)
+        Dim dims As TV_TEXTURE = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.FDGOLEHIEGDKFCELEEJLJJBKJGKMFPGLANBO.GetTextureInfo(tex)
+        ' The column is (value - minValue) / (maxValue - minValue) * Width, always on row 0. For
+        ' example, value 5 in 0..10 on a 256-wide texture gives column 128. If minValue equals
+        ' maxValue, the division yields infinity or NaN and CInt throws OverflowException.
+        Dim px As Integer = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.FDGOLEHIEGDKFCELEEJLJJBKJGKMFPGLANBO.GetPixel(tex, CInt(CSng((value - minValue) / (maxValue - minValue) * dims.Width)), 0)
+
+        Return DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.CFFHFFIOELNALEBNOGEAFGODNOGLPFHOKFBJ.DecodeRGBA(px)
+    End Function
+
+End Class
+End Namespace

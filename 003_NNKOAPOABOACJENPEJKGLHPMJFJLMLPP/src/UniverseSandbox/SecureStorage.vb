@@ -1,0 +1,109 @@
+Imports System.IO
+Imports System.Text
+Imports System.Security.Cryptography
+Imports Ionic.Zip
+
+Namespace UniverseSandbox
+Public Class SecureStorage
+
+    Public Sub New()
+        AppGuard.Startup.Initialize()
+    End Sub
+
+    Shared Function Encrypt(ByVal plainText As String, ByVal password As String) As String
+        Dim iv As Byte() = {&H12, &H34, &H56, &H78, &H90, &HAB, &HCD, &HEF}
+
+        Try
+            Dim key As Byte() = Encoding.UTF8.GetBytes(Left(password, 8))
+            Dim input As Byte() = Encoding.UTF8.GetBytes(plainText)
+
+            Dim des As New DESCryptoServiceProvider()
+            Dim ms As New MemoryStream()
+            Dim cs As New CryptoStream(ms, des.CreateEncryptor(key, iv), CryptoStreamMode.Write)
+
+            cs.Write(input, 0, input.Length)
+            cs.FlushFinalBlock()
+
+            Return Convert.ToBase64String(ms.ToArray())
+        Catch ex As Exception
+            Return ex.Message
+        End Try
+    End Function
+
+    Shared Function Decrypt(ByVal cipherText As String, ByVal password As String) As String
+        Dim iv As Byte() = {&H12, &H34, &H56, &H78, &H90, &HAB, &HCD, &HEF}
+        Dim buffer As Byte() = New Byte(cipherText.Length) {}
+        Try
+            Dim key As Byte() = Encoding.UTF8.GetBytes(Left(password, 8))
+            Dim des As New DESCryptoServiceProvider()
+            buffer = Convert.FromBase64String(cipherText)
+            Dim ms As New MemoryStream()
+            Dim cs As New CryptoStream(ms, des.CreateDecryptor(key, iv), CryptoStreamMode.Write)
+            cs.Write(buffer, 0, buffer.Length)
+            cs.FlushFinalBlock()
+            Dim enc As Encoding = Encoding.UTF8
+            Return enc.GetString(ms.ToArray())
+        Catch ex As Exception
+            Return ex.Message
+        End Try
+    End Function
+
+
+    Shared Function ZipToText(ByVal _directoryName As String, ByVal _password As String, ByRef _content As String) As String
+        Dim eos As New System.IO.MemoryStream()
+        Using zip As ZipFile = New ZipFile()
+            zip.AddEntry(_directoryName, _content)
+            zip.Password = _password
+            zip.Save(eos)
+        End Using
+
+        eos.Position = 0
+        Dim eis As New System.IO.StreamReader(eos)
+        Return eis.ReadToEnd()
+    End Function
+
+    Shared Sub SaveEncrypted(ByVal ctx As String, ByVal filePath As String)
+        Dim ek As String = Encrypt(ctx, Protection.Literals.Decode(15808))
+        Dim iv As String = Encrypt(ek, Protection.Literals.Decode(15846))
+
+        FileHelper.WriteFile(iv, filePath)
+
+    End Sub
+
+    Shared Function LoadEncrypted(ByVal ctx As String) As String
+        Dim iv As String = FileHelper.ReadFile(ctx)
+        Dim ek As String = Decrypt(iv, Protection.Literals.Decode(15886))
+        Dim output As String = Decrypt(ek, Protection.Literals.Decode(15926))
+
+        Return output
+    End Function
+
+    Shared Function ReadZipEntry(ByVal zipPath As String, ByVal fileName As String, ByVal pass As String) As String
+        Dim zip As ZipFile = ZipFile.Read(zipPath, System.Text.Encoding.ASCII)
+        For Each file As ZipEntry In zip
+            If file.FileName.ToLower() = fileName.ToLower() Then
+                Dim eos As New System.IO.MemoryStream()
+                file.ExtractWithPassword(eos, Left(pass, pass.Length - 2))
+                Dim eis As New System.IO.StreamReader(eos, System.Text.Encoding.ASCII)
+                eos.Position = 0
+                Return eis.ReadToEnd()
+            End If
+        Next
+        Return ""
+    End Function
+
+    Shared Function GetFileHash(ByVal _dir As String) As String
+        Try
+            Using fs As System.IO.FileStream = System.IO.File.OpenRead(_dir)
+                Dim sha As New System.Security.Cryptography.SHA256Managed()
+                Dim hash As Byte() = sha.ComputeHash(fs)
+                Return BitConverter.ToString(hash).Replace(Protection.Literals.Decode(15964), String.Empty)
+            End Using
+        Catch ex As System.Exception
+            Globals.AppLog.WriteError(Protection.Literals.Decode(15970), Nothing)
+            Return ""
+        End Try
+    End Function
+
+End Class
+End Namespace
