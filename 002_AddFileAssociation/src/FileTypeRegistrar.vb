@@ -64,7 +64,7 @@ Public Class FileTypeRegistrar
         extension = "." & FileExtension.ToLower()
 
         Registry.ClassesRoot.DeleteSubKey(extension)
-        Registry.ClassesRoot.DeleteSubKey(filename)
+        Registry.ClassesRoot.DeleteSubKeyTree(Base)
     End Sub
 
 End Class
