@@ -1,3 +1,4 @@
+Imports DVector3 = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
 Namespace Astrophysics
 '================================================================================
 
@@ -9,34 +10,34 @@ Public Class ChangingVector
         ''' the default zero Delta.
         ''' </summary>
         Dim HasDelta As Boolean
-        Dim Current As VectorMath.DVector3
-        Dim Delta As VectorMath.DVector3
+        Dim Current As DVector3
+        Dim Delta As DVector3
     End Structure
 
     Private m_State As VectorState
 
     Public Sub New()
 
-        RuntimeSupport.Loader.EnsureInitialized()
+        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
     End Sub
 
-    Public Property Current As VectorMath.DVector3
+    Public Property Current As DVector3
 
         Get
             Return m_State.Current
         End Get
-        Set(ByVal a As VectorMath.DVector3)
+        Set(ByVal a As DVector3)
             m_State.Current = a
         End Set
     End Property
 
 
-    Public Property Delta As VectorMath.DVector3
+    Public Property Delta As DVector3
 
         Get
             Return m_State.Delta
         End Get
-        Set(ByVal a As VectorMath.DVector3)
+        Set(ByVal a As DVector3)
             m_State.Delta = a
             ' A NaN component compares unequal to zero and so counts as a change; negative zero
             ' equals zero and does not.
@@ -52,12 +53,12 @@ Public Class ChangingVector
     ''' <summary>
     ''' Alias for Current, backed by the same field.
     ''' </summary>
-    Public Property Value As VectorMath.DVector3
+    Public Property Value As DVector3
 
         Get
             Return Current
         End Get
-        Set(ByVal a As VectorMath.DVector3)
+        Set(ByVal a As DVector3)
             m_State.Current = a
         End Set
     End Property

@@ -32,9 +32,9 @@ Public Class CelestialCoordinates
     ''' </summary>
     Public Shared Function ComputeHourAngle(ByVal rightAscension As Double, ByVal time As Date, ByVal longitude As Double) As Double
         Dim siderealDegrees, angle As Double
-        siderealDegrees = SiderealTime.ToDegrees(SiderealTime.LocalSiderealTime(time, longitude))
+        siderealDegrees = Meeus.ToDegrees(Meeus.LocalSiderealTime(time, longitude))
         angle = siderealDegrees - rightAscension
-        angle = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.NormalizeAngle(angle)
+        angle = MathLib.AngleMath.LimitDegrees(angle)
         ComputeHourAngle = angle
     End Function
 
@@ -42,10 +42,10 @@ Public Class CelestialCoordinates
     ''' Same relation as ComputeHourAngle, solved for right ascension; hourAngle is in degrees.
     ''' </summary>
     Public Shared Function ComputeRightAscension(ByVal hourAngle As Double, ByVal time As Date, ByVal longitude As Double) As Double
-        Dim siderealDegrees As Double = SiderealTime.ToDegrees(SiderealTime.LocalSiderealTime(time, longitude))
+        Dim siderealDegrees As Double = Meeus.ToDegrees(Meeus.LocalSiderealTime(time, longitude))
         Dim angle As Double
         angle = siderealDegrees - hourAngle
-        angle = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.NormalizeAngle(angle)
+        angle = MathLib.AngleMath.LimitDegrees(angle)
         ComputeRightAscension = angle
     End Function
 
@@ -54,10 +54,10 @@ Public Class CelestialCoordinates
     ''' azimuth in degrees.
     ''' </summary>
     Public Shared Sub EquatorialToHorizontal(ByVal latitude As Double, ByVal hourAngle As Double, ByVal declination As Double, ByRef altitude As Double, ByRef azimuth As Double)
-        If (FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.RuntimeGuard.Check(64)) Then
-            hourAngle = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.ToRadians((hourAngle * 15))
-            declination = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.ToRadians(declination)
-            latitude = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.ToRadians(latitude)
+        If (FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(64)) Then
+            hourAngle = MathLib.AngleMath.DegToRad((hourAngle * 15))
+            declination = MathLib.AngleMath.DegToRad(declination)
+            latitude = MathLib.AngleMath.DegToRad(latitude)
             Dim sinAltitude As Double
             Dim cosAzimuth As Double
             sinAltitude = (Math.Sin(declination) * Math.Sin(latitude)) + (Math.Cos(declination) * Math.Cos(latitude) * Math.Cos(hourAngle))
@@ -67,13 +67,13 @@ Public Class CelestialCoordinates
             ' The divisor is zero at a pole or at the zenith. Math.Acos returns NaN for any
             ' argument outside -1 to 1.
             cosAzimuth = (Math.Sin(declination) - (Math.Sin(latitude) * Math.Sin(altitude))) / (Math.Cos(latitude) * Math.Cos(altitude))
-            azimuth = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.ToDegrees(Math.Acos(cosAzimuth))
+            azimuth = MathLib.AngleMath.RadToDeg(Math.Acos(cosAzimuth))
             ' Acos only covers 0 to 180 degrees, so a positive sine of the hour angle selects the
             ' other half of the circle.
             If (Math.Sin(hourAngle) > 0) Then
                 azimuth = 360 - azimuth
             End If
-            altitude = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.ToDegrees(altitude)
+            altitude = MathLib.AngleMath.RadToDeg(altitude)
         End If
     End Sub
 
@@ -82,11 +82,11 @@ Public Class CelestialCoordinates
     ''' hourAngle in hours.
     ''' </summary>
     Public Shared Sub HorizontalToEquatorial(ByVal latitude As Double, ByVal altitude As Double, ByVal azimuth As Double, ByRef hourAngle As Double, ByRef declination As Double)
-        If (FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.RuntimeGuard.Check(68)) Then
+        If (FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(68)) Then
         Else
-            altitude = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.ToRadians(altitude)
-            azimuth = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.ToRadians(azimuth)
-            latitude = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.ToRadians(latitude)
+            altitude = MathLib.AngleMath.DegToRad(altitude)
+            azimuth = MathLib.AngleMath.DegToRad(azimuth)
+            latitude = MathLib.AngleMath.DegToRad(latitude)
             Dim sinDeclination As Double
             Dim cosHourAngle As Double
             sinDeclination = (Math.Sin(altitude) * Math.Sin(latitude)) + (Math.Cos(altitude) * Math.Cos(latitude) * Math.Cos(azimuth))
@@ -94,13 +94,13 @@ Public Class CelestialCoordinates
             ' needs it in radians.
             declination = Math.Asin(sinDeclination)
             cosHourAngle = (Math.Sin(altitude) - (Math.Sin(latitude) * Math.Sin(declination))) / (Math.Cos(latitude) * Math.Cos(declination))
-            hourAngle = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.ToDegrees(Math.Acos(cosHourAngle))
+            hourAngle = MathLib.AngleMath.RadToDeg(Math.Acos(cosHourAngle))
             ' Acos only covers 0 to 180 degrees, so the sign of the azimuth sine picks the half
             ' circle.
             If (Math.Sin(azimuth) > 0) Then
                 hourAngle = 360 - hourAngle
             End If
-            declination = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.ToDegrees(declination)
+            declination = MathLib.AngleMath.RadToDeg(declination)
             hourAngle = (hourAngle / 15)
         End If
     End Sub
@@ -110,10 +110,10 @@ Public Class CelestialCoordinates
     ''' longitude and latitude in degrees.
     ''' </summary>
     Public Shared Sub EquatorialToEcliptic(ByVal obliquity As Double, ByVal rightAscension As Double, ByVal declination As Double, ByRef longitude As Double, ByRef latitude As Double)
-        If (FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.RuntimeGuard.Check(72)) Then
-            declination = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.ToRadians(declination)
-            rightAscension = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.ToRadians((rightAscension * 15))
-            obliquity = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.ToRadians(obliquity)
+        If (FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(72)) Then
+            declination = MathLib.AngleMath.DegToRad(declination)
+            rightAscension = MathLib.AngleMath.DegToRad((rightAscension * 15))
+            obliquity = MathLib.AngleMath.DegToRad(obliquity)
             Dim sinLatitude As Double
             sinLatitude = (Math.Sin(declination) * Math.Cos(obliquity)) - (Math.Cos(declination) * Math.Sin(obliquity) * Math.Sin(rightAscension))
             latitude = Math.Asin(sinLatitude)
@@ -125,9 +125,9 @@ Public Class CelestialCoordinates
             ' and denominator are therefore handed to QuadrantAdjust. A zero denominator, at 6 or
             ' 18 hours, yields Atan of plus or minus infinity rather than an exception.
             longitude = Math.Atan((numerator / denominator))
-            longitude = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.ToDegrees(longitude)
-            latitude = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.ToDegrees(latitude)
-            longitude = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.QuadrantAdjust(denominator, numerator, longitude)
+            longitude = MathLib.AngleMath.RadToDeg(longitude)
+            latitude = MathLib.AngleMath.RadToDeg(latitude)
+            longitude = MathLib.AngleMath.AdjustQuadrant(denominator, numerator, longitude)
         End If
     End Sub
 
@@ -135,11 +135,11 @@ Public Class CelestialCoordinates
     ''' Takes all angles in degrees and returns rightAscension in hours.
     ''' </summary>
     Public Shared Sub EclipticToEquatorial(ByVal obliquity As Double, ByVal longitude As Double, ByVal latitude As Double, ByRef rightAscension As Double, ByRef declination As Double)
-        If (FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.RuntimeGuard.Check(76)) Then
+        If (FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(76)) Then
         Else
-            longitude = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.ToRadians(longitude)
-            latitude = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.ToRadians(latitude)
-            obliquity = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.ToRadians(obliquity)
+            longitude = MathLib.AngleMath.DegToRad(longitude)
+            latitude = MathLib.AngleMath.DegToRad(latitude)
+            obliquity = MathLib.AngleMath.DegToRad(obliquity)
             Dim sinDeclination As Double
             sinDeclination = (Math.Sin(latitude) * Math.Cos(obliquity)) + (Math.Cos(latitude) * Math.Sin(obliquity) * Math.Sin(longitude))
             declination = Math.Asin(sinDeclination)
@@ -148,9 +148,9 @@ Public Class CelestialCoordinates
             numerator = (Math.Sin(longitude) * Math.Cos(obliquity)) - (Math.Tan(latitude) * Math.Sin(obliquity))
             denominator = Math.Cos(longitude)
             rightAscension = Math.Atan((numerator / denominator))
-            rightAscension = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.ToDegrees(rightAscension)
-            declination = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.ToDegrees(declination)
-            rightAscension = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.QuadrantAdjust(denominator, numerator, rightAscension)
+            rightAscension = MathLib.AngleMath.RadToDeg(rightAscension)
+            declination = MathLib.AngleMath.RadToDeg(declination)
+            rightAscension = MathLib.AngleMath.AdjustQuadrant(denominator, numerator, rightAscension)
             ' The division by 15 must follow QuadrantAdjust, which works in degrees.
             rightAscension = (rightAscension / 15)
         End If
@@ -161,26 +161,26 @@ Public Class CelestialCoordinates
     ''' longitudeOffset stays in degrees because it is added after the result is back in degrees.
     ''' </summary>
     Public Shared Sub EquatorialToGalactic(ByVal poleRightAscension As Double, ByVal poleDeclination As Double, ByVal longitudeOffset As Double, ByVal rightAscension As Double, ByVal declination As Double, ByRef longitude As Double, ByRef latitude As Double)
-        If (FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.RuntimeGuard.Check(80)) Then
+        If (FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(80)) Then
         Else
             poleRightAscension = poleRightAscension * 15
             rightAscension = rightAscension * 15
-            poleRightAscension = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.ToRadians(poleRightAscension)
-            poleDeclination = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.ToRadians(poleDeclination)
-            rightAscension = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.ToRadians(rightAscension)
-            declination = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.ToRadians(declination)
+            poleRightAscension = MathLib.AngleMath.DegToRad(poleRightAscension)
+            poleDeclination = MathLib.AngleMath.DegToRad(poleDeclination)
+            rightAscension = MathLib.AngleMath.DegToRad(rightAscension)
+            declination = MathLib.AngleMath.DegToRad(declination)
             Dim difference As Double = rightAscension - poleRightAscension
             Dim sinLatitude As Double = (Math.Cos(declination) * Math.Cos(poleDeclination) * Math.Cos(difference)) + (Math.Sin(declination) * Math.Sin(poleDeclination))
             latitude = Math.Asin(sinLatitude)
             Dim numerator As Double = Math.Sin(declination) - (Math.Sin(latitude) * Math.Sin(poleDeclination))
             Dim denominator As Double = Math.Cos(declination) * Math.Sin(difference) * Math.Cos(poleDeclination)
             longitude = Math.Atan((numerator / denominator))
-            longitude = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.ToDegrees(longitude)
-            latitude = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.ToDegrees(latitude)
-            longitude = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.QuadrantAdjust(denominator, numerator, longitude)
+            longitude = MathLib.AngleMath.RadToDeg(longitude)
+            latitude = MathLib.AngleMath.RadToDeg(latitude)
+            longitude = MathLib.AngleMath.AdjustQuadrant(denominator, numerator, longitude)
             longitude = (longitude + longitudeOffset)
             ' Adding the offset can push the longitude past a full turn, so it is wrapped again.
-            longitude = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.WrapAngle(longitude)
+            longitude = MathLib.AngleMath.LimitDegrees(longitude)
         End If
     End Sub
 
@@ -198,23 +198,23 @@ Public Class CelestialCoordinates
     ''' after QuadrantAdjust.
     ''' </summary>
     Public Shared Sub GalacticToEquatorial(ByVal poleRightAscension As Double, ByVal poleDeclination As Double, ByVal longitudeOffset As Double, ByVal longitude As Double, ByVal latitude As Double, ByRef rightAscension As Double, ByRef declination As Double)
-        If (FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.RuntimeGuard.Check(84)) Then
+        If (FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(84)) Then
             poleRightAscension = poleRightAscension * 15
-            longitudeOffset = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.ToRadians(longitudeOffset)
-            poleDeclination = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.ToRadians(poleDeclination)
-            longitude = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.ToRadians(longitude)
-            latitude = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.ToRadians(latitude)
+            longitudeOffset = MathLib.AngleMath.DegToRad(longitudeOffset)
+            poleDeclination = MathLib.AngleMath.DegToRad(poleDeclination)
+            longitude = MathLib.AngleMath.DegToRad(longitude)
+            latitude = MathLib.AngleMath.DegToRad(latitude)
             Dim difference As Double = longitude - longitudeOffset
             Dim sinDeclination As Double = (Math.Cos(latitude) * Math.Cos(poleDeclination) * Math.Sin(difference)) + (Math.Sin(latitude) * Math.Sin(poleDeclination))
             declination = Math.Asin(sinDeclination)
             Dim numerator As Double = Math.Cos(latitude) * Math.Cos(difference)
             Dim denominator As Double = (Math.Sin(latitude) * Math.Cos(poleDeclination)) - (Math.Cos(latitude) * Math.Sin(difference) * Math.Sin(poleDeclination))
             rightAscension = Math.Atan((numerator / denominator))
-            rightAscension = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.ToDegrees(rightAscension)
-            declination = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.ToDegrees(declination)
-            rightAscension = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.QuadrantAdjust(denominator, numerator, rightAscension)
+            rightAscension = MathLib.AngleMath.RadToDeg(rightAscension)
+            declination = MathLib.AngleMath.RadToDeg(declination)
+            rightAscension = MathLib.AngleMath.AdjustQuadrant(denominator, numerator, rightAscension)
             rightAscension = rightAscension + poleRightAscension
-            rightAscension = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.AngleMath.WrapAngle(rightAscension)
+            rightAscension = MathLib.AngleMath.LimitDegrees(rightAscension)
             ' Wrapping happens in degrees before the conversion back to hours.
             rightAscension = rightAscension / 15
         End If
@@ -226,49 +226,49 @@ Public Class CelestialCoordinates
     ''' Anything at or above 348.58 falls through to the last string.
     ''' </summary>
     Public Shared Function EclipticConstellation(ByVal obliquity As Double, ByVal rightAscension As Double, ByVal declination As Double) As String
-        If (FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.RuntimeGuard.Check(88)) Then
+        If (FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(88)) Then
         Else
             Dim longitude, latitude As Double
             longitude = 0
             latitude = 0
             EquatorialToEcliptic(obliquity, rightAscension, declination, longitude, latitude)
             If (longitude < 33.18) Then
-                Return FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.RuntimeGuard.GetString(410)
+                Return FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(410)
             End If
             If (longitude < 51.16) Then
-                Return FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.RuntimeGuard.GetString(426)
+                Return FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(426)
             End If
             If (longitude < 93.44) Then
-                Return FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.RuntimeGuard.GetString(440)
+                Return FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(440)
             End If
             If (longitude < 119.48) Then
-                Return FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.RuntimeGuard.GetString(456)
+                Return FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(456)
             End If
             If (longitude < 135.3) Then
-                Return FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.RuntimeGuard.GetString(472)
+                Return FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(472)
             End If
             If (longitude < 173.34) Then
-                Return FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.RuntimeGuard.GetString(488)
+                Return FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(488)
             End If
             If (longitude < 224.17) Then
-                Return FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.RuntimeGuard.GetString(498)
+                Return FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(498)
             End If
             If (longitude < 242.57) Then
-                Return FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.RuntimeGuard.GetString(512)
+                Return FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(512)
             End If
             If (longitude < 271.26) Then
-                Return FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.RuntimeGuard.GetString(526)
+                Return FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(526)
             End If
             If (longitude < 302.49) Then
-                Return FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.RuntimeGuard.GetString(546)
+                Return FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(546)
             End If
             If (longitude < 311.72) Then
-                Return FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.RuntimeGuard.GetString(572)
+                Return FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(572)
             End If
             If (longitude < 348.58) Then
-                Return FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.RuntimeGuard.GetString(594)
+                Return FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(594)
             End If
-            Return FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.RuntimeGuard.GetString(614)
+            Return FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(614)
         End If
         ' Reached only when the check at the top takes its empty branch, so callers can receive
         ' Nothing.

@@ -129,7 +129,7 @@ Namespace DNEBNLCPILPPOBCBABDCNFCNCADKOBCCPLGC
 			Else
 				hours += lonHours
 			End If
-			hours = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.DKALFBBOOMEFJHHMEKCEGNHCCICJOEEEPDAD.OOPDKPJKFHCJDHNFJOKDAEDADGFNPICIAMMG(hours)
+			hours = MathLib.AngleMath.LimitHours(hours)
 			' The result carries only a time of day, and its date part is January 1, year 1, not
 			' dt's date.
 			result = HoursToDateTime(hours)
@@ -161,7 +161,7 @@ Namespace DNEBNLCPILPPOBCBABDCNFCNCADKOBCCPLGC
 				t = x / 36525
 				t0 = 6.697374558 + 2400.051336 * t + 0.000025862 * t * t
 				' t0 here is in hours.
-				t0 = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.DKALFBBOOMEFJHHMEKCEGNHCCICJOEEEPDAD.OOPDKPJKFHCJDHNFJOKDAEDADGFNPICIAMMG(t0)
+				t0 = MathLib.AngleMath.LimitHours(t0)
 				hours = TimeToHours(sidereal)
 				hours -= t0
 				Do While hours > 24
@@ -211,7 +211,7 @@ Namespace DNEBNLCPILPPOBCBABDCNFCNCADKOBCCPLGC
 				x = jd - 2451545.0
 				t = x / 36525
 				t0 = 6.697374558 + 2400.051336 * t + 0.000025862 * t * t
-				t0 = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.DKALFBBOOMEFJHHMEKCEGNHCCICJOEEEPDAD.OOPDKPJKFHCJDHNFJOKDAEDADGFNPICIAMMG(t0)
+				t0 = MathLib.AngleMath.LimitHours(t0)
 				hours = TimeToHours(sidereal)
 				hours -= t0
 				Do While hours > 24
@@ -253,7 +253,7 @@ Namespace DNEBNLCPILPPOBCBABDCNFCNCADKOBCCPLGC
 				x = jd - 2451545.0
 				t = x / 36525
 				t0 = 6.697374558 + 2400.051336 * t + 0.000025862 * t * t
-				t0 = FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK.DKALFBBOOMEFJHHMEKCEGNHCCICJOEEEPDAD.OOPDKPJKFHCJDHNFJOKDAEDADGFNPICIAMMG(t0)
+				t0 = MathLib.AngleMath.LimitHours(t0)
 				hours = TimeToHours(dt)
 			End If
 			' 1.002737909 converts solar hours to sidereal hours. For example, 12 UT hours becomes
@@ -554,7 +554,7 @@ Namespace DNEBNLCPILPPOBCBABDCNFCNCADKOBCCPLGC
 		Public Shared Function DayOfYear(ByVal dt As DateTime) As Long
 			Dim firstDay As DateTime = New DateTime(dt.Year, 1, 1)
 			Dim days As Long = 0
-			days = DaysBetween(firstDay, dt) + 1
+			days = DaysBetween(dt, firstDay) + 1
 			Return days
 		End Function
 		

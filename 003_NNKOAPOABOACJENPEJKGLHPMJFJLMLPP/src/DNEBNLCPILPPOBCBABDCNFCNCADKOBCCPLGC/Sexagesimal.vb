@@ -20,7 +20,7 @@ Namespace DNEBNLCPILPPOBCBABDCNFCNCADKOBCCPLGC
         Private CharSi As Long
 
         Sub New()
-            FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.Bootstrap.Initialize()
+            FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
         End Sub
         ''' <summary>
         ''' Sets the sign of the sexagesimal.
@@ -81,7 +81,7 @@ Namespace DNEBNLCPILPPOBCBABDCNFCNCADKOBCCPLGC
         ''' <param name="value">Sexagesimal number.</param>
         Public Sub SetSeconds(ByVal value As Double)
             ' When Check(16) returns True the call changes nothing.
-            If (FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.StringTable.Check(16)) Then
+            If (FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(16)) Then
             Else
                 'SET UNDELREADING AS POSITIVE OR NEGATIVE NUMBER
                 If Intd = 0 AndAlso Intm = 0 Then SetSign(value)
@@ -108,7 +108,7 @@ Namespace DNEBNLCPILPPOBCBABDCNFCNCADKOBCCPLGC
         ''' -30, 0) is positive. Nothing changes when Check(20) returns True.
         ''' </summary>
         Public Sub SetValue(ByVal degrees As Long, ByVal minutes As Long, ByVal seconds As Double)
-            If (FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.StringTable.Check(20)) Then
+            If (FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(20)) Then
             Else
                 SetSign(degrees)
                 Intd = Abs(degrees)
@@ -134,7 +134,7 @@ Namespace DNEBNLCPILPPOBCBABDCNFCNCADKOBCCPLGC
         ''' <param name="value">Sexagesimal number.</param>
         Public Sub SetDecimal(ByVal value As Double)
             ' Unlike the other setters, this one converts only when Check(24) returns True.
-            If (FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.StringTable.Check(24)) Then
+            If (FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(24)) Then
                 'SET UNDELREADING AS POSITIVE OR NEGATIVE NUMBER
                 SetSign(value)
 
@@ -213,20 +213,20 @@ Namespace DNEBNLCPILPPOBCBABDCNFCNCADKOBCCPLGC
             Dim a As String = Nothing
             ' When Check(28) returns True, a stays Nothing. Visual Basic concatenation treats
             ' Nothing as empty, so only the suffix is returned.
-            If (FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.StringTable.Check(28)) Then
+            If (FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(28)) Then
             Else
                 ' The fields are magnitudes, so no part carries a minus sign. secondsFormat
                 ' applies only to the seconds.
-                a = Intd.ToString(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.StringTable.GetString(44)) & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.StringTable.GetString(52) & Intm.ToString(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.StringTable.GetString(60)) & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.StringTable.GetString(68) & Doubs.ToString(secondsFormat)
+                a = Intd.ToString(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(44)) & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(52) & Intm.ToString(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(60)) & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(68) & Doubs.ToString(secondsFormat)
             End If
 
-            Dim b As String = a & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.StringTable.GetString(76)
+            Dim b As String = a & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(76)
 
             ' The minus is added once, in front of the whole string.
             If CharSi = -1 Then
 
                 'ADD NEGATIVE SIGN
-                b = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.StringTable.GetString(82) & b
+                b = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(82) & b
 
             End If
 

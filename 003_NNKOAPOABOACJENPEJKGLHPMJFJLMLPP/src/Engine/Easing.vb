@@ -100,8 +100,7 @@ Public Module PowerEasing
     Public Function PowerInOut(ByVal progress As Double, ByVal power As Integer) As Single
         progress *= 2
         If progress < 1 Then
-            MsgBox(StringTable.Instance.Lookup(111700))
-            Return 1
+            Return Math.Pow(progress, power) / 2
         End If
         Dim sign = If(power Mod 2 = 0, -1, 1)
         ' Second half mirrored onto 0..1. For power 2 and progress 0.75: doubled 1.5, (-0.5)^2 =

@@ -159,12 +159,10 @@ Public Class CLOFIFKEEJIIHDNAOBNBPACFNMFEMJCJLLCD
             '奇数
             index = count \ 2
             median = values(index)
-            median += values(index + 1)
-            median /= 2.0
         Else
             '偶数
-            index = count \ 2 + 1
-            median = values(index)
+            index = count \ 2 - 1
+            median = (values(index) + values(index + 1)) / 2.0
         End If
         result = median
         Return result

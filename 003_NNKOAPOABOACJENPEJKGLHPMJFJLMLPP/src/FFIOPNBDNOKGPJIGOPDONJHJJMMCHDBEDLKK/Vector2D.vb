@@ -37,12 +37,12 @@ Public Class Vector2D
         ' 0 the ratio is infinite, or NaN at the origin. The last call is given x and y as well as
         ' the angle.
         angle = Math.Atan(yValue / xValue)
-        angle = DKALFBBOOMEFJHHMEKCEGNHCCICJOEEEPDAD.DNBBOMIODAAKDCJPHNDBEMBCDPBJANAKDMPC(angle)
-        angle = DKALFBBOOMEFJHHMEKCEGNHCCICJOEEEPDAD.GCNIHAKAAOIEDKNFKPBKBLEAOJGGINCPKPEM(xValue, yValue, angle)
+        angle = MathLib.AngleMath.RadToDeg(angle)
+        angle = MathLib.AngleMath.AdjustQuadrant(xValue, yValue, angle)
     End Sub
     Public Sub FromPolar(ByVal magnitude As Double, ByVal angle As Double)
-        xValue = magnitude * DKALFBBOOMEFJHHMEKCEGNHCCICJOEEEPDAD.OBBMNIBLHBJCAJFBKBKDAIBHAHGAIIMNNGHK(angle)
-        yValue = magnitude * DKALFBBOOMEFJHHMEKCEGNHCCICJOEEEPDAD.JINBDMKCEICCNCFANOGOHBJDCKHOLICHOEDC(angle)
+        xValue = magnitude * MathLib.AngleMath.CosD(angle)
+        yValue = magnitude * MathLib.AngleMath.SinD(angle)
     End Sub
     Public Sub Subtract(ByVal deltaX As Double, ByVal deltaY As Double)
         Me.xValue = xValue - deltaX

@@ -2,7 +2,7 @@ Namespace GameSetup
 Public Class IntegerBox : Inherits ValueBox
 
     Public Sub New()
-        StartupCheck.Instance.Run()
+        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
     End Sub
 
     ''' <summary>

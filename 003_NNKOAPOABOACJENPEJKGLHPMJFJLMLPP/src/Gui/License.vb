@@ -6,7 +6,7 @@ Public Class License
 
     Public Sub New(Title As String)
         MyBase.New(Title)
-        AppRuntime.Guard.Initialize()
+        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
 
         'labLicense
         labLicense = New Squid.Label
@@ -31,16 +31,16 @@ Public Class License
 
         If LockManager.OwnLicense Then
             If LockManager.CheckServerLockLicense() Then
-                labLicense.Text = Lang.GetString(163610) & Nyx.GetNyxPixies()
+                labLicense.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(163610) & Nyx.GetNyxPixies()
             Else
-                labLicense.Text = Lang.GetString(163664) & Nyx.GetNyxPixies()
+                labLicense.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(163664) & Nyx.GetNyxPixies()
             End If
         Else
             If LockManager.RecentlyRefusedToSendFingerprint() Then
-                labLicense.Text = Lang.GetString(163704) & Nyx.GetNyxPixies()
+                labLicense.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(163704) & Nyx.GetNyxPixies()
             Else
                 ' This is the only branch without the Nyx suffix.
-                labLicense.Text = Universe.GetLocalizedSystemExtern(LockManager.GetHoldLicensesText(), 0) & Lang.GetString(163738)
+                labLicense.Text = Universe.GetLocalizedSystemExtern(LockManager.GetHoldLicensesText(), 0) & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(163738)
             End If
         End If
     End Sub

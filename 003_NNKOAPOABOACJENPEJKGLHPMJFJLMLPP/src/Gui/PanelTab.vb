@@ -18,9 +18,9 @@ Namespace Gui
         End Property
         Sub UpdateTooltip()
             If IsOpen Then
-                ClickArea.SetTooltip(Protection.StringStore.GetString(167718), "")
+                ClickArea.SetTooltip(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(167718), "")
             Else
-                ClickArea.SetTooltip(Protection.StringStore.GetString(167742), "")
+                ClickArea.SetTooltip(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(167742), "")
             End If
         End Sub
         Sub UpdateState()
@@ -56,7 +56,7 @@ Namespace Gui
             ' Runs after the toggle so the hover icon matches the new state (CheckedHot when now
             ' open, Hot when closed). Its FadeIn also reverses the FadeOut above.
             ClickArea_MouseEnter(Control)
-            Globals.Game.Audio.PlaySound(Protection.StringStore.GetString(167764))
+            Globals.Game.Audio.PlaySound(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(167764))
             UpdateTooltip()
         End Sub
         Private Sub ClickArea_MouseEnter(ByVal Control As Squid.Control) Handles ClickArea.OnMouseEnter

@@ -12,7 +12,7 @@ Namespace Gui
 
             Dim texInfo As TV_TEXTURE
             Dim texId As Integer
-            If Not Protection.Guard.IsBlocked(2768) Then
+            If Not FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2768) Then
                 ' The cache key is the path string exactly as passed, so two spellings of one file
                 ' load it twice.
                 If _textureCache.ContainsKey(FILE) Then Return _textureCache(FILE)
@@ -47,7 +47,7 @@ Namespace Gui
         Public Function GetFont(ByVal fontName As String) As Integer Implements Squid.ISquidRenderer.GetFont
 
             Dim fontId As Integer
-            If Not Protection.Guard.IsBlocked(2772) Then
+            If Not FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2772) Then
                 If _fontCache.ContainsKey(fontName) Then Return _fontCache(fontName)
 
                 If _fontDefinitions.ContainsKey(fontName) Then

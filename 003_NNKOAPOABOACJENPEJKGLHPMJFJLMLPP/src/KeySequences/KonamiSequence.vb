@@ -31,7 +31,7 @@ Public Class KonamiSequence
 	Sub HandleKey(ByVal key As Integer)
 		
 		' While this setting is off, keys are ignored and Stage keeps its value.
-		If (Core.Features.IsEnabled(1332) ) Then
+		If (FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1332) ) Then
 		
 		' Key 0 never breaks the sequence.
 		If (key = 0) Then

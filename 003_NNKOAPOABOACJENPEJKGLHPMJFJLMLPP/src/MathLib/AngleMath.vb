@@ -2,7 +2,7 @@ Namespace MathLib
 Public Class AngleMath
 
     Public Sub New()
-        AppInit.Loader.EnsureInitialized()
+        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
     End Sub
 
     ' double-precision degrees-to-radians function
@@ -101,7 +101,7 @@ Public Class AngleMath
     ''' range. So only e's offset within 90 degrees survives.
     ''' </summary>
     Public Shared Function AdjustQuadrant(ByVal a As Double, ByVal b As Double, ByVal e As Double) As Double
-        If StringPool.Entries.Check(1400) Then
+        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1400) Then
             If (a < 0.0) Then
                 While (e >= 180.0)
                     e -= 90.0

@@ -7,7 +7,7 @@ Partial Public Module BJKEAMIJEHBJPPMCAHKKIIHPDGHPKEGCIJDA
     ''' </summary>
     Public Sub RunStartupChecks()
 
-        If TextStore.Texts.IsSkipped(172) Then Exit Sub
+        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(172) Then Exit Sub
 
         Dim begindebug As Boolean = False
         Dim FirstRun = False
@@ -26,7 +26,7 @@ Partial Public Module BJKEAMIJEHBJPPMCAHKKIIHPDGHPKEGCIJDA
 
         ' TXT is the autosave name and is also passed to the welcome form, so both use the same
         ' name.
-        Dim TXT As String = Core.Session.ProductName & TextStore.Texts.GetText(6502) & Core.FormatTimestamp(Now, False) & TextStore.Texts.GetText(6524) & Core.Simulation.FrameCount & TextStore.Texts.GetText(6534)
+        Dim TXT As String = Core.Session.ProductName & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(6502) & Core.FormatTimestamp(Now, False) & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(6524) & Core.Simulation.FrameCount & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(6534)
 
         Try
             ' An empty simulation is not saved. A failed save is reported, and startup continues.
@@ -34,7 +34,7 @@ Partial Public Module BJKEAMIJEHBJPPMCAHKKIIHPDGHPKEGCIJDA
                 AutoSave.SaveSimulation(TXT, False, False, "")
             End If
         Catch ex As Exception
-            Core.Online.ReportError(TextStore.Texts.GetText(6546), ex)
+            Core.Online.ReportError(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(6546), ex)
         End Try
 
         Core.Splash.SetStage(Startup.Stage.CheckingOnline, Startup.StageState.Running)
@@ -49,9 +49,9 @@ Partial Public Module BJKEAMIJEHBJPPMCAHKKIIHPDGHPKEGCIJDA
 
         Try
             If Core.Simulation.FrameCount < 50 Then
-                If Core.Online.ServerMessage.Contains(TextStore.Texts.GetText(6594)) Then
-                    Core.ShowNotice(TextStore.Texts.GetText(6628), TextStore.Texts.GetText(6642), OnlineTools.NoticeStyle.Information, TextStore.Texts.GetText(6880), "", "")
-                    Links.OpenUrl(TextStore.Texts.GetText(6888))
+                If Core.Online.ServerMessage.Contains(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(6594)) Then
+                    Core.ShowNotice(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(6628), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(6642), OnlineTools.NoticeStyle.Information, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(6880), "", "")
+                    Links.OpenUrl(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(6888))
                 End If
             End If
 
@@ -62,7 +62,7 @@ Partial Public Module BJKEAMIJEHBJPPMCAHKKIIHPDGHPKEGCIJDA
                 Try
                     begindebug = True
 
-                    Core.ShowNotice(TextStore.Texts.GetText(7084), Core.Online.ServerMessage & TextStore.Texts.GetText(7152) & SystemInfo.Describe(False) & TextStore.Texts.GetText(7188) & Core.Online.SupportLink, OnlineTools.NoticeStyle.Critical, TextStore.Texts.GetText(7198), "", "")
+                    Core.ShowNotice(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(7084), Core.Online.ServerMessage & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(7152) & SystemInfo.Describe(False) & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(7188) & Core.Online.SupportLink, OnlineTools.NoticeStyle.Critical, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(7198), "", "")
 
                 Catch ex As Exception
 
@@ -89,30 +89,30 @@ Partial Public Module BJKEAMIJEHBJPPMCAHKKIIHPDGHPKEGCIJDA
                 If Not Core.Preferences.RegistrationKey.GetValue() = "" And FirstRun Then
 
                     Dim nparser As New OnlineTools.WebQuery
-                    nparser.AddParameter(TextStore.Texts.GetText(7206), TextStore.Texts.GetText(7258), False)
-                    nparser.AddParameter(TextStore.Texts.GetText(7270), TextStore.Texts.GetText(7308), False)
+                    nparser.AddParameter(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(7206), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(7258), False)
+                    nparser.AddParameter(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(7270), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(7308), False)
                     nparser.SetAgent(Core.Session.ProductName)
                     nparser.SetFailureStyle(OnlineTools.NoticeStyle.Quiet)
-                    nparser.SetAddress(TextStore.Texts.GetText(7324) & Core.Preferences.RegistrationKey.GetValue() & TextStore.Texts.GetText(7572))
+                    nparser.SetAddress(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(7324) & Core.Preferences.RegistrationKey.GetValue() & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(7572))
                     ' MyErrors stays empty when the check is skipped or throws, so nothing is
                     ' blocked then.
                     MyErrors = nparser.Execute()
                 End If
             Catch ex As Exception
-                Core.Online.ReportError(TextStore.Texts.GetText(7634), ex)
+                Core.Online.ReportError(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(7634), ex)
             End Try
 
-            If MyErrors = TextStore.Texts.GetText(7690) Then
+            If MyErrors = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(7690) Then
                 Core.Splash.SetStage(Startup.Stage.Blocked, Startup.StageState.Running)
 
-                Dialogs.ShowMessage(TextStore.Texts.GetText(7702) & Core.Online.SupportLink, TextStore.Texts.GetText(7716), Core.Preferences.RegistrationKey.GetValue(), True, "", False)
+                Dialogs.ShowMessage(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(7702) & Core.Online.SupportLink, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(7716), Core.Preferences.RegistrationKey.GetValue(), True, "", False)
 
                 Core.Session.QuitRequested = True
                 ' This skips the welcome form, but FinishStartup still runs.
                 Exit Try
             End If
 
-            Core.Online.OpenPage(TextStore.Texts.GetText(7774), False)
+            Core.Online.OpenPage(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(7774), False)
 
             Dim Frm As New WelcomeForm
 
@@ -152,14 +152,14 @@ Partial Public Module BJKEAMIJEHBJPPMCAHKKIIHPDGHPKEGCIJDA
     Public Sub CheckInstallLocation()
 
 
-        If TextStore.Texts.IsSkipped(176) Then Exit Sub
+        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(176) Then Exit Sub
         Try
 
             ' Only installs that are not network-deployed are checked. The message only warns and
             ' does not stop startup.
             If System.Deployment.Application.ApplicationDeployment.IsNetworkDeployed = False Then
-                If Application.ExecutablePath.Contains(TextStore.Texts.GetText(7818)) Or Application.ExecutablePath.Contains(TextStore.Texts.GetText(7860)) Then
-                    MessageBox.Show(TextStore.Texts.GetText(7900) & Core.Session.ProductName & TextStore.Texts.GetText(7940) & Core.Session.ProductName & TextStore.Texts.GetText(8188), Core.Session.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                If Application.ExecutablePath.Contains(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(7818)) Or Application.ExecutablePath.Contains(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(7860)) Then
+                    MessageBox.Show(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(7900) & Core.Session.ProductName & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(7940) & Core.Session.ProductName & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(8188), Core.Session.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
                 End If
 
@@ -174,10 +174,10 @@ Partial Public Module BJKEAMIJEHBJPPMCAHKKIIHPDGHPKEGCIJDA
     Public Sub HandleExitRequest()
 
         If Core.Session.ExitPending Then
-            Print(TextStore.Texts.GetText(8386))
+            Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(8386))
 
             ' This and StopTiming measure the whole shutdown.
-            Core.Simulation.StartTiming(TextStore.Texts.GetText(8418))
+            Core.Simulation.StartTiming(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(8418))
 
 
             Graphics3D.ReleaseResources()
@@ -197,7 +197,7 @@ Partial Public Module BJKEAMIJEHBJPPMCAHKKIIHPDGHPKEGCIJDA
 
             End Select
 
-            Core.Simulation.StopTiming(TextStore.Texts.GetText(8438))
+            Core.Simulation.StopTiming(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(8438))
 
 
         End If

@@ -3,7 +3,7 @@ Public Class DialogReportBug
     Dim Url As String
     Public logs As String
     Public Sub New()
-        AppStartup.Runtime.Initialize()
+        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
         ' This call is required by the designer.
         InitializeComponent()
         ' Add any initialization after the InitializeComponent() call.
@@ -23,15 +23,15 @@ Public Class DialogReportBug
 
             If Me.txtEmail.Text = "" Then
                 Dim tempMessage As Dialogs.CustomMessage = New Dialogs.CustomMessage
-                tempMessage.Add(Lang.E(138634), Lang.E(138672), False)
-                tempMessage.Add(Lang.E(138682), Lang.E(138738), False)
+                tempMessage.Add(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(138634), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(138672), False)
+                tempMessage.Add(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(138682), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(138738), False)
                 tempMessage.SetTitle(Common.Session.Title)
                 tempMessage.SetLayout(Dialogs.E_size.tiny)
-                tempMessage.Initialize(Lang.E(138750))
+                tempMessage.Initialize(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(138750))
 
                 ' Only this answer returns the user to the address box. Any other answer goes on
                 ' and sends without an address.
-                If tempMessage.GetResult = Lang.E(138980) Then
+                If tempMessage.GetResult = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(138980) Then
                     OK_Button.Enabled = True
                     Cancel_Button.Enabled = True
                     txtEmail.Focus()
@@ -57,7 +57,7 @@ Public Class DialogReportBug
                 ' If SaveLogFile failed, the existence check above fails too, and only the image
                 ' path (or nothing) is sent.
                 If logtext <> "" Then
-                    logtext = logtext & Lang.E(138990) & FileUtil.GetFilePath(logs, "")
+                    logtext = logtext & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(138990) & FileUtil.GetFilePath(logs, "")
                 Else
                     logtext = FileUtil.GetFilePath(logs, "")
                 End If
@@ -67,17 +67,17 @@ Public Class DialogReportBug
 
 
         Dim reportUrl As String
-        reportUrl = Lang.E(138996)
+        reportUrl = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(138996)
 
         ' Sessions with a screenshot go to a different report address.
-        If Common.Session.HasScreenshot Then reportUrl = Lang.E(139016)
+        If Common.Session.HasScreenshot Then reportUrl = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(139016)
 
         Dim waitDialog As ProgressDialog = New ProgressDialog(Me, 0.0F, True)
         ' On success the dialog closes with OK. On failure it stays open with the manual e-mail
         ' link shown, so the user can retry or e-mail instead.
         If WebHelper.OpenURL(reportUrl, Me.txtDesc.Text, Me.txtEmail.Text, Me.chkLogs.Checked, logtext, True) = WebHelper.OpenResult.Success Then
             DialogResult = DialogResult.OK
-            Common.Tracker.TrackPageView(reportUrl & Lang.E(139032))
+            Common.Tracker.TrackPageView(reportUrl & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(139032))
             waitDialog.CloseDialog()
             Close()
         Else
@@ -100,8 +100,8 @@ Public Class DialogReportBug
     Private Sub updateLabelImage(ByVal LabelText As String)
         If LabelText = "" Then
             chkImage.Enabled = False
-            chkImage.Text = Lang.E(139072)
-            labLinkChange.Text = Lang.E(139114)
+            chkImage.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(139072)
+            labLinkChange.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(139114)
             labLinkChange.Enabled = True
         Else
             chkImage.Enabled = True
@@ -110,8 +110,8 @@ Public Class DialogReportBug
 
             Array.Reverse(fileNameSplit)
 
-            chkImage.Text = Lang.E(139146) & fileNameSplit(0)
-            labLinkChange.Text = Lang.E(139166)
+            chkImage.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(139146) & fileNameSplit(0)
+            labLinkChange.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(139166)
         End If
     End Sub
 
@@ -125,14 +125,14 @@ Public Class DialogReportBug
 
         If Common.Session.IsCrash Then
 
-            labMain.Text = Lang.E(139188)
-            OK_Button.Text = Lang.E(139272)
-            Cancel_Button.Text = Lang.E(139316)
+            labMain.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(139188)
+            OK_Button.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(139272)
+            Cancel_Button.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(139316)
 
         Else
-            labMain.Text = Lang.E(139328)
-            OK_Button.Text = Lang.E(139384)
-            Cancel_Button.Text = Lang.E(139412)
+            labMain.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(139328)
+            OK_Button.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(139384)
+            Cancel_Button.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(139412)
         End If
 
         picBox.Image = Common.MainForm.Icon.ToBitmap
@@ -141,33 +141,33 @@ Public Class DialogReportBug
         labBody.Text = ""
 
         If Common.Session.IsCrash Then
-            labDesc.Text = Lang.E(139428)
+            labDesc.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(139428)
         Else
-            labDesc.Text = Lang.E(139540)
+            labDesc.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(139540)
         End If
-        labLink.Text = Lang.E(139652)
-        labEmail.Text = Lang.E(139692)
-        chkLogs.Text = Lang.E(139822)
-        labLink.Text = Lang.E(139860)
+        labLink.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(139652)
+        labEmail.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(139692)
+        chkLogs.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(139822)
+        labLink.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(139860)
 
-        chkImage.Text = Lang.E(139944)
-        labLinkImage.Text = Lang.E(139984)
-        OK_Button.Text = Lang.E(140024)
-        Cancel_Button.Text = Lang.E(140052)
+        chkImage.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(139944)
+        labLinkImage.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(139984)
+        OK_Button.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(140024)
+        Cancel_Button.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(140052)
         ' The change link sits 12 pixels to the right of the image link's right edge.
         labLinkChange.Left = labLinkImage.Left + labLinkImage.Width + 12
-        labLinkChange.Text = Lang.E(140076)
-        lnkEmailManual.Text = Lang.E(140098)
+        labLinkChange.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(140076)
+        lnkEmailManual.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(140098)
         lnkEmailManual.Visible = False
         If Common.Session.HasScreenshot Then
             Url = FileUtil.GetNewestFile(FileUtil.GetFolderPath(""))
-            labMain.Text = Lang.E(140168)
-            chkImage.Text = Lang.E(140238)
-            labDesc.Text = Lang.E(140294)
+            labMain.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(140168)
+            chkImage.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(140238)
+            labDesc.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(140294)
         Else
             Url = FileUtil.GetNewestFile(FileUtil.GetFilePath("", ""))
         End If
-        ToolTip.SetToolTip(cmdOptions, Lang.E(140370))
+        ToolTip.SetToolTip(cmdOptions, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(140370))
         updateLabelImage(Url)
         If Common.Session.HasScreenshot Then
             chkImage.Checked = True
@@ -186,9 +186,9 @@ Public Class DialogReportBug
         End If
 
         chkScreenshot.Visible = True
-        chkScreenshot.Text = Lang.E(140420)
+        chkScreenshot.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(140420)
         lablinkView.Visible = True
-        lablinkView.Text = Lang.E(140470)
+        lablinkView.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(140470)
 
         ResumeLayout()
 
@@ -199,19 +199,19 @@ Public Class DialogReportBug
         Try
             ' The name is built from the title, the date and the frame count. logs is assigned
             ' only after WriteLog returns, so on an exception it keeps its previous value.
-            logName = Common.Session.Title & Lang.E(140482) & Common.FormatDate(Now, False) & Lang.E(140510) & CStr(Common.Renderer.FrameCount) & Lang.E(140520)
+            logName = Common.Session.Title & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(140482) & Common.FormatDate(Now, False) & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(140510) & CStr(Common.Renderer.FrameCount) & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(140520)
             LogWriter.WriteLog(logName, False, False, "")
             logs = logName
         Catch ex As Exception
-            Common.ErrorLog.LogError(Lang.E(140532), ex)
+            Common.ErrorLog.LogError(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(140532), ex)
         End Try
     End Sub
     Private Sub lablinkEmail_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles labLink.LinkClicked
         Try
             Dim topic As String = FileUtil.GetReportAddress("")
-            System.Diagnostics.Process.Start(Lang.E(140600), topic)
+            System.Diagnostics.Process.Start(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(140600), topic)
         Catch ex As Exception
-            Common.ErrorLog.LogError(Lang.E(140620), ex)
+            Common.ErrorLog.LogError(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(140620), ex)
         End Try
     End Sub
 
@@ -227,7 +227,7 @@ Public Class DialogReportBug
         Try
             System.Diagnostics.Process.Start(Url)
         Catch ex As Exception
-            Common.ErrorLog.LogError(Lang.E(140672), ex)
+            Common.ErrorLog.LogError(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(140672), ex)
         End Try
     End Sub
 
@@ -245,7 +245,7 @@ Public Class DialogReportBug
         Dim d As System.Windows.Forms.OpenFileDialog = OpenFileDialog1
 
         d.InitialDirectory = FileUtil.GetFilePath("", "")
-        d.Filter = Lang.E(140734)
+        d.Filter = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(140734)
         d.FilterIndex = 1
         d.FileName = Url
 
@@ -262,7 +262,7 @@ Public Class DialogReportBug
 
 
     Private Sub lnkEmailManual_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkEmailManual.LinkClicked
-        Common.OpenEmail(Lang.E(140922), Lang.E(140982), Me.txtDesc.Text)
+        Common.OpenEmail(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(140922), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(140982), Me.txtDesc.Text)
     End Sub
 
     Private Sub cmdOptions_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles labMain.Click
@@ -291,7 +291,7 @@ Public Class DialogReportBug
         Try
             System.Diagnostics.Process.Start(FileUtil.GetFilePath(logs, ""))
         Catch ex As Exception
-            Common.ErrorLog.LogError(Lang.E(141042), ex)
+            Common.ErrorLog.LogError(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(141042), ex)
         End Try
 
     End Sub

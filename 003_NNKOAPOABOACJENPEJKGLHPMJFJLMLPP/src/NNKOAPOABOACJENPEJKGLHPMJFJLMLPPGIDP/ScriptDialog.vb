@@ -35,55 +35,55 @@ Public Class ScriptDialog
     ''' State.IsReady(3784) is true.
     ''' </summary>
     Public Sub UpdateScriptMovieOptions()
-        If State.IsReady(3784) Then
-            cmdPlay.Text = State.GetText(211828)
-            cmdLoad.Text = State.GetText(211854)
+        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(3784) Then
+            cmdPlay.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(211828)
+            cmdLoad.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(211854)
 
-            chkDraw.SetLabel(State.GetText(211870))
-            chkDrawPos.SetLabel(State.GetText(211894))
+            chkDraw.SetLabel(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(211870))
+            chkDrawPos.SetLabel(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(211894))
 
-            cmdGetScript.Text = State.GetText(211924)
-            cmdRecord.Text = State.GetText(211952)
+            cmdGetScript.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(211924)
+            cmdRecord.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(211952)
 
-            chkSlowDistance.SetLabel(State.GetText(211962))
-            chkUseSpeed.SetLabel(State.GetText(211990))
+            chkSlowDistance.SetLabel(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(211962))
+            chkUseSpeed.SetLabel(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(211990))
 
-            chkUsePosCurve.SetLabel(State.GetText(212012))
-            chkDrawUsingPosCurve.SetLabel(State.GetText(212040))
+            chkUsePosCurve.SetLabel(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(212012))
+            chkDrawUsingPosCurve.SetLabel(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(212040))
 
-            chkDrawUsingSpeedCurve.SetLabel(State.GetText(212068))
+            chkDrawUsingSpeedCurve.SetLabel(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(212068))
 
-            txtDrawRes.SetText(State.GetText(212090))
+            txtDrawRes.SetText(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(212090))
 
-            chkShowAt.SetLabel(State.GetText(212100))
+            chkShowAt.SetLabel(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(212100))
 
-            cmdCreatePosCurve.Text = State.GetText(212140)
+            cmdCreatePosCurve.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(212140)
 
-            chkFollowPathinRelativeTime.SetLabel(State.GetText(212168))
-            chkFollowPathinRelativeTime.SetTooltip(State.GetText(212188), "")
+            chkFollowPathinRelativeTime.SetLabel(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(212168))
+            chkFollowPathinRelativeTime.SetTooltip(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(212188), "")
 
-            cmdAddPoint.Text = State.GetText(212248)
+            cmdAddPoint.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(212248)
 
-            cmdPlayFrom.Text = State.GetText(212254)
-            cmdQueue.Text = State.GetText(212260)
+            cmdPlayFrom.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(212254)
+            cmdQueue.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(212260)
 
-            Core.Gui.Tooltips.AddTooltip(cmdQueue, State.GetText(212266))
+            Core.Gui.Tooltips.AddTooltip(cmdQueue, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(212266))
 
-            chkScriptEditMode.SetLabel(State.GetText(212322))
+            chkScriptEditMode.SetLabel(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(212322))
 
-            chkRestartSim.SetLabel(State.GetText(212358))
+            chkRestartSim.SetLabel(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(212358))
 
-            Core.Gui.Tooltips.AddTooltip(cmdDel, State.GetText(212384))
+            Core.Gui.Tooltips.AddTooltip(cmdDel, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(212384))
 
-            txtDrawRes.SetLabel(State.GetText(212426))
+            txtDrawRes.SetLabel(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(212426))
             ' This reads the default text set a few lines above, so DrawResolution starts from it
             ' before any choice is made from the list.
             Core.Script.DrawResolution = CSng(Core.ParseNumber(txtDrawRes.GetText()))
 
             ' The list is cleared first so that calling this again does not duplicate the entries.
             txtDrawRes.ClearItems()
-            txtDrawRes.AddItem(State.GetText(212442))
-            txtDrawRes.AddItem(State.GetText(212448))
+            txtDrawRes.AddItem(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(212442))
+            txtDrawRes.AddItem(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(212448))
             txtDrawRes.AddItem((0.13333333333333333).ToString())
             txtDrawRes.AddItem((0.03333333333333333).ToString())
             txtDrawRes.AddItem((0.016666666666666666).ToString())
@@ -95,9 +95,9 @@ Public Class ScriptDialog
     ''' differ.
     ''' </summary>
     Public Overrides Sub UpdateValues()
-        If State.IsReady(3788) Then
+        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(3788) Then
             ' The movie time is cut to 2 decimals and a localized suffix is appended to it.
-            labMovieTime.Text = Core.CutDecimals(Core.Script.GetMovieTime(), 2) & State.GetText(212456)
+            labMovieTime.Text = Core.CutDecimals(Core.Script.GetMovieTime(), 2) & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(212456)
 
             ' The toggle handlers flip the script flag rather than copying the checkbox value. The
             ' checkbox and the flag therefore only stay in step if each change event matches
@@ -156,9 +156,9 @@ Public Class ScriptDialog
             ' This replaces the Play caption set in UpdateScriptMovieOptions with one that depends
             ' on whether the script is playing.
             If Core.Script.IsPlaying Then
-                cmdPlay.Text = State.GetText(212468)
+                cmdPlay.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(212468)
             Else
-                cmdPlay.Text = State.GetText(212480)
+                cmdPlay.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(212480)
             End If
         End If
     End Sub
@@ -193,11 +193,11 @@ Public Class ScriptDialog
 
     Private Sub LoadScript(ByVal a As Squid.Control) Handles cmdLoad.OnMouseClick
         ' Loading only happens after the user answers Yes.
-        If MsgBoxResult.Yes = MsgBox(State.GetText(212506), MsgBoxStyle.YesNo) Then
+        If MsgBoxResult.Yes = MsgBox(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(212506), MsgBoxStyle.YesNo) Then
             ' The markers are cleared before the load. They are shown again afterwards only if the
             ' edit checkbox is checked.
             Core.Script.ClearEditMarkers()
-            Core.Gui.AddChatText(State.GetText(212536))
+            Core.Gui.AddChatText(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(212536))
             Core.Script.LoadScript()
             If chkScriptEditMode.IsChecked() Then
                 Core.Script.ShowEditMarkers()
@@ -287,7 +287,7 @@ Public Class ScriptDialog
         ' A value that parses to 0 falls back to 0.5, and the label changes to show it.
         If Core.Script.DrawResolution = 0 Then
             Core.Script.DrawResolution = 0.5F
-            txtDrawRes.SetLabel(State.GetText(212566))
+            txtDrawRes.SetLabel(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(212566))
         End If
     End Sub
 

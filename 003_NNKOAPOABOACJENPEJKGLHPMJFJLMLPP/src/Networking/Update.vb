@@ -5,7 +5,7 @@ Public Class Update
     ''' Only creating an instance runs the initializer; the shared update methods never call it.
     ''' </summary>
     Public Sub New()
-        Startup.Initializer.Run()
+        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
     End Sub
 
     ''' <summary>

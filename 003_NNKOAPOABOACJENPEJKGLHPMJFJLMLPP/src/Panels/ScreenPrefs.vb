@@ -5,15 +5,15 @@ Partial Public Class ScreenPrefs
     Public Sub LoadStrings()
         ' When this check fails, nothing is set, and the child groups' LoadStrings are skipped
         ' too.
-        If Protection.StringPool.IsReady(3836) Then
-            chkLables.Caption = Protection.StringPool.GetString(216378)
-            chkHighlights.Caption = Protection.StringPool.GetString(216394)
-            chkRelationLines.Caption = Protection.StringPool.GetString(216428)
-            chkProjPath.Caption = Protection.StringPool.GetString(216460)
-            chkHill.Caption = Protection.StringPool.GetString(216494)
-            chkLagrange.Caption = Protection.StringPool.GetString(216522)
+        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(3836) Then
+            chkLables.Caption = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(216378)
+            chkHighlights.Caption = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(216394)
+            chkRelationLines.Caption = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(216428)
+            chkProjPath.Caption = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(216460)
+            chkHill.Caption = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(216494)
+            chkLagrange.Caption = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(216522)
             ' The tooltip goes on the labels checkbox only, so the other checkboxes have none.
-            Core.MainUI.ToolTips.SetToolTip(chkLables, Protection.StringPool.GetString(216556), Protection.StringPool.GetString(216582))
+            Core.MainUI.ToolTips.SetToolTip(chkLables, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(216556), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(216582))
             grpTrails.LoadStrings()
             grpConstellations.LoadStrings()
             grpBodies.LoadStrings()
@@ -24,7 +24,7 @@ Partial Public Class ScreenPrefs
     Public Sub UpdateState()
         ' When this check fails, the boxes keep their last values and the child groups are not
         ' updated either.
-        If Protection.StringPool.IsReady(3840) Then
+        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(3840) Then
             ' Each box is written only when it differs from the current state. Labels are read
             ' from the scene, not from DisplaySettings.
             If Core.Scene.Labels.LabelsVisible <> chkLables.IsChecked Then

@@ -15,13 +15,13 @@ Public Class ActivationForm
 
 #Region " CONSTRUCTOR "
     Public Sub New()
-        RuntimeGuard.Current.Initialize()
+        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
         Me.InitializeComponent()
     End Sub
 #End Region
 
     Private Sub OK_Button_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles OK_Button.Click
-        If Not StringTable.Current.Bypass(2632) Then
+        If Not FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2632) Then
             ' All three flags must be true. Each is set only by its field's TextChanged handler,
             ' so a field that was never edited still counts as invalid and is marked yellow.
             If Not (validEmail And validName And validCode) Then
@@ -38,21 +38,21 @@ Public Class ActivationForm
             Dim legacyRejected As Boolean
             Dim overlay As BusyOverlay
             Dim expired As Boolean
-            Dim subject As String = StringTable.Current.Lookup(146960)
+            Dim subject As String = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(146960)
             Dim blocked As Boolean
             Dim result As Mailer.SendResult
             Dim body As String
 
             ' Only spaces are trimmed, so tabs or line breaks pasted into a field stay in the
             ' stored value.
-            Globals.License.Email = txtEmail.Text.Trim(" "c).Replace(StringTable.Current.Lookup(146978), StringTable.Current.Lookup(146984))
-            Globals.License.UserName = txtName.Text.Trim(" "c).Replace(StringTable.Current.Lookup(147006), StringTable.Current.Lookup(147012))
-            Globals.License.Code = txtCode.Text.Trim(" "c).Replace(StringTable.Current.Lookup(147034), StringTable.Current.Lookup(147040))
+            Globals.License.Email = txtEmail.Text.Trim(" "c).Replace(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(146978), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(146984))
+            Globals.License.UserName = txtName.Text.Trim(" "c).Replace(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(147006), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(147012))
+            Globals.License.Code = txtCode.Text.Trim(" "c).Replace(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(147034), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(147040))
 
             overlay = New BusyOverlay(Me, 0.0F, True)
 
-            subject = StringTable.Current.Lookup(147062)
-            body = StringTable.Current.Lookup(147102)
+            subject = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(147062)
+            body = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(147102)
             Globals.License.OwnLicense = False
             legacyRejected = False
 
@@ -60,17 +60,17 @@ Public Class ActivationForm
             ' and expired checks below run afterwards and override it, so a blocked or expired
             ' code is never activated, whatever matched here.
             If Globals.License.IsValidCode(Globals.License.Code) Then
-                body = StringTable.Current.Lookup(147128)
+                body = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(147128)
                 Globals.License.OwnLicense = True
-                subject = StringTable.Current.Lookup(147150)
+                subject = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(147150)
             ElseIf Globals.License.IsLegacyCode() Then
                 If Globals.License.IsLegacyCodeValid() Then
-                    body = StringTable.Current.Lookup(147190)
+                    body = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(147190)
                     Globals.License.OwnLicense = True
-                    subject = StringTable.Current.Lookup(147224)
+                    subject = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(147224)
                 Else
-                    body = StringTable.Current.Lookup(147260)
-                    subject = StringTable.Current.Lookup(147286)
+                    body = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(147260)
+                    subject = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(147286)
                     legacyRejected = True
                 End If
             End If
@@ -78,8 +78,8 @@ Public Class ActivationForm
             blocked = False
             If Globals.License.IsBlockedCode(Globals.License.Code) Then
                 blocked = True
-                body = StringTable.Current.Lookup(147326)
-                subject = StringTable.Current.Lookup(147350)
+                body = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(147326)
+                subject = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(147350)
                 Globals.License.OwnLicense = False
             End If
 
@@ -89,20 +89,20 @@ Public Class ActivationForm
             ' blocked text, because blocked is tested before expired there.
             If Globals.License.IsExpiredCode(Globals.License.Code) Then
                 expired = True
-                body = StringTable.Current.Lookup(147388)
-                subject = StringTable.Current.Lookup(147410)
+                body = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(147388)
+                subject = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(147410)
                 Globals.License.OwnLicense = False
             End If
 
             ' The mail is sent for every outcome, rejected codes included. It carries the raw
             ' textbox text rather than the trimmed values stored above. Only Failed aborts the
             ' submission; any other result carries on.
-            result = Mailer.Send(subject, txtName.Text & StringTable.Current.Lookup(147446) & txtEmail.Text & StringTable.Current.Lookup(147454) & txtCode.Text & StringTable.Current.Lookup(147462) & body, txtEmail.Text, chkLogs.Checked, "", False)
+            result = Mailer.Send(subject, txtName.Text & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(147446) & txtEmail.Text & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(147454) & txtCode.Text & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(147462) & body, txtEmail.Text, chkLogs.Checked, "", False)
 
             ' Nothing has been saved yet. The buttons are re-enabled so the user can retry.
             If result = Mailer.SendResult.Failed Then
                 overlay.Close()
-                MessageBox.Show(StringTable.Current.Lookup(147470), Globals.Info.ProductName)
+                MessageBox.Show(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(147470), Globals.Info.ProductName)
                 OK_Button.Enabled = True
                 Cancel_Button.Enabled = True
                 Return
@@ -118,7 +118,7 @@ Public Class ActivationForm
                 ' The activation is logged only when the result is Sent. Other non-failed results
                 ' activate without a log entry.
                 If result = Mailer.SendResult.Sent Then
-                    Globals.Log.Add(StringTable.Current.Lookup(147618), False)
+                    Globals.Log.Add(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(147618), False)
                 End If
 
                 Me.DialogResult = System.Windows.Forms.DialogResult.OK
@@ -127,7 +127,7 @@ Public Class ActivationForm
                 ' These steps run after Close, so the home browser reloads once the dialog is
                 ' closing.
                 Globals.Views.Home.Browser.Reload()
-                If Globals.Views.Home.Browser.GetAddress().StartsWith(StringTable.Current.Lookup(147658)) Then
+                If Globals.Views.Home.Browser.GetAddress().StartsWith(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(147658)) Then
                     Globals.Views.Home.Browser.GoHome()
                 End If
             Else
@@ -137,15 +137,15 @@ Public Class ActivationForm
                 ' Only one message is shown. The priority is legacy rejection, then blocked, then
                 ' expired, then the generic rejection.
                 If legacyRejected Then
-                    MessageBox.Show(StringTable.Current.Lookup(147672), Globals.Info.ProductName)
+                    MessageBox.Show(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(147672), Globals.Info.ProductName)
                 ElseIf blocked Then
-                    MessageBox.Show(StringTable.Current.Lookup(147884), StringTable.Current.Lookup(148502), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                    Tools.OpenUrl(StringTable.Current.Lookup(148540))
+                    MessageBox.Show(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(147884), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(148502), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    Tools.OpenUrl(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(148540))
                 ElseIf expired Then
-                    MessageBox.Show(StringTable.Current.Lookup(148606), StringTable.Current.Lookup(148798), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                    Tools.OpenUrl(StringTable.Current.Lookup(148840))
+                    MessageBox.Show(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(148606), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(148798), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    Tools.OpenUrl(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(148840))
                 Else
-                    MessageBox.Show(StringTable.Current.Lookup(148906), StringTable.Current.Lookup(149108), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    MessageBox.Show(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(148906), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(149108), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 End If
 
                 OK_Button.Enabled = True
@@ -184,24 +184,24 @@ Public Class ActivationForm
     End Sub
 
     Public Sub UpdateControls()
-        If Not StringTable.Current.Bypass(2636) Then
-            Me.Text = StringTable.Current.Lookup(149154) & Globals.Info.ProductName
-            labMain.Text = StringTable.Current.Lookup(149176)
+        If Not FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2636) Then
+            Me.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(149154) & Globals.Info.ProductName
+            labMain.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(149176)
             labHead.Text = ""
-            labEmail.Text = StringTable.Current.Lookup(149224)
-            labName.Text = StringTable.Current.Lookup(149264)
-            OK_Button.Text = StringTable.Current.Lookup(149286)
-            Cancel_Button.Text = StringTable.Current.Lookup(149306)
-            lnkBuy.Text = StringTable.Current.Lookup(149322)
+            labEmail.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(149224)
+            labName.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(149264)
+            OK_Button.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(149286)
+            Cancel_Button.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(149306)
+            lnkBuy.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(149322)
             lnkWhere.Text = ""
             chkLogs.Enabled = True
-            labCode.Text = StringTable.Current.Lookup(149416)
-            labCode2.Text = StringTable.Current.Lookup(149442)
-            labBody.Text = StringTable.Current.Lookup(149590)
+            labCode.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(149416)
+            labCode2.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(149442)
+            labBody.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(149590)
             lnkBuy.Visible = True
-            chkLogs.Text = StringTable.Current.Lookup(149864)
-            labLink.Text = StringTable.Current.Lookup(149902)
-            ToolTip.SetToolTip(cmdOptions, StringTable.Current.Lookup(149992))
+            chkLogs.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(149864)
+            labLink.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(149902)
+            ToolTip.SetToolTip(cmdOptions, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(149992))
         End If
     End Sub
 
@@ -291,7 +291,7 @@ Public Class ActivationForm
     End Sub
 
     Private Sub HelpLink_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkBuy.LinkClicked, lnkWhere.LinkClicked
-        Tools.OpenUrl(StringTable.Current.Lookup(150178))
+        Tools.OpenUrl(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(150178))
     End Sub
 
     Private Sub txtCode_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCode.TextChanged
@@ -306,7 +306,7 @@ Public Class ActivationForm
     End Sub
 
     Private Sub Timer_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer.Tick
-        If StringTable.Current.Bypass(2640) Then
+        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2640) Then
             ' The fade runs only when the window colour is light (luminance above 0.7) and nearly
             ' grey (saturation below 0.3).
             If New HslColor(SystemColors.Window).Luminance > 0.7 And New HslColor(SystemColors.Window).Saturation < 0.3 Then

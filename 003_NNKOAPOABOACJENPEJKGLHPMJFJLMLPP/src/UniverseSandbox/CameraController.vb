@@ -11,7 +11,7 @@ Public Class CameraController
 
 #Region " Initialization "
 
-        FunctionSetup.Instance.CreateFunctions()
+        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
         _CameraController = New Transition()
 
         _CameraController.Duration = 2

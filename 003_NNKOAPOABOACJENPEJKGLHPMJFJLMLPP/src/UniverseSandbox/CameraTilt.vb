@@ -75,7 +75,7 @@ Public Class CameraTilt
     Public Sub SmoothTiltCam()
 
         ' Does nothing while that function flag is set.
-        If (FunctionMatrix.Instance.GetFunction(2684) = True) Then Exit Sub
+        If (FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2684) = True) Then Exit Sub
         If (TiltCalculating = True) Then
             'first check to see if value is above max
             If (Tilt > MaxTilt) Then Tilt = MaxTilt
@@ -106,7 +106,7 @@ Public Class CameraTilt
 
     Public Sub SmoothTiltCam_old()
 
-        If FunctionMatrix.Instance.GetFunction(2688) AndAlso TiltCalculating Then
+        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2688) AndAlso TiltCalculating Then
             'first check to see if value is above max
             If (Tilt > MaxTilt) Then Tilt = MaxTilt
             If (Tilt < 0) Then Tilt = 0
@@ -132,7 +132,7 @@ Public Class CameraTilt
 
     Public Sub New()
 
-        FunctionSetup.Instance.CreateFunctions()
+        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
 
         'ini basic values for speed.
         MaxTilt = 2

@@ -68,7 +68,7 @@ Namespace UniverseSandbox
         Private Const TRAIL_SEGMENTS As Integer = 15
 
         Public Sub New()
-            RuntimeGuard.Loader.Initialize()
+            FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
             m_Tag = Nothing
             Appearance = New BodyAppearance()
             ' Default surface material values are set before Initialize runs.

@@ -8,7 +8,7 @@ Public Class CommandList
 #Region "Main Function"
 
     Public Sub New()
-        AppGuard.Startup.Initialize()
+        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
         counter = 0
         Entries = New List(Of CommandEntry)
     End Sub

@@ -19,7 +19,7 @@ Partial Public Class ErrorReporter
                 SettingsFile.Save()
             Else
                 ' A blank address sends from a fixed sender and clears any stored address.
-                sender = StringResources.Table.GetText(109118)
+                sender = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(109118)
                 If Globals.Settings.UserEmail.GetValue() <> "" Then
                     Globals.Settings.UserEmail.SetValue("")
                     SettingsFile.Save()
@@ -28,27 +28,27 @@ Partial Public Class ErrorReporter
         Catch ex As Exception
         End Try
         Select Case reportType.ToLower
-            Case StringResources.Table.GetText(109180)
-                recipient = StringResources.Table.GetText(109196)
-            Case StringResources.Table.GetText(109252), StringResources.Table.GetText(109270)
-                recipient = StringResources.Table.GetText(109290)
-            Case StringResources.Table.GetText(109350)
-                recipient = StringResources.Table.GetText(109364)
+            Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(109180)
+                recipient = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(109196)
+            Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(109252), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(109270)
+                recipient = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(109290)
+            Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(109350)
+                recipient = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(109364)
             Case Else
-                If reportType.ToLower().StartsWith(StringResources.Table.GetText(109418)) Then
-                    recipient = StringResources.Table.GetText(109432)
-                ElseIf reportType.ToLower().StartsWith(StringResources.Table.GetText(109486)) Then
-                    recipient = StringResources.Table.GetText(109504)
+                If reportType.ToLower().StartsWith(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(109418)) Then
+                    recipient = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(109432)
+                ElseIf reportType.ToLower().StartsWith(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(109486)) Then
+                    recipient = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(109504)
                 Else
-                    recipient = StringResources.Table.GetText(109574)
+                    recipient = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(109574)
                 End If
         End Select
         ' This check runs after the Select, so a matching prefix overrides whatever recipient was
         ' chosen above.
-        If reportType.ToLower.StartsWith(StringResources.Table.GetText(109626)) Then
-            recipient = StringResources.Table.GetText(109650)
+        If reportType.ToLower.StartsWith(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(109626)) Then
+            recipient = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(109650)
         End If
-        reportType = Globals.AppInfo.ProductName & StringResources.Table.GetText(109714) & VersionInfo.GetVersionString(True) & StringResources.Table.GetText(109724) & reportType
+        reportType = Globals.AppInfo.ProductName & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(109714) & VersionInfo.GetVersionString(True) & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(109724) & reportType
         If mIncludeDiagnostics Then
             ' Diagnostics add the full error log to the body; otherwise only its summary is added.
             message &= Globals.ErrorLog.GetFullText()
@@ -59,30 +59,30 @@ Partial Public Class ErrorReporter
         Try
             result = Send(sender, recipient, "", "", reportType, message)
         Catch ex As Exception
-            MsgBox(StringResources.Table.GetText(109734) & ex.Message)
+            MsgBox(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(109734) & ex.Message)
         End Try
         Select Case result
             Case SendResult.Failed
                 If showErrors Then
-                    MessageBox.Show(StringResources.Table.GetText(109768), Globals.AppInfo.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    MessageBox.Show(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(109768), Globals.AppInfo.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 End If
             Case SendResult.InvalidAddress
                 ' This dialog is shown whatever showErrors is, except for report types with this
                 ' prefix.
-                If Not reportType.ToLower().StartsWith(StringResources.Table.GetText(109982)) Then MessageBox.Show(StringResources.Table.GetText(110000), Globals.AppInfo.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                If Not reportType.ToLower().StartsWith(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(109982)) Then MessageBox.Show(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(110000), Globals.AppInfo.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Case SendResult.Sent
                 Dim counter As IntegerSetting
-                If reportType.ToLower() = StringResources.Table.GetText(110096) Then
+                If reportType.ToLower() = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(110096) Then
                     counter = Globals.Statistics.BugReportsSent
                     counter.SetValue(counter.GetValue() + 1)
                     SettingsFile.Save()
                 End If
-                If reportType.ToLower() = StringResources.Table.GetText(110114) And attachmentFiles <> "" Then
+                If reportType.ToLower() = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(110114) And attachmentFiles <> "" Then
                     counter = Globals.Statistics.FeedbackSent
                     counter.SetValue(counter.GetValue() + 1)
                     SettingsFile.Save()
                 End If
-                If reportType.ToLower.StartsWith(StringResources.Table.GetText(110130)) Then
+                If reportType.ToLower.StartsWith(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(110130)) Then
                     counter = Globals.Statistics.CrashReportsSent
                     counter.SetValue(counter.GetValue() + 1)
                 End If
@@ -110,12 +110,12 @@ Partial Public Class ErrorReporter
         For i As Integer = 1 To retries
             Try
                 If mIncludeDiagnostics Then
-                    Dim screenshot As New Net.Mail.Attachment(ScreenCapture.SaveScreenshot(StringResources.Table.GetText(110148)))
+                    Dim screenshot As New Net.Mail.Attachment(ScreenCapture.SaveScreenshot(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(110148)))
                     mail.Attachments.Add(screenshot)
                     Exit For
                 End If
             Catch ex As Exception
-                Globals.ErrorLog.LogException(StringResources.Table.GetText(110180), ex)
+                Globals.ErrorLog.LogException(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(110180), ex)
                 Globals.Wait(retryDelay)
             End Try
         Next i
@@ -130,7 +130,7 @@ Partial Public Class ErrorReporter
                         Dim fileAttachment As New Net.Mail.Attachment(files(i))
                         mail.Attachments.Add(fileAttachment)
                     Catch ex As Exception
-                        Globals.ErrorLog.LogException(StringResources.Table.GetText(110252), ex)
+                        Globals.ErrorLog.LogException(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(110252), ex)
                         Globals.Wait(retryDelay)
                         Continue For
                     End Try
@@ -149,7 +149,7 @@ Partial Public Class ErrorReporter
                     Exit For
                 End If
             Catch ex As Exception
-                Globals.ErrorLog.LogException(StringResources.Table.GetText(110322), ex)
+                Globals.ErrorLog.LogException(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(110322), ex)
                 Globals.Wait(retryDelay)
                 Globals.ErrorLog.Close()
             End Try
@@ -163,7 +163,7 @@ Partial Public Class ErrorReporter
                     Exit For
                 End If
             Catch ex As Exception
-                Globals.ErrorLog.LogException(StringResources.Table.GetText(110396), ex)
+                Globals.ErrorLog.LogException(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(110396), ex)
                 Globals.Wait(retryDelay)
                 Globals.SimulationLog.Close()
             End Try
@@ -174,50 +174,50 @@ Partial Public Class ErrorReporter
         Dim html As String = body
         ' The wrapper is added before the replacements, so the replacements apply to the wrapper
         ' text as well as the body.
-        html = StringResources.Table.GetText(110468) & html
-        html &= StringResources.Table.GetText(110658)
-        html = html.Replace(StringResources.Table.GetText(110724), StringResources.Table.GetText(110732))
-        html = html.Replace(StringResources.Table.GetText(110744), StringResources.Table.GetText(110762))
+        html = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(110468) & html
+        html &= FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(110658)
+        html = html.Replace(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(110724), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(110732))
+        html = html.Replace(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(110744), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(110762))
         mail.IsBodyHtml = True
         mail.Body = html
         mail.Priority = Net.Mail.MailPriority.Normal
         Try
             ' Only the sender, first recipient, subject, body and attachment streams are posted as
             ' form fields.
-            Dim post As New HttpFormPost(StringResources.Table.GetText(110774))
-            post.Fields().Add(New FormField(StringResources.Table.GetText(110866), mail.From.Address))
-            post.Fields().Add(New FormField(StringResources.Table.GetText(110880), mail.To(0).Address))
-            post.Fields().Add(New FormField(StringResources.Table.GetText(110902), mail.Subject))
-            post.Fields().Add(New FormField(StringResources.Table.GetText(110920), mail.Body))
+            Dim post As New HttpFormPost(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(110774))
+            post.Fields().Add(New FormField(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(110866), mail.From.Address))
+            post.Fields().Add(New FormField(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(110880), mail.To(0).Address))
+            post.Fields().Add(New FormField(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(110902), mail.Subject))
+            post.Fields().Add(New FormField(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(110920), mail.Body))
             For Each item In mail.Attachments
                 ' Attachment streams are read during Submit, so the message is disposed only
                 ' afterwards, on both paths.
-                post.Fields().Add(New FormField(StringResources.Table.GetText(110946), item.ContentStream, FormField.FieldKind.Binary, item.Name))
+                post.Fields().Add(New FormField(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(110946), item.ContentStream, FormField.FieldKind.Binary, item.Name))
             Next
             post.Submit()
             Dim response As String = post.GetResponseText()
             ' The reply must contain both markers to count as sent. Otherwise the throw routes it
             ' through the same Catch as transport errors.
-            If Not (response.Contains(StringResources.Table.GetText(110974)) And response.Contains(StringResources.Table.GetText(111008))) Then
-                Throw New Exception(StringResources.Table.GetText(111058) & response)
+            If Not (response.Contains(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(110974)) And response.Contains(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(111008))) Then
+                Throw New Exception(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(111058) & response)
             End If
-            Globals.ErrorLog.WriteLine(StringResources.Table.GetText(111134), False)
+            Globals.ErrorLog.WriteLine(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(111134), False)
             mail.Dispose()
             Globals.ErrorLog.Close()
             Globals.SimulationLog.Close()
             Return SendResult.Sent
         Catch ex As Exception
             If ex.InnerException Is Nothing Then
-                Globals.ErrorLog.LogException(StringResources.Table.GetText(111190), ex)
+                Globals.ErrorLog.LogException(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(111190), ex)
             Else
-                Globals.ErrorLog.LogException(StringResources.Table.GetText(111240) & ex.InnerException.Message & StringResources.Table.GetText(111320), ex)
+                Globals.ErrorLog.LogException(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(111240) & ex.InnerException.Message & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(111320), ex)
             End If
             mail.Dispose()
             Globals.ErrorLog.Close()
             ' A text match maps to InvalidAddress and anything else to Failed. The exception
             ' thrown for an unexpected reply carries the response text, so the server's reply can
             ' also yield InvalidAddress.
-            If ex.Message.Contains(StringResources.Table.GetText(111356)) = True Or ex.Message.Contains(StringResources.Table.GetText(111396)) = True Then
+            If ex.Message.Contains(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(111356)) = True Or ex.Message.Contains(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(111396)) = True Then
                 Return SendResult.InvalidAddress
             Else
                 Return SendResult.Failed

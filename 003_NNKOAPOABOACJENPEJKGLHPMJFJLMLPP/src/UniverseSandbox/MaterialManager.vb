@@ -7,7 +7,7 @@ Namespace UniverseSandbox
 Public Class MaterialManager
     Private MaterialFactory As TVMaterialFactory
     Public Sub New()
-        AppRuntime.Current.Initialize()
+        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
         MaterialFactory = New TVMaterialFactory
     End Sub
     Public Sub ReleaseMaterial(ByVal material As Integer)
@@ -34,7 +34,7 @@ Public Class MaterialManager
     End Function
     Public Sub CopyMaterial(ByVal source As Integer, ByVal target As Integer)
         'COLOR CHANGE
-        If FeatureFlags.Current.IsEnabled(1192) = False Then
+        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1192) = False Then
             Dim AMB, DIF, EM, SPEC As TV_COLOR
 
             Dim op As Single = MaterialFactory.GetOpacity(source)
@@ -60,7 +60,7 @@ Public Class MaterialManager
         MaterialFactory.SetOpacity(material, op)
     End Sub
     Public Sub FadeMaterial(ByVal material As Integer, ByVal transp As Single)
-        If FeatureFlags.Current.IsEnabled(1196) = True Then
+        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1196) = True Then
 
             Dim AMB, DIF, EM, SPEC As TV_COLOR
 
@@ -84,7 +84,7 @@ Public Class MaterialManager
     End Sub
 
     Public Sub SetMaterialTransparency(ByVal material As Integer, ByVal transp As Single)
-        If FeatureFlags.Current.IsEnabled(1200) = True Then
+        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1200) = True Then
             Dim AMB, DIF, EM, SPEC As TV_COLOR
 
             AMB = MaterialFactory.GetAmbient(material)
@@ -164,7 +164,7 @@ Public Class MaterialManager
     ''' unchanged.
     ''' </summary>
     Public Sub SetColorMaterial(ByVal material As Integer, ByVal color As ShaderColor, ByVal CustomPower As Single, Optional ByVal transp As Single = 1.0, Optional ByVal CustomAmbPower As Single = 1.0)
-        If FeatureFlags.Current.IsEnabled(1204) = True Then
+        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1204) = True Then
             Dim MatAMB, MatDIF, MatEM, MatSPEC As Single
             MatAMB = 0
             Dim MatPOWER As Single
@@ -209,7 +209,7 @@ Public Class MaterialManager
         MaterialFactory.SetEmissive(material, color.r, color.g, color.b, color.a)
     End Sub
     Public Sub SetSolidColorMaterial(ByVal material As Integer, ByVal color As TV_COLOR, ByVal CustomPower As Single)
-        If FeatureFlags.Current.IsEnabled(1208) = True Then
+        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1208) = True Then
             Dim MatAMB, MatDIF, MatEM, MatSPEC As Single
             MatAMB = 0
             Dim MatPOWER As Single

@@ -29,14 +29,14 @@ Partial Public Module ModCommon
                             value = pair(1).ToString.Trim(" "c)
                             result = ""
                             For c = 0 To value.Length - 1
-                                If value.Substring(c, 1) = Protection.Strings.Text(42276) Or value.Substring(c, 1) = Protection.Strings.Text(42282) Then
+                                If value.Substring(c, 1) = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42276) Or value.Substring(c, 1) = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42282) Then
                                     If inQuotes Then
                                         inQuotes = False
                                     Else
                                         inQuotes = True
                                     End If
-                                ElseIf value.Substring(c, 1) = Protection.Strings.Text(42288) And inQuotes Then
-                                    result &= Protection.Strings.Text(42294)
+                                ElseIf value.Substring(c, 1) = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42288) And inQuotes Then
+                                    result &= FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42294)
                                 Else
                                     result &= value.Substring(c, 1)
                                 End If
@@ -45,18 +45,18 @@ Partial Public Module ModCommon
                                 parts = result.Split(","c)
                                 If index <= parts.GetUpperBound(0) Then
                                     item = parts(index).ToString.Trim(" "c)
-                                    item = item.Replace(Protection.Strings.Text(42300), Protection.Strings.Text(42306))
+                                    item = item.Replace(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42300), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42306))
                                     item = item.Trim(" "c)
                                     Return item
                                 End If
                                 ' The loop carries on after this, so a later item with the same
                                 ' key can still match.
-                                AppLog.Write(Protection.Strings.Text(42312) & parameters, Nothing)
+                                AppLog.Write(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42312) & parameters, Nothing)
                             Else
                                 Return result
                             End If
                         Else
-                            AppLog.Write(Protection.Strings.Text(42384), Nothing)
+                            AppLog.Write(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42384), Nothing)
                         End If
                     End If
                 End If
@@ -90,33 +90,33 @@ Partial Public Module ModCommon
         ' Units with no recognised prefix come back unchanged, with a multiplier of 1.
         multiplier = 1
         baseUnit = unit
-        If unit.StartsWith(Protection.Strings.Text(42434)) Then
-            If unit.StartsWith(Protection.Strings.Text(42440)) Then
+        If unit.StartsWith(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42434)) Then
+            If unit.StartsWith(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42440)) Then
                 multiplier = 1000000.0
                 baseUnit = unit.Substring(2, unit.Length - 2)
-            ElseIf unit.StartsWith(Protection.Strings.Text(42448)) Or unit.StartsWith(Protection.Strings.Text(42460)) Or unit.StartsWith(Protection.Strings.Text(42474)) Or unit.StartsWith(Protection.Strings.Text(42488)) Then
+            ElseIf unit.StartsWith(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42448)) Or unit.StartsWith(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42460)) Or unit.StartsWith(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42474)) Or unit.StartsWith(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42488)) Then
                 ' These whole-unit exceptions keep a multiplier of 1, even though they start with
                 ' the outer prefix.
                 Exit Sub
             End If
-        ElseIf unit.StartsWith(Protection.Strings.Text(42498)) Then
-            If unit.StartsWith(Protection.Strings.Text(42504)) Then
+        ElseIf unit.StartsWith(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42498)) Then
+            If unit.StartsWith(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42504)) Then
                 multiplier = 1000
                 baseUnit = unit.Substring(2, unit.Length - 2)
             Else
                 multiplier = 1000
                 baseUnit = unit.Substring(1, unit.Length - 1)
             End If
-        ElseIf unit.StartsWith(Protection.Strings.Text(42512)) Then
-            If unit.StartsWith(Protection.Strings.Text(42518)) Then
+        ElseIf unit.StartsWith(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42512)) Then
+            If unit.StartsWith(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42518)) Then
                 multiplier = 1000000000.0
                 baseUnit = unit.Substring(2, unit.Length - 2)
             Else
                 multiplier = 1000000000.0
                 baseUnit = unit.Substring(1, unit.Length - 1)
             End If
-        ElseIf unit.StartsWith(Protection.Strings.Text(42526)) Then
-            If unit.StartsWith(Protection.Strings.Text(42532)) Then
+        ElseIf unit.StartsWith(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42526)) Then
+            If unit.StartsWith(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42532)) Then
                 multiplier = 0.01
                 baseUnit = unit.Substring(2, unit.Length - 2)
             Else
@@ -133,20 +133,20 @@ Partial Public Module ModCommon
             unit = ""
             Exit Sub
         End If
-        If text.Contains(Protection.Strings.Text(42540)) Or text.Contains(Protection.Strings.Text(42546)) Then
-            AppLog.Write(Protection.Strings.Text(42552) & text, Nothing)
+        If text.Contains(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42540)) Or text.Contains(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42546)) Then
+            AppLog.Write(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42552) & text, Nothing)
         End If
-        text = text.Replace(Protection.Strings.Text(42622), Protection.Strings.Text(42636))
-        text = text.Replace(Protection.Strings.Text(42644), Protection.Strings.Text(42658))
-        text = text.Replace(Protection.Strings.Text(42666), Protection.Strings.Text(42678))
-        text = text.Replace(Protection.Strings.Text(42686), Protection.Strings.Text(42698))
+        text = text.Replace(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42622), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42636))
+        text = text.Replace(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42644), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42658))
+        text = text.Replace(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42666), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42678))
+        text = text.Replace(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42686), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42698))
         text = text.Trim()
         For i As Integer = 0 To text.Length - 1
             ' The split comes at the first character that cannot belong to a value. One letter
             ' followed by a value character is kept inside the number.
             If Not TextHelper.IsValueChar(CChar(text.Substring(i, 1))) Then
                 If text.Length - 1 > i Then
-                    If Not (text.Substring(i, 1).ToLower = Protection.Strings.Text(42706) And TextHelper.IsValueChar(CChar(text.Substring(i + 1, 1)))) Then
+                    If Not (text.Substring(i, 1).ToLower = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42706) And TextHelper.IsValueChar(CChar(text.Substring(i + 1, 1)))) Then
                         value = text.Substring(0, i).Trim(" "c)
                         unit = text.Substring(i, text.Length - i).Trim(" "c)
                         Exit Sub
@@ -174,10 +174,10 @@ Partial Public Module ModCommon
         start = 0
         ' Segments are only stored when the character class changes, and the loop starts at 1. The
         ' text added at both ends frames the input so that its first and last segments are stored.
-        text = Protection.Strings.Text(42712) & text & Protection.Strings.Text(42718)
+        text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42712) & text & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42718)
         Dim spread As Double
         For i As Integer = 1 To text.Length - 1
-            If isNumber <> TextHelper.IsNumberChar(CChar(text.Substring(i, 1))) AndAlso (Not (text.Substring(i, 1).ToUpper = Protection.Strings.Text(42724)) And Not (text.Substring(i - 1, 1).ToUpper = Protection.Strings.Text(42730))) Then
+            If isNumber <> TextHelper.IsNumberChar(CChar(text.Substring(i, 1))) AndAlso (Not (text.Substring(i, 1).ToUpper = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42724)) And Not (text.Substring(i - 1, 1).ToUpper = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42730))) Then
                 ' There are four slots: prefix or sign, base value, operator and spread.
                 parts(count) = text.Substring(start, i - start).Trim(" "c)
                 count += 1
@@ -188,12 +188,12 @@ Partial Public Module ModCommon
         Try
             baseValue = CDbl(parts(1))
         Catch ex As Exception
-            AppLog.Write(Protection.Strings.Text(42736) & text, Nothing)
+            AppLog.Write(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42736) & text, Nothing)
             ' If the base does not parse, it is logged and 0 is used instead of failing.
             baseValue = 0
         End Try
         spread = CDbl(parts(3))
-        If parts(0) = Protection.Strings.Text(42842) Then
+        If parts(0) = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42842) Then
             baseValue *= -1
         End If
         ' With only a prefix and a number there is no spread to apply, so the base is returned as
@@ -206,42 +206,42 @@ Partial Public Module ModCommon
         Select Case mode
             Case 0
                 Select Case parts(2)
-                    Case Protection.Strings.Text(42848)
+                    Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42848)
                         ' For base 10 and spread 2 this gives 10 up to just under 12.
                         Return baseValue + RandomRange(0, spread)
-                    Case Protection.Strings.Text(42854)
+                    Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42854)
                         Return baseValue - RandomRange(0, spread)
-                    Case Protection.Strings.Text(42860), Protection.Strings.Text(42868), Protection.Strings.Text(42878)
+                    Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42860), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42868), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42878)
                         Return RandomSpread(baseValue, spread)
                     ' A missing operator, like an unknown one, falls through to return result,
                     ' which is still 0.
                     Case Nothing
                     Case Else
-                        AppLog.Write(Protection.Strings.Text(42888) & text, Nothing)
+                        AppLog.Write(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42888) & text, Nothing)
                 End Select
             Case 1
                 Select Case parts(2)
-                    Case Protection.Strings.Text(42968)
+                    Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42968)
                         Return baseValue + 0
-                    Case Protection.Strings.Text(42974)
+                    Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42974)
                         Return baseValue - 0
-                    Case Protection.Strings.Text(42980), Protection.Strings.Text(42988)
+                    Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42980), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42988)
                         Return baseValue
                     Case Nothing
                     Case Else
-                        AppLog.Write(Protection.Strings.Text(42998) & text, Nothing)
+                        AppLog.Write(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(42998) & text, Nothing)
                 End Select
             Case 2
                 Select Case parts(2)
-                    Case Protection.Strings.Text(43078)
+                    Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(43078)
                         Return baseValue + spread
-                    Case Protection.Strings.Text(43084)
+                    Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(43084)
                         Return baseValue - spread
-                    Case Protection.Strings.Text(43090), Protection.Strings.Text(43098)
+                    Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(43090), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(43098)
                         Return spread
                     Case Nothing
                     Case Else
-                        AppLog.Write(Protection.Strings.Text(43108) & text, Nothing)
+                        AppLog.Write(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(43108) & text, Nothing)
                 End Select
         End Select
         Return result

@@ -5,8 +5,15 @@ Imports System.ComponentModel
 
 Namespace UniverseSandbox
 Public Class Profiler
-	Public Declare Function QueryPerformanceCounter Lib "kernel32" (ByRef p0 As Long) As Short
-	Public Declare Function QueryPerformanceFrequency Lib "kernel32" (ByRef p0 As Long) As Short
+	' The high-resolution counter through Stopwatch (QueryPerformanceCounter on Windows, a monotonic clock under Mono).
+	Public Shared Function QueryPerformanceCounter(ByRef p0 As Long) As Short
+		p0 = Stopwatch.GetTimestamp()
+		Return 1
+	End Function
+	Public Shared Function QueryPerformanceFrequency(ByRef p0 As Long) As Short
+		p0 = Stopwatch.Frequency
+		Return 1
+	End Function
 
 	Private startCount As Long
 	Private stopCount As Long
@@ -66,7 +73,7 @@ Public Class Profiler
 		If stopCount = 0 Then
 			Me.Finish()
 		End If
-		System.Console.WriteLine(label & ": ", Elapsed())
+		System.Console.WriteLine(label & ": {0}", Elapsed())
 	End Sub
 
 End Class

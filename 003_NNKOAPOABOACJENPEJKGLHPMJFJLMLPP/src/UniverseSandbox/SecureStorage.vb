@@ -7,7 +7,7 @@ Namespace UniverseSandbox
 Public Class SecureStorage
 
     Public Sub New()
-        AppGuard.Startup.Initialize()
+        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
     End Sub
 
     Shared Function Encrypt(ByVal plainText As String, ByVal password As String) As String
@@ -63,8 +63,8 @@ Public Class SecureStorage
     End Function
 
     Shared Sub SaveEncrypted(ByVal ctx As String, ByVal filePath As String)
-        Dim ek As String = Encrypt(ctx, Protection.Literals.Decode(15808))
-        Dim iv As String = Encrypt(ek, Protection.Literals.Decode(15846))
+        Dim ek As String = Encrypt(ctx, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(15808))
+        Dim iv As String = Encrypt(ek, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(15846))
 
         FileHelper.WriteFile(iv, filePath)
 
@@ -72,8 +72,8 @@ Public Class SecureStorage
 
     Shared Function LoadEncrypted(ByVal ctx As String) As String
         Dim iv As String = FileHelper.ReadFile(ctx)
-        Dim ek As String = Decrypt(iv, Protection.Literals.Decode(15886))
-        Dim output As String = Decrypt(ek, Protection.Literals.Decode(15926))
+        Dim ek As String = Decrypt(iv, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(15886))
+        Dim output As String = Decrypt(ek, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(15926))
 
         Return output
     End Function
@@ -97,10 +97,10 @@ Public Class SecureStorage
             Using fs As System.IO.FileStream = System.IO.File.OpenRead(_dir)
                 Dim sha As New System.Security.Cryptography.SHA256Managed()
                 Dim hash As Byte() = sha.ComputeHash(fs)
-                Return BitConverter.ToString(hash).Replace(Protection.Literals.Decode(15964), String.Empty)
+                Return BitConverter.ToString(hash).Replace(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(15964), String.Empty)
             End Using
         Catch ex As System.Exception
-            Globals.AppLog.WriteError(Protection.Literals.Decode(15970), Nothing)
+            Globals.AppLog.WriteError(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(15970), Nothing)
             Return ""
         End Try
     End Function

@@ -4,10 +4,10 @@ Namespace UniverseSandbox
 Partial Public Module SimulationModule
 
     Sub UnloadScene()
-        If Protection.Literals.IsDisabled(220) Then Exit Sub
+        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(220) Then Exit Sub
         Try
             Globals.Bodies.Clear()
-            Globals.AppLog.Write(Protection.Literals.Decode(15472), False)
+            Globals.AppLog.Write(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(15472), False)
             ReleaseViews()
             Cursor.Current = Cursors.Default
             Globals.Hud.Clear()
@@ -16,26 +16,26 @@ Partial Public Module SimulationModule
             Globals.Engine.DestroyAllMeshes()
             Globals.Engine.DestroyAllMinimeshes()
             Globals.Engine.DestroyAllParticleSystems()
-            Globals.AppLog.Write(Protection.Literals.Decode(15520), False)
+            Globals.AppLog.Write(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(15520), False)
             Globals.TextureFactory.DeleteAllTextures()
             Globals.Materials.Clear()
             Globals.LightEngine.DeleteAllLights()
-            Globals.AppLog.Write(Protection.Literals.Decode(15588), False)
+            Globals.AppLog.Write(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(15588), False)
             Globals.Effects.UnloadScene()
-            Globals.AppLog.Write(Protection.Literals.Decode(15642), False)
+            Globals.AppLog.Write(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(15642), False)
             Try
                 Globals.prm.ReleaseAll()
             Catch ex As Exception
-                Globals.AppLog.WriteError(Protection.Literals.Decode(15694), ex)
+                Globals.AppLog.WriteError(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(15694), ex)
             End Try
             Try
                 Globals.prm = Nothing
             Catch ex As Exception
-                Globals.AppLog.WriteError(Protection.Literals.Decode(15724), ex)
+                Globals.AppLog.WriteError(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(15724), ex)
             End Try
-            Globals.AppLog.Write(Protection.Literals.Decode(15748), False)
+            Globals.AppLog.Write(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(15748), False)
         Catch ex As Exception
-            Globals.AppLog.WriteError(Protection.Literals.Decode(15790), ex)
+            Globals.AppLog.WriteError(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(15790), ex)
         End Try
     End Sub
 

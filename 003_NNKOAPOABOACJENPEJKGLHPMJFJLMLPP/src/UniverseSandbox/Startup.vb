@@ -14,7 +14,7 @@ Partial Public Module Startup
 
         ' Returns before the exception handler or anything else is set up, so a blocked start
         ' leaves no state behind.
-        If TextResources.Decoder.IsBlocked(204) Then
+        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(204) Then
             Exit Sub
         End If
 
@@ -54,7 +54,7 @@ Partial Public Module Startup
         AppState.Settings.CapTerrainLod = False  'Cap Terrain Lod To Max Setting
         AppState.Settings.ShowHelp = False
         AppState.Settings.SetAutosaveInterval(50)
-        If SystemInfo.HasArgument(TextResources.Decoder.GetText(10606)) Then
+        If SystemInfo.HasArgument(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(10606)) Then
             AppState.Settings.DebugMode = True
         End If
         AppState.MainForm.Text = AppState.Settings.AppTitle & ""
@@ -63,11 +63,11 @@ Partial Public Module Startup
             ' Only warns; startup continues at any colour depth, and a failed query is logged
             ' rather than stopping startup.
             If CurrentDisplayMode.Format < 16 Then
-                MessageBox.Show(TextResources.Decoder.GetText(10626), AppState.Settings.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                AppState.DevConsole.WriteLine(TextResources.Decoder.GetText(11334), False)
+                MessageBox.Show(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(10626), AppState.Settings.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                AppState.DevConsole.WriteLine(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(11334), False)
             End If
         Catch ex As Exception
-            AppState.DevConsole.LogError(TextResources.Decoder.GetText(11394), ex)
+            AppState.DevConsole.LogError(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(11394), ex)
         End Try
 
         AppState.MainForm.ShowStartup()
@@ -78,7 +78,7 @@ Partial Public Module Startup
             ' calls this factory.
             AppState.TextureFactory = New TVTextureFactory
         Catch ex As Exception
-            AppState.DevConsole.LogError(TextResources.Decoder.GetText(11458), ex)
+            AppState.DevConsole.LogError(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(11458), ex)
         End Try
 
         ' If windowed init fails, the engine is released, garbage is collected, and after a
@@ -87,11 +87,11 @@ Partial Public Module Startup
         Try
             AppState.Display.SetFullscreen(False)
             CreateEngine()
-            AppState.DevConsole.WriteLine(TextResources.Decoder.GetText(11512) & AppState.MainForm.Handle.ToString(), False)
+            AppState.DevConsole.WriteLine(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(11512) & AppState.MainForm.Handle.ToString(), False)
             AppState.Engine.Init3DWindowed(AppState.MainForm.Handle, True)
-            AppState.DevConsole.WriteLine(TextResources.Decoder.GetText(11552), False)
+            AppState.DevConsole.WriteLine(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(11552), False)
         Catch ex As Exception
-            AppState.DevConsole.LogError(TextResources.Decoder.GetText(11602), ex)
+            AppState.DevConsole.LogError(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(11602), ex)
 
             Try
                 GC.Collect()
@@ -103,8 +103,8 @@ Partial Public Module Startup
                 AppState.Engine.SetLicenseFile("")
                 AppState.Engine.Init3DWindowed(AppState.MainForm.Handle, True)
             Catch ex2 As Exception
-                AppState.DevConsole.LogError(TextResources.Decoder.GetText(11652), ex2)
-                MessageBox.Show(TextResources.Decoder.GetText(11702) & AppState.Settings.AppTitle & TextResources.Decoder.GetText(11780), AppState.Settings.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                AppState.DevConsole.LogError(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(11652), ex2)
+                MessageBox.Show(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(11702) & AppState.Settings.AppTitle & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(11780), AppState.Settings.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 ClearAll()
             End Try
         End Try
@@ -115,7 +115,7 @@ Partial Public Module Startup
         ' The value is formatted as bytes for the message.
         If AppState.TextureFactory.GetFreeTextureMemory() < 10000 And AppState.TextureFactory.GetFreeTextureMemory() >= 0 Then
             Dim Message As String = ""
-            Message = AppState.Settings.AppTitle & TextResources.Decoder.GetText(12646) & AppState.FormatBytes(AppState.TextureFactory.GetFreeTextureMemory()) & TextResources.Decoder.GetText(12678)
+            Message = AppState.Settings.AppTitle & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(12646) & AppState.FormatBytes(AppState.TextureFactory.GetFreeTextureMemory()) & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(12678)
             AppState.DevConsole.LogError(Message, Nothing)
             MessageBox.Show(Message, AppState.Settings.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End If
@@ -169,7 +169,7 @@ Partial Public Module Startup
         AppState.Screen2D.Settings_SetAlphaBlending(True, CONST_TV_BLENDINGMODE.TV_BLEND_ALPHA)
 
         AppState.Audio.SetQuality(QualityLevel.Medium)
-        AppState.Overlay.ShowMessage(TextResources.Decoder.GetText(12846) & AppState.Settings.AppTitle, 0, True)
+        AppState.Overlay.ShowMessage(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(12846) & AppState.Settings.AppTitle, 0, True)
         AppState.Overlay.SetFooter(BuildInfo.GetVersionText())
 
         ' Later checks can only set ShadersUnavailable to True, so this is the one place it can
@@ -187,8 +187,8 @@ Partial Public Module Startup
         ' pixel-shader check is separate.
         If AppState.Capabilities.Results.NoVertexShader3 Or starterror Then
             AppState.Settings.ReducedQuality = True
-            AppState.DevConsole.WriteLine(TextResources.Decoder.GetText(12866), False)
-            MessageBox.Show(TextResources.Decoder.GetText(12928), AppState.Settings.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            AppState.DevConsole.WriteLine(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(12866), False)
+            MessageBox.Show(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(12928), AppState.Settings.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
 
         ' A missing pixel shader forces the fallback below even on hardware that is not low-end.
@@ -200,8 +200,8 @@ Partial Public Module Startup
         ' three places: the hardware wrapper, the effect settings, and the engine's internal
         ' shader model.
         If AppState.Hardware.Graphics.IsLowEndDevice() Or AppState.Settings.ShadersUnavailable Then
-            AppState.DevConsole.WriteLine(TextResources.Decoder.GetText(13250), False)
-            MessageBox.Show(TextResources.Decoder.GetText(13280), AppState.Settings.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            AppState.DevConsole.WriteLine(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(13250), False)
+            MessageBox.Show(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(13280), AppState.Settings.AppTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
             AppState.Hardware.Graphics.SetShadersEnabled(False)
             AppState.Settings.Effects.PostProcessEnabled = False
             AppState.Settings.Effects.ShadersEnabled = False
@@ -230,29 +230,29 @@ Partial Public Module Startup
 
         ' Only logs the processor count; startup goes on either way.
         If SystemInfo.IsSupportedProcessorCount(SystemInfo.GetProcessorCount()) = False Then
-            AppState.DevConsole.WriteLine(TextResources.Decoder.GetText(13734) & SystemInfo.GetProcessorCount(), False)
+            AppState.DevConsole.WriteLine(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(13734) & SystemInfo.GetProcessorCount(), False)
         End If
 
         AppState.Timing.Mark()
         ' Stored preferences are read in seconds and multiplied by 1000, so 2.5 seconds becomes
         ' 2500.
-        AppState.DevConsole.AddVariable(TextResources.Decoder.GetText(13810), AppState.Preferences.GetSeconds(TextResources.Decoder.GetText(13838)) * 1000, TextResources.Decoder.GetText(13858), 1, True, 1)
-        AppState.DevConsole.AddVariable(TextResources.Decoder.GetText(13866), AppState.Preferences.GetSeconds(TextResources.Decoder.GetText(13890)) * 1000, TextResources.Decoder.GetText(13906), 1, False, 1)
-        AppState.DevConsole.AddVariable(TextResources.Decoder.GetText(13914), AppState.Preferences.GetSeconds(TextResources.Decoder.GetText(13934)) * 1000, TextResources.Decoder.GetText(13946), 1, False, 1)
-        AppState.DevConsole.AddVariable(TextResources.Decoder.GetText(13954), AppState.Preferences.GetSeconds(TextResources.Decoder.GetText(13972)) * 1000, TextResources.Decoder.GetText(13982), 1, False, 1)
-        AppState.DevConsole.AddVariable(TextResources.Decoder.GetText(13990), AppState.Preferences.GetSeconds(TextResources.Decoder.GetText(14016)) * 1000, TextResources.Decoder.GetText(14034), 3, False, 1)
-        AppState.DevConsole.AddVariable(TextResources.Decoder.GetText(14042), AppState.Preferences.GetSeconds(TextResources.Decoder.GetText(14064)) * 1000, TextResources.Decoder.GetText(14086), 3, False, 1)
-        AppState.DevConsole.AddVariable(TextResources.Decoder.GetText(14094), AppState.Preferences.GetSeconds(TextResources.Decoder.GetText(14116)) * 1000, TextResources.Decoder.GetText(14138), 3, False, 1)
-        AppState.DevConsole.AddVariable(TextResources.Decoder.GetText(14146), AppState.Preferences.GetNumber(TextResources.Decoder.GetText(14180)), TextResources.Decoder.GetText(14200), 1, True, 1)
-        AppState.DevConsole.AddVariable(TextResources.Decoder.GetText(14206), AppState.Preferences.GetNumber(TextResources.Decoder.GetText(14236)), TextResources.Decoder.GetText(14252), 1, False, 1)
-        AppState.DevConsole.AddVariable(TextResources.Decoder.GetText(14258), AppState.Preferences.GetNumber(TextResources.Decoder.GetText(14284)), TextResources.Decoder.GetText(14296), 1, False, 1)
-        AppState.DevConsole.AddVariable(TextResources.Decoder.GetText(14302), AppState.Preferences.GetNumber(TextResources.Decoder.GetText(14326)), TextResources.Decoder.GetText(14336), 1, False, 1)
-        AppState.DevConsole.AddVariable(TextResources.Decoder.GetText(14342), AppState.Preferences.GetNumber(TextResources.Decoder.GetText(14374)), TextResources.Decoder.GetText(14392), 3, False, 1)
-        AppState.DevConsole.AddVariable(TextResources.Decoder.GetText(14398), AppState.Preferences.GetNumber(TextResources.Decoder.GetText(14434)), TextResources.Decoder.GetText(14456), 2, False, 1)
-        AppState.DevConsole.AddVariable(TextResources.Decoder.GetText(14462), AppState.Preferences.GetNumber(TextResources.Decoder.GetText(14498)), TextResources.Decoder.GetText(14520), 2, False, 1)
+        AppState.DevConsole.AddVariable(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(13810), AppState.Preferences.GetSeconds(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(13838)) * 1000, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(13858), 1, True, 1)
+        AppState.DevConsole.AddVariable(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(13866), AppState.Preferences.GetSeconds(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(13890)) * 1000, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(13906), 1, False, 1)
+        AppState.DevConsole.AddVariable(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(13914), AppState.Preferences.GetSeconds(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(13934)) * 1000, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(13946), 1, False, 1)
+        AppState.DevConsole.AddVariable(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(13954), AppState.Preferences.GetSeconds(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(13972)) * 1000, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(13982), 1, False, 1)
+        AppState.DevConsole.AddVariable(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(13990), AppState.Preferences.GetSeconds(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(14016)) * 1000, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(14034), 3, False, 1)
+        AppState.DevConsole.AddVariable(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(14042), AppState.Preferences.GetSeconds(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(14064)) * 1000, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(14086), 3, False, 1)
+        AppState.DevConsole.AddVariable(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(14094), AppState.Preferences.GetSeconds(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(14116)) * 1000, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(14138), 3, False, 1)
+        AppState.DevConsole.AddVariable(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(14146), AppState.Preferences.GetNumber(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(14180)), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(14200), 1, True, 1)
+        AppState.DevConsole.AddVariable(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(14206), AppState.Preferences.GetNumber(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(14236)), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(14252), 1, False, 1)
+        AppState.DevConsole.AddVariable(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(14258), AppState.Preferences.GetNumber(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(14284)), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(14296), 1, False, 1)
+        AppState.DevConsole.AddVariable(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(14302), AppState.Preferences.GetNumber(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(14326)), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(14336), 1, False, 1)
+        AppState.DevConsole.AddVariable(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(14342), AppState.Preferences.GetNumber(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(14374)), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(14392), 3, False, 1)
+        AppState.DevConsole.AddVariable(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(14398), AppState.Preferences.GetNumber(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(14434)), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(14456), 2, False, 1)
+        AppState.DevConsole.AddVariable(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(14462), AppState.Preferences.GetNumber(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(14498)), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(14520), 2, False, 1)
         ' These two variables start at 0 rather than at a stored preference.
-        AppState.DevConsole.AddVariable(TextResources.Decoder.GetText(14526), 0, TextResources.Decoder.GetText(14550), 2, True, 1)
-        AppState.DevConsole.AddVariable(TextResources.Decoder.GetText(14560), 0, TextResources.Decoder.GetText(14586), 2, False, 1)
+        AppState.DevConsole.AddVariable(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(14526), 0, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(14550), 2, True, 1)
+        AppState.DevConsole.AddVariable(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(14560), 0, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(14586), 2, False, 1)
 
         AppState.Tools = New ToolManager
         AppState.Bodies.Initialize()
@@ -264,7 +264,7 @@ Partial Public Module Startup
         AppState.Physics.Initialize()
         AppState.Controllers.Attach(AppState.MainForm.Handle)
         AppState.Sky.Initialize()
-        AppState.Gui.Open(TextResources.Decoder.GetText(14602))
+        AppState.Gui.Open(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(14602))
 
         'Set up TV3D perspective and camera
         SetUpCamera()

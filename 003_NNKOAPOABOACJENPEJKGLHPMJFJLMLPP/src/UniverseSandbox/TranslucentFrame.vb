@@ -3,7 +3,7 @@ Public Class TranslucentFrame
     Inherits Squid.Frame
     Public Sub New()
         MyBase.New()
-        ProtectionLoader.Current.Start()
+        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
     End Sub
 
     Public Sub Setup(ByVal style As String)

@@ -13,7 +13,7 @@ Public Class WebBrowserHost
     ''' The runtime is set up here, but Core stays Nothing until Initialize runs.
     ''' </summary>
     Public Sub New()
-        AppRuntime.Current.Initialize()
+        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
     End Sub
 
     Public Sub Initialize()

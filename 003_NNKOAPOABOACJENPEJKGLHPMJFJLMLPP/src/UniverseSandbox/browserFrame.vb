@@ -63,8 +63,8 @@ Public Class BrowserFrame
     Public Sub ApplySkin()
         Globals.Interface.Skins.SetImage(Me.Browser, "")
         Me.BrowserCtrls.ApplySkin()
-        Globals.Interface.Skins.SetImage(Me.TutorialNext, TextTable.Entries.GetText(205234))
-        Globals.Interface.Skins.SetImage(Me.TutorialEnd, TextTable.Entries.GetText(205246))
+        Globals.Interface.Skins.SetImage(Me.TutorialNext, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(205234))
+        Globals.Interface.Skins.SetImage(Me.TutorialEnd, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(205246))
     End Sub
 
     Public ReadOnly Property ContentTop As Integer
@@ -181,7 +181,7 @@ Public Class BrowserFrame
             Me.BrowserCtrls.BackButton.Visible = False
         End If
         If Me.BrowseIdx > 0 Then
-            If Me.Browse(Me.BrowseIdx) = TextTable.Entries.GetText(205278) Then
+            If Me.Browse(Me.BrowseIdx) = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(205278) Then
                 Me.BrowserCtrls.HomeButton.Visible = False
             Else
                 Me.BrowserCtrls.HomeButton.Visible = True
@@ -196,7 +196,7 @@ Public Class BrowserFrame
 
         ' With no id the previous tutorial fields are kept and no script runs.
         If Me.TutorialId = "" Then
-            Globals.Errors.Show(TextTable.Entries.GetText(205304), False)
+            Globals.Errors.Show(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(205304), False)
             Exit Sub
         End If
 
@@ -282,8 +282,8 @@ Public Class BrowserFrame
 
 
         Catch ex As Exception
-            MsgBox(TextTable.Entries.GetText(205630) & ex.Message)
-            Globals.Errors.Log(TextTable.Entries.GetText(205706), ex)
+            MsgBox(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(205630) & ex.Message)
+            Globals.Errors.Log(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(205706), ex)
             ' The cache is cleared on failure so the next call rereads the file.
             XmlCache = ""
         End Try
@@ -340,7 +340,7 @@ Public Class BrowserFrame
 
     Public Sub NextStep()
         Me.TutorialNext.Visible = False
-        Navigate(Me.TutorialFile & TextTable.Entries.GetText(206102) & Me.TutorialUser)
+        Navigate(Me.TutorialFile & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(206102) & Me.TutorialUser)
     End Sub
 
     Public Sub Navigate(ByVal sURL As String)
@@ -428,13 +428,13 @@ Public Class BrowserFrame
         Dim Reply As Web.Response
         Dim Req As New Web.Request
         Reply = New Web.Response
-        Req.AddField(TextTable.Entries.GetText(206124), TextTable.Entries.GetText(206156), False)
-        Req.AddField(TextTable.Entries.GetText(206168), TextTable.Entries.GetText(206202), True)
+        Req.AddField(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(206124), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(206156), False)
+        Req.AddField(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(206168), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(206202), True)
         Req.SetUrl(Globals.Settings.ServiceUrl)
         Req.SetMethod(Web.RequestMethod.Post)
-        Req.Send(TextTable.Entries.GetText(206218))
+        Req.Send(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(206218))
         ' This returns True only when the reply text matches the expected entry exactly.
-        If Req.ResultText() = TextTable.Entries.GetText(206410) Then Return True
+        If Req.ResultText() = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(206410) Then Return True
         Return False
     End Function
 
@@ -466,15 +466,15 @@ Public Class BrowserFrame
         Me.XmlCache = ""
 
         Globals.Interface.TutorialPanel.Completed = False
-        Navigate(Me.TutorialFile & TextTable.Entries.GetText(206422))
+        Navigate(Me.TutorialFile & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(206422))
     End Sub
 
     Private Sub TutorialNext_Click(ByVal Sender As Squid.Control) Handles TutorialNext.OnMouseClick
-        Globals.Interface.TutorialPanel.RunCommand(TextTable.Entries.GetText(206438))
+        Globals.Interface.TutorialPanel.RunCommand(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(206438))
     End Sub
 
     Private Sub TutorialEnd_Click(ByVal Sender As Squid.Control) Handles TutorialEnd.OnMouseClick
-        Globals.Interface.TutorialPanel.RunCommand(TextTable.Entries.GetText(206478))
+        Globals.Interface.TutorialPanel.RunCommand(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(206478))
     End Sub
 
 End Class

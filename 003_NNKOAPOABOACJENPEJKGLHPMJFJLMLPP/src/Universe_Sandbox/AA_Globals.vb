@@ -12,14 +12,14 @@ Namespace Universe_Sandbox
 Partial Public Module AA_Globals
     <MethodImpl(MethodImplOptions.NoInlining)>
     Public Sub AA_Initiate()
-        If Guard.IsValid(164) Then
+        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(164) Then
             G.MyCulture = ""
-            G.MyCulture = CultureInfo.CurrentCulture.Name & Guard.Text(6164) & CultureInfo.CurrentCulture.EnglishName
+            G.MyCulture = CultureInfo.CurrentCulture.Name & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(6164) & CultureInfo.CurrentCulture.EnglishName
             ' Switch the whole application to invariant culture so number parsing and formatting
             ' ignore the user's locale. The user's own culture is captured just above, before the
             ' switch.
             Application.CurrentCulture = CultureInfo.InvariantCulture 'lol thanks for wasting a day to find out
-            Perf.Begin(Guard.Text(6174))
+            Perf.Begin(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(6174))
             G.StartupDone = False
             PrepareSystemSetup()
             LoadSettings(0)
@@ -35,7 +35,7 @@ Partial Public Module AA_Globals
             CoreObj.DoSlowStartStuff()
 
             Dim args As String()
-            Messages.AddMessage(Guard.Text(6192), False)
+            Messages.AddMessage(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(6192), False)
             ' A restart action runs only when an action is stored and the pending flag is also
             ' set.
             If S.RestartAction.GetValue() <> "" AndAlso S.RestartPending.GetValue() Then
@@ -58,12 +58,12 @@ Partial Public Module AA_Globals
             S.RestartAction.SetValue("")
 
             G.StartupDone = True
-            Messages.AddMessage(Guard.Text(6234), False)
+            Messages.AddMessage(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(6234), False)
             App.MainForm.Update()
             CoreObj.FinishStartup()
 
-            Perf.Finish(Guard.Text(6260))
-            Messages.AddMessage(Guard.Text(6278), Perf.Elapsed(Guard.Text(6310)), 2, 1)
+            Perf.Finish(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(6260))
+            Messages.AddMessage(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(6278), Perf.Elapsed(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(6310)), 2, 1)
 
             G.PerfInfo = True
             Perf.Update(GameTime.Current())
@@ -72,7 +72,7 @@ Partial Public Module AA_Globals
 
             Do 'this is the draw loop. Everything happens here. The drawloop and other main processing stuff
                 Input.Poll()
-                Perf.Begin(Guard.Text(6328))
+                Perf.Begin(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(6328))
 
                 ' While a dialog's file operation is being handled, only the emissive pass is
                 ' drawn instead of the full scene.
@@ -91,7 +91,7 @@ Partial Public Module AA_Globals
                 Perf.Update(GameTime.Current())
                 GameTime.Perf.Update(GameTime.Current())
                 Messages.Update()
-                Perf.Finish(Guard.Text(6338))
+                Perf.Finish(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(6338))
 
                 ' Closing the window exits without asking.
                 If MainWindow.IsClosed() Then
@@ -121,7 +121,7 @@ Partial Public Module AA_Globals
 
     <MethodImpl(MethodImplOptions.NoInlining)>
     Public Sub ExitProgram()
-        If Guard.IsValid(168) Then
+        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(168) Then
         Else
             ' Shutdown runs at most once, however many times this is called.
             Static hasRun As Boolean = False
@@ -139,7 +139,7 @@ Partial Public Module AA_Globals
                 CoreObj.Shutdown()
                 G.HasExited = True
             Catch ex As Exception 'may ignore
-                Messages.LogException(Guard.Text(6348), ex)
+                Messages.LogException(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(6348), ex)
             End Try
         End If
     End Sub
@@ -147,12 +147,12 @@ Partial Public Module AA_Globals
     <MethodImpl(MethodImplOptions.NoInlining)>
     Public Sub AskToQuit()
         Dim dialog As New Dialogs.MessageDialog()
-        dialog.AddButton(Guard.Text(6378), Guard.Text(6390), False)
-        dialog.AddButton(Guard.Text(6402), Guard.Text(6418), True)
+        dialog.AddButton(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(6378), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(6390), False)
+        dialog.AddButton(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(6402), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(6418), True)
         dialog.SetTitle(G.AppName)
         dialog.SetIcon(Dialogs.DialogIcon.Question)
-        dialog.Show(Guard.Text(6434) & G.AppName & Guard.Text(6484))
-        If dialog.GetResult() = Guard.Text(6490) Then
+        dialog.Show(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(6434) & G.AppName & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(6484))
+        If dialog.GetResult() = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(6490) Then
             G.QuitConfirmed = True
         Else
             ' Clearing the flag on cancel stops the dialog from reopening every frame.

@@ -39,7 +39,7 @@ Public Class MeshLibrary
 
     Public Function FindMeshFile(ByVal meshName As String, ByVal searchSubfolders As Boolean) As String
         Dim folders() As String = {ContentPaths.UserContentFolder(), ContentPaths.DefaultContentFolder()}
-        Dim extensions() As String = {Protection.StringTable.GetString(93376), Protection.StringTable.GetString(93384), Protection.StringTable.GetString(93396)}
+        Dim extensions() As String = {FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(93376), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(93384), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(93396)}
         Return ContentPaths.FindFile(meshName, folders, extensions, searchSubfolders)
     End Function
 

@@ -16,7 +16,7 @@ Public Class LogoFrame
     Public Sub UpdateFrame()
 
         ' While this screen is inactive, neither fader updates, so both fades pause.
-        If GuiState.Screens.IsActive(3676) Then
+        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(3676) Then
             With FrameFader
                 .Update()
                 Visible = .IsVisible

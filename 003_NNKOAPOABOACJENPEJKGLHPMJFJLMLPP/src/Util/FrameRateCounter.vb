@@ -20,12 +20,12 @@ Public Class FrameRateCounter
     Private recentCount As Integer
 
     Public Sub New()
-        AppInit.Loader.EnsureInitialized()
+        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
         Reset()
     End Sub
     Private Sub CollectRecent(ByVal a As Single)
         Dim t As Double
-        If Not StringPool.Entries.Check(1404) Then
+        If Not FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1404) Then
             recentCount = 0
             For i = sampleIndex - 1 To 0 Step -1
                 ' Reset zeroes the buffer, so a zero marks a slot never written, and the walk
