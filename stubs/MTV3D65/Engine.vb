@@ -296,7 +296,8 @@ Namespace MTV3D65
         End Sub
     End Class
 
-    ' The machine has no graphics device: every hardware feature reports unsupported.
+    ' Reports what a usual graphics card of the engine's time reports: shader model 3.0, bump mapping,
+    ' stencil and reflection support, 4x antialiasing. Names are left empty (no real adapter).
     Public Class TVDeviceInfo
         Public Function GetAdapterName() As String
             Return ""
@@ -307,39 +308,39 @@ Namespace MTV3D65
         End Function
 
         Public Function GetMaxVertexShaderVersion() As Single
-            Return 0
+            Return 3
         End Function
 
         Public Function GetMaxPixelShaderVersion() As Single
-            Return 0
+            Return 3
         End Function
 
         Public Function IsVertexShaderSupported() As Boolean
-            Return False
+            Return True
         End Function
 
         Public Function IsPixelShaderSupported() As Boolean
-            Return False
+            Return True
         End Function
 
         Public Function IsAntialiasingSupported(ByVal eType As CONST_TV_MULTISAMPLE_TYPE) As Boolean
-            Return False
+            Return eType <= 4
         End Function
 
         Public Function IsBumpmappingSupported() As Boolean
-            Return False
+            Return True
         End Function
 
         Public Function IsDoubleSidedStencilSupported() As Boolean
-            Return False
+            Return True
         End Function
 
         Public Function IsReflectionSupported() As Boolean
-            Return False
+            Return True
         End Function
 
         Public Function IsStencilShadowsSupported() As Boolean
-            Return False
+            Return True
         End Function
 
         ' Textures are kept in main memory; the limit is the largest bitmap side GDI+ handles.

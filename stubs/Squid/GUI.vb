@@ -8,7 +8,7 @@ Namespace Squid
         Public Shared KeyBuffer As KeyData() = {}
         Private Shared ReadOnly Styles As New Dictionary(Of String, ControlStyle)
         Public Shared MousePosition As Point
-        Friend Shared MouseScroll As Integer
+        Public Shared MouseScroll As Integer
         Friend Shared Buttons(3) As Boolean
 
         ' An unknown name gets a new plain style stored under it, so what callers set on it is kept.

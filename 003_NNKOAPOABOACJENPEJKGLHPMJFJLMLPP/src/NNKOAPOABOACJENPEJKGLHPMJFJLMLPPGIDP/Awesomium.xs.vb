@@ -10,8 +10,8 @@ Partial Public Class NDDFPMIOPKNEPMHENJIKJEKMECJBBPDGJBIC
     ''' Kept out of binary serialization, so after a deserialize this is Nothing until it is set
     ''' again.
     ''' </summary>
-    <NonSerialized()> _
-    Private AHOGLCJCJBPPFEMBJKGINCBPBMCCPKBPGIHO As MTV3D65.TVMiniMesh
+    '<NonSerialized()> _
+    'Private AHOGLCJCJBPPFEMBJKGINCBPBMCCPKBPGIHO As MTV3D65.TVMiniMesh
     Private ADDLBFEEGPIPHKGPMDMFBLDPKJNBBKGIBJLH As Boolean
     Private OMKEJKJLJAMDBOPEBAHHFLLFJMJLAPMFCNND As Integer
     Private MPFHDCGOGNGNADMIEOHLDPMKNAOCMBFBNGKM As Boolean

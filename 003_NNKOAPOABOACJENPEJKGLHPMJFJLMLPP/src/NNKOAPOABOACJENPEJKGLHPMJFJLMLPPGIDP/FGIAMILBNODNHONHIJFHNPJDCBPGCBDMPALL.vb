@@ -5,7 +5,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 ''' Frame whose inputs can be covered by InputProtector, a child frame in its Controls; Transition
 ''' drives its opacity and visibility.
 ''' </summary>
-Public Class ParameterFrame
+Public Class FGIAMILBNODNHONHIJFHNPJDCBPGCBDMPALL
     Inherits Frame
 
     Public Transition As GLNFNBPPMCMPCBBAPBMOPMHPALAGHAPPFKAI
@@ -96,7 +96,7 @@ Public Class ParameterFrame
 End Class
 
 Public MustInherit Class ParameterControl
-    Inherits ParameterFrame
+    Inherits FGIAMILBNODNHONHIJFHNPJDCBPGCBDMPALL
 
     Public MoveTransition As GLNFNBPPMCMPCBBAPBMOPMHPALAGHAPPFKAI
 

@@ -18,8 +18,6 @@ Public Partial Class FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM
     ''' These are excluded from XML serialization. The reset rebuilds the first and sets the second
     ''' to -99, so neither comes from saved data.
     ''' </summary>
-    <Xml.Serialization.XmlIgnore()> Public JIJJEDGDJDFIPIHKDOOIGEKIOIEEPMKOCMMN As DCEANKILNBIKHMEHFPCFCJDMNJPCNMHPOGAA
-    <Xml.Serialization.XmlIgnore()> Public GFIHLELEMFFBPOMPMCOGOFKJKOBIALCENJHA As Integer?
 
 #End Region
 

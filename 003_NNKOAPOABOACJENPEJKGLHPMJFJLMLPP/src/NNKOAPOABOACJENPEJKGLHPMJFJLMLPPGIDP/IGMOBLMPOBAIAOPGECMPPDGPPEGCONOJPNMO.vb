@@ -5,7 +5,7 @@ Public Class IGMOBLMPOBAIAOPGECMPPDGPPEGCONOJPNMO
     Private WithEvents _CheckBox As GLOPAFJECAFBGCEOEMBLJBDAMMJDNNAKHPOK
     Private WithEvents _Label As Squid.Label
     Private _IsSquid As Boolean
-    Public Event CheckChanged(ByVal sender As Squid.Control)
+    Public Event JGPFADOBLBHENBOKLBLNNIMBBFCGOKNJPPDC(ByVal sender As Squid.Control)
 #Region "Public Functions"
     Public Sub SetText(ByVal Str As String, Optional ByVal Str2 As String = "")
         ' The same text arguments go to both the label and the box.
@@ -36,7 +36,7 @@ Public Class IGMOBLMPOBAIAOPGECMPPDGPPEGCONOJPNMO
     ''' The sender is passed on unchanged, not replaced with Me.
     ''' </summary>
     Public Sub _CheckBox_CheckChanged(ByVal sender As Squid.Control) Handles _CheckBox.JGPFADOBLBHENBOKLBLNNIMBBFCGOKNJPPDC
-        RaiseEvent CheckChanged(sender)
+        RaiseEvent JGPFADOBLBHENBOKLBLNNIMBBFCGOKNJPPDC(sender)
     End Sub
 
 #Region "Properties"

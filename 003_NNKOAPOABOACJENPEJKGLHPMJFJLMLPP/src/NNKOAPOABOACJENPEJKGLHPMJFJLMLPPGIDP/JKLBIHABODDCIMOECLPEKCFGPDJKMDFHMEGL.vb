@@ -401,6 +401,7 @@ Public Class JKLBIHABODDCIMOECLPEKCFGPDJKMDFHMEGL
                 End If
             Next
         End If
+        FeedKeySequences(Me.OIPGOODHAPOBNKGEKLNEOBACDHLGHLHMJPAA.OFLABHEPKDPPKBOLLMDJIEJMMCEGKGLJJHIO)
         Me.OIPGOODHAPOBNKGEKLNEOBACDHLGHLHMJPAA.IHEELEKHBHLHNEFIDEEJCIPKCNKKMPKOBNJM = False
         Dim lKey As Integer
         ' Collects the down codes 1 to 255 into downKeys starting at index 1; code 0 is never

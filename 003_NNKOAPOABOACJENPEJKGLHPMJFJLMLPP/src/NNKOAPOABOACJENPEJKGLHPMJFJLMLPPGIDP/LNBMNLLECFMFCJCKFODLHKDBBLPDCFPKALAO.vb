@@ -5,7 +5,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 ''' Title bar frame for the browser panel. It raises one event per button and leaves all navigation
 ''' and closing to its owner.
 ''' </summary>
-Public Class LNBMNLLECFMFCJCKFODLHKDBBLPDCFPKALAO
+Public Class FNKMKJOKEBKHJDHCPINOFFNDINLGLKNILGPC
 Inherits Squid.Frame
 
 Public WithEvents cmdPrev As KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI

@@ -46,13 +46,13 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             ' GetUpperBound(0) > 0 means at least two processes share this name, counting this
             ' one. After the calls below the count is checked again, and End then stops the
             ' process at once without raising the closing events.
-            If System.Diagnostics.Process.GetProcessesByName( _
+            If DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.CopiesOfThisProgram( _
 System.Diagnostics.Process.GetCurrentProcess.ProcessName).GetUpperBound(0) > 0 Then
                 BJKEAMIJEHBJPPMCAHKKIIHPDGHPKEGCIJDA.FNNBCMCAJGJCDJGJHJAEHLIPAELIJOHOKDKP(DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.JBEJGBIKNHNENLFJLPIJGNJEOGHMIBKMHHEE)
 
                 DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.ADIEJAELKGGNOJNFEJOICPHHIEJDPADAKCNL(1.1)
 
-                If System.Diagnostics.Process.GetProcessesByName( _
+                If DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.CopiesOfThisProgram( _
 System.Diagnostics.Process.GetCurrentProcess.ProcessName).GetUpperBound(0) > 0 Then
                     End
                 End If

@@ -5,7 +5,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 	''' Each record is read from and written to an "object" element in the catalogue XML.
 	''' </summary>
 	<System.Xml.Serialization.XmlType(TypeName:="object")>
-	Public Class PMGBIJBBFOLPLEFKJCKABMOPGEEHAAFGINBN
+	Partial Public Class PMGBIJBBFOLPLEFKJCKABMOPGEEHAAFGINBN
 		Private name_ As String
 		Private lcName As String
 		''' <summary>

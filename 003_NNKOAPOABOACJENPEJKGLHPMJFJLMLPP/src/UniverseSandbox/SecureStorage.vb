@@ -79,7 +79,7 @@ Public Class SecureStorage
     End Function
 
     Shared Function ReadZipEntry(ByVal zipPath As String, ByVal fileName As String, ByVal pass As String) As String
-        Dim zip As ZipFile = ZipFile.Read(zipPath, System.Text.Encoding.ASCII)
+        Dim zip As ZipFile = ZipFile.Read(zipPath, New ReadOptions With {.Encoding = System.Text.Encoding.ASCII})
         For Each file As ZipEntry In zip
             If file.FileName.ToLower() = fileName.ToLower() Then
                 Dim eos As New System.IO.MemoryStream()

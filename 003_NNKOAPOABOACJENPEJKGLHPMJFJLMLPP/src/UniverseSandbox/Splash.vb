@@ -48,7 +48,7 @@ Partial Public Class Splash
         Dim props As New Collections.Hashtable()
         ' The port name and object URI are both the startup path, so only copies started from the
         ' same folder reach the same server.
-        props("portName") = Application.StartupPath
+        props("portName") = IpcPort()
         ' Only processes running under the current Windows user may connect to this channel.
         props("authorizedGroup") = Security.Principal.WindowsIdentity.GetCurrent().Name
         Return New Runtime.Remoting.Channels.Ipc.IpcChannel(props, Nothing, Nothing)
@@ -59,9 +59,9 @@ Partial Public Class Splash
         Try
             IpcChannel = CreateIpcChannel()
 
-            Runtime.Remoting.Channels.ChannelServices.RegisterChannel(IpcChannel, True)
+            Runtime.Remoting.Channels.ChannelServices.RegisterChannel(IpcChannel, SecureIpc)
 
-            Runtime.Remoting.RemotingConfiguration.RegisterWellKnownServiceType(GetType(RemoteMessageServer), Application.StartupPath, System.Runtime.Remoting.WellKnownObjectMode.Singleton)
+            Runtime.Remoting.RemotingConfiguration.RegisterWellKnownServiceType(GetType(RemoteMessageServer), IpcPort(), System.Runtime.Remoting.WellKnownObjectMode.Singleton)
 
         Catch ex As Exception
 
@@ -82,11 +82,11 @@ Partial Public Class Splash
             ' Element 0 is the program path, so an upper bound above 0 means at least one
             ' argument; only the first one is forwarded.
             If (ARGS.GetUpperBound(0) > 0) Then
-                IpcChannel = CreateIpcChannel()
+                IpcChannel = New Runtime.Remoting.Channels.Ipc.IpcChannel()
 
-                Runtime.Remoting.Channels.ChannelServices.RegisterChannel(IpcChannel, True)
+                Runtime.Remoting.Channels.ChannelServices.RegisterChannel(IpcChannel, SecureIpc)
 
-                Dim remoteObject As RemoteMessenger = CType(Activator.GetObject(GetType(RemoteMessenger), Application.StartupPath), RemoteMessenger)
+                Dim remoteObject As RemoteMessenger = CType(Activator.GetObject(GetType(RemoteMessenger), "ipc://" & IpcPort() & "/" & IpcPort()), RemoteMessenger)
 
                 remoteObject.SaySomething(ARGS(1))
 
@@ -116,7 +116,7 @@ Partial Public Class Splash
             Dim firstTime As Boolean = False
             ' Only the first process to create this named mutex gets firstTime set, so any later
             ' copy goes to the forwarding branch.
-            Dim instancerunning As New Mutex(True, "Universe Sandbox Instance 1", firstTime)
+            Dim instancerunning As Mutex = InstanceMutex("Universe Sandbox Instance 1", firstTime)
             Try
                 If firstTime Then
                     gameCore.SetUpdater(AutomaticUpdater1)

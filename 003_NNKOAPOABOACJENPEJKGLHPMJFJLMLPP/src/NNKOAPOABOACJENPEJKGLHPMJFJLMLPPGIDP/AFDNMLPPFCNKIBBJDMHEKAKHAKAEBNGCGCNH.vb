@@ -1,0 +1,96 @@
+' Small view-side types written from their callers: an options group, an icon frame, the grid box
+' with its mode enum, and enums nested in classes of the program (body layers, orbit panel modes,
+' mass/radius/density choice, light panel textures).
+Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
+    ' A group of option controls (a panel section).
+    Public Class AFDNMLPPFCNKIBBJDMHEKAKHAKAEBNGCGCNH
+        Inherits BOPDHNKLHBKDFODMOLGPAHNJPLICANGOAPAI
+    End Class
+
+    ' An icon drawn from a skin style.
+    Public Class PMDAPECNKOHFMHFALPKPINFANEHLJLCHNEOM
+        Inherits Squid.Frame
+    End Class
+
+    ' A box of a grid layer or a screen: its kind, the body it follows, and whether it is released.
+    Public Class NOMAJDABOHCIDKNKFMBHIPEGBAJNEGMBIAOK
+        Public Enum MNCAGNMEIGOMJCBANJDBOJAONLAFJDCKAKIH
+            None
+            EPMPKCAEPGNPJOHNADPBCJNHBGAGBBNKJDDC
+            BJFGIOGJLFBPBFNBDJKJDAJOHHIDFOOIBADACO
+            CKNEJOPMCNHJLKGOJIKGFENEJLLINGLEBBPL
+            AxisX
+            AxisY
+            AxisZ
+            GAME_ESC
+            GAMEUI
+            HUD
+            ZOOMED
+        End Enum
+
+        Public Kind As MNCAGNMEIGOMJCBANJDBOJAONLAFJDCKAKIH
+        Public BodyId As Integer = -1
+        Public Released As Boolean
+
+        Public Sub LDKKONNPECFLFEGOANAKMKALHDMBKAMHMIPO(ByVal k As MNCAGNMEIGOMJCBANJDBOJAONLAFJDCKAKIH)
+            Kind = k
+            Released = False
+        End Sub
+
+        Public Sub HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL(ByVal id As Integer)
+            BodyId = id
+        End Sub
+
+        Public Sub IFMLBNAICEAPAKNCDOANIMAFDAFAPKPAEHCB()
+            Released = True
+            BodyId = -1
+        End Sub
+    End Class
+
+    Partial Public Class DCEANKILNBIKHMEHFPCFCJDMNJPCNMHPOGAA
+        ' The kinds of layer a body can carry.
+        Public Enum LHLHLLJEDPBOHHPPFIFJAMFHEPEMMEONCNPB
+            Ground
+            Water
+            Clouds
+            Atmosphere
+            Sun
+            Sunlit
+            LIGHT
+            Moon
+            Axis
+            Grid
+            Temperature
+            HabitableZone
+            HillSphere
+            RocheLimit
+            Lagrange
+        End Enum
+    End Class
+
+    Partial Public Class BMBMHLFOEMLCMJDBJJALMEKNPNAOJHECGPNA
+        ' What the orbit readout shows: kinetic or potential acceleration, or velocity.
+        Public Enum DCBNIDEGHPMFEFLMLNHFPNJFFJGBGAOBDCED
+            KAcceleration
+            PAcceleration
+            PKVelocity
+        End Enum
+    End Class
+
+    Partial Public Class PMPALGKIFJLIKJHBOEGJJNDFCAKOHNENEGJL
+        ' Which of mass, radius and density a change holds fixed or follows.
+        Public Enum DCBNIDEGHPMFEFLMLNHFPNJFFJGBGAOBDCED
+            Mass
+            Radius
+            Density
+        End Enum
+    End Class
+
+    Partial Public Class EHKNOIABAPFNNNAELJDJEKEJMOOINKPKIKIH
+        ' The light panel's textures.
+        Public Enum DCBNIDEGHPMFEFLMLNHFPNJFFJGBGAOBDCED
+            Normal
+            Light
+        End Enum
+    End Class
+End Namespace

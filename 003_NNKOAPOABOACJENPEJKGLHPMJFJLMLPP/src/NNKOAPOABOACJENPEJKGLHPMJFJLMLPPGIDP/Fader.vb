@@ -1,0 +1,53 @@
+' The readable-named fader that the other version's window files use, joined to the program's own
+' fader (GLNFNBPP…); it stands outside any namespace, as its callers live in several.
+Public Class Fader
+    Inherits NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.GLNFNBPPMCMPCBBAPBMOPMHPALAGHAPPFKAI
+
+    Public Sub FadeIn()
+        BIOOFFDHIMEFKDMMIEJDNDKMILNKDDNJNHFN()
+    End Sub
+
+    Public Sub FadeOut()
+        LBBMNGDPAJJLDOJCOOEMPDJBEANBLDFDLNIP()
+    End Sub
+
+    Public Sub HideNow()
+        PPBIPFEPBFHIDFKAKPKJJOFLFOJAJFLBIOLN()
+    End Sub
+
+    Public Sub Reset()
+        PPBIPFEPBFHIDFKAKPKJJOFLFOJAJFLBIOLN()
+    End Sub
+
+    Public Sub ShowNow()
+        OIDFMANNKINLGHBEDMLNOJAICNIGCMMNIGMM(1)
+    End Sub
+
+    Public Function IsShown() As Boolean
+        Return LOBMKGKFFLAPILFAABGNMNIPKLDCJLJPJEGK()
+    End Function
+
+    Public Function IsVisible() As Boolean
+        Return BJPMHOGFMKBBCAMGOGKFMPNNOJHKEFEJHEKC()
+    End Function
+
+    Public Function GetOpacity() As Single
+        Return OMGCKGEHJPKCEHKIPAIAENCBJGFFLOMGLMBL()
+    End Function
+
+    Public ReadOnly Property Value As Single
+        Get
+            Return OMGCKGEHJPKCEHKIPAIAENCBJGFFLOMGLMBL()
+        End Get
+    End Property
+
+    Public Sub Update()
+        HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL()
+    End Sub
+
+    ' A full fade takes this many seconds.
+    Public Sub SetDuration(ByVal seconds As Single)
+        ABFJMLNOBMJJPBFEDLJMNLPMNPBGEEMLKJHJ(AKCNDFELLIALOJGDPGJMPGPIDNLFFPDGAGKD.Constant)
+        LILLEOPHGHOMGNEIOOIKPNOMBBCAOBBCHIHA(1 / Math.Max(seconds, 0.001))
+    End Sub
+End Class

@@ -1,0 +1,453 @@
+' The interface manager's members under the names its callers use, written from those callers and
+' joined to the manager's own parts (HELHDBCI….vb): the GUI root (UIClsInstance), the skin styles
+' (InputClsInstance), the cursor state (StateClsInstance), the hover hints (IGCURAdvanced), the
+' selection, the tool mode, the status line and the drop zones; plus the part types it holds
+' (the button window, the browser panel's page view).
+Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
+    Partial Public Class HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD
+
+        ' The pointer tools.
+        Public Enum AJNBEDJEFIIJCAPEPEINCKBBPOLIBKFODIGA
+            Normal
+            Selector
+            MultiSelector
+            Move
+            Rotate
+            Velocity
+            Hand
+            HandDrag
+            Add
+            Creator
+            Adoptmove
+            Measure
+            Follow
+            Orbit
+            Chase
+        End Enum
+
+        ' Where a file dragged over the window would go: nowhere, open all, or one file two ways.
+        Public Enum NLAPNKLEPIFOOFGOHAOEHBCBMJBGLCEKOHNB
+            DHFJCLPPOFGHIOMNPNNMPBBPMKMPNGCMPOGK
+            BIFDKGGNJKBBLKHOGCIMDHHGGINNPMPFMNPD
+            JBODAGCMHCCHGDCPNGIGALIPLEKGHMPHHLFD
+            JIHICDGEKBMJPHCLPKFKEFPABKKFKOGDJBFF
+        End Enum
+
+        ' A window's slide state.
+        Public Enum OOIPFCKOGFEHBOJECAOCHEDLMPGKJEFDDIKD
+            Hidden
+            Showing
+            Shown
+            Hiding
+        End Enum
+
+        Public DPBBODAJAGMFOOJFCKBFDKJKIGNKHDNOOEEM As New IGCURAdvanced
+        Public PCBADGKMGDMAGAIOFPBBBFDOGCGPIFLKKDBF As New SelectionList
+        Public AGBMEBGPBPHCHBNNOBHHNMEICIFFOJKMNBJD As New HelpPages
+        Public KLMBGJBOKFHAAMMNFKLLGLHBOGODIPGGKHGM As New GLNFNBPPMCMPCBBAPBMOPMHPALAGHAPPFKAI
+        Public HOJAFMMPNBIBLEOLNLFENFLHJLNKKGFDFCFD As Boolean
+        Public KLBLOEMDIBLDPAEMLEJNHLGDMIEDNJCLNMJB As Boolean
+        Public HELJICIDLOEHLKHPHMHGEEGGEFKNNODLLMGH As Boolean
+        Public EOOAFMBPNBCKMONIKIPMAPGFDOGLMOLLJLHO As Boolean
+        Public PODFMFNGPAKCAPOPAHBMHHPEMLAFFPMBMOBJ As Integer
+        Private toolMode As AJNBEDJEFIIJCAPEPEINCKBBPOLIBKFODIGA
+        Private hudHidden As Boolean
+
+        Public Sub New()
+            StateClsInstance = New BAINDEEKHIAMPKIKMNOPFGHOGAMEHMHDAIEI
+            CursorClsInstance = New NBKALIPDJCOJJNKFNMDLPJOHLGGKNOFMNGEE
+            PhysicsClsInstance = New GLNFNBPPMCMPCBBAPBMOPMHPALAGHAPPFKAI
+            InputClsInstance = New GAKDAHEEHBPCABHOHLJCIPHJHCIKLPLHNCCI
+            SoilingClsInstance = New HIGGMLACIBBJKHOBNPALGJPCOFFNMEPCOOBH
+            DeflClsInstance = New DMMIHMBOIHFNNPPFFLNGLHJKBOOHHEDIEFLB
+            CnlClsInstance = New NOGLPFACPHHOCOMKJPJKPIFGBEIGJOLGJKGP
+        End Sub
+
+        ' The GUI root, the skin styles and the cursor state under their callers' names.
+        Public ReadOnly Property ABJFAGDIAGNAPPHBHOPLEEDFBLGIJPMAODNK As FHAOGDHKPMIEHBNLDNKDNELFEJOKELMILPEN
+            Get
+                Return UIClsInstance
+            End Get
+        End Property
+
+        Public ReadOnly Property GPIOONJLKBMHJKDDEPBFBBNPIJALEMMEKBBM As GAKDAHEEHBPCABHOHLJCIPHJHCIKLPLHNCCI
+            Get
+                Return InputClsInstance
+            End Get
+        End Property
+
+        Public ReadOnly Property LFFJACGGHHMCJOIDKCFGBLGPECNFPAEDAAFB As BAINDEEKHIAMPKIKMNOPFGHOGAMEHMHDAIEI
+            Get
+                Return StateClsInstance
+            End Get
+        End Property
+
+        ' Status line: a notice, and a message shown with or without the status flag and logging.
+        Public Sub GEFFDNINOGDEPPLLFPPDPNIBNKGIJLCKLEHP(ByVal text As String)
+            ShowStatus(text)
+        End Sub
+
+        Public Sub FKMHHAKJJJIAPHILPOAMDBGKLBCFEJEOJMGK(ByVal text As String, Optional ByVal warning As Boolean = False)
+            If warning Then ShowWarning(text) Else ShowStatus(text)
+        End Sub
+
+        Public Sub GPEKKEAKFKNKHMJCFAKHDHKCDAOJNECLPKDO(ByVal text As String, ByVal display As Boolean, ByVal warning As Boolean)
+            If warning Then ShowWarning(text) Else ShowStatus(text, display)
+        End Sub
+
+        Public Function BJNDJPHKCCNMHACNGHOMFOAALILLONGMFAAM(ByVal location As Squid.Point, ByVal size As Squid.Point) As Boolean
+            Return IsMouseInRect(location, size)
+        End Function
+
+        Public Sub GLHNJPDCFLGHOJIJGAMEIGEHEDFOADGBEBFH(ByVal changePage As Boolean, ByVal page As EJELFGOOGJJEOEOJJNDPNJFKNNAJHDBLANEH.IHHPBELHFAPMOMMHJLOJAMOOHKKEIBPKPKKE, ByVal forceOpen As Boolean, ByVal restoreFocus As Boolean, Optional ByVal resetFocus As Boolean = False, Optional ByVal resetToDefaultTab As Boolean = False)
+            SyncDocumentationFocus(changePage, page, forceOpen, restoreFocus, resetFocus, resetToDefaultTab)
+        End Sub
+
+        Public Sub HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL()
+            UpdateFrame()
+        End Sub
+
+        ' The pointer tool; choosing one puts the cursor back to normal.
+        Public Function EMNGODHEBLEMOMAALMIMILHKMPGCMLMLCNFM() As AJNBEDJEFIIJCAPEPEINCKBBPOLIBKFODIGA
+            Return toolMode
+        End Function
+
+        Public Sub HGIFAIAHFKNHEOCMJKPEGHIOGDIKBDGEPFPP(ByVal tool As AJNBEDJEFIIJCAPEPEINCKBBPOLIBKFODIGA)
+            toolMode = tool
+            StateClsInstance.OCDKFHOMBIGNMJKLEHDFGOMIFBCNACOHJIAM()
+        End Sub
+
+        Public Sub JOKCBEFABOCIKIJOHDDIFFCKHADEDLHIAMHP(ByVal tool As AJNBEDJEFIIJCAPEPEINCKBBPOLIBKFODIGA)
+            HGIFAIAHFKNHEOCMJKPEGHIOGDIKBDGEPFPP(tool)
+        End Sub
+
+        ' The HUD shown or hidden.
+        Public Function KAIBFLHPGLFLOCJOHIHDFHOHFGDEJLKNJLDI() As Boolean
+            Return hudHidden
+        End Function
+
+        Public Sub KPPJKMJFJKDNKCBFCCMFOMADNLACEKHEMJMD(ByVal hidden As Boolean)
+            hudHidden = hidden
+            If UIClsInstance IsNot Nothing Then UIClsInstance.Visible = Not hidden
+        End Sub
+
+        ' Screen extent left to the views: its right edge, the panel margin on the left, the width
+        ' between them.
+        Public Function NBCFAKOILCIPDEBPDCFCJEAKGDFOOIJEJAHP() As Integer
+            Return CInt(ScreenWidth)
+        End Function
+
+        Public Function OMLAJPEHCICKJMENJAHJCEHHEKPECGNOJOLH() As Integer
+            Return CInt(ScreenWidth)
+        End Function
+
+        Public Function GOKCMBLNJAOFPFJPMMMDABKOPDAAMGEMJJFN() As Integer
+            Return PanelOffset
+        End Function
+
+        Public Function EPCPPJFIGFPFKDELBIENINENJHCEMEEPGHGJ() As Integer
+            Return CInt(ScreenWidth) - PanelOffset
+        End Function
+
+        ' The zone a drop at (x, y) with this many files goes to.
+        Public Function DAOEABJBJPFGDEFHGJLEHOHNOLMFFIDEBPPN(ByVal x As Integer, ByVal y As Integer, ByVal fileCount As Integer) As NLAPNKLEPIFOOFGOHAOEHBCBMJBGLCEKOHNB
+            If fileCount = 0 Then Return NLAPNKLEPIFOOFGOHAOEHBCBMJBGLCEKOHNB.DHFJCLPPOFGHIOMNPNNMPBBPMKMPNGCMPOGK
+            If fileCount > 1 OrElse UIClsInstance Is Nothing Then Return NLAPNKLEPIFOOFGOHAOEHBCBMJBGLCEKOHNB.BIFDKGGNJKBBLKHOGCIMDHHGGINNPMPFMNPD
+            With UIClsInstance.NAIAEPKANFBGILDEPPEDLNDLGPAKKBFLJENL
+                If .Visible AndAlso IsPointInRect(x, y, .Location, .Size) Then Return NLAPNKLEPIFOOFGOHAOEHBCBMJBGLCEKOHNB.JIHICDGEKBMJPHCLPKFKEFPABKKFKOGDJBFF
+            End With
+            Return NLAPNKLEPIFOOFGOHAOEHBCBMJBGLCEKOHNB.JBODAGCMHCCHGDCPNGIGALIPLEKGHMPHHLFD
+        End Function
+
+        ' Opens a page address in the web-page panel.
+        Public Sub BKAFOOOBHBPOEHCPKFLPAFOMKNABGDLJPOLK(ByVal address As String)
+            OpenPage(address, False)
+        End Sub
+
+        Public Sub AJLGMPFBIOCLBCGECFGBIIGPLCAPDBPGPHLI()
+            DrawUI()
+        End Sub
+    End Class
+
+    ' The body selection: the selected indices, the first of them being the current body.
+    Public Class SelectionList
+        Private ReadOnly items As New List(Of Integer)
+
+        Public Function OOKONHCBBLLHBJHPLPKBFGAABMGMOJDDCGGB() As List(Of Integer)
+            Return items
+        End Function
+
+        Public Function HNCECKHBOJADEGEMCAMABMCNNDPOCFMPJICA() As Integer
+            Return items.Count
+        End Function
+
+        Public Function BNHLGPADGCAJMNGOHOPDKBGDPMJIDAPHBAIH() As Boolean
+            Return items.Count > 0
+        End Function
+
+        ' The selected body, -99 when there is none.
+        Public Function IDJPLBGEDOIFJEMFAKDHDPACFCEIACLPDJBB() As Integer
+            Return If(items.Count > 0, items(0), -99)
+        End Function
+
+        Public ReadOnly Property ObjectNum As Integer
+            Get
+                Return IDJPLBGEDOIFJEMFAKDHDPACFCEIACLPDJBB()
+            End Get
+        End Property
+
+        Public Function NKGDPAIFJPLONFEHNNBPGOOGJIOMFBGENPHI(ByVal index As Integer) As Boolean
+            Return items.Contains(index)
+        End Function
+
+        ' Selects one body alone.
+        Public Sub AFKADEHOMOCBLAKLMNNJLILLCPGPNPDLKGKM(ByVal index As Integer)
+            items.Clear()
+            items.Add(index)
+        End Sub
+
+        Public Sub JNBEPEOHGDJJGFNIEBIKMOGMAIHIBILINANA()
+            items.Clear()
+        End Sub
+    End Class
+
+    ' Help pages, opened by name in the web-page panel.
+    Public Class HelpPages
+        Public Sub PJAFNPKIHJOAPJGDLKNILMDKFHKGGOEFJGKN(ByVal page As String)
+            DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.OpenPage(page)
+        End Sub
+    End Class
+
+    ' The GUI root: the desktop holding the panels and windows.
+    Public Class FHAOGDHKPMIEHBNLDNKDNELFEJOKELMILPEN
+        Inherits Squid.Desktop
+
+        Public NAIAEPKANFBGILDEPPEDLNDLGPAKKBFLJENL As New MKNNOBDPOMOMFDIOBAJODEHACJAEEEDJBDNB
+        Public PEKCPCMOEPNHAIHKPKDFAGFAKMCMDFGKNJHE As New POBBGBKOIJPPMNGDOFMJENGMFAFBFGPIHBFL
+        Public FGFAIEJIJELPDBNABKMKNEHDHAMKIIAGLMPO As New NKEFLDIBMPILGNEBOHEGMBABDHCABGHJGNKE
+        Public AEIFACIAEIOJDKNJFJAEBBFDNFPEFHGMBEPK As New MKNNOBDPOMOMFDIOBAJODEHACJAEEEDJBDNB
+        Public PFPNLMKBPDPNHLGPLGPCEAMEFEMCAPIPGNGM As New ButtonWindow
+        Public GNIHCJNGHLDKCKKOAFIOKKDMIPAKFNGFFIPB, NIMBHGFDMKBLEKHIABEPELIHKLGHBEKKCNLC, KPDGOIBDDEJAKIJEAMOELGKBCJLDCJKBBPKN, KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM, ONKFMHAFOGMJFJGJKNKNBAFECNMPOHJGGHHI, EJAFHCIIMGIKDFNILLLJNFAODLOIGCCAMBIK, ANIONCNGAPMCMBLBGFCIONDHKMHMGMFKPAPI, CBIMPFJLGCJJNOJKIDLBLKPELGAEEGKGAJNB, DOCBGINNNCJFMALBFNFNEENCADHCJBEHAHNJ As New FCGKDFPCBELMDHKFEIPHIIHLLHFEMCIGMACN
+        Private ReadOnly status As New Squid.Label
+        Private ReadOnly warning As New Squid.Label
+
+        Public Sub New()
+            ' The tutorial/report part draws with the manager's styles, so it is made here, once the
+            ' manager exists and builds its GUI.
+            With DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK
+                If .BugReportClsInstance Is Nothing Then .BugReportClsInstance = New KAOIMOHCDNCHEKJMAJGECHHNJIPIDEIKELON
+            End With
+            For Each c As Squid.Control In {CType(NAIAEPKANFBGILDEPPEDLNDLGPAKKBFLJENL, Squid.Control), PEKCPCMOEPNHAIHKPKDFAGFAKMCMDFGKNJHE, FGFAIEJIJELPDBNABKMKNEHDHAMKIIAGLMPO, GNIHCJNGHLDKCKKOAFIOKKDMIPAKFNGFFIPB, NIMBHGFDMKBLEKHIABEPELIHKLGHBEKKCNLC, KPDGOIBDDEJAKIJEAMOELGKBCJLDCJKBBPKN, KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM, ONKFMHAFOGMJFJGJKNKNBAFECNMPOHJGGHHI, EJAFHCIIMGIKDFNILLLJNFAODLOIGCCAMBIK, ANIONCNGAPMCMBLBGFCIONDHKMHMGMFKPAPI, CBIMPFJLGCJJNOJKIDLBLKPELGAEEGKGAJNB, DOCBGINNNCJFMALBFNFNEENCADHCJBEHAHNJ, status, warning}
+                Controls.Add(c)
+            Next
+        End Sub
+
+        ' Shows / hides the side panel.
+        Public Sub KAIFPIPOKCAOCGKFBDFIIFGPMDKKKIFMPGBJ()
+            NAIAEPKANFBGILDEPPEDLNDLGPAKKBFLJENL.Visible = True
+        End Sub
+
+        Public Sub PCIJCACPOPPCGGGBDBJLIIFALGFLHCJDHAGJ()
+            NAIAEPKANFBGILDEPPEDLNDLGPAKKBFLJENL.Visible = False
+        End Sub
+
+        ' True while the pointer is over a control of the GUI rather than the scene.
+        Public Function AILBAACADPLPJFDGJKCFCBPBBCMILJAKPOKI() As Boolean
+            Return HotControl IsNot Nothing AndAlso HotControl IsNot Me
+        End Function
+
+        ' Status and warning lines.
+        Public Sub HNIMAHGFPADNEIFJACBHDLPGALNPCFLBFDCF(ByVal text As String)
+            status.Text = text
+        End Sub
+
+        Public Sub JPCOGDJGLDNHPFBNHLDFNHLFMLNEAALMNOAJ(ByVal text As String)
+            warning.Text = text
+        End Sub
+
+        ' Lays the lines out along the bottom after a resize.
+        Public Sub GODEFENKOOHGNDCEKMMBLNLIFNEBDAODGBDI()
+            status.Size = New Squid.Point(Size.x \ 2, 20)
+            status.Position = New Squid.Point(10, Size.y - 30)
+            warning.Size = status.Size
+            warning.Position = New Squid.Point(Size.x \ 2, Size.y - 30)
+        End Sub
+
+        ' Brings the open windows' values up to date.
+        Public Sub LMLLJFFHEPIBGAFPHKDPPDDNBCEIPEHHFPKK()
+            For Each c In Controls
+                If TypeOf c Is FCGKDFPCBELMDHKFEIPHIIHLLHFEMCIGMACN Then CType(c, FCGKDFPCBELMDHKFEIPHIIHLLHFEMCIGMACN).BaseUpdate()
+            Next
+        End Sub
+
+        Public Sub CMJAMPIAHKGJIGFJHOFPAAMNMAJAGIFPEPLG()
+            PCIJCACPOPPCGGGBDBJLIIFALGFLHCJDHAGJ()
+        End Sub
+
+        Public Sub FCCCOKJJPAIPAPAGNGNBMOKPADCGKHNIGMME()
+            PEKCPCMOEPNHAIHKPKDFAGFAKMCMDFGKNJHE.FCCCOKJJPAIPAPAGNGNBMOKPADCGKHNIGMME()
+        End Sub
+    End Class
+
+    ' A window of three buttons the tutorial points at; MFFDHIEK… takes the marks off them.
+    Public Class ButtonWindow
+        Inherits FCGKDFPCBELMDHKFEIPHIIHLLHFEMCIGMACN
+
+        Private ReadOnly buttons As KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI() = {New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI, New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI, New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI}
+
+        Public Sub New()
+            For i = 0 To 2
+                buttons(i).Size = New Squid.Point(40, 40)
+                buttons(i).Position = New Squid.Point(i * 45, 0)
+                Controls.Add(buttons(i))
+            Next
+        End Sub
+
+        Public Function NMNBDKIFLGIIBPAPPAFGNEJBNBMNFDGJLNDG() As Squid.Control
+            Return buttons(0)
+        End Function
+
+        Public Function BBBNGMIGKNODHCLBKMJGGJOEMCPECIKAAJJB() As Squid.Control
+            Return buttons(1)
+        End Function
+
+        Public Function NCOMPGFMFPGEGNJBANNPEBEOIDEENCHCJKJL() As Squid.Control
+            Return buttons(2)
+        End Function
+
+        Public Sub MFFDHIEKJDHDDDEKBFBOEGBJIDPIAACGGEHO()
+            For Each b In buttons : b.Checked = False : Next
+        End Sub
+    End Class
+
+    ' The browser panel's page view under the name the manager uses.
+    Partial Public Class MKNNOBDPOMOMFDIOBAJODEHACJAEEEDJBDNB
+        Public Function BEDOCPPNDPBEPEAFNDGCEHLDIFKKDJNHLLFG() As NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.KEMLDNGMOALPJNMBKDIMLCCFDNJOIGMMJGEF
+            Return Browser
+        End Function
+    End Class
+
+    ' The cursor state: which pointer is shown (normal, busy, hint...) and whether it is visible.
+    Public Class BAINDEEKHIAMPKIKMNOPFGHOGAMEHMHDAIEI
+        Public Enum NHMCCKKMMNHCBBOCJHEECBPGGEPEHCAFDFGG
+            Normal
+            Hidden
+            Loading
+            Saving
+            Crashed
+            Documentation
+            PRIMARY_HINT
+            SECONDARY_HINT
+            IMPORTANT_HINT
+        End Enum
+
+        Public Kind As NHMCCKKMMNHCBBOCJHEECBPGGEPEHCAFDFGG
+        Public Shown As Boolean = True
+        Public SoftwareCursor As Boolean
+
+        Public Sub EPFGOCHIBBKNAKKHMHGHDLKLDDEKGDIAKOLB(ByVal k As NHMCCKKMMNHCBBOCJHEECBPGGEPEHCAFDFGG)
+            Kind = k
+        End Sub
+
+        Public Sub OCDKFHOMBIGNMJKLEHDFGOMIFBCNACOHJIAM()
+            Kind = NHMCCKKMMNHCBBOCJHEECBPGGEPEHCAFDFGG.Normal
+        End Sub
+
+        Public Sub CMJAMPIAHKGJIGFJHOFPAAMNMAJAGIFPEPLG()
+            OCDKFHOMBIGNMJKLEHDFGOMIFBCNACOHJIAM()
+        End Sub
+
+        ' True while the pointer shows something other than the normal arrow.
+        Public Function JONHLGMBJADGGGMCPIOALKMFAENDLMOIBCDC() As Boolean
+            Return Kind <> NHMCCKKMMNHCBBOCJHEECBPGGEPEHCAFDFGG.Normal
+        End Function
+
+        Public Sub AEJPKIMGGLMNOAFMKJFMKNFKNBLMMHIGOEAL()
+            Shown = True
+        End Sub
+
+        Public Sub FECNNOPEGJNMEINMFAKJEKMLDOCIAAHLBJIO()
+            Shown = False
+        End Sub
+
+        ' Drawn by the program itself (stereo views) rather than by the system.
+        Public Sub OPNONLPFDMKBEAPNLGPCJONOOLCGNENMACOP(ByVal own As Boolean)
+            SoftwareCursor = own
+        End Sub
+
+        Public Sub PMKLEHIPMKMJIKEPGFNCEKGDIPNELKPHLJLA()
+            Kind = NHMCCKKMMNHCBBOCJHEECBPGGEPEHCAFDFGG.Normal
+            Shown = True
+        End Sub
+
+        ' Re-applies the state (after a resize or a change of overlay) and draws the own pointer.
+        Public Sub LOFMOONJKBKGAPOMIJMENGHBOPIKKABICHKM()
+            If Shown Then Cursor.Show() Else Cursor.Hide()
+        End Sub
+
+        Public Sub OLLDCIMCCPIJBLHFCALNPKJGNJHNFCEDMLLJ()
+        End Sub
+    End Class
+
+    ' The mouse buttons as the manager reads them for its panels.
+    Public Class NBKALIPDJCOJJNKFNMDLPJOHLGGKNOFMNGEE
+        Private pressed As Boolean
+
+        Public Function DGPLOEEJFPBABLPEDAKOANIDFKADLHIFKMCB() As Boolean
+            Return pressed
+        End Function
+
+        Public Sub JNBEPEOHGDJJGFNIEBIKMOGMAIHIBILINANA()
+            pressed = False
+        End Sub
+
+        Public Sub FKHODJGLGHLNEMALMHEBNNPONOPBOHOBFHCA()
+            pressed = Control.MouseButtons <> MouseButtons.None
+        End Sub
+    End Class
+
+    ' Page components the manager's own code drives (its Soiling, Defl and Cnl instances); they keep
+    ' only the flag it reads.
+    Public Class HIGGMLACIBBJKHOBNPALGJPCOFFNMEPCOOBH
+        Public FBKBELIJKMAMLBGBPGNJFEECNFOIBGDCNKOC As Boolean
+
+        Public Sub PMKLEHIPMKMJIKEPGFNCEKGDIPNELKPHLJLA()
+            FBKBELIJKMAMLBGBPGNJFEECNFOIBGDCNKOC = False
+        End Sub
+
+        Public Sub HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL()
+        End Sub
+    End Class
+
+    Public Class DMMIHMBOIHFNNPPFFLNGLHJKBOOHHEDIEFLB
+        Public Sub PMKLEHIPMKMJIKEPGFNCEKGDIPNELKPHLJLA()
+        End Sub
+
+        Public Sub HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL()
+        End Sub
+    End Class
+
+    Public Class NOGLPFACPHHOCOMKJPJKPIFGBEIGJOLGJKGP
+        Public Sub PMKLEHIPMKMJIKEPGFNCEKGDIPNELKPHLJLA()
+        End Sub
+    End Class
+
+    ' The hover hints under the names their callers use.
+    Partial Public Class IGCURAdvanced
+        Public Sub IONDIDBIAEPBJCOJHDOHBBFCMGIGJHMHGNHF(ByVal control As Squid.Control, ByVal hint As String, Optional ByVal secondaryHint As String = "")
+            AddHint(control, hint, secondaryHint)
+        End Sub
+
+        Public Sub ToolTip(ByVal control As Squid.Control, ByVal hint As String, Optional ByVal secondaryHint As String = "")
+            AddHint(control, hint, secondaryHint)
+        End Sub
+
+        Public Sub AKNEPOIJGFJJDFCFFMBGKNGCNDGIDBDPJADB(ByVal control As Squid.Control)
+            RemoveHint(control)
+        End Sub
+
+        Public Sub GLNNFDCJLALGAKJGGBPKIGAODALICKBBLLAD()
+            Initialize()
+        End Sub
+    End Class
+End Namespace
