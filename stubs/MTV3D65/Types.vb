@@ -56,6 +56,9 @@ Namespace MTV3D65
         Public Shared Operator *(ByVal c1 As TV_COLOR, ByVal c2 As TV_COLOR) As TV_COLOR
             Return New TV_COLOR(c1.r * c2.r, c1.g * c2.g, c1.b * c2.b, c1.a * c2.a)
         End Operator
+        Public Function GetIntColor() As Integer
+            Return Textures.Pack(r * 255, g * 255, b * 255, a * 255)
+        End Function
     End Structure
 
     Public Structure TV_3DMATRIX

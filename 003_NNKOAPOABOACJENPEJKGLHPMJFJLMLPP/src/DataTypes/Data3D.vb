@@ -1,3 +1,4 @@
+Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Namespace DataTypes
 
     <Serializable()> _

@@ -45,6 +45,12 @@ Public Class AEMOKJFILOKKBDFNFJIPKPIHJHDKKMNBJCPO
         Return mNow.LDNKMOBJPHFNAMKBDGANGLJKKBFAMDPKNHOH()
     End Function
 
+    ' The current colour as the material manager takes it.
+    Public Function HCGBBCHGFPMBOOEOLKAJELAMKKMJLGAKODJP() As ShaderColor
+        Dim c As MTV3D65.TV_COLOR = MFEIJANFFIJMDNHJANIMIPFBLBELIMMPGDIL()
+        Return New ShaderColor With {.r = c.r, .g = c.g, .b = c.b, .a = c.a}
+    End Function
+
     Public Function MAAEPCNDOFIMCDIBPMCJLDIKOAIKDLPNALFB() As MTV3D65.TV_4DVECTOR
         Dim c As MTV3D65.TV_COLOR = MFEIJANFFIJMDNHJANIMIPFBLBELIMMPGDIL()
         Return New MTV3D65.TV_4DVECTOR(c.r, c.g, c.b, c.a)

@@ -57,7 +57,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         ''' </summary>
         Public Sub PDHHJJBFFPJJGIGDIEHJNPNHAOCPIKFOHPKI(ByVal padding As Squid.Margin)
             _TextBOX.Style = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.GPIOONJLKBMHJKDDEPBFBBNPIJALEMMEKBBM.KJDDAOKPANMFHBCEPMEFFNMJEMKJLJKGBNIP(_TextBOX.Style)
-            GUI.GetStyle(_TextBOX.Style).TextPadding = padding
+            Squid.GUI.GetStyle(_TextBOX.Style).TextPadding = padding
             _OriginalStyle = _TextBOX.Style
         End Sub
 
@@ -80,9 +80,9 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 
             End If
 
-            GUI.GetStyle(_TextBOX.Style).Default.Tint = tint
-            GUI.GetStyle(_TextBOX.Style).Focused.Tint = EAADJLDHNMNKFPPHHOPFFGFKDBJNLNGHOECA.IFCNBBNPAJJLIDPLDELBIABHJLDHLKIBGMMC(tint, 1.15F)
-            GUI.GetStyle(_TextBOX.Style).Hot.Tint = EAADJLDHNMNKFPPHHOPFFGFKDBJNLNGHOECA.IFCNBBNPAJJLIDPLDELBIABHJLDHLKIBGMMC(tint, 1.3F)
+            Squid.GUI.GetStyle(_TextBOX.Style).Default.Tint = tint
+            Squid.GUI.GetStyle(_TextBOX.Style).Focused.Tint = EAADJLDHNMNKFPPHHOPFFGFKDBJNLNGHOECA.IFCNBBNPAJJLIDPLDELBIABHJLDHLKIBGMMC(tint, 1.15F)
+            Squid.GUI.GetStyle(_TextBOX.Style).Hot.Tint = EAADJLDHNMNKFPPHHOPFFGFKDBJNLNGHOECA.IFCNBBNPAJJLIDPLDELBIABHJLDHLKIBGMMC(tint, 1.3F)
         End Sub
 
         ''' <summary>
@@ -97,9 +97,9 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 
             End If
 
-            GUI.GetStyle(_TextBOX.Style).Default.Tint = GUI.GetStyle(_OriginalStyle).Default.Tint
-            GUI.GetStyle(_TextBOX.Style).Focused.Tint = GUI.GetStyle(_OriginalStyle).Focused.Tint
-            GUI.GetStyle(_TextBOX.Style).Hot.Tint = GUI.GetStyle(_OriginalStyle).Hot.Tint
+            Squid.GUI.GetStyle(_TextBOX.Style).Default.Tint = Squid.GUI.GetStyle(_OriginalStyle).Default.Tint
+            Squid.GUI.GetStyle(_TextBOX.Style).Focused.Tint = Squid.GUI.GetStyle(_OriginalStyle).Focused.Tint
+            Squid.GUI.GetStyle(_TextBOX.Style).Hot.Tint = Squid.GUI.GetStyle(_OriginalStyle).Hot.Tint
         End Sub
 
         Public Property HLMIOJFKHIPJPMEFKBFIHACPIPMGKFKMJEAK() As Boolean
@@ -132,11 +132,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             _TextBOX.[Select](0, _TextBOX.Text.Length)
         End Sub
 
-        Public Property EGMOIBGDEAEHEBEGHJMHLEPHINPOKNLBHGHL() As String
-            Get
-                Return _TextBOX.Text
-            End Get
-            Set(ByVal value As String)
+        Public Sub EGMOIBGDEAEHEBEGHJMHLEPHINPOKNLBHGHL(ByVal value As String)
                 ' Only this setter marks _Changed. The write-only property below sets the same
                 ' text without marking it.
                 _Changed = True
@@ -148,19 +144,16 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                 If _RaiseEvents = True Then
                     _ClosestAmount = GNIOHOMHBCPHEGPGCLDOLFGOAONEAGHIGJCM
                 End If
-            End Set
-        End Property
+        End Sub
 
-        Public WriteOnly Property IOLJIFLLCDEMFOEIDEBPGKCPLPIHNAOAKHLJ() As String
-            Set(ByVal value As String)
+        Public Sub IOLJIFLLCDEMFOEIDEBPGKCPLPIHNAOAKHLJ(ByVal value As String)
                 _TextBOX.Text = value
 
 
                 If _RaiseEvents = True Then
                     _ClosestAmount = GNIOHOMHBCPHEGPGCLDOLFGOAONEAGHIGJCM
                 End If
-            End Set
-        End Property
+        End Sub
 
 #End Region
 
@@ -630,7 +623,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             Set(ByVal value As Double)
                 ' The setter writes through the text property, so _Changed is set and, with events
                 ' enabled, _ClosestAmount is parsed again from the new text.
-                EGMOIBGDEAEHEBEGHJMHLEPHINPOKNLBHGHL = MCIPDKHMNJFOPDJMKACCJFNJFLHGGFDDMCDC(value)
+                EGMOIBGDEAEHEBEGHJMHLEPHINPOKNLBHGHL(MCIPDKHMNJFOPDJMKACCJFNJFLHGGFDDMCDC(value))
             End Set
         End Property
 
@@ -790,7 +783,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 
             If HDAKDBIDAGGFJCMBOPGFGELKANBMMOODAGNP() = False _
             Or force = True Then
-                EGMOIBGDEAEHEBEGHJMHLEPHINPOKNLBHGHL = MCIPDKHMNJFOPDJMKACCJFNJFLHGGFDDMCDC(_ClosestAmount)
+                EGMOIBGDEAEHEBEGHJMHLEPHINPOKNLBHGHL(MCIPDKHMNJFOPDJMKACCJFNJFLHGGFDDMCDC(_ClosestAmount))
             End If
 
         End Sub

@@ -91,7 +91,7 @@ Public Class AONKGOFGIBAALIILOOGAICCDHMDOEJGLEOLM
 	''' Both cases make the same call, guarded in opposite ways. It runs only when the picked option
 	''' disagrees with the current flag, so picking the option that already matches does nothing.
 	''' </summary>
-	Private Sub optCollision_OnChecked(ByVal sender as Control) Handles optCollision.OnChecked
+	Private Sub optCollision_OnChecked(ByVal sender as Control) Handles optCollision.CDJNHCNOKBNNKBFPEJKLIPPELCDPAGEPNBEP
 		
 		Select sender.Name
 			Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(216320)
@@ -111,7 +111,7 @@ Public Class AONKGOFGIBAALIILOOGAICCDHMDOEJGLEOLM
 	''' Unlike the collision handler, this writes the flag directly, so picking the same option
 	''' twice leaves it unchanged.
 	''' </summary>
-	Private Sub optMath_OnChecked(ByVal sender as Control) Handles optMath.OnChecked
+	Private Sub optMath_OnChecked(ByVal sender as Control) Handles optMath.CDJNHCNOKBNNKBFPEJKLIPPELCDPAGEPNBEP
 		
 		Select sender.Name
 			Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(216354)
@@ -141,7 +141,7 @@ Public Class AONKGOFGIBAALIILOOGAICCDHMDOEJGLEOLM
 	''' This flips the setting instead of reading the box's state. It is correct only while the box
 	''' and the setting start out equal, and an extra event call would invert the setting.
 	''' </summary>
-	Private Sub chkDustShadows_OnChecked(ByVal sender As Control) Handles chkDustShadows.OnChecked
+	Private Sub chkDustShadows_OnChecked(ByVal sender As Control) Handles chkDustShadows.JGPFADOBLBHENBOKLBLNNIMBBFCGOKNJPPDC
 		DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.KNLJEGMFNJPGDMMOGLECIABCKFGOOFCLOLNN.FJEKEHNCNFBPPMIICGIGGNKKJFLAFEEICNPJ = Not DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.KNLJEGMFNJPGDMMOGLECIABCKFGOOFCLOLNN.FJEKEHNCNFBPPMIICGIGGNKKJFLAFEEICNPJ
 	End Sub
 	
@@ -152,23 +152,23 @@ Public Class AONKGOFGIBAALIILOOGAICCDHMDOEJGLEOLM
 	
 	
 	
-	Public WithEvents optCollision As RadioButton
+	Public WithEvents optCollision As NKPGCOKFIHPDAJABHFBCDADLGFBLFKDFBFOD
 	
-	Public WithEvents optMath As RadioButton
-	
-	
+	Public WithEvents optMath As NKPGCOKFIHPDAJABHFBCDADLGFBLFKDFBFOD
 	
 	
 	
 	
-	Public WithEvents delDust As Button
-	
-	Public WithEvents delTrails As Button
-	
-	Public WithEvents delImpacts As Button
 	
 	
-	Public WithEvents chkDustShadows As CheckBox
+	Public WithEvents delDust As DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL
+	
+	Public WithEvents delTrails As DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL
+	
+	Public WithEvents delImpacts As DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL
+	
+	
+	Public WithEvents chkDustShadows As IGMOBLMPOBAIAOPGECMPPDGPPEGCONOJPNMO
 	#End Region
 	
 	

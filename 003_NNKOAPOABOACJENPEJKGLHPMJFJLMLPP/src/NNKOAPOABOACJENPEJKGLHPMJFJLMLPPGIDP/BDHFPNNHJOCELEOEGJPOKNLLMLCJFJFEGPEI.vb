@@ -43,7 +43,7 @@ Partial Public Class BDHFPNNHJOCELEOEGJPOKNLLMLCJFJFEGPEI
         Try
             ' FileMode.Create truncates an existing file, so an exception during serialization can
             ' leave it shorter than before or empty.
-            Using stream As IO.Stream = IO.File.Open(JGNIBCLLDFAPFNEHIGFOOHNLIIMMAHCOBNAI.EOMPOPDOJNAGGNBGPAFGKNDKLECOLBCPAMNN() & fileName, IO.FileMode.Create)
+            Using stream As IO.Stream = System.IO.File.Open(JGNIBCLLDFAPFNEHIGFOOHNLIIMMAHCOBNAI.EOMPOPDOJNAGGNBGPAFGKNDKLECOLBCPAMNN() & fileName, System.IO.FileMode.Create)
                 ' A reader must use the same "phrs" root and array type, or deserialization will
                 ' not match this file.
                 Dim rootAttribute As New System.Xml.Serialization.XmlRootAttribute("phrs")
@@ -57,7 +57,7 @@ Partial Public Class BDHFPNNHJOCELEOEGJPOKNLLMLCJFJFEGPEI
 
         ' Runs even when the XML write failed; each copy is written and reported on its own.
         Try
-            Using stream As IO.Stream = IO.File.Open(JGNIBCLLDFAPFNEHIGFOOHNLIIMMAHCOBNAI.EOMPOPDOJNAGGNBGPAFGKNDKLECOLBCPAMNN() & "eelmmfcinlhf", IO.FileMode.Create)
+            Using stream As IO.Stream = System.IO.File.Open(JGNIBCLLDFAPFNEHIGFOOHNLIIMMAHCOBNAI.EOMPOPDOJNAGGNBGPAFGKNDKLECOLBCPAMNN() & "eelmmfcinlhf", System.IO.FileMode.Create)
                 Dim formatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter()
                 formatter.Serialize(stream, DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.PANFJBECDIPGNLOFJEPOEHOIMMFJFDJLEDLM)
             End Using
@@ -90,7 +90,7 @@ Partial Public Class BDHFPNNHJOCELEOEGJPOKNLLMLCJFJFEGPEI
         End If
         ' The file name is joined to the prefix with no separator added.
         Dim path As String = JGNIBCLLDFAPFNEHIGFOOHNLIIMMAHCOBNAI.EOMPOPDOJNAGGNBGPAFGKNDKLECOLBCPAMNN() & fileName
-        If Not IO.File.Exists(path) Then
+        If Not System.IO.File.Exists(path) Then
             DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.JKCMOBBIGCHNGJNKKPODGOIJPIENIOHOJENC.ILPCNFHBAFDDIADLGCACOBADOHDDPHOCJEKC("LoadGamepadSettingsSimple error. File doesn't exist: " & path, False)
             Return
         End If

@@ -140,7 +140,7 @@ Partial Public Module BJKEAMIJEHBJPPMCAHKKIIHPDGHPKEGCIJDA
 
         If begindebug = True Then
 
-            Stop
+            End
 
         End If
 

@@ -56,9 +56,16 @@ Partial Public Class VideoRecorder
 End Class
 
 Partial Public Class FAEPDPIHKBENLIFHGNFBCDKMMFFAIAAIKJEE
-    ' One movie frame: the numbered shot that the recorder's frame divisor lets through.
-    Public Shared Sub DIGCODGEFLJHFFNDMNPFIHNCHKANFNIGNBIL()
-        TakeProfilerScreenshot()
+    ' One movie frame: the numbered shot that the recorder's frame divisor lets through; True when it was taken.
+    Public Shared Function DIGCODGEFLJHFFNDMNPFIHNCHKANFNIGNBIL() As Boolean
+        Return TakeProfilerScreenshot()
+    End Function
+    ' Single shot (the render loop's screenshot flags) and the layer series.
+    Public Shared Sub AKLEMBBCPBDALAIONNAEKPNOJCOFBGLKJLNB(Optional ByVal szFilenameOverride As String = "", Optional ByVal addDate As Boolean = True, Optional ByVal isSong As Boolean = False, Optional ByVal suffix As String = "")
+        TakeScreenshot(szFilenameOverride, addDate, isSong, suffix)
+    End Sub
+    Public Shared Sub DAJHDDOECEFJAHFPADGGDMEGOJJDDPPLDKHH()
+        TakeScreenshotSeries()
     End Sub
 End Class
 

@@ -4,5 +4,9 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         Public Function NAKLIPINDCHCHHCEFKODJMCFFONMIPIOEOBE(ByVal offset As Squid.Point, ByVal position As Squid.Point, ByVal size As Squid.Point, ByVal padding As Squid.Point) As Squid.Point
             Return GuiHelpers.KeepOnScreen(offset, position, size, padding)
         End Function
+
+        Public Function NAKLIPINDCHCHHCEFKODJMCFFONMIPIOEOBE(ByVal position As Squid.Point, ByVal size As Squid.Point, ByVal padding As Squid.Point) As Squid.Point
+            Return GuiHelpers.KeepOnScreen(position, size, padding)
+        End Function
     End Module
 End Namespace

@@ -10,6 +10,53 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
         Return NNBOAINAHEIKIKGLAABCDJMDJKJIMBGIDIJG(value, low, high)
     End Function
 
+    ' Mass text such as "5.97e24 kg" or "2 x10^3 Moons" in Earth masses (the bodies' mass unit);
+    ' a bare number is already in Earth masses. Like the other unit readers: unknown units are logged.
+    Public Function PLOOPLJPAILOLCHGCCBIKACFKFFCJFKKKAKI(ByVal text As String) As Double
+        Dim numberText As String = "", unitText As String = "", factor As Double
+        OBMLNBOAJJJDDECKHPDPFMJCBAKBGGBHIIJK(text, numberText, unitText)
+        HBJPHICIDLKGBNJHCFFFIADKPPOAPBOIGCFL(unitText, factor, unitText)
+        Dim value As Double = GAFNKJONGIGDCPOELENLLCPIMKLHJEAPNIJN(numberText, 0) * factor
+        Dim result As Double
+        Select Case unitText.ToLower()
+            Case "", "earth", "earths", "me"
+                result = value
+            Case "kg", "kilogram", "kilograms"
+                result = UnitConverter.KilogramsToEarthMasses(value)
+            Case "g", "gram", "grams"
+                result = UnitConverter.GramsToEarthMasses(value)
+            Case "t", "ton", "tons", "tonne", "tonnes"
+                result = UnitConverter.KilogramsToEarthMasses(value * 1000)
+            Case "moon", "moons", "mm"
+                result = UnitConverter.MoonMassesToEarthMasses(value)
+            Case "jupiter", "jupiters", "mj"
+                result = UnitConverter.JupiterMassesToEarthMasses(value)
+            Case "sun", "suns", "solar", "ms"
+                result = value / UnitConverter.EarthMassesToSolarMasses(1)
+            Case Else
+                EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.GEFFDNINOGDEPPLLFPPDPNIBNKGIJLCKLEHP("Invalid Unit String: " & unitText)
+                result = value
+        End Select
+        If Double.IsNaN(result) Then result = 0
+        Return result
+    End Function
+
+    ' Density text in g/cm3 (the bodies' density unit); kg/m3 is converted.
+    Public Function DALHFCBDDCAJCALNACLKIMHGDEHFBLEEMCGK(ByVal text As String) As Double
+        Dim numberText As String = "", unitText As String = "", factor As Double
+        OBMLNBOAJJJDDECKHPDPFMJCBAKBGGBHIIJK(text, numberText, unitText)
+        HBJPHICIDLKGBNJHCFFFIADKPPOAPBOIGCFL(unitText, factor, unitText)
+        Dim value As Double = GAFNKJONGIGDCPOELENLLCPIMKLHJEAPNIJN(numberText, 0) * factor
+        Select Case unitText.ToLower().Replace("^", "").Replace(" ", "")
+            Case "", "g/cm3", "g/cc"
+            Case "kg/m3"
+                value /= 1000
+            Case Else
+                EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.GEFFDNINOGDEPPLLFPPDPNIBNKGIJLCKLEHP("Invalid Unit String: " & unitText)
+        End Select
+        If Double.IsNaN(value) Then value = 0
+        Return value
+    End Function
 End Module
 
 ' The world: clock, body list, trails, dust groups and the simulation switches.

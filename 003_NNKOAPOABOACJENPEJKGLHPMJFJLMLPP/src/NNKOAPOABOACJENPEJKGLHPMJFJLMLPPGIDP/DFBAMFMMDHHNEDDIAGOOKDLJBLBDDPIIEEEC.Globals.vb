@@ -59,13 +59,13 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
         Dim all = Process.GetProcessesByName(processName)
         If Type.GetType("Mono.Runtime") Is Nothing Then Return all
         Dim self = Process.GetCurrentProcess().Id
-        Dim exe = IO.Path.GetFileName(Reflection.Assembly.GetEntryAssembly().Location)
+        Dim exe = System.IO.Path.GetFileName(Reflection.Assembly.GetEntryAssembly().Location)
         Return all.Where(Function(p) p.Id = self OrElse CommandLineOf(p.Id).Contains(exe)).ToArray()
     End Function
 
     Private Function CommandLineOf(ByVal pid As Integer) As String
         Try
-            Return IO.File.ReadAllText("/proc/" & pid & "/cmdline").Replace(ChrW(0), " ")
+            Return System.IO.File.ReadAllText("/proc/" & pid & "/cmdline").Replace(ChrW(0), " ")
         Catch ex As Exception
             Return ""
         End Try
@@ -200,15 +200,15 @@ Public Class StoredSetting
 
     Public Shared ReadOnly Property FilePath As String
         Get
-            Return IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), Application.ProductName, "stored.ini")
+            Return System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), Application.ProductName, "stored.ini")
         End Get
     End Property
 
     Private Shared Sub Load()
         If loaded Then Return
         loaded = True
-        If Not IO.File.Exists(FilePath) Then Return
-        For Each line In IO.File.ReadAllLines(FilePath)
+        If Not System.IO.File.Exists(FilePath) Then Return
+        For Each line In System.IO.File.ReadAllLines(FilePath)
             Dim i = line.IndexOf("="c)
             If i > 0 Then values(line.Substring(0, i)) = line.Substring(i + 1)
         Next
@@ -216,8 +216,8 @@ Public Class StoredSetting
 
     Public Shared Sub Save()
         Load()
-        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(FilePath))
-        IO.File.WriteAllLines(FilePath, values.Select(Function(kv) kv.Key & "=" & kv.Value))
+        System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(FilePath))
+        System.IO.File.WriteAllLines(FilePath, values.Select(Function(kv) kv.Key & "=" & kv.Value))
     End Sub
 End Class
 

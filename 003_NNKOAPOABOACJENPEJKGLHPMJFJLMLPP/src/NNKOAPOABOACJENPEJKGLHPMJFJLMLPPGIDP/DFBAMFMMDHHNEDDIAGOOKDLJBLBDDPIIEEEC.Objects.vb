@@ -22,12 +22,32 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
     Public CNIPBDLNBJCFKLBOGFGDFMPDKCPLONGHNFDG() As EOMGKADJNKIOPOOHFGECMFMIFFNAINBCBNOB
     ' The side dialog window (co2dialog).
     Public GDBPJNFGPAHAJDHKAJIFGFAKGNAGLMBFBAAG As ECGAKILKGHAHLEODLEHELNLEHKPOKFBBIFHK
+    ' The engine camera of the main camera handler.
+    Public ReadOnly Property LPDLMBMPMKJIIBDDBHDLDCCCFECFNFGEJLAP As MTV3D65.TVCamera
+        Get
+            Return ANDFDBIGBELBJGNFAIFBJKCOIGKAKBIHLHCI.LPDLMBMPMKJIIBDDBHDLDCCCFECFNFGEJLAP
+        End Get
+    End Property
 End Module
 
 ' A fading window with a loading picture (the web view's spinner, the tutorial window; type of the global multithread_object).
 Public Class IBKDHJKDDOGADODLEFFHPIAOAKGLCECDDABP : Inherits FCGKDFPCBELMDHKFEIPHIIHLLHFEMCIGMACN : End Class
 
 Partial Public Module BJKEAMIJEHBJPPMCAHKKIIHPDGHPKEGCIJDA
+    ' A step of the per-frame pass between the start-dialog request and the path editor. No caller, name or
+    ' file beside it tells what work it did, so it does none here.
+    Public Sub BGOHJGHNIAIOOFHMBGMELLKIIKIFFENAIKAC()
+    End Sub
+
+    ' Another copy of the program is running: its window (found by the program's title) is brought to the front.
+    Public Sub FNNBCMCAJGJCDJGJHJAEHLIPAELIJOHOKDKP(ByVal title As String)
+        Try
+            AppActivate(title)
+        Catch ex As Exception
+            DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.JKCMOBBIGCHNGJNKKPODGOIJPIENIOHOJENC.LHCFDOMEKBLGPKNLPFFGNHKNFMDDPDMCJKCA(title, ex)
+        End Try
+    End Sub
+
     ' Keeps the statistics and preferences.
     Public Sub KPHKOGODLNKOOKCMLGGACNGEKGAENKOPIKMK()
         StoredSetting.Save()

@@ -55,6 +55,49 @@ Public Class HHMMEEIABKFHGLDOLBABIAGLENEGCIJCNFHE
     End Function
 End Class
 
+
+' The engine's vector, matrix and quaternion helpers as the global module calls them, by the engine's maths library.
+Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
+    Private ReadOnly tvMath As New MTV3D65.TVMathLibrary
+    Public Sub TVVec3Normalize(ByRef vOut As MTV3D65.TV_3DVECTOR, ByVal v As MTV3D65.TV_3DVECTOR)
+        tvMath.TVVec3Normalize(vOut, v)
+    End Sub
+    Public Function TVVec3Dot(ByVal v1 As MTV3D65.TV_3DVECTOR, ByVal v2 As MTV3D65.TV_3DVECTOR) As Single
+        Return tvMath.TVVec3Dot(v1, v2)
+    End Function
+    Public Sub TVVec3Cross(ByRef vOut As MTV3D65.TV_3DVECTOR, ByVal v1 As MTV3D65.TV_3DVECTOR, ByVal v2 As MTV3D65.TV_3DVECTOR)
+        tvMath.TVVec3Cross(vOut, v1, v2)
+    End Sub
+    Public Sub TVVec3TransformCoord(ByRef vOut As MTV3D65.TV_3DVECTOR, ByVal v As MTV3D65.TV_3DVECTOR, ByVal m As MTV3D65.TV_3DMATRIX)
+        tvMath.TVVec3TransformCoord(vOut, v, m)
+    End Sub
+    Public Sub TVMatrixIdentity(ByRef mOut As MTV3D65.TV_3DMATRIX)
+        tvMath.TVMatrixIdentity(mOut)
+    End Sub
+    Public Sub TVMatrixMultiply(ByRef mOut As MTV3D65.TV_3DMATRIX, ByVal m1 As MTV3D65.TV_3DMATRIX, ByVal m2 As MTV3D65.TV_3DMATRIX)
+        tvMath.TVMatrixMultiply(mOut, m1, m2)
+    End Sub
+    Public Sub TVMatrixTranslation(ByRef mOut As MTV3D65.TV_3DMATRIX, ByVal x As Single, ByVal y As Single, ByVal z As Single)
+        tvMath.TVMatrixTranslation(mOut, x, y, z)
+    End Sub
+    Public Sub TVMatrixRotationAxis(ByRef mOut As MTV3D65.TV_3DMATRIX, ByVal axis As MTV3D65.TV_3DVECTOR, ByVal angle As Single)
+        tvMath.TVMatrixRotationAxis(mOut, axis, angle)
+    End Sub
+    Public Sub TVQuaternionInverse(ByRef qOut As MTV3D65.TV_3DQUATERNION, ByVal q As MTV3D65.TV_3DQUATERNION)
+        tvMath.TVQuaternionInverse(qOut, q)
+    End Sub
+    Public Sub TVQuaternionMultiply(ByRef qOut As MTV3D65.TV_3DQUATERNION, ByVal q1 As MTV3D65.TV_3DQUATERNION, ByVal q2 As MTV3D65.TV_3DQUATERNION)
+        tvMath.TVQuaternionMultiply(qOut, q1, q2)
+    End Sub
+    Public Function VDotProduct(ByVal v1 As MTV3D65.TV_3DVECTOR, ByVal v2 As MTV3D65.TV_3DVECTOR) As Single
+        Return tvMath.TVVec3Dot(v1, v2)
+    End Function
+    Public Function VCrossProduct(ByVal v1 As MTV3D65.TV_3DVECTOR, ByVal v2 As MTV3D65.TV_3DVECTOR) As MTV3D65.TV_3DVECTOR
+        Dim r As MTV3D65.TV_3DVECTOR
+        tvMath.TVVec3Cross(r, v1, v2)
+        Return r
+    End Function
+End Module
 End Namespace
 
 ' The wall clock FrameRateCounter reads, in seconds since the program started.
@@ -99,3 +142,18 @@ Public Class ShaderColor
         Return New MTV3D65.TV_COLOR(r, g, b, a)
     End Function
 End Class
+
+Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
+' Number format strings: at least digits whole digits (zero-padded) and exactly decimals places.
+Public NotInheritable Class LAAPPKPMHGPGPINFHNAGHCGANKHMKKLFHDII
+    Public Shared Function NAOLKEIHBGLENJNIMOIGIDABJFFHJALJKEKH(ByVal digits As Integer, ByVal decimals As Integer) As String
+        Return StrDup(Math.Max(1, digits), "0"c) & If(decimals > 0, "." & StrDup(decimals, "0"c), "")
+    End Function
+End Class
+' The same builder under the name the debug log uses.
+Public NotInheritable Class NumberFormat
+    Public Shared Function Build(ByVal digits As Integer, ByVal decimals As Integer) As String
+        Return LAAPPKPMHGPGPINFHNAGHCGANKHMKKLFHDII.NAOLKEIHBGLENJNIMOIGIDABJFFHJALJKEKH(digits, decimals)
+    End Function
+End Class
+End Namespace

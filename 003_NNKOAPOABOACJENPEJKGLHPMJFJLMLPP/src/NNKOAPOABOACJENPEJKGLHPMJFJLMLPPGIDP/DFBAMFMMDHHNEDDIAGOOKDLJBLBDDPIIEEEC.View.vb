@@ -18,7 +18,29 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
     Public GMPIPDGEHDBHBJAGJFCGKKGBPFLOBGMHLKAF, AOOFOFBMNKJGMNIBJKBDEPAGHLCAJIEAAGOB As MTV3D65.TVViewport
     ' Stereo output settings.
     Public CCAINOCEEMBBIDBLMPJDLKNIGKJNDACBDEGE As New StereoSettings
+    ' Usage events of the interface (kind and event name), counted here; nothing is sent anywhere.
+    Public LLIMPDFLFEHKPPIJJIFCFJAJFGFPPLFMEBFG As New AHBHNDKJAMHONOCIOOIJKPLCFDIBHPGAPOHL
+    ' Angle wrapped into [-180, 180) degrees (the camera's saved views and the turning bodies call it by this name).
+    Public Function GMLAOOMFAGNMMPHBELMHNEIADGKICJIOEFBF(ByVal angle As Double) As Double
+        Return WrapAngle(angle)
+    End Function
+    ' Named groups of body links, made on first use (the loader fills it, the renderer draws its lines and labels).
+    Private mLinkGroups As MJFMLGPGEMFFIGLEDPPFOCEMGOJGHOIPJKEK
+    Public ReadOnly Property JNOHKJIHLEBLLCEPKHCPJNDLOKHMMDNHLGOE As MJFMLGPGEMFFIGLEDPPFOCEMGOJGHOIPJKEK
+        Get
+            If mLinkGroups Is Nothing Then mLinkGroups = New MJFMLGPGEMFFIGLEDPPFOCEMGOJGHOIPJKEK
+            Return mLinkGroups
+        End Get
+    End Property
 End Module
+
+Partial Public Class AHBHNDKJAMHONOCIOOIJKPLCFDIBHPGAPOHL
+    Public ReadOnly Counts As New Dictionary(Of String, Integer)
+    Public Sub PJAFNPKIHJOAPJGDLKNILMDKFHKGGOEFJGKN(ByVal kind As PNABLEJIHPFELGPPOHFALMIOFCBAEKEBDDCH, ByVal name As String)
+        Dim key As String = kind.ToString() & ":" & name
+        Counts(key) = If(Counts.ContainsKey(key), Counts(key), 0) + 1
+    End Sub
+End Class
 
 ' One read of the outside mouse: window position (z = wheel total), buttons, read time, wheel change and read number.
 Public Structure JDPPLEBMOKDHBAJLGMOLKMMFKKGKAAKMMAIK

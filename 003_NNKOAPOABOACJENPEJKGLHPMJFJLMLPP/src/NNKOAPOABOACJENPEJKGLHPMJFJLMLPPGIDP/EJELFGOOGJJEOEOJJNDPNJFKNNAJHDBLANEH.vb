@@ -176,6 +176,7 @@ Public Class EJELFGOOGJJEOEOJJNDPNJFKNNAJHDBLANEH
         None
         List
         Dragtech
+        Active
     End Enum
     ''' <summary>
     ''' One is 0 and Three is 1. The numeric values do not match the names.

@@ -157,4 +157,11 @@ Public Class EEJCHIOMIJEBDAFHNAINMBFKPNMFNICDOFPN
         BodyHandle.DrawCircle(center, u, v, (d - n * d.FPLNLGFKHGJEIIAKDNGGIEEJDAPFIGHLGIAL(n)).EDIMFAICMKDPLNAEBDMBMKIGOJHDJABOFFEI(), Shade(alpha * 0.6F))
     End Sub
 End Class
+
+Partial Public Class SelectionList
+    ' More than one body selected: the mouse tools then move and resume the whole group.
+    Public Function GPHPLIGGJGONDPMLKJDPBIJPHGFHHEJANJEP() As Boolean
+        Return items.Count > 1
+    End Function
+End Class
 End Namespace

@@ -24,9 +24,14 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             AddHandler OnMouseClick, Sub(c) POBFNKBEEIEKOEDPGNFNGEANOPDCCELCMEAF(Not Checked)
         End Sub
 
-        Public Function AIBACHBKONGGJNJGLLLMCAGFDPDIDMPIMDBP() As Boolean
-            Return Checked
-        End Function
+        Public Property AIBACHBKONGGJNJGLLLMCAGFDPDIDMPIMDBP As Boolean
+            Get
+                Return Checked
+            End Get
+            Set(ByVal value As Boolean)
+                Checked = value
+            End Set
+        End Property
 
         Public Sub AFPBHFDFFNKAHBOIINIILNLEJPOGJBMGGOCB(ByVal value As Boolean)
             Checked = value

@@ -63,14 +63,22 @@ Partial Public Class LLCJNCBMJPABPBGKBGOBIIEDDGBFKOCOAKIM
 
     ' // precise (useful in timing critical areas of threads)
     <System.Security.SuppressUnmanagedCodeSecurity()>
-    Private Declare Function QueryPerformanceFrequency Lib "kernel32" (ByRef p0 As Long) As Boolean
+    Private Shared Function QueryPerformanceFrequency(ByRef p0 As Long) As Boolean
+        p0 = System.Diagnostics.Stopwatch.Frequency
+        Return True
+    End Function
     <System.Security.SuppressUnmanagedCodeSecurity()>
-    Private Declare Function QueryPerformanceCounter Lib "kernel32" (ByRef p0 As Long) As Boolean
+    Private Shared Function QueryPerformanceCounter(ByRef p0 As Long) As Boolean
+        p0 = System.Diagnostics.Stopwatch.GetTimestamp()
+        Return True
+    End Function
 
 
     '// slow
     <System.Security.SuppressUnmanagedCodeSecurity()>
-    Public Declare Function DPOMDNINHOFOEJAIAAIDCNEDACPANFFOMCBH Lib "winmm.dll" Alias "timeGetTime" () As Integer
+    Public Shared Function DPOMDNINHOFOEJAIAAIDCNEDACPANFFOMCBH() As Integer
+        Return Environment.TickCount
+    End Function
 
 
     Public Sub JCGNFPGFIEFGDDBBMIAJGKBDHNILLLAPGLKH()

@@ -35,7 +35,7 @@ Public Class MJFMLGPGEMFFIGLEDPPFOCEMGOJGHOIPJKEK
         End If
         Return index
     End Function
-    Public Sub AddGroup(ByVal name As String, ByVal categories As String, ByVal links As String)
+    Public Sub IONDIDBIAEPBJCOJHDOHBBFCMGIGJHMHGNHF(ByVal name As String, ByVal categories As String, ByVal links As String)
         If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1460) Then
             If name <> "" And links <> "" Then
                 ' This grows the array by one, so from here on GroupCount() is the index of the
@@ -146,7 +146,7 @@ Public Class MJFMLGPGEMFFIGLEDPPFOCEMGOJGHOIPJKEK
     ''' Draws one 3D line per accepted link of every flagged group in the current category. Loads
     ''' the data on first use.
     ''' </summary>
-    Public Sub DrawLines()
+    Public Sub CFDELCNJPDAKIHPEKIACGLHMDEGNIPONNFIA()
         If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1464) Then Return
         If Not IsLoaded Then Load()
 
@@ -171,7 +171,7 @@ Public Class MJFMLGPGEMFFIGLEDPPFOCEMGOJGHOIPJKEK
             End If
         Next
     End Sub
-    Public Sub DrawLabels()
+    Public Sub KMDLFJPDHJIOGOALFMDPBGBBLDEODJMMPPEJ()
         If Not IsLoaded Then Load()
 
         For i As Integer = 1 To GroupCount()

@@ -100,26 +100,26 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 			End Get
 		End Property
 		<System.Xml.Serialization.XmlIgnore()>
-		Public ReadOnly Property AbsoluteMagnitude() As Single
+		Public ReadOnly Property PPPHKOGFNJAOPBMJMIDJLAAHNEBKLOJPKACO() As Single
 			Get
 				' Narrowed to Single, so digits beyond about seven significant places are lost.
 				Return CSng(DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.AADFJGLPHDNOFPCEPEAICBPNGPIJADGHKBEN(absmag))
 			End Get
 		End Property
 		<System.Xml.Serialization.XmlIgnore()>
-		Public ReadOnly Property ColorIndex_BV() As Single
+		Public ReadOnly Property KGPIHNKLGEKLJCGOBHHKHCNGHCHOAJOKFAKF() As Single
 			Get
 				Return CSng(DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.AADFJGLPHDNOFPCEPEAICBPNGPIJADGHKBEN(colorindexBV))
 			End Get
 		End Property
 		<System.Xml.Serialization.XmlIgnore()>
-		Public ReadOnly Property RotationPeriod() As Double
+		Public ReadOnly Property JFDDOPDMPCBBGJHCFKHFKLMAEDDHLMJJNGNP() As Double
 			Get
 				Return DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.DGMDNDJPFPJNLODEFEHHLKIELKOMCPIOPFKI(rotationPeriodText)
 			End Get
 		End Property
 		<System.Xml.Serialization.XmlIgnore()>
-		Public ReadOnly Property Obliquity() As Double
+		Public ReadOnly Property MPGHLIIEPAILDHILACGHIDJANMHJFDDFJBFL() As Double
 			Get
 				Return Convert.ToDouble(obliquityText)
 			End Get
@@ -143,7 +143,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 			End Get
 		End Property
 		<System.Xml.Serialization.XmlIgnore()>
-		Public ReadOnly Property RadiusKM() As Double
+		Public ReadOnly Property JMAPJLBHMDENJDGLEPNONMEMOFMEICHLEEHK() As Double
 			Get
 				' The catalogue stores a diameter, so it is halved: "12742" gives 6371.
 				Return DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.CLCCKLILGLGJECHONBBIEHIIAOCJHPDBJLAB(diameter, 0) / 2.0
@@ -160,7 +160,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 				Return CInt(HipIDString)
 			End Get
 		End Property
-		Public Function GetLowerCaseName() As String
+		Public Function EAPIIOKPBEEOAHILNEDLBNJGHCEJOHHNFPJL() As String
 			Return lcName
 		End Function
 		Public Function GetColor() As TV_COLOR

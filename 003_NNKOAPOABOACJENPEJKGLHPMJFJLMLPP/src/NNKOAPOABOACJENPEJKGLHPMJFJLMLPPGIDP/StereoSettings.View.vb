@@ -57,4 +57,11 @@ Partial Public Class StereoSettings
         EDKNLGEFDNOFJJFBJODAPPKPMMLLHANDLJMB = mode
     End Sub
 End Class
+
+' Second output window of the dual-window mode: sized by its client area.
+Partial Public Class ECGAKILKGHAHLEODLEHELNLEHKPOKFBBIFHK
+    Public Sub GNAIOOBPAIKDDMNMENOINEMOGBLJILMECJIN(ByVal clientWidth As Integer, ByVal clientHeight As Integer)
+        ClientSize = New Size(clientWidth, clientHeight)
+    End Sub
+End Class
 End Namespace

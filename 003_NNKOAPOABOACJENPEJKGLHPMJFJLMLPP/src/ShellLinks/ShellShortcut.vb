@@ -1,4 +1,6 @@
 Imports System.Runtime.InteropServices
+Imports OLEANCMGMIMMEJDNJIPCLEDBNINLACIAKMJL
+Imports ShellLinkGetPathFlags = OLEANCMGMIMMEJDNJIPCLEDBNINLACIAKMJL.IGMDCPIOHCGEJEKNGNLCCDDBAJCLAONACHNJ
 
 Namespace ShellLinks
 Public Class ShellShortcut
@@ -85,7 +87,7 @@ Public Class ShellShortcut
     Public Property Target() As String
         Get
             Dim stringBuilder As New Text.StringBuilder(MaxPath)
-            Dim findData As Win32FindData
+            Dim findData As Win32FindDataW
             shellLinkObject.GetPath(stringBuilder, stringBuilder.Capacity, findData, ShellLinkGetPathFlags.UncPriority)
             Return stringBuilder.ToString()
         End Get

@@ -1,7 +1,6 @@
 ' The readable names the main module's launch checks (RunStartupChecks, CheckInstallLocation, HandleExitRequest)
 ' use, written from their calls; each stands for the program's own state where one exists.
 Imports N = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
-Imports SV = Universe_Sandbox.S
 
 Namespace Core
     ' The simulation clock's frame count and named timings.
@@ -78,19 +77,19 @@ Namespace Core
 
     ' Counters and preferences kept from one run to the next.
     Public NotInheritable Class Stats
-        Public Shared ReadOnly LaunchCount As New SV.StoredValue(Of Integer)("LaunchCount", 0)
-        Public Shared ReadOnly LastLaunch As New SV.StoredValue(Of String)("LastLaunch", "")
+        Public Shared ReadOnly LaunchCount As New Universe_Sandbox.S.StoredValue(Of Integer)("LaunchCount", 0)
+        Public Shared ReadOnly LastLaunch As New Universe_Sandbox.S.StoredValue(Of String)("LastLaunch", "")
     End Class
     Public NotInheritable Class Preferences
-        Public Shared ReadOnly LastVersion As New SV.StoredValue(Of String)("LastVersion", "")
-        Public Shared ReadOnly HasRun As New SV.StoredValue(Of Boolean)("HasRun", False)
-        Public Shared ReadOnly GraphicsCard As New SV.StoredValue(Of String)("GraphicsCard", "")
-        Public Shared ReadOnly RegistrationKey As New SV.StoredValue(Of String)("RegistrationKey", "")
+        Public Shared ReadOnly LastVersion As New Universe_Sandbox.S.StoredValue(Of String)("LastVersion", "")
+        Public Shared ReadOnly HasRun As New Universe_Sandbox.S.StoredValue(Of Boolean)("HasRun", False)
+        Public Shared ReadOnly GraphicsCard As New Universe_Sandbox.S.StoredValue(Of String)("GraphicsCard", "")
+        Public Shared ReadOnly RegistrationKey As New Universe_Sandbox.S.StoredValue(Of String)("RegistrationKey", "")
     End Class
 
     ' The graphics adapter as the engine's device info reports it.
-    Public NotInheritable Class Display
-        Public Shared ReadOnly Device As New DeviceState
+    Public Class DisplayState
+        Public ReadOnly Device As New DeviceState
         Public Class DeviceState
             Public ReadOnly Adapter As New AdapterState
         End Class
@@ -112,6 +111,7 @@ Namespace Core
     End Class
 
     Public Module CoreHelpers
+        Public ReadOnly Display As New DisplayState
         Public Function FormatTimestamp(ByVal value As Date, ByVal withTime As Boolean) As String
             Return N.MNKPMOBLKBLDLNBIONHNIINCMAHMJIJLGNAA(value, withTime)
         End Function

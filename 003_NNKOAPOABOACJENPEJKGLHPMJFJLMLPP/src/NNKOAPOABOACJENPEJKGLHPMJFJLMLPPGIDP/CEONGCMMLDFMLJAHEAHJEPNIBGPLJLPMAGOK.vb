@@ -1,0 +1,8 @@
+' Comparison of a catalogue filter rule (LOFELN….5): none found (0), equal (=), less (<), greater (>).
+Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
+    Public Enum CEONGCMMLDFMLJAHEAHJEPNIBGPLJLPMAGOK
+        E = 1
+        L
+        G
+    End Enum
+End Namespace
