@@ -45,6 +45,24 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             Released = True
             BodyId = -1
         End Sub
+        ' A screen box is shown (KFLCJA…) or hidden (CGMGNK…); GJBNLB… shows it when asked and not suppressed.
+        Public Shown As Boolean
+        Public Sub KFLCJAPDGPOGMNNCDHHHKMJHBKJMJJDMNFKE()
+            Shown = True
+        End Sub
+        Public Sub CGMGNKLFJDNHDHJNGOGCNKLCPIIDEGPHPBLM()
+            Shown = False
+        End Sub
+        Public Function BEJOGBJFNLCPEAMMPFKJEPEADMLOPMFPCEJP() As Boolean
+            Return Shown
+        End Function
+        Public Sub GJBNLBIKMJJMOOFLOIELECBNEPLOKDEJPHNJ(ByVal suppressed As Boolean)
+            If suppressed Then Shown = False
+        End Sub
+        ' Whether the box takes part: set up for a body and not released.
+        Public Function KEKCIILEOEDOPENJLHEJDEFKKCFBCINLLCMO() As Boolean
+            Return Not Released AndAlso BodyId >= 0
+        End Function
     End Class
 
     Partial Public Class DCEANKILNBIKHMEHFPCFCJDMNJPCNMHPOGAA

@@ -728,7 +728,7 @@ Public Class ALGGCMBNJNBAEFHAHIHPFCINGGNCEDHGCICO
         ' Otherwise, characters matching the text at 17016 are kept wherever they are. Other
         ' characters at positions 1 to 19 are replaced, and everything from position 20 on is
         ' kept.
-        For Each l In key
+        For Each l As Char In key
             position += 1
             If l = NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(17016) Then
                 result = result & l

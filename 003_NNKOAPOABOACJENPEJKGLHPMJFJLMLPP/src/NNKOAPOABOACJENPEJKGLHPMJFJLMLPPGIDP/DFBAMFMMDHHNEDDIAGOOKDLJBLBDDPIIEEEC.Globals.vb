@@ -111,6 +111,10 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
         Public Sub NDKPFKFEFDLHLFOOHMBMCGDOBDLCMJFOPMNH()
             StoredSetting.Save()
         End Sub
+        ' Back to the defaults: every stored preference is forgotten and reads as unset.
+        Public Sub HGFPMCBDBCKGLIAHGCKFCLFLMFDAIAMGBNDL()
+            StoredSetting.Forget("pref.")
+        End Sub
     End Class
 
     ' Landscape detail mode.
@@ -130,7 +134,23 @@ Public Class EBCNNFAKOBIMDDKGJBDDMENBGJFKNMHAPMAO : End Class
 Public Enum ODPKBOPFBDOJCDKPNFONILEANHDOPCLDJJAM : Linear : EaseIn : EaseOut : End Enum
 
 ' Base of the main window and of the side dialog.
-Public Class MJNNJLKCILPNIEOGMGCGOIJFNABIOEBPHOHI : Inherits System.Windows.Forms.Form : End Class
+Public Class MJNNJLKCILPNIEOGMGCGOIJFNABIOEBPHOHI
+    Inherits System.Windows.Forms.Form
+    Private framedBounds As Rectangle, framedStyle As FormBorderStyle = FormBorderStyle.Sizable
+    ' Leaves full screen: the frame and the bounds the window had come back.
+    Public Sub JCBOBCOBIAKEANAKDNPJGBLLLNMJGJGMFMLN()
+        If FormBorderStyle <> FormBorderStyle.None Then Return
+        FormBorderStyle = framedStyle
+        Bounds = framedBounds
+    End Sub
+    ' Goes full screen on the window's display, without a frame.
+    Public Sub NLHACOLLDHEIFCKEKOGKIHHHKBPPHMCCLMOB()
+        If FormBorderStyle = FormBorderStyle.None Then Return
+        framedStyle = FormBorderStyle : framedBounds = Bounds
+        FormBorderStyle = FormBorderStyle.None
+        Bounds = Screen.FromControl(Me).Bounds
+    End Sub
+End Class
 
 ' Stereo output modes (type of the global input_object).
 Public Class DEGBJBPPOJEIAOGNPACDNJJHPDIHPLGJDMAI
@@ -169,7 +189,7 @@ Public Class OAGPAJCKMDMBBEJIACJIBECCOIELEDGBNBEN : End Class
 Public Class PPFHELMNEDIENEGEPOLDONDFEMBOKLGOFGCK : End Class
 Public Class AADBFECDCPKIOKENNCEDLDLMFMPKCLEIMNOJ : End Class
 Public Class CIPKKLCLEJAPGIMKBLEPCHHILAHDNNNLLEFA : End Class
-Public Class OLKJODEBAEMBCHPDEOBKGDJFDOGINHBKGFAO : End Class
+Public Class OLKJODEBAEMBCHPDEOBKGDJFDOGINHBKGFAO : Public Name As String : End Class
 
 ' A value kept between runs: a number, flag or text, read back as it was stored; Nothing until set, which
 ' reads as 0, False or "". All stored values share one file in the user's application data.
@@ -203,6 +223,14 @@ Public Class StoredSetting
             Return System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), Application.ProductName, "stored.ini")
         End Get
     End Property
+
+    ' Removes the stored values whose names start with the prefix.
+    Public Shared Sub Forget(ByVal prefix As String)
+        Load()
+        For Each k In values.Keys.Where(Function(n) n.StartsWith(prefix)).ToList()
+            values.Remove(k)
+        Next
+    End Sub
 
     Private Shared Sub Load()
         If loaded Then Return

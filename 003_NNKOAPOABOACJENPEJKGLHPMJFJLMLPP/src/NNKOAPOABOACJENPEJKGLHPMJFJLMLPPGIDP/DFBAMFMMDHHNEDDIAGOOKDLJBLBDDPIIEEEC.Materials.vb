@@ -46,6 +46,13 @@ Namespace UniverseSandbox
         Public Sub KECEHKFLHNBHCDDHJOCPMGNJMCKDPGIMFEPE(ByVal material As Integer, ByVal color As ShaderColor, ByVal power As Single, ByVal transp As Single, ByVal ambPower As Single)
             SetColorMaterial(material, color, power, transp, ambPower)
         End Sub
+        ' The emitter's shield: blended (faint) while nothing touches it, unblended (stronger) on a hit.
+        Public Sub MGEFBGDPFGEALOJOLAEGIJDEPJILLHJLNLGC(ByVal material As Integer)
+            SetFaintDissolveMaterial(material)
+        End Sub
+        Public Sub NOMHFGHCGLGCIKJJGHJMEJNLNOKOFDONNIMO(ByVal material As Integer)
+            SetDissolveMaterial(material)
+        End Sub
     End Class
 End Namespace
 

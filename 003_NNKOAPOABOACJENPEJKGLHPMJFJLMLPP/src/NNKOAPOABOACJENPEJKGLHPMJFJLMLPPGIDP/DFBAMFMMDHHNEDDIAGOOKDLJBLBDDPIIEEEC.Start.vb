@@ -156,4 +156,9 @@ Public NotInheritable Class NumberFormat
         Return LAAPPKPMHGPGPINFHNAGHCGANKHMKKLFHDII.NAOLKEIHBGLENJNIMOIGIDABJFFHJALJKEKH(digits, decimals)
     End Function
 End Class
+
+' The background internet check held as CL_object. Its full form stands in OGAHNH….vb, which stays out for the
+' foreign panel beside it; nothing calls its members, so only the type is built.
+Public Class DJAAHPMMILIGJNCJNNIIEHKMFPABAMLNIMNH
+End Class
 End Namespace

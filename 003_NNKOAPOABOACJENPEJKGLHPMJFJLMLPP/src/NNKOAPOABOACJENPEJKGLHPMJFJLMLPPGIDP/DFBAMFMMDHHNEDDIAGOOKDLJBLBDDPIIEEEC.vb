@@ -209,7 +209,7 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
     Public LE As TVLightEngine 'control the light
     Public A As TVAtmosphere 'control the atmosphere
     Public DInfoH As TVDeviceInfo
-    Public IO As TVInternalObjects
+    Private IO As TVInternalObjects
     Public Tools As FKIIBDBCOEMNCCJGHFANNDBAAPBJGMJGDNOL
     Public CF As TVCameraFactory 'maniuplate the camera easily
     Public DX As HJJMFMAEOGEJHKMFGIFGNJGNPPDJEMNNJCGH

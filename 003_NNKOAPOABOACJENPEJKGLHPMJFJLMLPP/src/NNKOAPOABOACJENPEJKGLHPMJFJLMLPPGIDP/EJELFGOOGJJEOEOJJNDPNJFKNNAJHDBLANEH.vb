@@ -177,6 +177,11 @@ Public Class EJELFGOOGJJEOEOJJNDPNJFKNNAJHDBLANEH
         List
         Dragtech
         Active
+        Soiling
+        Crops
+        Cleaning
+        Checking
+        IOEDEGHKABGLIJILLLCEOKMNJMKNDCDCOPNP
     End Enum
     ''' <summary>
     ''' One is 0 and Three is 1. The numeric values do not match the names.

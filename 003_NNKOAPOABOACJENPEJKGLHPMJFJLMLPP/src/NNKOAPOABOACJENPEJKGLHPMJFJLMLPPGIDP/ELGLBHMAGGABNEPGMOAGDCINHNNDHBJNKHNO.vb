@@ -30,6 +30,11 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         Public Sub LMLLJFFHEPIBGAFPHKDPPDDNBCEIPEHHFPKK()
             BaseUpdate()
         End Sub
+
+        ' The control focused when the find mode opens this window; the code shows nothing more, so the window itself.
+        Public Function IBBMFIBDKMJJAIJOCOIFBAHFDGJGBMMNPHFO() As Squid.Control
+            Return Me
+        End Function
     End Class
 
     ' An area that reports the pointer entering, leaving, pressing and clicking, with a hover hint.
@@ -54,7 +59,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     End Class
 
     ' The two buttons of a side panel's edge (first and second), hit-tested by the manager.
-    Public Class BCHMEPEDDAOHAJJLCGINEBCNNBIHNINCKNEH
+    Partial Public Class BCHMEPEDDAOHAJJLCGINEBCNNBIHNINCKNEH
         Inherits Squid.Frame
 
         Private ReadOnly first As New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI

@@ -23,6 +23,12 @@ Public Class FOPNOIMNNALGIGELDMGBOIOLGLNIGPGODCBK
         CONSTRUCTIONS
         MODELS_TYPE_PARTS
         PLANETS
+        Off
+        Low
+        Medium
+        High
+        VeryHigh
+        Maximum
     End Enum
 
     Public Sub LHKMGJJNLICDLDBLKPDCECAONIELAEBDFCII()

@@ -164,6 +164,65 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             OpenPage(address, False)
         End Sub
 
+        ' Input flags the panels raise: a body dragged by the pointer, a value being edited, a text
+        ' box holding the keys, a refresh due, the menu open; and the panel slide for the layout.
+        Public ValueEditing, TextFocused, RefreshDue, PanelBusy, BodyDragged As Boolean
+        Public PanelX As Single
+        Public PanelTargetX As Integer
+        Public ReadOnly GFMNBPKOGBIBCCLAKGBIENGHJDOBIOAOOBMK As New UniverseSandbox.WebBrowserHost
+
+        Public Sub HJHFFEKIDHDIBFGMFNENHDBNNKHOEGLMLNJP(ByVal dragged As Boolean)
+            BodyDragged = dragged
+        End Sub
+
+        Public Sub JDPNDFJDBKJDFFDIEEDAIGBCPNDIAPOLFFJK(ByVal editing As Boolean)
+            ValueEditing = editing
+        End Sub
+
+        Public Sub HOFCPAJDAKKNCJGKBCPCBOFODAELGCGJLFDM(ByVal focused As Boolean)
+            TextFocused = focused
+        End Sub
+
+        Public Sub MOHLJHIKHDCLOCHLNIAPGLCEBNMPPJEOHAHJ(ByVal due As Boolean)
+            RefreshDue = due
+        End Sub
+
+        Public Sub GHPBGKLANPJFDOEFHCCHLKNLDIBBLIBCGJOL(ByVal busy As Boolean)
+            PanelBusy = busy
+        End Sub
+
+        Public Sub PEGODBEOBEIAOIEMONLAKECDDKHHBAJOMFNB(ByVal open As Boolean)
+            MenuScreenOpen = open
+        End Sub
+
+        Public Function OMOGOKDEKALGLJOHGMFOFDBGAHMEBDHJOCAD() As Boolean
+            Return MenuScreenOpen
+        End Function
+
+        Public Function OJDKKLLCNCPELHFOJMNLMIKPFHPGAEAEMILN() As Boolean
+            Return IsMouseOverControls()
+        End Function
+
+        Public Function DFLGLHEEOKCPPFKMJBDFDJJMNALKFPDHBAOA() As Boolean
+            Return IsMouseOverUI
+        End Function
+
+        Public Sub MJPBCIMDHMHCJLABDKICALLCPNKMAJOGKFEI()
+            RefreshLayout()
+        End Sub
+
+        Public Sub FKCHHFJOKBMELNBANPAHHFGKAPEBHGOIHOFE()
+            RefreshPanel()
+        End Sub
+
+        Public Sub ONBEIEKIDNACKPHPBIBKBLHKIIKBIHGIACEB(ByVal x As Single)
+            PanelX = x
+        End Sub
+
+        Public Sub NDEPNNPBPNCKAOFHHNJGCBKCEPHOEKMCEFEO(ByVal targetX As Integer)
+            PanelTargetX = targetX
+        End Sub
+
         Public Sub AJLGMPFBIOCLBCGECFGBIIGPLCAPDBPGPHLI()
             DrawUI()
         End Sub
@@ -173,8 +232,9 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     Public Class SelectionList
         Private ReadOnly items As New List(Of Integer)
 
-        Public Function OOKONHCBBLLHBJHPLPKBFGAABMGMOJDDCGGB() As List(Of Integer)
-            Return items
+        ' The selected indices as an array (a copy: callers keep it while the selection changes).
+        Public Function OOKONHCBBLLHBJHPLPKBFGAABMGMOJDDCGGB() As Integer()
+            Return items.ToArray()
         End Function
 
         Public Function HNCECKHBOJADEGEMCAMABMCNNDPOCFMPJICA() As Integer
@@ -227,7 +287,11 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         Public FGFAIEJIJELPDBNABKMKNEHDHAMKIIAGLMPO As New NKEFLDIBMPILGNEBOHEGMBABDHCABGHJGNKE
         Public AEIFACIAEIOJDKNJFJAEBBFDNFPEFHGMBEPK As New MKNNOBDPOMOMFDIOBAJODEHACJAEEEDJBDNB
         Public PFPNLMKBPDPNHLGPLGPCEAMEFEMCAPIPGNGM As New ButtonWindow
-        Public GNIHCJNGHLDKCKKOAFIOKKDMIPAKFNGFFIPB, NIMBHGFDMKBLEKHIABEPELIHKLGHBEKKCNLC, KPDGOIBDDEJAKIJEAMOELGKBCJLDCJKBBPKN, KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM, ONKFMHAFOGMJFJGJKNKNBAFECNMPOHJGGHHI, EJAFHCIIMGIKDFNILLLJNFAODLOIGCCAMBIK, ANIONCNGAPMCMBLBGFCIONDHKMHMGMFKPAPI, CBIMPFJLGCJJNOJKIDLBLKPELGAEEGKGAJNB, DOCBGINNNCJFMALBFNFNEENCADHCJBEHAHNJ As New FCGKDFPCBELMDHKFEIPHIIHLLHFEMCIGMACN
+        Public GNIHCJNGHLDKCKKOAFIOKKDMIPAKFNGFFIPB As New COFJGHCDEGIBFFAEANGOLHAMLCLFGLNPPFCO
+        Public KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM As New ToolModeBar
+        Public NIMBHGFDMKBLEKHIABEPELIHKLGHBEKKCNLC As New TargetRowWindow, EJAFHCIIMGIKDFNILLLJNFAODLOIGCCAMBIK As New TargetHintWindow, ONKFMHAFOGMJFJGJKNKNBAFECNMPOHJGGHHI As New SingleButtonWindow, ANIONCNGAPMCMBLBGFCIONDHKMHMGMFKPAPI As New SingleButtonWindow
+        Public KPDGOIBDDEJAKIJEAMOELGKBCJLDCJKBBPKN As New ScrollListWindow
+        Public CBIMPFJLGCJJNOJKIDLBLKPELGAEEGKGAJNB, DOCBGINNNCJFMALBFNFNEENCADHCJBEHAHNJ As New FCGKDFPCBELMDHKFEIPHIIHLLHFEMCIGMACN
         Private ReadOnly status As New Squid.Label
         Private ReadOnly warning As New Squid.Label
 

@@ -18,6 +18,11 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             SetInfoDebugText(hint, secondaryHint)
         End Sub
 
+        ' The side button with the given picture, left of the control.
+        Public Sub JAAHLEKCNFCEANJFLIODKEGGOIFOKFDHJKDK(ByVal picture As DBCAGHEIPCGHEJHBDBPNNFNEEHOKPDDEDBKB.MMFCIJHLCFMPEHLLMJKJOBCOCKPJOADBCKFE)
+            ShowSideButton(picture)
+        End Sub
+
         Public Sub DFIHOMGOPINLLMPLHDFCGOKBIJBFFCFMHDLI(ByVal shown As Boolean)
             Visible = shown
         End Sub

@@ -12,7 +12,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         End Sub
 
         Public Sub HIFCKHAGLLJHHLPCJMOPDFECJMCNIMELJJHK(ByVal name As String, ByVal text As String)
-            AddGroup(New GroupItem With {.GroupName = name, .Text = text})
+            AddGroup(New GroupItem With {.GroupName = name, .Name = name, .Text = text})
         End Sub
 
         Public Sub PBLDFINPEMJLOCNCPDODKEFKCEHNBBNCKHOD()
@@ -34,6 +34,31 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 
         Public Sub OPOCCMCHPDKPNIEIMJBGMIIDIHEHHPMBBFJD(ByVal usable As Boolean)
             Enabled = usable
+        End Sub
+
+        ' A row named by its title (a pick is told apart by the row's name) with its text.
+        Public Sub IONDIDBIAEPBJCOJHDOHBBFCMGIGJHMHGNHF(ByVal name As String, ByVal text As String)
+            HIFCKHAGLLJHHLPCJMOPDFECJMCNIMELJJHK(name, text)
+        End Sub
+
+        ' Scrolls to a fraction of the list (0 = top).
+        Public Sub NNBAPOGPMNFKFNBHHGFEJBFLGOCGDJOEKOEN(ByVal fraction As Single)
+            BGAOEIFBCMAFDNCJJKCMMDDFBKCFMBJMHOAC(CInt(fraction * Content.Size.y) + Content.Position.y, True)
+        End Sub
+
+        Public Function EFNPECDHCAFGOKGCHIAEFECFHGCPNGDFMEGC(ByVal name As String) As Squid.Control
+            For Each row As GroupItem In Content.Controls
+                If row.GroupName = name Then Return row
+            Next
+            Return Nothing
+        End Function
+
+        ' Leaves no row chosen.
+        Public Sub IHFFCICNKAEPGIHNKLNMKDIKOFPHKMDIPEFG()
+            For Each row As GroupItem In Content.Controls
+                row.Button.Checked = False
+            Next
+            SelectedGroup = Nothing
         End Sub
     End Class
 End Namespace

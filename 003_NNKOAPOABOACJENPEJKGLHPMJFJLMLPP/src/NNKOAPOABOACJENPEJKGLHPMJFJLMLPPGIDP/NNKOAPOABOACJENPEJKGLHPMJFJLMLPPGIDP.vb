@@ -137,9 +137,9 @@ Public Class ZoomScreens
 	End Function
 End Class
 
-Public Module MeshShapes 
+Public Module DBLGOBOBBMPJEBNMAIEONLKELPLNFECPJBMH 
 		<MethodImpl(MethodImplOptions.NoInlining)> _
-		Public Sub BuildTorus(ByRef mesh As MTV3D65.TVMesh, ByVal radius As Double, ByVal tubeRadius As Double, ByVal rings As Integer, ByVal sides As Integer) 
+		Public Sub EFEMMLPFHPIDICHDNKIAEJIKHOKPKJNFAFKA(ByRef mesh As MTV3D65.TVMesh, ByVal radius As Double, ByVal tubeRadius As Double, ByVal rings As Integer, ByVal sides As Integer) 
 			If mesh Is Nothing Then Return
 			' Bad input returns quietly and leaves the mesh unchanged.
 			If radius <= 0 OrElse tubeRadius <= 0 OrElse rings < 3 OrElse sides < 3 Then Return

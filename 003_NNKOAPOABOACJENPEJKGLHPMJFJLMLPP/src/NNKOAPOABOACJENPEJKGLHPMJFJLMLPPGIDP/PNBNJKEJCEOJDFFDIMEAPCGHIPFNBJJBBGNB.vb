@@ -80,6 +80,9 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             KMCEPMMJEFFPCBEINOPHGJHHHFIINNJMJJNC = 5
             ''' Insanely far away
             AOPEEPJLNIGGILFGNMMBMKOAOFFADLEPCKGK = 6
+            LJBEMDFGHMGDOKCNNAOLLHCDDHJBMNBGEAGF = 7
+            EJDNICEMPDKOHFEKOCCMOILBILDFGCGMMLKK = 8
+            EPFNKGKKGKHKCGOGKHCAENBOCNPLCBFCOOOI = 9
         End Enum
 
         ''' Current state of the system. Used to change icons
@@ -88,11 +91,9 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         ''' <summary>
         ''' True from entering focus mode until the reset clears it.
         ''' </summary>
-        Public ReadOnly Property DKCLAFKAJDPHFHIKAEEAEMINHBDPLMEJDIBJ() As Boolean
-            Get
+        Public Function DKCLAFKAJDPHFHIKAEEAEMINHBDPLMEJDIBJ() As Boolean
                 Return isActive
-            End Get
-        End Property
+        End Function
 
         Public ReadOnly Property JBDBHFAHKIOHNPELPDJJFMLEOJBMEECAJKJP() As Boolean
             Get

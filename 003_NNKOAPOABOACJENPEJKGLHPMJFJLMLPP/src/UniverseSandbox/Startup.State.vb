@@ -66,6 +66,8 @@ Public NotInheritable Class AppState
     Public Shared ReadOnly Bodies As New BodiesState, Trails As New Subsystem, Controllers As New ControllersState, TextRenderer As New Subsystem
     Public Shared ReadOnly MainForm As New MainFormState
     Public Shared ReadOnly Log As New LogState
+    ' What the tour scripts switch: the timeline's speed, the menu, overlay and trail options, the view mode.
+    Public Shared ReadOnly Timeline As New TimelineState, Menu As New ToggleState, OverlayOptions As New ToggleState, TrailOptions As New ToggleState, ViewControl As New ViewControlState
     Public Shared MaterialFactory As UniverseSandbox.MaterialManager
     Public Shared Gui As GuiManager
     Public Shared Tools As ToolManager
@@ -336,6 +338,7 @@ Public NotInheritable Class AppState
 
     Public Class OverlayState
         Public Message, Footer As String
+        Public Visible As Boolean = True
         Public Sub ShowMessage(ByVal text As String, ByVal seconds As Double, ByVal center As Boolean)
             Message = text
             logger.Log(text, False)
@@ -398,6 +401,22 @@ Public NotInheritable Class AppState
                 N.KKADOLAACAHBKEHDPICHCFDDAPKGBEIIPFPF.KBOMFLJJMEIJAHJDFOCDDOJCIJJFNDOCNDBM(True)
             End Sub
         End Class
+    End Class
+
+    Public Class ToggleState
+        Public Visible As Boolean = True, Enabled As Boolean = True
+    End Class
+    Public Class TimelineState
+        Public Speed As Double = 1
+        Public Sub SetSpeed(ByVal value As Double)
+            Speed = value
+        End Sub
+    End Class
+    Public Class ViewControlState
+        Public Mode As Integer
+        Public Sub SetMode(ByVal value As Integer)
+            Mode = value
+        End Sub
     End Class
 
     Public Class LogState

@@ -1,0 +1,17 @@
+' The pointer-tool bar under the names the windows and the tutorial use: its new-body button,
+' a press of it, and the return to the normal pointer (Nothing: without the click sound).
+Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
+    Partial Public Class ToolModeBar
+        Public Function JKPFCIKCJLJBPNNNBAMBOIDLKGFMHCBKBBGN() As Squid.Control
+            Return cmdNew
+        End Function
+
+        Public Sub PCELKPOMGJOEHFLAJMEAAAABEHLHCMNOLBJB(ByVal sender As Squid.Control)
+            cmdNew_OnMouseClick(sender)
+        End Sub
+
+        Public Sub NHIEBBIPBDDGAFMEMPINDCOENPOLJBLKHKKA(ByVal sender As Squid.Control)
+            cmdNormal_OnMouseClick(sender)
+        End Sub
+    End Class
+End Namespace
