@@ -1,6 +1,9 @@
 Imports System.IO
 Imports Microsoft.Win32
 
+' The tools run as processes that share Mono's registry folder and environment with the program's tests.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ' Shared set-up for the tools' tests: one temporary Mono registry for this test run (Mono reads
 ' MONO_REGISTRY_PATH once, on the first registry access) and the tools run as separate processes.
 Friend Module ToolHarness
@@ -82,10 +85,12 @@ Public Class AddFileAssociationTests
         Return app
     End Function
 
-    Private Shared Function ClassValue(key As String) As Object
-        Using k = Registry.ClassesRoot.OpenSubKey(key)
-            Return If(k Is Nothing, Nothing, k.GetValue(""))
-        End Using
+    ' Reads a default value from Mono's registry files: this process keeps its own copy of keys it opened, so a
+    ' value the tool's process wrote is read where Mono stores it.
+    Private Shared Function ClassValue(key As String) As String
+        Dim file = Path.Combine(RegistryDir, "ClassesRoot", key.ToLower().Replace("\", "/"), "values.xml")
+        If Not IO.File.Exists(file) Then Return Nothing
+        Return (From v In XElement.Load(file).Elements("value") Where CStr(v.Attribute("name")) = "" Select v.Value).FirstOrDefault()
     End Function
 
     Private Shared Sub Forget()
@@ -99,6 +104,8 @@ Public Class AddFileAssociationTests
         Forget()
         Using k = Registry.ClassesRoot.CreateSubKey(".ubox")
             k.SetValue("", "Other.Program")
+            ' Mono writes registry changes on a timer: flush before the tool's process writes the same key.
+            k.Flush()
         End Using
         Try
             Assert.True(RunTool(Path.Combine(app, "tools", "AddFileAssociation.exe"), "silent", New Dictionary(Of String, String)))

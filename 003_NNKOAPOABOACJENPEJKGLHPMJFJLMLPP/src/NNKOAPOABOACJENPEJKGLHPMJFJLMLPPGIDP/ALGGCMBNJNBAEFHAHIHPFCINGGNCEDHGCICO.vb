@@ -29,7 +29,7 @@ Public Class ALGGCMBNJNBAEFHAHIHPFCINGGNCEDHGCICO
         End Sub
     End Structure
 
-    Private sizedFonts() As Integer
+    Private sizedFonts(15) As Integer
 
     Private visibleLineCount As Integer
     Private lineX As Integer
@@ -39,7 +39,7 @@ Public Class ALGGCMBNJNBAEFHAHIHPFCINGGNCEDHGCICO
         Dim Number As Integer
         Dim Frame As Integer
     End Structure
-    Private lines() As LogLine
+    Private lines(100) As LogLine
     Private lineIndex As Integer
     Private lineCounter As Integer
 
@@ -62,7 +62,7 @@ Public Class ALGGCMBNJNBAEFHAHIHPFCINGGNCEDHGCICO
         Dim DrawColor As Integer
     End Structure
 
-    Private trails() As DebugTrail
+    Private trails(100) As DebugTrail
     Private trailCount As Integer
 
     Private Structure WatchValue
@@ -71,7 +71,7 @@ Public Class ALGGCMBNJNBAEFHAHIHPFCINGGNCEDHGCICO
         Dim Position As TV_2DVECTOR
         Dim DrawColor As Integer
     End Structure
-    Private watches() As WatchValue
+    Private watches(100) As WatchValue
     Private watchCount As Integer
 
     Private watchRow As Integer

@@ -5,7 +5,8 @@ Public Module HPHDGAKNCKJNHLIBKDOBPOPHCFIGONADIDDK
         Dim ms As New IO.MemoryStream
         Dim serializer As New Xml.Serialization.XmlSerializer(value.GetType())
         serializer.Serialize(ms, value)
-        Return ms
+        ' The archive writer takes the stream's whole buffer (GetBuffer), so the buffer holds exactly the entry.
+        Return New IO.MemoryStream(ms.ToArray(), 0, CInt(ms.Length), False, True)
     End Function
 
     ' Bodies, root "objects"
@@ -32,7 +33,8 @@ Public Module HPHDGAKNCKJNHLIBKDOBPOPHCFIGONADIDDK
             New Xml.Linq.XElement("timestep", clock.OJCGMKCHBKEDDMGPAOOGNCEGKBIMNPIACMMH()))
         Dim ms As New IO.MemoryStream
         doc.Save(ms)
-        Return ms
+        ' The archive writer takes the stream's whole buffer (GetBuffer), so the buffer holds exactly the entry.
+        Return New IO.MemoryStream(ms.ToArray(), 0, CInt(ms.Length), False, True)
     End Function
 
     ' Saves the simulation as an archive in the user's folder and lists it with the saved simulations; an empty name takes

@@ -20,6 +20,7 @@ Public Class MainWindow
         form.IHDIIAKDCAIOMACLPHENOGECAODBOGHFBBOD()
         splash.PLEASESTARTLOADING()
         UniverseSandbox.Startup.Initialize()
+        UniverseSandbox.Startup.CreateFrameObjects()
         N.JKCMOBBIGCHNGJNKKPODGOIJPIENIOHOJENC.MEKHCGEDIHNCCIEPBDDEFJMNELAAAHGAHNJG()
         Universe_Sandbox.AA_Globals.AA_Initiate()
     End Sub

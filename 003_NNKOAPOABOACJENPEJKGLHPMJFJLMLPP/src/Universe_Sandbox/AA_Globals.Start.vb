@@ -228,7 +228,13 @@ End Class
 ' The program's subsystems as the start calls them.
 Public NotInheritable Class CoreObj
     Public Shared Sub PrepareSystemSetup()
-        NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.BJKEAMIJEHBJPPMCAHKKIIHPDGHPKEGCIJDA.CheckInstallLocation()
+        ' Mono has no System.Deployment: the check then fails to load, as its own Catch would swallow.
+        Try
+            NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.BJKEAMIJEHBJPPMCAHKKIIHPDGHPKEGCIJDA.CheckInstallLocation()
+        Catch ex As TypeLoadException
+        End Try
+        ' This start counts as one launch in the stored settings (the launch checks read the count).
+        Global.Core.Stats.LaunchCount.SetValue(Global.Core.Stats.LaunchCount.GetValue() + 1)
     End Sub
     Public Shared Sub DoSlowStartStuff()
     End Sub

@@ -1,0 +1,55 @@
+Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
+Imports T = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN
+Imports Z = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.KGEKJNKOCBNLBIBFJAFBENEFLEKJHNJGGMJM
+
+' Issue 5, job 5: the simulation saved as a .ubox archive, checked, read back and extracted, in a
+' temp folder.
+<Collection("Program globals")>
+Public Class ArchiveTests
+    Implements IDisposable
+    Private ReadOnly Folder As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString())
+
+    Public Sub New()
+        IO.Directory.CreateDirectory(Folder)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        IO.Directory.Delete(Folder, True)
+    End Sub
+
+    ' An empty world saves only the main entry; it opens, passes the check and keeps the time step.
+    <Fact> Public Sub SavedSimulationOpensWithItsTimeStep()
+        DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH = New EDJLKJAKJCPLECINMLCDMHGJFGMAIELMFOFC
+        DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG.EGBMHMINDLINNJHFOLJKOCEBHNELKCGPHEMF(0.25)
+        Dim path = IO.Path.Combine(Folder, "a.ubox")
+        Z.DNLHNFNFJDGNNBFDIJIFNEGCINNNGJLBABEG(path)
+        Assert.True(Z.BLIBJOPFEPBNGDIKKMNMIIKOFFBPKPAJJAPO(path))
+        Dim main = Z.JJKKGJDJFPGJMEJBLFAEGJLCHICABBKNLFFE(path, T.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(23994).ToLower())
+        Dim text = New IO.StreamReader(main).ReadToEnd()
+        Assert.Equal(0.25, Xml.XmlConvert.ToDouble(Xml.Linq.XElement.Parse(text).Element("timestep").Value), 12)
+        Assert.Null(Z.JJKKGJDJFPGJMEJBLFAEGJLCHICABBKNLFFE(path, T.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(23924).ToLower()))
+    End Sub
+
+    ' A file that is no archive fails the check.
+    <Fact> Public Sub DamagedArchiveFailsTheCheck()
+        Dim path = IO.Path.Combine(Folder, "b.ubox")
+        IO.File.WriteAllText(path, "not an archive")
+        Assert.False(Z.BLIBJOPFEPBNGDIKKMNMIIKOFFBPKPAJJAPO(path))
+    End Sub
+
+    ' Extraction writes the entries into the target folder but skips names that climb out of it.
+    <Fact> Public Sub ExtractionStaysInsideTheTarget()
+        Dim src = IO.Path.Combine(Folder, "in.txt")
+        IO.File.WriteAllText(src, "x")
+        Dim path = IO.Path.Combine(Folder, "c.zip")
+        Using zip As New Ionic.Zip.ZipFile
+            zip.AddFile(src, "")
+            zip.AddEntry("../out.txt", New Byte() {1})
+            zip.Save(path)
+        End Using
+        Dim target = IO.Path.Combine(Folder, "t")
+        Assert.True(Z.LAIEJPKHJEBMKDPJJCENFIIPLLJPHICBKHHK(path, target))
+        Assert.Equal("x", IO.File.ReadAllText(IO.Path.Combine(target, "in.txt")))
+        Assert.False(IO.File.Exists(IO.Path.Combine(Folder, "out.txt")))
+    End Sub
+End Class
