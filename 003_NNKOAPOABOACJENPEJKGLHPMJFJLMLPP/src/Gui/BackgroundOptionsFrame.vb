@@ -1,3 +1,4 @@
+Imports UiCheckBox = OptionCheckBox
 Namespace Gui
     ''' <summary>
     ''' Options panel for the scene backdrop; its controls mirror Simulation.Background and

@@ -4,7 +4,7 @@ Imports MTV3D65
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Public Class ALGGCMBNJNBAEFHAHIHPFCINGGNCEDHGCICO
 
-    Private screenText As TVScreen2DText
+    Private screenText As New TVScreen2DText
 
     Private logWriter As System.IO.StreamWriter
     Private logFileOpen As Boolean

@@ -20,10 +20,10 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
         ' Matching ignores case, and an empty unit falls into the first case, so a bare number
         ' passes through unscaled.
         Select Case unitText.ToLower()
-            Case "", "ms", "mil", "millisecond", "milliseconds"
+            Case "", "s", "sec", "second", "seconds"
                 result = value
-            Case "s", "sec", "second", "seconds"
-                result = value * 60
+            Case "ms", "mil", "millisecond", "milliseconds"
+                result = value / 1000
             Case "h", "hr", "hour", "hours"
                 result = value * 60 * 60
             Case "d", "day", "days"

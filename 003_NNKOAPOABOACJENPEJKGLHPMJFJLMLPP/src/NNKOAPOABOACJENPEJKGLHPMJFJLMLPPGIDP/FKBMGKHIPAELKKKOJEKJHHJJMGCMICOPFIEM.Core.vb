@@ -23,10 +23,12 @@ Partial Public Class FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM
     Private ODCLFKMICEMMGHDNBBMOELCMFKJBMAFKKFHJ As ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
     Private mLuminosity, mTemperature As Double
 
-    ' A new body starts from the reset state: active, with no physics body, mesh or material.
+    ' A new body starts from the reset state: active, with no physics body or material, and with a
+    ' mesh of its own once the scene exists.
     Public Sub New()
         DFPMECALJFPIKMNOMDKONIENKPDICIIPALIM = New BJOMGKBFMCOJNICCHJBLEPEAMJMEDBIJILHK()
         INODIOKOCILFIDJJNJGKHMHDFFKPJGDGGECP()
+        EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.FDNOKFPPCMNGGFBFKDLDDELMEPALCOGMMELC = NewMeshSlot()
     End Sub
 
     <XmlElement("name")> Public Property Name As String
@@ -50,6 +52,8 @@ Partial Public Class FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM
         End Get
         Set(value As Double)
             EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.IGDACIMLPLIGKMOLMCPILFKECLBOIEBCJBAP = value
+            ' A body with mass attracts the others (KNPBMH… keeps that flag with the mass).
+            KNPBMHAFCHAEIAONMLLODHFFFNEODMJIAPHH()
         End Set
     End Property
 

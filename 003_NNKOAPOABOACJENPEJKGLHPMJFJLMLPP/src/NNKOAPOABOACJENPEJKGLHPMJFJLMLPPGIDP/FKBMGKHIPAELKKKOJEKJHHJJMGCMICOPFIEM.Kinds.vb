@@ -1,13 +1,15 @@
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Partial Public Class FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM
 
-    ' Kind of body (only the enum; the XML keeps the kind as text, see the "type" property).
+    ' Kind of body (only the enum; the XML keeps the kind as text, see the "type" property). The
+    ' first five have the values the star promotion (FKBMGK….8) tests by number: 0-4.
     Public Enum JIHPHLFHEJHHIPBADOFJKBIJKPMOGFCCDDEK
         NONE
-        [DEFAULT]
         PLANET
         STAR
         REMNANT
+        LIGHTSOURCE
+        [DEFAULT]
         BLACKHOLE
         DEBRIS
         PARTICLE
@@ -21,7 +23,6 @@ Partial Public Class FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM
         MONSTER
         HIP
         HUMAN_CHARACTER
-        LIGHTSOURCE
         RED
         BLUE
         AVERAGE

@@ -42,7 +42,23 @@ Public Class Fader
     End Property
 
     Public Sub Update()
+        If pending.HasValue AndAlso Date.Now >= startAt Then
+            If pending.Value = FadeTypes.FadeMode.FadeIn Then FadeIn() Else FadeOut()
+            pending = Nothing
+        End If
         HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL()
+    End Sub
+
+    ' A mode set after SetDelay starts once the delay has passed (checked in Update).
+    Private startAt As Date, pending As FadeTypes.FadeMode?
+    Public Sub SetDelay(ByVal seconds As Single)
+        startAt = Date.Now.AddSeconds(seconds)
+    End Sub
+    Public Sub SetSpeed(ByVal speed As Single)
+        LILLEOPHGHOMGNEIOOIKPNOMBBCAOBBCHIHA(speed)
+    End Sub
+    Public Sub SetMode(ByVal mode As FadeTypes.FadeMode)
+        pending = mode
     End Sub
 
     ' A full fade takes this many seconds.
@@ -50,4 +66,11 @@ Public Class Fader
         ABFJMLNOBMJJPBFEDLJMNLPMNPBGEEMLKJHJ(AKCNDFELLIALOJGDPGJMPGPIDNLFFPDGAGKD.Constant)
         LILLEOPHGHOMGNEIOOIKPNOMBBCAOBBCHIHA(1 / Math.Max(seconds, 0.001))
     End Sub
+End Class
+
+Public Class FadeTypes
+    Public Enum FadeMode
+        FadeIn
+        FadeOut
+    End Enum
 End Class

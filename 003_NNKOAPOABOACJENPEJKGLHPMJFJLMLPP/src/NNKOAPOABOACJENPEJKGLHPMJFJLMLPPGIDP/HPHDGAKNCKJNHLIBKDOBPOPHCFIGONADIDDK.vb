@@ -37,6 +37,38 @@ Public Module HPHDGAKNCKJNHLIBKDOBPOPHCFIGONADIDDK
         Return New IO.MemoryStream(ms.ToArray(), 0, CInt(ms.Length), False, True)
     End Function
 
+    ' Reads a saved simulation back into the world: the current one is cleared, the bodies, dust groups and trails
+    ' entries take its place and the main entry gives the simulated time and time step. A file that is no archive or
+    ' has no readable main entry changes nothing and gives False; a damaged entry is logged and gives False.
+    Public Function LoadSimulation(ByVal path As String) As Boolean
+        If String.IsNullOrEmpty(path) OrElse Not IO.File.Exists(path) OrElse Not KGEKJNKOCBNLBIBFJAFBENEFLEKJHNJGGMJM.BLIBJOPFEPBNGDIKKMNMIIKOFFBPKPAJJAPO(path) Then Return False
+        Dim main As IO.Stream = KGEKJNKOCBNLBIBFJAFBENEFLEKJHNJGGMJM.JJKKGJDJFPGJMEJBLFAEGJLCHICABBKNLFFE(path, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(23994).ToLower())
+        If main Is Nothing Then Return False
+        Dim world As EDJLKJAKJCPLECINMLCDMHGJFGMAIELMFOFC = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH
+        Try
+            Dim doc As Xml.Linq.XElement = Xml.Linq.XElement.Load(main)
+            If DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE IsNot Nothing Then DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.CBJBLJHNPPFEFOPJDAMEBFKEMOGIOEILDEPL()
+            ' The bodies and dust-group lists put what they read into the world themselves (their setters).
+            FromXml(Of LIOBJLMHJPDNOCJKMHDEIOJNEGFHPHOKKEBN)(path, 23924)
+            FromXml(Of OMNAGPCINDKEKNHBLHFMHACAHBNLMIMOBLNO)(path, 23950)
+            Dim trails As KPADIEILOJBJMGCILCPINGJPELIIHLGCOAKA = FromXml(Of KPADIEILOJBJMGCILCPINGJPELIIHLGCOAKA)(path, 23970)
+            If trails IsNot Nothing Then world.INPBOFKDDFOCPCOMONIPMPPPONEKGDPEENPE.GIGPLMDHDBEILFKDNLCLJBEHBCOKPEHOKPJI = trails.GIGPLMDHDBEILFKDNLCLJBEHBCOKPEHOKPJI
+            world.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG.SetSimulationTime(Xml.XmlConvert.ToDouble(doc.Element("time").Value))
+            world.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG.EGBMHMINDLINNJHFOLJKOCEBHNELKCGPHEMF(Xml.XmlConvert.ToDouble(doc.Element("timestep").Value))
+        Catch ex As Exception
+            DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.JKCMOBBIGCHNGJNKKPODGOIJPIENIOHOJENC.LHCFDOMEKBLGPKNLPFFGNHKNFMDDPDMCJKCA(path, ex)
+            Return False
+        End Try
+        Return True
+    End Function
+
+    ' The entry under the name the save gives it (string key), read as T; Nothing when the archive lacks it.
+    Private Function FromXml(Of T)(ByVal path As String, ByVal key As Integer) As T
+        Dim entry As IO.Stream = KGEKJNKOCBNLBIBFJAFBENEFLEKJHNJGGMJM.JJKKGJDJFPGJMEJBLFAEGJLCHICABBKNLFFE(path, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(key).ToLower())
+        If entry Is Nothing Then Return Nothing
+        Return CType(New Xml.Serialization.XmlSerializer(GetType(T)).Deserialize(entry), T)
+    End Function
+
     ' Saves the simulation as an archive in the user's folder and lists it with the saved simulations; an empty name takes
     ' the default name the save window offers.
     Public Sub FCKIFCEPFBIFEKINIIGIEHLEGDKONOFFKELJ(ByVal name As String)

@@ -1,6 +1,7 @@
-' The modal waiting screen HELHDB… opens (ShowWaitingScreen); the user closes it.
+' The modal window HELHDB… opens (ShowWaitingScreen) when the feedback button or the report commands set their
+' request flag: the bug/feedback report dialog (its screenshot mode reads the flag the screenshot-report command sets).
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     Public Class KJCJJEOJKICPNHMHFOJEGGDGJBHPPIPLIJOC
-        Inherits System.Windows.Forms.Form
+        Inherits DialogReportBug
     End Class
 End Namespace

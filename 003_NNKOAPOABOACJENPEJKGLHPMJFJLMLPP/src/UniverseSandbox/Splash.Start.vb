@@ -9,10 +9,11 @@ Public Class MainWindow
     Private ReadOnly form As NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.OMOJKODOEHLHKOPGIABGPEJDEEIKMEOEKBFL
 
     Public Sub New(ByVal splash As UniverseSandbox.Splash)
+        ' Known to the splash from the start, so its clean-up after a failed start finds the window.
+        splash.mainWindow = Me
         N.JKCMOBBIGCHNGJNKKPODGOIJPIENIOHOJENC = New NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.ALGGCMBNJNBAEFHAHIHPFCINGGNCEDHGCICO
         N.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG = New NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.LLCJNCBMJPABPBGKBGOBIIEDDGBFKOCOAKIM
         N.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH = New NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.EJELFGOOGJJEOEOJJNDPNJFKNNAJHDBLANEH
-        N.JKCMOBBIGCHNGJNKKPODGOIJPIENIOHOJENC.BCBIHIHODAGIOAJHLNCGJKIMHAFMIHHBMAIM()
         form = New NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.OMOJKODOEHLHKOPGIABGPEJDEEIKMEOEKBFL
         N.KKADOLAACAHBKEHDPICHCFDDAPKGBEIIPFPF = form
         form.OBEGJODEOEDABHGMMJNGDFOPNHIMAGHGHEOF()
@@ -20,18 +21,20 @@ Public Class MainWindow
         form.IHDIIAKDCAIOMACLPHENOGECAODBOGHFBBOD()
         splash.PLEASESTARTLOADING()
         UniverseSandbox.Startup.Initialize()
+        ' The log file opens with the system and graphics-device summary, so once the engine has its device info.
+        N.JKCMOBBIGCHNGJNKKPODGOIJPIENIOHOJENC.BCBIHIHODAGIOAJHLNCGJKIMHAFMIHHBMAIM()
         UniverseSandbox.Startup.CreateFrameObjects()
         N.JKCMOBBIGCHNGJNKKPODGOIJPIENIOHOJENC.MEKHCGEDIHNCCIEPBDDEFJMNELAAAHGAHNJG()
         Universe_Sandbox.AA_Globals.AA_Initiate()
     End Sub
 
     Public Sub Dispose()
-        form.Dispose()
+        If form IsNot Nothing Then form.Dispose()
     End Sub
 
     Public ReadOnly Property Disposing As Boolean
         Get
-            Return form.Disposing
+            Return form IsNot Nothing AndAlso form.Disposing
         End Get
     End Property
 
@@ -243,7 +246,7 @@ End Class
 Namespace UniverseSandbox
 Partial Public Class Splash
     ' The main window the splash made; the game runs while it is being made.
-    Private mainWindow As Global.MainWindow
+    Friend mainWindow As Global.MainWindow
     Private loadStarted As Boolean
     Private Shared instanceLock As IO.FileStream
 

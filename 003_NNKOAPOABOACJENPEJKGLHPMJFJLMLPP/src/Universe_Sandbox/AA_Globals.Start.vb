@@ -36,9 +36,10 @@ Partial Public Module AA_Globals
         N.IHOJHCMPGACPJIJOMMHMGNPMDPONDJBLBDJP.RenderToScreen()
     End Sub
 
-    ' The program's per-frame step: input, simulation, camera, interface and drawing.
+    ' The program's per-frame step (input, simulation, camera, interface), then its renderer's frame draw.
     Public Sub MainDrawing()
         NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.BJKEAMIJEHBJPPMCAHKKIIHPDGHPKEGCIJDA.HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL()
+        N.GHBFMIIMPKECLMBGEPEPJHDJGHGELACOHDAA.AMMNBEDKLIOIPEGHKFEJIPMKNEIFHDIGEKFG()
     End Sub
 
     Public Sub StopEngines()
@@ -183,12 +184,15 @@ Public NotInheritable Class Perf
     Public Shared Function Elapsed(ByVal name As String) As Double
         Return If(started.ContainsKey(name), started(name).Elapsed.TotalSeconds, 0)
     End Function
-    ' Counts the frames since the last Reset.
+    ' Counts the frames since the last Reset, on the program's frame clock too (its tick advances the
+    ' frame count and the running time; simulation time only while not paused).
     Public Shared Sub Update(ByVal time As Double)
         Frames += 1
+        If N.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG IsNot Nothing Then N.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG.HMIOMHGNDGKPODFCOIDKHDNCBOCCOHCJBGKP(False)
     End Sub
     Public Shared Sub Reset()
         Frames = 0
+        If N.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG IsNot Nothing Then N.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG.JCGNFPGFIEFGDDBBMIAJGKBDHNILLLAPGLKH()
     End Sub
 End Class
 

@@ -1,0 +1,182 @@
+' The object-properties tab's parts and its sections under the names the tab calls: the tab makes its list,
+' scroll box, summary, sections, preview camera and buttons; each section takes the selected body under its
+' own index name and fills its texts under its own name. Six sections the tab names exist nowhere else:
+' written from the tab's calls, they are empty sections that keep the body index.
+Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
+    Partial Public Class ObjectPropertiesTab
+        Public Sub New()
+            tabList = New LICPMIOIGJEGKBBNDEIKNHDMMHPNMMBMIBEO
+            Box = New LCKNEABAJAOFFODPDEFNIDMFICMFMNJMELKA
+            InnerFrame = New Squid.Frame
+            SummaryPanel = New IGOIPAKAAKEDJIMJCCLOJKBNDKLKNBPOPMPD
+            MessageLabel = New Squid.Label
+            Section1 = New PMPALGKIFJLIKJHBOEGJJNDFCAKOHNENEGJL : Section2 = New FFEPAJDHPPBJDAFBPDDJBNDIMIILNAGJHEKJ
+            Section3 = New BMBMHLFOEMLCMJDBJJALMEKNPNAOJHECGPNA : Section4 = New DBOANKLKILIAACLMNNKHJCANJMDCLBGNGLPL
+            Section5 = New JEBOKCOKNOEDEHIHIBCGCFKELKDPHEHOFFNH : Section6 = New PEAOHHNJDBPONKNOAOEODAIDHCHENDGENIJN
+            Section7 = New PELDNJIGLMHEFBMIFAHNGJGBDEDAECAMIGIK : Section8 = New AGHFAMLDAMEHOOLEHBICFBHNHCMAEBOGKLJB
+            Section9 = New EHKNOIABAPFNNNAELJDJEKEJMOOINKPKIKIH : Section10 = New BBFOLNKPDEEFPLJFIADDHJNDGFLEEJEGMGJM
+            Section11 = New PGEFNNPELHAAKOIEEBBBCDHGNMDLBKCOBCLK : Section12 = New CBIEGJFEDGFOOGLFAGOLFFHFECIHJEJPAJOJ
+            Section13 = New LPFADPBLOAPAOEGHOLGKGAKMHMKEBAPKKLCK : Section14 = New EFEGLGEFODIJNHEMHAAEDBONNGAFGBNGKNII
+            Section15 = New EIGIDBCEKMEENOPLEGNJNLELLALAHDONHAAE : Section16 = New HAKIJDNJEOOCCFLFKDGEHKOFHELNIANLDJAC
+            Section17 = New PNEKCOFHBMFLOJKDPNNMGBEHFPBLNGPMAKNO : Section18 = New BGMIBHLNCCFKOHFBBKIOPMDOCBIECDANCJDE
+            Section19 = New MLHFEMLLOFBDNLACGAAGNPAOLDIJPCMBMGDC
+            PreviewCamera = New OMCONGOHIPIOMMJMMAKGLBKOMENHMOIBPNJM
+            Close = New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+            txtName = New AMPKMLPGGAGIIPLDNCMHDBNKNGNHDNONLLPL
+            InnerFrame.Controls.Add(Box)
+            For Each c As Squid.Control In {tabList, SummaryPanel, InnerFrame, MessageLabel, Close, txtName}
+                Controls.Add(c)
+            Next
+            For Each s As Squid.Control In {SummaryPanel, Section1, Section2, Section3, Section4, Section5, Section6, Section7, Section8, Section9, Section10, Section11, Section12, Section13, Section14, Section15, Section16, Section17, Section18, Section19}
+                MakeParts(s)
+            Next
+        End Sub
+
+        ' The sections' designer parts are missing: each control a section declares and has not made is made
+        ' here (with its constructor's defaults, or its field's name as the key), and stacked under the others.
+        Private Shared Sub MakeParts(ByVal section As Squid.Control)
+            Const Flags = Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.DeclaredOnly
+            Dim y = 0
+            Dim t = section.GetType()
+            Do While GetType(BOPDHNKLHBKDFODMOLGPAHNJPLICANGOAPAI).IsAssignableFrom(t) OrElse t Is GetType(IGOIPAKAAKEDJIMJCCLOJKBNDKLKNBPOPMPD)
+                For Each f In t.GetFields(Flags)
+                    If Not GetType(Squid.Control).IsAssignableFrom(f.FieldType) OrElse f.FieldType.IsAbstract OrElse f.GetValue(section) IsNot Nothing Then Continue For
+                    Dim name = f.Name.TrimStart("_"c)
+                    Dim k = f.FieldType.GetConstructors().OrderBy(Function(x) x.GetParameters().Length).First()
+                    Dim c = CType(k.Invoke(k.GetParameters().Select(Function(a) If(a.IsOptional, a.DefaultValue, CObj(name))).ToArray()), Squid.Control)
+                    Dim p = t.GetProperty(name, Flags)
+                    If p IsNot Nothing AndAlso p.CanWrite Then p.SetValue(section, c) Else f.SetValue(section, c)
+                    c.Position = New Squid.Point(0, y)
+                    y += c.Size.y + 5
+                    section.Controls.Add(c)
+                Next
+                t = t.BaseType
+            Loop
+        End Sub
+    End Class
+
+    ' The selection as the tab asks it: is a body selected, is it a body that exists, deselect.
+    Partial Public Class SelectionList
+        Public Function DGPLOEEJFPBABLPEDAKOANIDFKADLHIFKMCB() As Boolean
+            Return BNHLGPADGCAJMNGOHOPDKBGDPMJIDAPHBAIH()
+        End Function
+        Public Function FCGAJPOFGIMCEAPPGCPEFMIFLJAHCGAOPBDH() As Boolean
+            Return DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.HBOODJEEFLMCJLCNPDFDJGDFANOOBCMCABEM(IDJPLBGEDOIFJEMFAKDHDPACFCEIACLPDJBB())
+        End Function
+        Public Sub MDJLLOJEDJOLIOMMGLNFEBPNGLKPBFHPPDMO()
+            JNBEPEOHGDJJGFNIEBIKMOGMAIHIBILINANA()
+        End Sub
+    End Class
+
+    ' The six sections that exist only as the tab's fields.
+    Public Class BodySection
+        Inherits BOPDHNKLHBKDFODMOLGPAHNJPLICANGOAPAI
+        Protected BodyIndex As Integer
+        Public Sub AFKADEHOMOCBLAKLMNNJLILLCPGPNPDLKGKM(ByVal index As Integer)
+            BodyIndex = index
+        End Sub
+        Public Sub JCNLHECKPJDEEKGOHOIEPLHNHDIDGEHBKLAC()
+        End Sub
+        Public Sub FCCCOKJJPAIPAPAGNGNBMOKPADCGKHNIGMME()
+        End Sub
+    End Class
+    Public Class FFEPAJDHPPBJDAFBPDDJBNDIMIILNAGJHEKJ : Inherits BodySection : End Class
+    Public Class JEBOKCOKNOEDEHIHIBCGCFKELKDPHEHOFFNH : Inherits BodySection : End Class
+    Public Class AGHFAMLDAMEHOOLEHBICFBHNHCMAEBOGKLJB : Inherits BodySection : End Class
+    Public Class EFEGLGEFODIJNHEMHAAEDBONNGAFGBNGKNII : Inherits BodySection : End Class
+    Public Class HAKIJDNJEOOCCFLFKDGEHKOFHELNIANLDJAC : Inherits BodySection : End Class
+    Public Class PNEKCOFHBMFLOJKDPNNMGBEHFPBLNGPMAKNO : Inherits BodySection : End Class
+
+    Partial Public Class PMPALGKIFJLIKJHBOEGJJNDFCAKOHNENEGJL
+        Public Sub AFKADEHOMOCBLAKLMNNJLILLCPGPNPDLKGKM(ByVal index As Integer)
+            BodyIndex = index
+        End Sub
+        Public Sub JCNLHECKPJDEEKGOHOIEPLHNHDIDGEHBKLAC()
+            SetupUI()
+        End Sub
+    End Class
+
+    Partial Public Class BBFOLNKPDEEFPLJFIADDHJNDGFLEEJEGMGJM
+        Public Sub AFKADEHOMOCBLAKLMNNJLILLCPGPNPDLKGKM(ByVal index As Integer)
+            Me.Index = index
+        End Sub
+    End Class
+
+    Partial Public Class PGEFNNPELHAAKOIEEBBBCDHGNMDLBKCOBCLK
+        Public Sub AFKADEHOMOCBLAKLMNNJLILLCPGPNPDLKGKM(ByVal index As Integer)
+            ObjectIndex = index
+        End Sub
+    End Class
+
+    Partial Public Class LPFADPBLOAPAOEGHOLGKGAKMHMKEBAPKKLCK
+        Public Sub AFKADEHOMOCBLAKLMNNJLILLCPGPNPDLKGKM(ByVal index As Integer)
+            BodyIndex = index
+        End Sub
+    End Class
+
+    Partial Public Class EIGIDBCEKMEENOPLEGNJNLELLALAHDONHAAE
+        Public Sub AFKADEHOMOCBLAKLMNNJLILLCPGPNPDLKGKM(ByVal index As Integer)
+            BodyIndex = index
+        End Sub
+        Public Sub FCCCOKJJPAIPAPAGNGNBMOKPADCGKHNIGMME()
+            SetupControls()
+        End Sub
+        Public Sub CMJAMPIAHKGJIGFJHOFPAAMNMAJAGIFPEPLG()
+            ResetSystem()
+        End Sub
+    End Class
+
+    Partial Public Class BGMIBHLNCCFKOHFBBKIOPMDOCBIECDANCJDE
+        Public Sub AFKADEHOMOCBLAKLMNNJLILLCPGPNPDLKGKM(ByVal index As Integer)
+            VectorIndex = index
+        End Sub
+        Public Sub FCCCOKJJPAIPAPAGNGNBMOKPADCGKHNIGMME()
+            SetTexts()
+        End Sub
+    End Class
+
+    Partial Public Class MLHFEMLLOFBDNLACGAAGNPAOLDIJPCMBMGDC
+        Public Sub JCNLHECKPJDEEKGOHOIEPLHNHDIDGEHBKLAC()
+            LoadTypeList()
+        End Sub
+    End Class
+
+    Partial Public Class DBOANKLKILIAACLMNNKHJCANJMDCLBGNGLPL
+        Public Sub AFKADEHOMOCBLAKLMNNJLILLCPGPNPDLKGKM(ByVal index As Integer)
+            ObjectNum = index
+        End Sub
+        Public Sub FCCCOKJJPAIPAPAGNGNBMOKPADCGKHNIGMME()
+            LoadTexts()
+        End Sub
+    End Class
+
+    Partial Public Class PEAOHHNJDBPONKNOAOEODAIDHCHENDGENIJN
+        Public Sub AFKADEHOMOCBLAKLMNNJLILLCPGPNPDLKGKM(ByVal index As Integer)
+            Me.Index = index
+        End Sub
+        Public Sub FCCCOKJJPAIPAPAGNGNBMOKPADCGKHNIGMME()
+            InitializeUI()
+        End Sub
+    End Class
+
+    Partial Public Class PELDNJIGLMHEFBMIFAHNGJGBDEDAECAMIGIK
+        Public Sub AFKADEHOMOCBLAKLMNNJLILLCPGPNPDLKGKM(ByVal index As Integer)
+            BodyIndex = index
+        End Sub
+    End Class
+
+    Partial Public Class EHKNOIABAPFNNNAELJDJEKEJMOOINKPKIKIH
+        Public Sub AFKADEHOMOCBLAKLMNNJLILLCPGPNPDLKGKM(ByVal index As Integer)
+            BodyIndex = index
+        End Sub
+        Public Sub JCNLHECKPJDEEKGOHOIEPLHNHDIDGEHBKLAC()
+            InitializeTexts()
+        End Sub
+    End Class
+
+    Partial Public Class IGOIPAKAAKEDJIMJCCLOJKBNDKLKNBPOPMPD
+        Public Sub AFKADEHOMOCBLAKLMNNJLILLCPGPNPDLKGKM(ByVal index As Integer)
+            IDJPLBGEDOIFJEMFAKDHDPACFCEIACLPDJBB = index
+        End Sub
+    End Class
+End Namespace

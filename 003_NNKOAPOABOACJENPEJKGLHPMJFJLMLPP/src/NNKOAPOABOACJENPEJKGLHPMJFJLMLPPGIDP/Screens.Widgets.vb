@@ -1,0 +1,21 @@
+' The parts of the program's labelled check box (IGMOBL…: its label and check button) and number box
+' (AMPKML…: its text box), which nothing else makes: made when the control is, as the panels expect.
+Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
+    Partial Public Class IGMOBLMPOBAIAOPGECMPPDGPPEGCONOJPNMO
+        Protected Overrides Sub Initialize()
+            MyBase.Initialize()
+            _Label = New Squid.Label With {.Position = New Squid.Point(20, 0)}
+            _CheckBox = New GLOPAFJECAFBGCEOEMBLJBDAMMJDNNAKHPOK With {.Size = New Squid.Point(20, 20)}
+            Controls.Add(_Label)
+            Controls.Add(_CheckBox)
+        End Sub
+    End Class
+
+    Partial Public Class AMPKMLPGGAGIIPLDNCMHDBNKNGNHDNONLLPL
+        Protected Overrides Sub Initialize()
+            MyBase.Initialize()
+            _TextBOX = New Squid.TextBox
+            Controls.Add(_TextBOX)
+        End Sub
+    End Class
+End Namespace
