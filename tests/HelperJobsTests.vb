@@ -173,13 +173,23 @@ Public Class HelperJobsTests
         Assert.Equal(10.0, DAEMBNDJFHNAKMJAKFGGELDNNEAECCPGKLON.PMPLALKOCKFJPKABFJOFLGEBLDAOGPPEFPGG(New V(100, 0, 0), 3, New V(0, 0, 0), 1000), 9)
     End Sub
 
-    ' The callback queue hands out the newest entry first and starts its numbering over when reset.
+    ' The callback queue hands the newest queued event on first (to the object it names) and numbers anew when reset.
     <Fact> Public Sub CallbackQueueNewestFirstAndReset()
-        Dim q As New CallbackQueue
-        Assert.Equal(1UL, q.CreateEntry().ID)
-        Assert.Equal(2UL, q.CreateEntry().ID)
-        q.Reset()
-        Assert.Equal(1UL, q.CreateEntry().ID)
+        Dim saved = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO
+        DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO = {New FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM, New FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM}
+        Try
+            Dim q As New CallbackQueue, body = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(1)
+            q.AddCallback(1, New V(1, 0, 0))
+            q.AddCallback(1, New V(2, 0, 0))
+            q.ProcessNext()
+            Assert.Equal(2.0, body.KLDOPPGCACAPHNEAAEJNLJGALKEGLCLABGEI.X)
+            q.ProcessNext()
+            Assert.Equal(1.0, body.KLDOPPGCACAPHNEAAEJNLJGALKEGLCLABGEI.X)
+            q.Reset()
+            Assert.Equal(1UL, q.CreateEntry().ID)
+        Finally
+            DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO = saved
+        End Try
     End Sub
 
     Private Shared Sub Near(expected As Double(), actual As Double())

@@ -48,20 +48,28 @@ Public Class ReportsTests
     End Sub
 
     ' Clicks a button of a form the way a user does, answering (closing) each message window the program
-    ' opens meanwhile and keeping its title.
+    ' opens meanwhile, once it is up, and keeping its title.
     Private Sub ClickAnswering(ByVal form As Form, ByVal button As String)
         Dim t As New Timer With {.Interval = 200}
-        AddHandler t.Tick, Sub()
-                               For Each f In Application.OpenForms.Cast(Of Form)().ToArray()
-                                   If f IsNot form AndAlso f.Modal Then
-                                       Answered.Add(f.Text)
-                                       f.Close()
-                                   End If
-                               Next
-                           End Sub
+        AddHandler t.Tick, Sub() AnswerMessages(form)
         t.Start()
         CType(form.Controls.Find(button, True)(0), Button).PerformClick()
         t.Dispose()
+        ' Mono gives the owner back its input after a closed message box a little later.
+        For i = 1 To 20
+            If form.Enabled Then Exit For
+            Application.DoEvents() : Threading.Thread.Sleep(50)
+        Next
+    End Sub
+
+    Private ReadOnly Seen As New HashSet(Of Form)
+    Private Sub AnswerMessages(ByVal owner As Form)
+        For Each f In Application.OpenForms.Cast(Of Form)().ToArray()
+            If f Is owner OrElse Not f.Modal OrElse f.InvokeRequired OrElse Not f.Visible Then Continue For
+            If Seen.Add(f) Then Continue For
+            Answered.Add(f.Text)
+            f.Close()
+        Next
     End Sub
 
     Private Shared Sub Type(ByVal form As Form, ByVal box As String, ByVal text As String)
@@ -94,11 +102,7 @@ Public Class ReportsTests
         Globals.Settings.UserEmail.SetValue("old@localhost")
         Dim result As UniverseSandbox.ErrorReporter.SendResult
         Dim t As New Timer With {.Interval = 200}
-        AddHandler t.Tick, Sub()
-                               For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToArray()
-                                   f.Close()
-                               Next
-                           End Sub
+        AddHandler t.Tick, Sub() AnswerMessages(Nothing)
         t.Start()
         result = UniverseSandbox.ErrorReporter.SendReport("feedback", "text", "", False, "", False)
         t.Dispose()

@@ -26,6 +26,7 @@ Public Class StartTests
         Window.Dispose()
         G.KKADOLAACAHBKEHDPICHCFDDAPKGBEIIPFPF = Nothing
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Nothing)
+        Squid.GUI.Renderer = Nothing
         IO.Directory.Delete(Folder, True)
     End Sub
 
@@ -116,5 +117,62 @@ Public Class StartTests
         Universe_Sandbox.S.Load()
         Assert.StartsWith(Folder, Universe_Sandbox.S.FilePath)
         Assert.Equal(expected, Core.Stats.LaunchCount.GetValue())
+    End Sub
+    ' The interface as the start builds and shows it (Startup.Initialize's GUI set-up and first page,
+    ' CreateFrameObjects' manager), with the screen, camera controller and input the frame step reads.
+    Private Shared Function ShownInterface(Optional show As Boolean = True) As HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD
+        G.HEAJJCCJFMPCLBIHIPICDFGGGCCHEPBOFDMD = New KBDFODBNBHKMOOFDJNCAFGPJADHDECOOLCJI
+        G.DBHIBOLICFMDDAMBCDFNFFJIDINHCDPPNLAB = New PNBNJKEJCEOJDFFDIMEAPCGHIPFNBJJBBGNB
+        AppState.Controllers.Attach(IntPtr.Zero)
+        AppState.TextureFactory = New MTV3D65.TVTextureFactory
+        Dim gui As New GuiManager
+        gui.Initialize()
+        G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.Initialize()
+        gui.Open("first")
+        If show Then gui.Show()
+        ' The frame clock's first tick: the browser view paints nothing before frame 1.
+        G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH = New EDJLKJAKJCPLECINMLCDMHGJFGMAIELMFOFC
+        G.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG.HMIOMHGNDGKPODFCOIDKHDNCBOCCOHCJBGKP(True)
+        Return G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK
+    End Function
+
+    ' Job: the shown interface's first frame paints the browser view's first frame, which marks the
+    ' interface ready; only then does the load step carry out a queued file (it leaves the request
+    ' pending before).
+    <Fact> Public Sub FirstInterfaceFrameLetsTheQueuedFileLoad()
+        Dim ui = ShownInterface()
+        Dim flags = G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH
+        flags.HKFGPIILPAEFNFEPJGHICAMGFOLKIBLAIMPJ = True
+        BJKEAMIJEHBJPPMCAHKKIIHPDGHPKEGCIJDA.HKFGPIILPAEFNFEPJGHICAMGFOLKIBLAIMPJ(False)
+        Assert.True(flags.HKFGPIILPAEFNFEPJGHICAMGFOLKIBLAIMPJ)
+        Assert.False(flags.AOOIMFKEODNICAFAFEAJJNIOJDOFNIPKPHJD)
+        ui.HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL()
+        Assert.True(flags.AOOIMFKEODNICAFAFEAJJNIOJDOFNIPKPHJD)
+    End Sub
+
+    ' Until the interface is shown, the frame step leaves the GUI alone: no page is painted and the
+    ' start is not marked ready.
+    <Fact> Public Sub InterfaceNotShownIsNotUpdated()
+        Dim ui = ShownInterface(False)
+        ui.HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL()
+        Assert.False(G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.AOOIMFKEODNICAFAFEAJJNIOJDOFNIPKPHJD)
+        Assert.Null(ui.UIClsInstance.HotControl)
+    End Sub
+
+    ' Job: a press of the mouse, as the input step read it, goes through the frame step's feed to the GUI:
+    ' the control under the pointer (a window's button in the top-left corner) takes the press and the focus.
+    <Fact> Public Sub MousePressReachesTheGui()
+        Dim ui = ShownInterface()
+        Dim desk = ui.UIClsInstance
+        Dim read As New JDPPLEBMOKDHBAJLGMOLKMMFKKGKAAKMMAIK With {.HDHLLGEMDMDKPOHBAHACMCMDEEJNPGPMKGLM = New MTV3D65.TV_3DVECTOR(5, 5, 0), .AOFDPOENMKHDAAECCDHPNCFLEIHGKJMHNFFH = True}
+        GetType(JKLBIHABODDCIMOECLPEKCFGPDJKMDFHMEGL).GetField("AKDPLNFIEAKFCBEAMHHJCLLHPFEGMMAHHBLL", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(G.DDCIBICOAKGGABNJMCMJGPJDHJHIIPIMLFNK, read)
+        ' The input step's first frame only sets its baseline (pointer at the corner, no button); the press comes next.
+        ui.HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL()
+        Dim button = Assert.IsType(Of KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI)(desk.HotControl)
+        Dim pressed = False
+        AddHandler button.OnMouseDown, Sub(c As Squid.Control) pressed = True
+        ui.HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL()
+        Assert.True(pressed)
+        Assert.Same(button, desk.FocusedControl)
     End Sub
 End Class

@@ -117,7 +117,7 @@ Public Class ViewJobsTests
         If N.BKMNBCKKAEIILNHMCKJFEANLEDPDKAPGBDPN Is Nothing Then N.BKMNBCKKAEIILNHMCKJFEANLEDPDKAPGBDPN = New MTV3D65.TVScreen2DText
         If N.FDGOLEHIEGDKFCELEEJLJJBKJGKMFPGLANBO Is Nothing Then N.FDGOLEHIEGDKFCELEEJLJJBKJGKMFPGLANBO = New MTV3D65.TVTextureFactory
         Dim dir = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.Util.GetUIPath(), name = "font" & Guid.NewGuid().ToString("N")
-        Directory.CreateDirectory(dir)
+        Directory.CreateDirectory(Path.GetDirectoryName(dir & name))
         Dim entry = "<entry><x1>0</x1><x2>0.5</x2><y1>0</y1><y2>1</y2><asciicode>{0}</asciicode></entry>"
         IO.File.WriteAllText(dir & name & ".xml", "<font>" & String.Format(entry, 65) & String.Format(entry, 66) & "</font>")
         Using b As New Bitmap(8, 8)
@@ -168,5 +168,13 @@ Public Class ViewJobsTests
         N.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG.HMIOMHGNDGKPODFCOIDKHDNCBOCCOHCJBGKP(True)
         input.EKDNCPHMFAAONCIAGIGDIMDFLJFFLNPOFOMA(key, 0, 0)
         Assert.False(key.CCJMHHGDLFGGPHPMBIINMOIODNDFJIAFOFGJ)
+    End Sub
+
+    ' The Wii remote: with none to be found, the input start leaves it unconnected and its light calls do nothing.
+    <Fact> Public Sub WiiRemoteStaysUnconnectedWhenNoneIsFound()
+        Dim remote As New DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.WiiRemote
+        remote.HIMLIMOONEBLOEKKJELHJBKPIEINLCIKDABI()
+        Assert.False(remote.Connected)
+        remote.KLKIACGOMPMHNIOMHKDEBLOFCPDDNPKJGFDB(True, True, False, False)
     End Sub
 End Class

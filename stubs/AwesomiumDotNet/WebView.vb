@@ -1,6 +1,7 @@
 ' Stand-in for the AwesomiumDotNet embedded web browser, written from the program's calls. The web
-' view keeps the URL, size and focus set on it and loads nothing: no page
-' is fetched or drawn, so it never becomes dirty, raises no events and scripts have no result.
+' view keeps the URL, size and focus set on it and loads nothing: no page is fetched, no events are raised
+' and scripts have no result. A new view, and a view after a load, has one (blank) frame to paint: it is
+' dirty until the program renders it.
 Namespace AwesomiumDotNet
     Public Enum LogLevel
         None
@@ -66,32 +67,35 @@ Namespace AwesomiumDotNet
         Public ReadOnly Property IsTransparent As Boolean
         Public ReadOnly Property Url As String = ""
         Public ReadOnly Property HasFocus As Boolean
+        Private dirty As Boolean = True
 
         Friend Sub New(width As Integer, height As Integer, isTransparent As Boolean)
             _Width = width : _Height = height : _IsTransparent = isTransparent
         End Sub
 
         Public Function IsDirty() As Boolean
-            Return False
+            Return dirty
         End Function
         Public Sub Resize(width As Integer, height As Integer)
             _Width = width : _Height = height
         End Sub
         Public Sub LoadUrl(url As String)
-            _Url = url
+            _Url = url : dirty = True
         End Sub
         Public Sub LoadFile(file As String)
-            _Url = file
+            _Url = file : dirty = True
         End Sub
         Public Sub LoadHtml(html As String)
+            dirty = True
         End Sub
         Public Sub ExecuteJavaScript(script As String)
         End Sub
         Public Function ExecuteJavaScriptWithResult(script As String) As FutureJSValue
             Return New FutureJSValue()
         End Function
-        ' Nothing was ever drawn, so the destination buffer is left as it is.
+        ' Nothing was loaded, so the destination buffer is left as it is; the frame counts as painted.
         Public Sub Render(destination As IntPtr, destRowSpan As Integer, destDepth As Integer)
+            dirty = False
         End Sub
         Public Sub InjectMouseMove(x As Integer, y As Integer)
         End Sub

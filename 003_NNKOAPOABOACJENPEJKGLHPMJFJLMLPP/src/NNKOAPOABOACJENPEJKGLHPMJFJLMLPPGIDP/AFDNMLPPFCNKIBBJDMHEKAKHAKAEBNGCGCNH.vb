@@ -66,13 +66,13 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     End Class
 
     Partial Public Class DCEANKILNBIKHMEHFPCFCJDMNJPCNMHPOGAA
-        ' The kinds of layer a body can carry.
+        ' The kinds of layer a body can carry. The body code adds and reads the clouds layer as kind 4.
         Public Enum LHLHLLJEDPBOHHPPFIFJAMFHEPEMMEONCNPB
             Ground
             Water
-            Clouds
             Atmosphere
             Sun
+            Clouds
             Sunlit
             LIGHT
             Moon

@@ -34,9 +34,11 @@ End Module
 Public Class IBKDHJKDDOGADODLEFFHPIAOAKGLCECDDABP : Inherits FCGKDFPCBELMDHKFEIPHIIHLLHFEMCIGMACN : End Class
 
 Partial Public Module BJKEAMIJEHBJPPMCAHKKIIHPDGHPKEGCIJDA
-    ' A step of the per-frame pass between the start-dialog request and the path editor. No caller, name or
-    ' file beside it tells what work it did, so it does none here.
+    ' The per-frame input step after the input update: the input module's hot-keys, then Escape and the held
+    ' mouse button for the drag tool (both built, with no other caller).
     Public Sub BGOHJGHNIAIOOFHMBGMELLKIIKIFFENAIKAC()
+        MLBDNIAGLAIFKFBJJGDDMPALIDHNKEJLGNKF.PINKHKDPCICHGBICPHLCCBAOFDFEEJCBLNLD()
+        MLBDNIAGLAIFKFBJJGDDMPALIDHNKEJLGNKF.MDCAJOCPDOJCADDMPNABIFOOPCJEKEPGOLCG(False, False, False, False)
     End Sub
 
     ' Another copy of the program is running: its window (found by the program's title) is brought to the front.

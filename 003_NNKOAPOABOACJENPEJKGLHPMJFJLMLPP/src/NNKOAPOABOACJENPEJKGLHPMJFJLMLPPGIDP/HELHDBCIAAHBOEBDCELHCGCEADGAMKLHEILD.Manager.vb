@@ -103,8 +103,17 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             SyncDocumentationFocus(changePage, page, forceOpen, restoreFocus, resetFocus, resetToDefaultTab)
         End Sub
 
+        ' The frame step, then, once the interface is shown, the GUI's own: the browser panels (their pages copied
+        ' into their textures), the open windows and the desktop (input routing and layout, on the input UpdateFrame fed in).
         Public Sub HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL()
             UpdateFrame()
+            If Not DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.KLAHABONAMPIFOHDOPNKLDIJBPLOKDFIEIMB Then Return
+            For Each panel In {UIClsInstance.NAIAEPKANFBGILDEPPEDLNDLGPAKKBFLJENL, UIClsInstance.AEIFACIAEIOJDKNJFJAEBBFDNFPEFHGMBEPK}
+                panel.LMLLJFFHEPIBGAFPHKDPPDDNBCEIPEHHFPKK()
+                panel.MGFHPBDGKPBOCJBEINBJBPJPHLPFHDEDNDCD()
+            Next
+            UIClsInstance.LMLLJFFHEPIBGAFPHKDPPDDNBCEIPEHHFPKK()
+            UIClsInstance.Update()
         End Sub
 
         ' The pointer tool; choosing one puts the cursor back to normal.
@@ -223,8 +232,10 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             PanelTargetX = targetX
         End Sub
 
+        ' The 2D pass: the manager's page draw, then the GUI through the Squid renderer.
         Public Sub AJLGMPFBIOCLBCGECFGBIIGPLCAPDBPGPHLI()
             DrawUI()
+            If DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.KLAHABONAMPIFOHDOPNKLDIJBPLOKDFIEIMB Then UIClsInstance.Draw()
         End Sub
     End Class
 
@@ -329,8 +340,9 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             warning.Text = text
         End Sub
 
-        ' Lays the lines out along the bottom after a resize.
+        ' After a resize the desktop takes the screen's size and lays the lines out along its bottom.
         Public Sub GODEFENKOOHGNDCEKMMBLNLIFNEBDAODGBDI()
+            Size = New Squid.Point(DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HEAJJCCJFMPCLBIHIPICDFGGGCCHEPBOFDMD.NDKGOJIOAAJIAHJMFFFNPNAJFAMDIBIFHCIB(), DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HEAJJCCJFMPCLBIHIPICDFGGGCCHEPBOFDMD.NLELMFFFFJIJDFEIKCHOCKKLLONHHICCCMPD())
             status.Size = New Squid.Point(Size.x \ 2, 20)
             status.Position = New Squid.Point(10, Size.y - 30)
             warning.Size = status.Size

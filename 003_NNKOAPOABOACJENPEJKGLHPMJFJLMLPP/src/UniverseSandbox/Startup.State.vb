@@ -50,8 +50,11 @@ Partial Public Module Startup
         N.LFIMOIPHPNIPKEJCDPLJLPJHJNOFMEIDFDAF = New NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.PNBNJKEJCEOJDFFDIMEAPCGHIPFNBJJBBGNB
         N.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH = New NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.EDJLKJAKJCPLECINMLCDMHGJFGMAIELMFOFC
         N.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.Initialize()
+        If AppState.Gui IsNot Nothing Then AppState.Gui.Show()
         ' The mouse tool's velocity/spin tools and orbit display (its members use them unchecked).
         N.ABOHMKMEFAAGFLHMCGICPCMMKPKAEPHJALCP.PMKLEHIPMKMJIKEPGFNCEKGDIPNELKPHLJLA()
+        ' The far-body point sprites the body update switches on (their mesh is made once the scene exists).
+        N.CADLPHDAIFLLKANIPHOCGICPMDKBAGMIJJBE.NNMGCJLGFCKNIAMBCGFNEBAGPENMOIHFCIMG()
         ' The simulation's physics start fresh (switched on, with its statistics gauges) once the window objects exist.
         N.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.ResetPhysics()
     End Sub
@@ -510,16 +513,25 @@ Public Class Gradient
     End Sub
 End Class
 
-' The interface of the main module, made when the start sets up the interface.
+' The interface of the main module, made when the start sets up the interface; the GUI draws through the program's
+' Squid renderer. The first page the start opens is shown once the interface is built (Show), in the browser panel.
 Partial Public Class GuiManager
     Public ReadOnly Skin As New AppState.Subsystem
+    Private firstPage As String
     Public Sub Initialize()
         N.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK = New NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD
+        Squid.GUI.Renderer = New Global.Gui.SquidRenderer
     End Sub
     Public Sub CreateControls()
     End Sub
     Public Sub Open(ByVal name As String)
         logger.Log("Open: " & name, True)
+        firstPage = name
+    End Sub
+    ' The interface is shown (its frame update and draw run from now on) with the first page open.
+    Public Sub Show()
+        N.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.KLAHABONAMPIFOHDOPNKLDIJBPLOKDFIEIMB = True
+        If firstPage IsNot Nothing Then N.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.OpenPage(firstPage, False)
     End Sub
 End Class
 
