@@ -67,6 +67,9 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 
     Partial Public Class DCEANKILNBIKHMEHFPCFCJDMNJPCNMHPOGAA
         ' The kinds of layer a body can carry. The body code adds and reads the clouds layer as kind 4.
+        ' The object panel's overlay toggles name three kinds by what they draw: the habitable zone is
+        ' the Water layer (EDKOAH…), the Hill sphere the Ground layer (FFGJIC…) and the Roche limit the
+        ' Atmosphere layer (JPLBMI…, whose density the panel reads back through the Atmosphere finder).
         Public Enum LHLHLLJEDPBOHHPPFIFJAMFHEPEMMEONCNPB
             Ground
             Water
@@ -79,10 +82,10 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             Axis
             Grid
             Temperature
-            HabitableZone
-            HillSphere
-            RocheLimit
-            Lagrange
+            HabitableZone = Water
+            HillSphere = Ground
+            RocheLimit = Atmosphere
+            Lagrange = Temperature + 1
         End Enum
     End Class
 

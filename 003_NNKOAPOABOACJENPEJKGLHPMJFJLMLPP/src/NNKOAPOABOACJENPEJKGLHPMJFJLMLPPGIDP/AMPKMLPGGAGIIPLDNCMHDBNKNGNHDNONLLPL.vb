@@ -160,7 +160,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         ''' <summary>
         ''' Raised only while CHCAOKDHPKPFJDMFHLJDGKABABDKLHDAMKAA is True.
         ''' </summary>
-        Private Sub CheckLostFocus(ByVal sender As Squid.Control)
+        Private Sub CheckLostFocus(ByVal sender As Squid.Control) Handles _TextBOX.OnLostFocus
             If CHCAOKDHPKPFJDMFHLJDGKABABDKLHDAMKAA = True Then
                 RaiseEvent ADLFDGIGJNHIGJPKINEBIBMINIODMNCKOABE(sender)
             End If

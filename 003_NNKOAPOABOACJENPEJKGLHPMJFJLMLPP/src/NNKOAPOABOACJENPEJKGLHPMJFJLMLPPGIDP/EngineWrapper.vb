@@ -155,6 +155,7 @@ Partial Public Class DCEANKILNBIKHMEHFPCFCJDMNJPCNMHPOGAA
                 Case LHLHLLJEDPBOHHPPFIFJAMFHEPEMMEONCNPB.Moon
                     Items(I) = New BHGJJIPAJPKNOMIECEEGHOLAPCNDIADDACPO
                     Items(I).NNMGCJLGFCKNIAMBCGFNEBAGPENMOIHFCIMG(Performance)
+                Case Else : Items(I) = New KMIFKDCMNAIIMIKAKEDMHGMIDAIAGKAGDBCM
             End Select
             ' Set after creation, because every finder and the removal routine match on this tag.
             Items(I).CFOBDGGIAMGNPGNDHIHMIEKNGCIOBAMALGLK = aObject
