@@ -175,4 +175,33 @@ Public Class StartTests
         Assert.True(pressed)
         Assert.Same(button, desk.FocusedControl)
     End Sub
+    ' Job: the program's exit (ExitProgram, once per run) unloads the scene: the simulation's bodies are cleared,
+    ' the meshes and lights the engine made are destroyed and the engine is let go.
+    <Fact> Public Sub ExitUnloadsTheScene()
+        Dim saved As Object() = {G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO, G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE, G.DFHJEAFHPNMAPGFAFHFHENIGNEJFFLAPPJOA, G.IHOJHCMPGACPJIJOMMHMGNPMDPONDJBLBDJP, G.ANDFDBIGBELBJGNFAIFBJKCOIGKAKBIHLHCI, G.PFBCOFHJPJDBLMDMMAAOLAIAPKKDPEHGCKND}
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Folder)
+        G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH = New EDJLKJAKJCPLECINMLCDMHGJFGMAIELMFOFC
+        G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO = New FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM(0) {}
+        G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE = New NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
+        G.DFHJEAFHPNMAPGFAFHFHENIGNEJFFLAPPJOA = New MTV3D65.TVScene
+        G.IHOJHCMPGACPJIJOMMHMGNPMDPONDJBLBDJP = New MTV3D65.TVEngine
+        G.ANDFDBIGBELBJGNFAIFBJKCOIGKAKBIHLHCI = Nothing
+        AppState.TextureFactory = New MTV3D65.TVTextureFactory
+        AppState.MaterialFactory = New UniverseSandbox.MaterialManager
+        AppState.Settings.Effects = New EffectSettings
+        Try
+            G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.NJNJJNCNGEBCBBAGHPKIJIIAPPAEPEGMBKPA("Sun")
+            Dim mesh = G.DFHJEAFHPNMAPGFAFHFHENIGNEJFFLAPPJOA.CreateMeshBuilder()
+            Dim lights = G.DEDNAEJCENJPFPFAOBFFPDJJIFEPLLGIMMAL
+            lights.EnableLight(lights.CreatePointLight(New MTV3D65.TV_3DVECTOR(0, 0, 0), 1, 1, 1, 10), True)
+            Universe_Sandbox.AA_Globals.ExitProgram()
+            Assert.Equal(0, G.IKCDKINFNPIMLDPKKINICMOCIJBPDNBCKHNM())
+            Assert.False(mesh.IsEnabled())
+            Assert.Equal(0, lights.GetActiveCount())
+            Assert.Null(G.IHOJHCMPGACPJIJOMMHMGNPMDPONDJBLBDJP)
+        Finally
+            G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO = saved(0) : G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE = saved(1) : G.DFHJEAFHPNMAPGFAFHFHENIGNEJFFLAPPJOA = saved(2)
+            G.IHOJHCMPGACPJIJOMMHMGNPMDPONDJBLBDJP = saved(3) : G.ANDFDBIGBELBJGNFAIFBJKCOIGKAKBIHLHCI = saved(4) : G.PFBCOFHJPJDBLMDMMAAOLAIAPKKDPEHGCKND = saved(5)
+        End Try
+    End Sub
 End Class

@@ -251,9 +251,12 @@ Namespace MTV3D65
 
     Public Class TVScene
         Private mAnisotropy As Integer, mFilter As CONST_TV_TEXTUREFILTER
+        ' The meshes and mini-meshes the scene made, until its destroy-all calls.
+        Private ReadOnly mMeshes As New List(Of TVMesh), mMiniMeshes As New List(Of TVMiniMesh)
 
         Public Function CreateMeshBuilder(Optional ByVal sName As String = "") As TVMesh
-            Return New TVMesh With {.Name = sName}
+            mMeshes.Add(New TVMesh With {.Name = sName})
+            Return mMeshes(mMeshes.Count - 1)
         End Function
 
         ' A camera-facing quad of the given size at the given place.
@@ -262,12 +265,34 @@ Namespace MTV3D65
             m.SetBounds(fWidth / 2, fHeight / 2, 0)
             m.SetPosition(x, y, z)
             m.SetTexture(iTexture)
+            mMeshes.Add(m)
             Return m
         End Function
 
         Public Function CreateMiniMesh(ByVal iCount As Integer, Optional ByVal sName As String = "") As TVMiniMesh
-            Return New TVMiniMesh(iCount)
+            mMiniMeshes.Add(New TVMiniMesh(iCount))
+            Return mMiniMeshes(mMiniMeshes.Count - 1)
         End Function
+
+        Public Sub DestroyAllMeshes()
+            mMeshes.ForEach(Sub(m) m.Destroy())
+            mMeshes.Clear()
+        End Sub
+
+        Public Sub DestroyAllMinimeshes()
+            mMiniMeshes.ForEach(Sub(m) m.Destroy())
+            mMiniMeshes.Clear()
+        End Sub
+
+        ' The scene makes no actors, landscapes or particle systems: nothing to destroy.
+        Public Sub DestroyAllActors()
+        End Sub
+
+        Public Sub DestroyAllLandscapes()
+        End Sub
+
+        Public Sub DestroyAllParticleSystems()
+        End Sub
 
         Public Function CreateRenderSurface(ByVal iWidth As Integer, ByVal iHeight As Integer, Optional ByVal bUseMainBufferFormat As Boolean = False, Optional ByVal eFormat As CONST_TV_RENDERSURFACEFORMAT = 0) As TVRenderSurface
             Return New TVRenderSurface(iWidth, iHeight)

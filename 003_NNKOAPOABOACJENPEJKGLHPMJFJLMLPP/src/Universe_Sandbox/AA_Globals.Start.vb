@@ -248,6 +248,7 @@ Public NotInheritable Class CoreObj
     End Sub
     Public Shared Sub Shutdown()
         logger.Log("Shutdown.", False)
+        UniverseSandbox.SimulationModule.UnloadScene()
     End Sub
 End Class
 
