@@ -131,7 +131,8 @@ Namespace MTV3D65
         End Function
 
         Public Function GetTextureByName(ByVal sName As String) As Integer
-            Return Textures.Find(sName)
+            Dim i As Integer = Textures.Find(sName)
+            Return If(i > 0, i, -1) ' -1: no texture of that name
         End Function
 
         Public Function GetTextureInfo(ByVal iTexture As Integer) As TV_TEXTURE
@@ -210,7 +211,7 @@ Namespace MTV3D65
         End Function
 
         ' Copies the bytes at the address and returns a source name that LoadTexture accepts.
-        Public Function GetDataSourceFromMemory(ByVal iAddress As Integer, ByVal iLength As Integer) As String
+        Public Function GetDataSourceFromMemory(ByVal iAddress As Long, ByVal iLength As Integer) As String
             Dim data(iLength - 1) As Byte
             Marshal.Copy(New IntPtr(iAddress), data, 0, iLength)
             Dim key As String = "memory:" & (Textures.Sources.Count + 1)

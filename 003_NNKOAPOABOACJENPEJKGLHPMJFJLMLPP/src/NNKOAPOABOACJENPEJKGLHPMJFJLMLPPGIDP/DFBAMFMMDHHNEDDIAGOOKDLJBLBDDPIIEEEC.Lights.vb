@@ -26,14 +26,14 @@ Public Class SceneLights
         Return mAmbient
     End Function
 
-    ' New white point light (ids from 1) reaching one astronomical unit in centimetres.
+    ' New white point light, switched on (ids from 1), reaching one astronomical unit in centimetres.
     Public Function IFFHLBOBLIJOIPBDDALGINDMKKCBMCJNNFAF() As JBJPEPBJECLPIOMBJBDEHPPAFCLKLLKGPFEK
         mLastId += 1UL
         Dim lamp As New JBJPEPBJECLPIOMBJBDEHPPAFCLKLLKGPFEK(mLastId)
         lamp.NCBCMDEBJOADAIMFIKLDMOAHOBMCHEOCPPLN = New TV_3DVECTOR(0, 100, 0)
         lamp.OMKOOMLJDNCLNNDPOBAHOOBAINJNHFBKNPOA = New TV_4DVECTOR(1, 1, 1, 1) : lamp.ADOMOBBFHKOLJJPELAMBMBNBACAIAJHBOKIL = lamp.OMKOOMLJDNCLNNDPOBAHOOBAINJNHFBKNPOA
         lamp.LDIOFJBBGGGOIEMPEONOHDOFECIGAEJDJBJP = 1.49597870691E+13F
-        lamp.MJFNBFHLIMFDMLDOFAGCFILBICEBGLBOIGKN = 1
+        lamp.MJFNBFHLIMFDMLDOFAGCFILBICEBGLBOIGKN = 1 : lamp.MHEJGDKHAEPGELGGNHHKKFDKMAPNOGJAKJPH = True
         mLights.Add(mLastId, lamp)
         Return lamp
     End Function

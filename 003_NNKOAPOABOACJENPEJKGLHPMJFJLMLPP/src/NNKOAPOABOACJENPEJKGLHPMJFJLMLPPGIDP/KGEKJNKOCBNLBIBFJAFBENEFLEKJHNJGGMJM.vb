@@ -191,7 +191,7 @@ Public Class KGEKJNKOCBNLBIBFJAFBENEFLEKJHNJGGMJM
 
                 Dim data() As Byte = buffer.ToArray
                 Dim address As IntPtr = Runtime.InteropServices.Marshal.UnsafeAddrOfPinnedArrayElement(data, 0)
-                Dim source As String = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.CFFHFFIOELNALEBNOGEAFGODNOGLPFHOKFBJ.GetDataSourceFromMemory(address.ToInt32(), data.Length)
+                Dim source As String = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.CFFHFFIOELNALEBNOGEAFGODNOGLPFHOKFBJ.GetDataSourceFromMemory(address.ToInt64(), data.Length)
 
                 Return source
             End If
