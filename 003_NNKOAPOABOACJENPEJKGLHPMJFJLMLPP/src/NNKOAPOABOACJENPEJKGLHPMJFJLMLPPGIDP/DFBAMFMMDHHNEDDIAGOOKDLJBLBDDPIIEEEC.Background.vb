@@ -27,9 +27,12 @@ Public Class BackgroundSky
         Dim p As TV_3DVECTOR = cam.LPDLMBMPMKJIIBDDBHDLDCCCFECFNFGEJLAP.GetPosition()
         mMesh.SetPosition(p.x, p.y, p.z)
     End Sub
-    ' Before the views: the sky mesh exists (blank, made by the scene) ...
+    ' Before the views: the sky mesh exists (made by the scene, with the chosen picture's texture loaded) ...
     Public Sub NNMHEGIPNJKJDOKJABLBIIJIOEKLNJGLNGMG()
-        If mMesh Is Nothing AndAlso DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.DFHJEAFHPNMAPGFAFHFHENIGNEJFFLAPPJOA IsNot Nothing Then mMesh = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.DFHJEAFHPNMAPGFAFHFHENIGNEJFFLAPPJOA.CreateMeshBuilder()
+        If mMesh IsNot Nothing OrElse DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.DFHJEAFHPNMAPGFAFHFHENIGNEJFFLAPPJOA Is Nothing Then Return
+        mMesh = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.DFHJEAFHPNMAPGFAFHFHENIGNEJFFLAPPJOA.CreateMeshBuilder()
+        Dim tex As String = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.NJHDAJOIKMFGCPBGCPDNKOGNMJAGDFAIBBBG.IBFPFKAIHAHCPDKHGCDLFBBGCOAKPCJMDIMO(Global.Simulation.BodyInfo.Background.Name, False)
+        If tex <> "" Then mMesh.SetTexture(DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.FDGOLEHIEGDKFCELEEJLJJBKJGKMFPGLANBO.GetTextureByName(tex))
     End Sub
     ' ... and is switched with the visibility, so the scene's own pass leaves it out when hidden.
     Public Sub AAEENBCHNBFPPGDEINBJCBNABEJBHBCBKMCL()

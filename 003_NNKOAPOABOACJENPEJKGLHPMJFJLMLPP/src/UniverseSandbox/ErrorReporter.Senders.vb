@@ -196,8 +196,12 @@ Public NotInheritable Class Common
                 UniverseSandbox.StartHelpers.myini.RESTART = value
             End Set
         End Property
-        ' The system file open now ("" when none was opened).
-        Public CurrentSystemFile As String = ""
+        ' The system file open now: the program's current file ("" when none was opened).
+        Public ReadOnly Property CurrentSystemFile As String
+            Get
+                Return If(N.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH Is Nothing, "", N.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.GHCAGODANJHNPJIMBJHBBPPGAEBGMJCFBPPF & "")
+            End Get
+        End Property
     End Class
 
     ' Commands to the running simulation: pausing sets the program's pause flag.

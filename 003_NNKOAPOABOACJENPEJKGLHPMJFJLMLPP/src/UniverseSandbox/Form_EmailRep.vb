@@ -212,7 +212,7 @@ Public Class Form_EmailRep
     ''' Name without folder or extension, used in the auto-load checkbox label.
     ''' </summary>
     Private Function ShortFileName(ByVal fileName As String) As String
-        Return FileUtil.FileTitle(FileUtil.StripExtension(fileName)).Replace("", "")
+        Return FileUtil.FileTitle(FileUtil.StripExtension(fileName))
     End Function
 
     Private Sub Form_EmailRep_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
