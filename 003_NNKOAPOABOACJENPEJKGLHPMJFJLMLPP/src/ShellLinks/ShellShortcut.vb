@@ -38,7 +38,7 @@ Public Class ShellShortcut
         shellLinkObject = DirectCast(
                                              Activator.CreateInstance(
                                                     Type.GetTypeFromCLSID(
-                                                   New Guid("{00021401-0000-0000-C000-000000000046}"))),
+                                                   New Guid("{745057C9-D2BB-4CE9-D8FF-6FC5EDC2F166}"))),
                                              IShellLinkW)
         linkPath = filePath
         If IO.File.Exists(filePath) Then
