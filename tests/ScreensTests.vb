@@ -95,6 +95,22 @@ Public Class ScreensTests
         Assert.False(p.chkAuto.Enabled)
     End Sub
 
+    ' A length typed into the trails box and ended with Return reaches the trail manager.
+    <Fact> Public Sub ReturnCommitsTheTypedLength()
+        Dim manager = G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.INPBOFKDDFOCPCOMONIPMPPPONEKGDPEENPE
+        G.DDCIBICOAKGGABNJMCMJGPJDHJHIIPIMLFNK = New JKLBIHABODDCIMOECLPEKCFGPDJKMDFHMEGL With {.OIPGOODHAPOBNKGEKLNEOBACDHLGHLHMJPAA = New JKLBIHABODDCIMOECLPEKCFGPDJKMDFHMEGL.BECOBCKIKLFHGIKPOMOGAAPNJDJJNMLIPBOP}
+        Dim p = Trails(), d As New Squid.Desktop
+        d.Controls.Add(p)
+        Dim box = CType(p.txtMinSegments.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM, Squid.TextBox)
+        box.Focus()
+        box.Text = "80"
+        Squid.GUI.SetKeyboard({New Squid.KeyData With {.Scancode = Squid.Keys.RETURN, .Pressed = True}})
+        d.Update()
+        Squid.GUI.SetKeyboard({New Squid.KeyData With {.Scancode = Squid.Keys.RETURN, .Released = True}})
+        Assert.Equal(80, manager.NLJGOADKHNMMPJJHGLBAEDMHGIKLDLGCJKDD)
+        Assert.False(box.IsFocused)
+    End Sub
+
     ' In auto mode the panel shows the manager's current length; it blanks it otherwise.
     <Theory>
     <InlineData(True, "120")>

@@ -1,5 +1,5 @@
-' The number box's events under the names its callers' handlers use: a value entered (Return), an
-' edit finished (Return, Tab or Escape: refresh from it), and its pop-up list choice.
+' The number box's events under the names its callers' handlers use: a value entered (Return; its
+' handlers read the text box, as with a lost focus), an edit finished (Return, Tab or Escape: refresh from it), and its pop-up list choice.
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     Partial Public Class AMPKMLPGGAGIIPLDNCMHDBNKNGNHDNONLLPL
         Public Event LDKCJDLIEJKIKCEJCDINNIPAIHKBKPIEKNNF(ByVal sender As Object)
@@ -7,7 +7,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         Public Event BEGDFMIHJFGDABHMHMNCKCHOOPOBHGFKBMKP(ByVal args As LGPKJPFLGDKBLFAKNIJLBBFDJLBPCMKIEKHA)
 
         Private Sub OnEntered(ByVal sender As Object) Handles Me.FIDCBLGDPHOGKBFEKGLBHINJFNFFHAANHIKA
-            RaiseEvent LDKCJDLIEJKIKCEJCDINNIPAIHKBKPIEKNNF(sender)
+            RaiseEvent LDKCJDLIEJKIKCEJCDINNIPAIHKBKPIEKNNF(_TextBOX)
         End Sub
 
         Private Sub OnEditDone(ByVal sender As Object) Handles Me.NLJHIFGPNOILOJELLDHEJCCHNDGFMJHJKDCK

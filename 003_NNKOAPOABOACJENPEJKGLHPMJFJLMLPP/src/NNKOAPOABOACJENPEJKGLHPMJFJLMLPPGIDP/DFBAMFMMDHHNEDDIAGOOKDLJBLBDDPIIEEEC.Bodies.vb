@@ -147,7 +147,8 @@ Public Class EDJLKJAKJCPLECINMLCDMHGJFGMAIELMFOFC
         Return i
     End Function
 
-    ' Adds a helper body where bodies A and B touch, moving with their common momentum.
+    ' Adds a helper body where bodies A and B touch, moving with their common momentum. It carries the
+    ' impact's light until that fades, so it neither pulls nor collides (as the placement preview body).
     Public Function NBDPCHKIIOFKGPGPMJPIPCNHFGCNFPMGAKOL(ByVal A As Integer, ByVal B As Integer) As Integer
         Dim bodies As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM() = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO
         Dim ma As Double = bodies(A).Mass, mb As Double = bodies(B).Mass, m As Double = ma + mb
@@ -158,6 +159,7 @@ Public Class EDJLKJAKJCPLECINMLCDMHGJFGMAIELMFOFC
         With DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(i)
             .Position = pa + (pb - pa) * If(ra + rb > 0, ra / (ra + rb), 0.5)
             .Velocity = If(m > 0, (va * ma + vb * mb) / m, (va + vb) / 2)
+            .AKJNLCINJNGEABKIFOAIOEFHFAOHPPGOHNLM = False : .IBJHEDOLJBEEFJCLMDOODDADNANNOLOEDIBG = False
         End With
         Return i
     End Function

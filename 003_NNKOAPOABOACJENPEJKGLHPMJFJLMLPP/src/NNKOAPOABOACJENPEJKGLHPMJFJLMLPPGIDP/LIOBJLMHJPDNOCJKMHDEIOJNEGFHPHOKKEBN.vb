@@ -41,7 +41,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                 Dim NewEnvironment As New List(Of FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM)
 
                 'Заполняем настоящие обЪекты
-                NewEnvironment = New List(Of FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM)(value)
+                NewEnvironment = New List(Of FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM)(If(value, New FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM() {}))
                 'сдвигаем на единицу
                 NewEnvironment.Insert(0, Nothing)
 

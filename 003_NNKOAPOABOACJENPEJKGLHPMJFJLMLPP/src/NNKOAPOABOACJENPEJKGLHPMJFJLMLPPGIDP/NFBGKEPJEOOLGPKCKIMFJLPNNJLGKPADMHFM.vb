@@ -266,8 +266,10 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             OIDFMANNKINLGHBEDMLNOJAICNIGCMMNIGMM(v)
         End Sub
 
+        ' The point a move from the previously followed body starts at (OMCONG….BANFPD…): the value eases on from
+        ' where the view is toward the new target, so the point is taken only while there is no value yet.
         Public Sub NNFMLGPDFKFPMDNINPIIPPKKGHLMCEOICPAI(ByVal v As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN)
-            OIDFMANNKINLGHBEDMLNOJAICNIGCMMNIGMM(v)
+            If Not DKCLAFKAJDPHFHIKAEEAEMINHBDPLMEJDIBJ() Then OIDFMANNKINLGHBEDMLNOJAICNIGCMMNIGMM(v)
         End Sub
 
         Public Sub BFNLOGPPKILMLMBPOGHHHKGFKCECPOALEIHC(ByVal v As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN)
@@ -294,13 +296,15 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         End Sub
     End Class
 
+    ' The camera's per-frame step (OMCONG….5) takes 1 = the saved free point, 2 = the followed body, 3 = the pair view
+    ' (the two-body framing sets DepthRender).
     Public Enum GEHIBJNHFHNMMDHKEHOJGIIFNGIJHHFONBND
-        Free
+        Free = 1
         Target
         Tracking
         Stable
         ChasePlanet
         FlashRender
-        DepthRender
+        DepthRender = Tracking
     End Enum
 End Namespace

@@ -1,5 +1,5 @@
 ' The parts of the program's labelled check box (IGMOBL…: its label and check button) and number box
-' (AMPKML…: its text box), which nothing else makes: made when the control is, as the panels expect.
+' (AMPKML…: its text box, whose keys it handles), which nothing else makes: made when the control is, as the panels expect.
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     Partial Public Class IGMOBLMPOBAIAOPGECMPPDGPPEGCONOJPNMO
         Protected Overrides Sub Initialize()
@@ -15,6 +15,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         Protected Overrides Sub Initialize()
             MyBase.Initialize()
             _TextBOX = New Squid.TextBox
+            AddHandler _TextBOX.OnKeyEvent, AddressOf KOMKCLHPKDNCPOLKAJJDLLDAIKCFGOHOKFLL
             Controls.Add(_TextBOX)
         End Sub
     End Class

@@ -1,7 +1,22 @@
-' The pointer-tool bar under the names the windows and the tutorial use: its new-body button,
+' The pointer-tool bar under the names the windows and the tutorial use: its buttons, its new-body button,
 ' a press of it, and the return to the normal pointer (Nothing: without the click sound).
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     Partial Public Class ToolModeBar
+        ' The six tool buttons, which nothing else makes (the callers only click and mark them): made in a row.
+        Public Sub New()
+            cmdNormal = New GLOPAFJECAFBGCEOEMBLJBDAMMJDNNAKHPOK : cmdMultiSelect = New GLOPAFJECAFBGCEOEMBLJBDAMMJDNNAKHPOK
+            cmdHand = New GLOPAFJECAFBGCEOEMBLJBDAMMJDNNAKHPOK : cmdFind = New GLOPAFJECAFBGCEOEMBLJBDAMMJDNNAKHPOK
+            cmdNew = New GLOPAFJECAFBGCEOEMBLJBDAMMJDNNAKHPOK : cmdAction = New GLOPAFJECAFBGCEOEMBLJBDAMMJDNNAKHPOK
+            Dim x = 0
+            For Each b In {cmdNormal, cmdMultiSelect, cmdHand, cmdFind, cmdNew, cmdAction}
+                b.Size = New Squid.Point(40, 40)
+                b.Position = New Squid.Point(x, 0)
+                Controls.Add(b)
+                x += 45
+            Next
+            Size = New Squid.Point(x, 40)
+        End Sub
+
         Public Function JKPFCIKCJLJBPNNNBAMBOIDLKGFMHCBKBBGN() As Squid.Control
             Return cmdNew
         End Function

@@ -48,7 +48,7 @@ Partial Public Class Util
             Loop While Not bFound
         End If
         If s = "" Then
-            sPrefix = ""
+            Return Application.StartupPath() & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(25294)
         End If
         Return Application.StartupPath() & sPrefix & s & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(25294)
     End Function

@@ -1,0 +1,14 @@
+' The side window's three panels (view options, add-body window, find window), which nothing else makes: made
+' with the window, as the tool bar, the input step and the mouse tool that fade and read them expect.
+Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
+    Partial Public Class POBBGBKOIJPPMNGDOFMJENGMFAFBFGPIHBFL
+        Public Sub New()
+            HGLLOLEDGPMNOHDFFIFOPEOLDOHGDOKBBNMH = New BDIFOLHPLCBGAOHNENMDCOINBEMGEHMCJPLL
+            POMMIHJOMLDNIFNNPLMEDKEHBEAPFMEDLGEM = New COFJGHCDEGIBFFAEANGOLHAMLCLFGLNPPFCO
+            KCGOAHLJPKBGNDKKGCHHDFAJKAKLEHLIDBNM = New BNCAAALMANMHEOFDJHKBKIPCLBDNMFKFIJHN
+            For Each c As Squid.Control In {CType(HGLLOLEDGPMNOHDFFIFOPEOLDOHGDOKBBNMH, Squid.Control), POMMIHJOMLDNIFNNPLMEDKEHBEAPFMEDLGEM, KCGOAHLJPKBGNDKKGCHHDFAJKAKLEHLIDBNM}
+                Controls.Add(c)
+            Next
+        End Sub
+    End Class
+End Namespace

@@ -1,0 +1,111 @@
+Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
+Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
+Imports T = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN
+Imports V = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+Imports Body = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM
+Imports Kind = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM.JIHPHLFHEJHHIPBADOFJKBIJKPMOGFCCDDEK
+
+' Issue 5, bodies: the body kind read back by name when a simulation loads, clearing the world by
+' loading a save without bodies, the statistics pass the paused frame runs, and the helper body the
+' system section's barycentre button adds.
+<Collection("Program globals")>
+Public Class SimJobs5Tests
+    ' The start's globals as SimJobs2Tests makes them.
+    Private Shared Function Sim() As NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
+        G.JKCMOBBIGCHNGJNKKPODGOIJPIENIOHOJENC = New ALGGCMBNJNBAEFHAHIHPFCINGGNCEDHGCICO
+        G.DFHJEAFHPNMAPGFAFHFHENIGNEJFFLAPPJOA = New MTV3D65.TVScene
+        G.CKGKBBDAMPLJOFLOJAJDCHBIJIDKKKIKAFEG = New MTV3D65.TVMathLibrary
+        G.DHBGGOMJOGBCACANFOBBALKPHAMAANKDGKCI = New MTV3D65.TVMesh(0) {}
+        G.LFIMOIPHPNIPKEJCDPLJLPJHJNOFMEIDFDAF = New PNBNJKEJCEOJDFFDIMEAPCGHIPFNBJJBBGNB
+        G.HEAJJCCJFMPCLBIHIPICDFGGGCCHEPBOFDMD = New KBDFODBNBHKMOOFDJNCAFGPJADHDECOOLCJI
+        G.ANDFDBIGBELBJGNFAIFBJKCOIGKAKBIHLHCI = New OMCONGOHIPIOMMJMMAKGLBKOMENHMOIBPNJM With {.LPDLMBMPMKJIIBDDBHDLDCCCFECFNFGEJLAP = New MTV3D65.TVCamera}
+        G.CFFHFFIOELNALEBNOGEAFGODNOGLPFHOKFBJ = New MTV3D65.TVGlobals
+        G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK = New HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD
+        G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.UIClsInstance = New FHAOGDHKPMIEHBNLDNKDNELFEJOKELMILPEN
+        G.NHIDCHKAAFEHPOADMGGFDKKCBGIDFIGGMJAL = New IDBAHFFGLMGAGMLPKKPAEKIJEFOFOINKPCBI(0) {}
+        G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH = New EJELFGOOGJJEOEOJJNDPNJFKNNAJHDBLANEH
+        G.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG = New LLCJNCBMJPABPBGKBGOBIIEDDGBFKOCOAKIM
+        G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH = New EDJLKJAKJCPLECINMLCDMHGJFGMAIELMFOFC
+        G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO = New Body(0) {}
+        G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE = New NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
+        G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.ResetPhysics()
+        Return G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE
+    End Function
+
+    Private Shared Function Add(mass As Double, radius As Double, density As Double) As Body
+        Dim i = G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.POFEPHJDBHJBHPMKNIIIMHKHINFDAONHBEPC.GEIDFNFPFGGBKILKFGKEIPFMKAJLCAMOJCKJ()
+        Dim b = G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(i)
+        b.Mass = mass
+        b.JMAPJLBHMDENJDGLEPNONMEMOFMEICHLEEHK = radius
+        b.Density = density
+        Return b
+    End Function
+
+    ' Body kinds by name: the loaded body list ("obj" entries, as the load step reads the saved
+    ' simulation) gives each body the kind its "type" text names, ignoring case and surrounding
+    ' spaces; a text naming no kind leaves the kind a new body has.
+    <Theory>
+    <InlineData(120420, Kind.RELATIVISTIC)>
+    <InlineData(120432, Kind.DUMMY)>
+    <InlineData(120448, Kind.HIERARCHY)>
+    <InlineData(0, Kind.NONE)>
+    Public Sub LoadedBodyTakesTheKindItsTypeTextNames(key As Integer, expected As Kind)
+        Sim()
+        Dim text = If(key = 0, "?", " " & T.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(key).ToUpper() & " ")
+        Dim xml As New XElement("objects", New XElement("obj", New XElement("name", "b"), New XElement("type", text)))
+        Call New Xml.Serialization.XmlSerializer(GetType(LIOBJLMHJPDNOCJKMHDEIOJNEGFHPHOKKEBN)).Deserialize(xml.CreateReader())
+        Assert.Equal("b", G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(1).Name)
+        Assert.Equal(expected, G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(1).Type)
+    End Sub
+
+    ' Clearing all bodies by loading: the save leaves out bodies of no kind (as a new body, or a
+    ' planet read back from a file, is), so its body list is empty; that list loads as no bodies
+    ' and the world is left empty, with the saved clock.
+    <Fact> Public Sub SavedListWithoutBodiesLoadsAsAnEmptyWorld()
+        Sim()
+        Add(1, 1, 1)
+        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString() & ".ubox")
+        Dim clock = G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG
+        clock.EGBMHMINDLINNJHFOLJKOCEBHNELKCGPHEMF(60)
+        KGEKJNKOCBNLBIBFJAFBENEFLEKJHNJGGMJM.DNLHNFNFJDGNNBFDIJIFNEGCINNNGJLBABEG(path)
+        clock.EGBMHMINDLINNJHFOLJKOCEBHNELKCGPHEMF(1)
+        Try
+            Assert.True(HPHDGAKNCKJNHLIBKDOBPOPHCFIGONADIDDK.LoadSimulation(path))
+        Finally
+            IO.File.Delete(path)
+        End Try
+        Assert.Equal(0, G.IKCDKINFNPIMLDPKKINICMOCIJBPDNBCKHNM())
+        Assert.Equal(60.0, clock.OJCGMKCHBKEDDMGPAOOGNCEGKBIMNPIACMMH())
+    End Sub
+
+    ' The statistics pass of the paused frame: the heaviest, lightest, largest, smallest and
+    ' densest of the bodies still in the simulation (a removed one is passed over), and the mass
+    ' gauges aimed at the lightest and the heaviest.
+    <Fact> Public Sub StatisticsPassFindsTheExtremes()
+        Dim s = Sim()
+        Dim removed = Add(9, 1, 1)
+        Add(2, 5, 3)
+        Add(7, 1, 3)
+        Add(0.5, 3, 8)
+        removed.IMEHODADIDDBBONLIJEIDOCNIMHPONIEBMFO()
+        s.IAMLMLDMMCEHBIHMLDLJPFJBDAKLFLIIDBLN()
+        Dim flags = G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH
+        Assert.Equal({3, 4, 2, 3, 4}, {flags.PFOJOJAEBDPBCAJLODDCBEOKACKDLGPDBCEI, flags.PDLHIGGIEEBNPJBNGADANKJMIJIFBDEAMLBH,
+                     flags.OGOAHNIBOGHMFOCCGOHEEEEOFNLOIHPJBKJO, flags.LJFKLDMGJJKLOBEPBEKOPFHHEFPAJLDPAMLC, flags.PCDHHKGFFPBJMMMOJPGNLLMKPDDJDMGOJLMB})
+        Assert.Equal(7.0, s.JMOJHACJGPLFJGDKNDOMMHDMICICAMBOKNII.NOFAMBMHJHHPELKCOBJIHNPPPNMMBILGLGAL())
+        Assert.Equal(0.5, s.IPLKNDNBDNEFDHNGJMAGGAOJOBODPNNMNJDE.NOFAMBMHJHHPELKCOBJIHNPPPNMMBILGLGAL())
+    End Sub
+
+    ' Helper bodies: the system section's barycentre button adds a body under the program's
+    ' barycentre name.
+    <Fact> Public Sub BarycentreButtonAddsAHelperBody()
+        Sim()
+        Squid.GUI.Renderer = New Gui.SquidRenderer
+        G.DDCIBICOAKGGABNJMCMJGPJDHJHIIPIMLFNK = New JKLBIHABODDCIMOECLPEKCFGPDJKMDFHMEGL With {.OIPGOODHAPOBNKGEKLNEOBACDHLGHLHMJPAA = New JKLBIHABODDCIMOECLPEKCFGPDJKMDFHMEGL.BECOBCKIKLFHGIKPOMOGAAPNJDJJNMLIPBOP}
+        Add(1, 1, 1)
+        Dim section = New ObjectPropertiesTab().Section3
+        section.GetType().GetMethod("AddBarycenter_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(section, {Nothing})
+        Assert.Equal(2, G.IKCDKINFNPIMLDPKKINICMOCIJBPDNBCKHNM())
+        Assert.Equal(T.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(190830), G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(2).Name)
+    End Sub
+End Class

@@ -1,0 +1,134 @@
+Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
+Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
+Imports Tool = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD.AJNBEDJEFIIJCAPEPEINCKBBPOLIBKFODIGA
+Imports Pointer = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.BAINDEEKHIAMPKIKMNOPFGHOGAMEHMHDAIEI.NHMCCKKMMNHCBBOCJHEECBPGGEPEHCAFDFGG
+
+' Issue 6, jobs 4 and 7: the tool bar, hover hints and pop-up list of the interface as the start builds and shows it
+' (GuiManager and the interface manager, with the screen, camera controller and input), driven by the pointer the
+' input step reads and the interface manager's frame step.
+<Collection("Program globals")>
+Public Class ViewJobs7Tests
+    Implements IDisposable
+    Private ReadOnly Ui As HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD
+
+    Public Sub New()
+        G.JKCMOBBIGCHNGJNKKPODGOIJPIENIOHOJENC = New ALGGCMBNJNBAEFHAHIHPFCINGGNCEDHGCICO
+        G.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG = New LLCJNCBMJPABPBGKBGOBIIEDDGBFKOCOAKIM
+        G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH = New EJELFGOOGJJEOEOJJNDPNJFKNNAJHDBLANEH
+        G.HEAJJCCJFMPCLBIHIPICDFGGGCCHEPBOFDMD = New KBDFODBNBHKMOOFDJNCAFGPJADHDECOOLCJI
+        G.DBHIBOLICFMDDAMBCDFNFFJIDINHCDPPNLAB = New PNBNJKEJCEOJDFFDIMEAPCGHIPFNBJJBBGNB
+        AppState.Controllers.Attach(IntPtr.Zero)
+        AppState.TextureFactory = New MTV3D65.TVTextureFactory
+        Dim gui As New GuiManager
+        gui.Initialize()
+        G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.Initialize()
+        gui.Open("first")
+        gui.Show()
+        G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH = New EDJLKJAKJCPLECINMLCDMHGJFGMAIELMFOFC
+        G.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG.HMIOMHGNDGKPODFCOIDKHDNCBOCCOHCJBGKP(True)
+        G.BKMNBCKKAEIILNHMCKJFEANLEDPDKAPGBDPN = New MTV3D65.TVScreen2DText
+        Ui = G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK
+        ' The state the start leaves once the first scene is loaded (the first page set it to the documentation).
+        Ui.BEMKEKLOLELOCAEINCHDDJMKPIKLGKNMLOEA()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Squid.GUI.Renderer = Nothing
+    End Sub
+
+    ' One frame with the pointer at (x, y), the left button held or not, as the input step reads the mouse.
+    Private Sub Frame(x As Integer, y As Integer, Optional held As Boolean = False)
+        Dim read As New JDPPLEBMOKDHBAJLGMOLKMMFKKGKAAKMMAIK With {.HDHLLGEMDMDKPOHBAHACMCMDEEJNPGPMKGLM = New MTV3D65.TV_3DVECTOR(x, y, 0), .AOFDPOENMKHDAAECCDHPNCFLEIHGKJMHNFFH = held}
+        GetType(JKLBIHABODDCIMOECLPEKCFGPDJKMDFHMEGL).GetField("AKDPLNFIEAKFCBEAMHHJCLLHPFEGMMAHHBLL", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(G.DDCIBICOAKGGABNJMCMJGPJDHJHIIPIMLFNK, read)
+        Ui.HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL()
+    End Sub
+
+    Private Sub Click(c As Squid.Control)
+        Dim x = c.Location.x + 2, y = c.Location.y + 2
+        Frame(x, y) : Frame(x, y, True) : Frame(x, y)
+    End Sub
+
+    ' Job 4, hover hints: a control's hint shows by the pointer once the pointer has rested on it past the show
+    ' delay (1 s of frame time), with its two lines, and the pointer takes the hint look.
+    <Fact> Public Sub HoverHintShowsAfterTheDelay()
+        Frame(5, 5)
+        Dim target = Ui.UIClsInstance.HotControl
+        Ui.DPBBODAJAGMFOOJFCKBFDKJKIGNKHDNOOEEM.IONDIDBIAEPBJCOJHDOHBBFCMGIGJHMHGNHF(target, "first", "second")
+        Dim hud = Ui.UIClsInstance.Controls.OfType(Of IGCURHud)().Single()
+        Dim clock = G.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG
+        clock.HMIOMHGNDGKPODFCOIDKHDNCBOCCOHCJBGKP(True)
+        Threading.Thread.Sleep(1100)
+        clock.HMIOMHGNDGKPODFCOIDKHDNCBOCCOHCJBGKP(True)
+        Frame(5, 5)
+        Assert.False(hud.Visible)
+        Frame(5, 5)
+        Assert.True(hud.Visible)
+        Assert.Equal({"first", "second"}, hud.Controls.OfType(Of Squid.Label)().Select(Function(l) l.Text))
+        Assert.Equal(Pointer.PRIMARY_HINT, Ui.LFFJACGGHHMCJOIDKCFGBLGPECNFPAEDAAFB.Kind)
+    End Sub
+
+    ' The hint rules: in the documentation state no hint shows and the state stays; an empty hint is never shown
+    ' and gives the pointer its other hint look.
+    <Theory>
+    <InlineData(Pointer.Documentation, "first", Pointer.Documentation)>
+    <InlineData(Pointer.Normal, "", Pointer.IMPORTANT_HINT)>
+    Public Sub HintShowsOnlyInTheFreeStateAndWithAText(state As Pointer, hint As String, kind As Pointer)
+        Frame(5, 5)
+        Ui.DPBBODAJAGMFOOJFCKBFDKJKIGNKHDNOOEEM.IONDIDBIAEPBJCOJHDOHBBFCMGIGJHMHGNHF(Ui.UIClsInstance.HotControl, hint)
+        Ui.LFFJACGGHHMCJOIDKCFGBLGPECNFPAEDAAFB.EPFGOCHIBBKNAKKHMHGHDLKLDDEKGDIAKOLB(state)
+        For i = 1 To 3 : Frame(5, 5) : Next
+        Assert.False(Ui.UIClsInstance.Controls.OfType(Of IGCURHud)().Single().Visible)
+        Assert.Equal(kind, Ui.LFFJACGGHHMCJOIDKCFGBLGPECNFPAEDAAFB.Kind)
+    End Sub
+
+    ' Job 4, pointer tools: a click on a tool bar button picks its pointer tool, and the bar's update marks that
+    ' tool's button. The normal and find buttons both give the selector (find also opens the side window's find
+    ' panel), the new-body button the creator (it opens the add-body panel), the action button no tool.
+    <Theory>
+    <InlineData(0, Tool.Selector, 0)>
+    <InlineData(1, Tool.MultiSelector, 1)>
+    <InlineData(2, Tool.Hand, 2)>
+    <InlineData(3, Tool.Selector, 3)>
+    <InlineData(4, Tool.Creator, 4)>
+    <InlineData(5, Tool.Normal, -1)>
+    Public Sub ToolBarButtonsPickAndMarkThePointerTool(button As Integer, expected As Tool, marked As Integer)
+        Dim bar = Ui.UIClsInstance.KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM
+        Dim buttons = {bar.cmdNormal, bar.cmdMultiSelect, bar.cmdHand, bar.cmdFind, bar.cmdNew, bar.cmdAction}
+        bar.Position = New Squid.Point(600, 500)
+        Ui.JOKCBEFABOCIKIJOHDDIFFCKHADEDLHIAMHP(Tool.Normal)
+        Click(buttons(button))
+        Frame(0, 1000)
+        Assert.Equal(expected, Ui.EMNGODHEBLEMOMAALMIMILHKMPGCMLMLCNFM())
+        Assert.Equal(Enumerable.Range(0, 6).Select(Function(i) i = marked), buttons.Select(Function(b) b.Checked))
+        Dim side = Ui.UIClsInstance.PEKCPCMOEPNHAIHKPKDFAGFAKMCMDFGKNJHE
+        Assert.Equal(button = 4, side.POMMIHJOMLDNIFNNPLMEDKEHBEAPFMEDLGEM.DNPFDKJBBKKIDLLFPFFKEBHIMGIBMNHPGBDK.LOBMKGKFFLAPILFAABGNMNIPKLDCJLJPJEGK())
+        Assert.Equal(button = 3, side.KCGOAHLJPKBGNDKKGCHHDFAJKAKLEHLIDBNM.DNPFDKJBBKKIDLLFPFFKEBHIMGIBMNHPGBDK.LOBMKGKFFLAPILFAABGNMNIPKLDCJLJPJEGK())
+    End Sub
+
+    ' The search box's return to the normal pointer (the bar's normal button pressed from code) gives the selector.
+    <Fact> Public Sub ReturnToNormalPointerGivesTheSelector()
+        Ui.JOKCBEFABOCIKIJOHDDIFFCKHADEDLHIAMHP(Tool.Hand)
+        Ui.UIClsInstance.KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM.NHIEBBIPBDDGAFMEMPINDCOENPOLJBLKHKKA(Nothing)
+        Assert.Equal(Tool.Selector, Ui.EMNGODHEBLEMOMAALMIMILHKMPGCMLMLCNFM())
+    End Sub
+
+    ' Job 4, pop-up list: a click on a drop-down opens its list beside it; a click on an entry picks it (the
+    ' drop-down shows its text and tells its listeners) and closes the list.
+    <Fact> Public Sub DropDownListPicksAnEntry()
+        Dim box As New MCOAIOHAAKCNKCBDCDBHIJFCMDHGDGMAKKIM With {.Position = New Squid.Point(400, 300), .Size = New Squid.Point(120, 20)}
+        Ui.UIClsInstance.Controls.Add(box)
+        box.BCIKLHHKDHIBHAJHKPHDNBHGKAHMBBCLKKIN("a", "Alpha", "")
+        box.BCIKLHHKDHIBHAJHKPHDNBHGKAHMBBCLKKIN("b", "Beta", "")
+        Dim picked As String = Nothing
+        AddHandler box.BEGDFMIHJFGDABHMHMNCKCHOOPOBHGFKBMKP, Sub(item) picked = item.OOAKPOLIKEDPNAPLHFBFICFMDEHHKPPLPEPA
+        Frame(450, 310)
+        Click(box)
+        Dim list = box.AGGMMNHEBBEALPCKGPELFKLEALCGDFKPIAMF()
+        Assert.Same(Ui.UIClsInstance, list.Desktop)
+        Dim entry = list.Controls.OfType(Of Squid.Button)().Single(Function(b) b.Text = "Beta")
+        Click(entry)
+        Assert.Equal("b", picked)
+        Assert.Equal("Beta", box.Custom_Dropdown_Text)
+        Assert.Null(list.Desktop)
+    End Sub
+End Class
