@@ -1,6 +1,25 @@
 ' The panel steps its holder (POBBGB…) calls on the view options panel, as the other side panels have them.
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Partial Public Class BDIFOLHPLCBGAOHNENMDCOINBEMGEHMCJPLL
+    ' Its boxes, slider, list and buttons, which nothing else makes, in a column (UpdateLabels gives them their
+    ' texts); hidden until it fades in.
+    Public Sub New()
+        chkAutoCamera = New IGMOBLMPOBAIAOPGECMPPDGPPEGCONOJPNMO
+        chkHeadLamp = New IGMOBLMPOBAIAOPGECMPPDGPPEGCONOJPNMO
+        chkLineUpOrProportional = New NKPGCOKFIHPDAJABHFBCDADLGFBLFKDFBFOD
+        cmdMakeLive = New DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL
+        sldScale = New MAHFHIPMIOJGEOIEMGEJPGACAFGPJJLDDNCH
+        groupList = New JMPEFIMDHMLAHHOOKEONGKLJJAOICGDPCJJE
+        Close = New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+        Dim y = 0
+        For Each c As Squid.Control In {chkAutoCamera, chkHeadLamp, chkLineUpOrProportional, cmdMakeLive, sldScale, groupList, Close}
+            c.Position = New Squid.Point(10, y)
+            c.Size = New Squid.Point(200, 20)
+            Controls.Add(c)
+            y += 25
+        Next
+        Visible = False
+    End Sub
     ' Texts and tooltips again.
     Public Sub FCCCOKJJPAIPAPAGNGNBMOKPADCGKHNIGMME()
         UpdateLabels()

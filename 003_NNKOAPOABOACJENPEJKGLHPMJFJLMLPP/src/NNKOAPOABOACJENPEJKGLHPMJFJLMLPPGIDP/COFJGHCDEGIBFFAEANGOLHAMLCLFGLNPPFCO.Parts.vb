@@ -2,6 +2,28 @@
 ' the tab strip, the entry list and the placement panel (with its mode list).
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     Partial Public Class COFJGHCDEGIBFFAEANGOLHAMLCLFGLNPPFCO
+        ' The window's parts, which nothing else makes: the area whose clicks place nothing, the tab strip (a picture
+        ' tab per group, named as the tab handler compares them), the entry list and the placement panel (which the
+        ' tab handler lays out) and the close button; 180 high as the side window sizes it, hidden until it fades in,
+        ' holding no body (NoBody, which its step tests; the field's own default 0 would be read as body 0).
+        Public Sub New()
+            mBodyIndex = NoBody
+            GHJIOKAHGCLIPNPLOKHLEDFNFBAAKCHHCPEM = New Squid.Frame With {.Dock = Squid.DockStyle.Fill}
+            tabList = New LICPMIOIGJEGKBBNDEIKNHDMMHPNMMBMIBEO With {.Position = New Squid.Point(10, 5), .Size = New Squid.Point(400, 30)}
+            For Each key In {173290, 173740, 173998, 174416, 174898, 175788, 176094}
+                Dim name = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(key)
+                tabList.AddTabSegmentEx(name, name)
+            Next
+            groupList = New JMPEFIMDHMLAHHOOKEONGKLJJAOICGDPCJJE With {.Size = New Squid.Point(415, 130)}
+            NewCtrls = New IPDALCDHMKHFEHKBBHGHNICIOAHIBKHDGGAL With {.Position = New Squid.Point(10, 40)}
+            Close = New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI With {.Position = New Squid.Point(415, 5), .Size = New Squid.Point(20, 20)}
+            For Each c As Squid.Control In {GHJIOKAHGCLIPNPLOKHLEDFNFBAAKCHHCPEM, tabList, groupList, NewCtrls, Close}
+                Controls.Add(c)
+            Next
+            Size = New Squid.Point(640, 180)
+            Visible = False
+        End Sub
+
         Public Function DJGJKEEFCBJHKGDJLOGIDKPCOFKBPCGPHNCG() As LICPMIOIGJEGKBBNDEIKNHDMMHPNMMBMIBEO
             Return tabList
         End Function
@@ -101,6 +123,25 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     ' The placement panel's steps under the names the add-body window calls: set up, refresh,
     ' hide and show the relative-placement info, and its mode list.
     Partial Public Class IPDALCDHMKHFEHKBBHGHNICIOAHIBKHDGGAL
+        ' Its parts, which nothing else makes, stacked in a 200-wide column (its setup fills them), and the fader
+        ' of the info line.
+        Public Sub New()
+            AddMode = New NKPGCOKFIHPDAJABHFBCDADLGFBLFKDFBFOD
+            Velocity = New AMPKMLPGGAGIIPLDNCMHDBNKNGNHDNONLLPL
+            chkRelative = New IGMOBLMPOBAIAOPGECMPPDGPPEGCONOJPNMO
+            labInfo = New Squid.Label
+            cmdCreate = New DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL
+            Simulator = New GLNFNBPPMCMPCBBAPBMOPMHPALAGHAPPFKAI
+            Dim y = 0
+            For Each c As Squid.Control In {AddMode, Velocity, chkRelative, labInfo, cmdCreate}
+                c.Position = New Squid.Point(0, y)
+                c.Size = New Squid.Point(200, 25)
+                Controls.Add(c)
+                y += 30
+            Next
+            Size = New Squid.Point(200, y)
+        End Sub
+
         Public Sub FCCCOKJJPAIPAPAGNGNBMOKPADCGKHNIGMME()
             ShowForGenerator()
         End Sub

@@ -20,9 +20,13 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         End Sub
     End Class
 
-    ' A sub-window of a panel: it fades with its owner and has no texts of its own.
+    ' A sub-window of a panel: it fades with its owner and has no texts of its own; hidden until it fades in.
     Public Class BNCAAALMANMHEOFDJHKBKIPCLBDNMFKFIJHN
         Inherits FCGKDFPCBELMDHKFEIPHIIHLLHFEMCIGMACN
+
+        Public Sub New()
+            Visible = False
+        End Sub
 
         Public Sub FCCCOKJJPAIPAPAGNGNBMOKPADCGKHNIGMME()
         End Sub

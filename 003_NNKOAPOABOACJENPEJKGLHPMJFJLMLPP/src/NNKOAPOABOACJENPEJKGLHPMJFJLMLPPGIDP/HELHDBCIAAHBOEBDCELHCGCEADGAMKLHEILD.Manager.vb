@@ -354,11 +354,14 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             warning.Position = New Squid.Point(Size.x \ 2, Size.y - 30)
         End Sub
 
-        ' Brings the open windows' values up to date (the tool bar with its own update, which marks the current tool).
+        ' Brings the open windows' values up to date (the tool bar with its own update, which marks the current tool, and
+        ' the side window with its own, which steps its three panels).
         Public Sub LMLLJFFHEPIBGAFPHKDPPDDNBCEIPEHHFPKK()
             For Each c In Controls
                 If c Is KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM Then
                     KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM.UpdateButtons()
+                ElseIf c Is PEKCPCMOEPNHAIHKPKDFAGFAKMCMDFGKNJHE Then
+                    PEKCPCMOEPNHAIHKPKDFAGFAKMCMDFGKNJHE.LMLLJFFHEPIBGAFPHKDPPDDNBCEIPEHHFPKK()
                 ElseIf TypeOf c Is FCGKDFPCBELMDHKFEIPHIIHLLHFEMCIGMACN Then
                     CType(c, FCGKDFPCBELMDHKFEIPHIIHLLHFEMCIGMACN).BaseUpdate()
                 End If

@@ -35,11 +35,17 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     Public Class OHLNALHPMNGGDENKGKFKFKAFIAEOJLHKIEAI
         Inherits GLOPAFJECAFBGCEOEMBLJBDAMMJDNNAKHPOK
 
-        Public Event DFENDGMMFBCLLANCMLMEOGAPIODHNAEGKLCE(ByVal sender As Squid.Control)
-
-        Public Sub New()
-            AddHandler OnMouseClick, Sub(c) RaiseEvent DFENDGMMFBCLLANCMLMEOGAPIODHNAEGKLCE(c)
-        End Sub
+        ' A click, told to each listener after the click listeners hooked before it (the strip's own tab click,
+        ' whose False its toggle listener then overrides with True).
+        Public Custom Event DFENDGMMFBCLLANCMLMEOGAPIODHNAEGKLCE As Action(Of Squid.Control)
+            AddHandler(ByVal value As Action(Of Squid.Control))
+                AddHandler OnMouseClick, Sub(c) value(c)
+            End AddHandler
+            RemoveHandler(ByVal value As Action(Of Squid.Control))
+            End RemoveHandler
+            RaiseEvent(ByVal sender As Squid.Control)
+            End RaiseEvent
+        End Event
 
         ' The picture: a width by height region at (x, y) of a texture atlasSize pixels square.
         Public Overloads Sub NNMGCJLGFCKNIAMBCGFNEBAGPENMOIHFCIMG(ByVal texture As String, ByVal x As Integer, ByVal y As Integer, ByVal width As Integer, ByVal height As Integer, ByVal atlasSize As Integer)
