@@ -96,6 +96,22 @@ Public Class ViewJobs10Tests
         Assert.True(G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(1).IBJHEDOLJBEEFJCLMDOODDADNANNOLOEDIBG)
     End Sub
 
+    ' The placement panel's velocity typed and ended with Return becomes the new body's launch speed.
+    <Fact> Public Sub TypedVelocityEndedWithReturnSetsTheLaunchSpeed()
+        Dim root = Ui.UIClsInstance, win = root.GNIHCJNGHLDKCKKOAFIOKKDMIPAKFNGFFIPB
+        Click(root.KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM.cmdNew)
+        Frame(900, 900)
+        Dim box = CType(win.FCIPPKHMMMEJMEJOLEACEEGBPNDAAEGNHDEI().Velocity.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM, Squid.TextBox)
+        box.Focus()
+        box.Text = "5"
+        Assert.True(box.IsFocused, "focus")
+        Squid.GUI.SetKeyboard({New Squid.KeyData With {.Scancode = Squid.Keys.RETURN, .Pressed = True}})
+        root.Update()
+        Assert.False(box.IsFocused, "left")
+        Squid.GUI.SetKeyboard({New Squid.KeyData With {.Scancode = Squid.Keys.RETURN, .Released = True}})
+        Assert.Equal(G.ECLMPPEECPPKMKCOBGMFLJGOAKHHAHLBHCEF("5"), G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.AABLPPMPEGMPECMDCMJGJKNJDBBNOIAMEGOE.GLKMFJNEJEBPGNFFINKFMPHDMDKFMHNILFFI)
+    End Sub
+
     ' The side window's view options: a click on the auto-camera box sets the camera setting, and the camera's
     ' reset (which the make-live command and the end of tracking run) sets the box back to the setting's default.
     <Fact> Public Sub ViewOptionsBoxSetsTheCameraSetting()

@@ -124,10 +124,11 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     ' hide and show the relative-placement info, and its mode list.
     Partial Public Class IPDALCDHMKHFEHKBBHGHNICIOAHIBKHDGGAL
         ' Its parts, which nothing else makes, stacked in a 200-wide column (its setup fills them), and the fader
-        ' of the info line.
+        ' of the info line; the velocity box's field carries the name its value handler picks it by.
         Public Sub New()
             AddMode = New NKPGCOKFIHPDAJABHFBCDADLGFBLFKDFBFOD
             Velocity = New AMPKMLPGGAGIIPLDNCMHDBNKNGNHDNONLLPL
+            Velocity.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM.Name = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(173024)
             chkRelative = New IGMOBLMPOBAIAOPGECMPPDGPPEGCONOJPNMO
             labInfo = New Squid.Label
             cmdCreate = New DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL
