@@ -11,36 +11,7 @@ Public Class SimJobsTests
     ' The start's globals: the log, the scene (each new body gets its mesh there), maths, the main
     ' module's frame objects and camera, the settings, the world with its clock step, and the simulation.
     Private Shared Function Sim(timeStep As Double) As NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
-        G.JKCMOBBIGCHNGJNKKPODGOIJPIENIOHOJENC = New ALGGCMBNJNBAEFHAHIHPFCINGGNCEDHGCICO
-        G.DFHJEAFHPNMAPGFAFHFHENIGNEJFFLAPPJOA = New MTV3D65.TVScene
-        G.CKGKBBDAMPLJOFLOJAJDCHBIJIDKKKIKAFEG = New MTV3D65.TVMathLibrary
-        G.DHBGGOMJOGBCACANFOBBALKPHAMAANKDGKCI = New MTV3D65.TVMesh(0) {}
-        G.LFIMOIPHPNIPKEJCDPLJLPJHJNOFMEIDFDAF = New PNBNJKEJCEOJDFFDIMEAPCGHIPFNBJJBBGNB
-        G.HEAJJCCJFMPCLBIHIPICDFGGGCCHEPBOFDMD = New KBDFODBNBHKMOOFDJNCAFGPJADHDECOOLCJI
-        ' The camera with its engine camera (nothing in the start hands it one yet; reported).
-        G.ANDFDBIGBELBJGNFAIFBJKCOIGKAKBIHLHCI = New OMCONGOHIPIOMMJMMAKGLBKOMENHMOIBPNJM With {.LPDLMBMPMKJIIBDDBHDLDCCCFECFNFGEJLAP = New MTV3D65.TVCamera}
-        G.CFFHFFIOELNALEBNOGEAFGODNOGLPFHOKFBJ = New MTV3D65.TVGlobals
-        G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK = New HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD
-        G.NHIDCHKAAFEHPOADMGGFDKKCBGIDFIGGMJAL = New IDBAHFFGLMGAGMLPKKPAEKIJEFOFOINKPCBI(0) {}
-        G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH = New EJELFGOOGJJEOEOJJNDPNJFKNNAJHDBLANEH
-        G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH = New EDJLKJAKJCPLECINMLCDMHGJFGMAIELMFOFC
-        G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG.EGBMHMINDLINNJHFOLJKOCEBHNELKCGPHEMF(timeStep)
-        G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO = New Body(0) {}
-        G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE = New NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
-        ' A fresh universe: switched on, with the statistics gauges (nothing in the start calls this yet; reported).
-        G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.ResetPhysics()
-        Return G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE
-    End Function
-
-    ' A body added to the world as the world's add does.
-    Private Shared Function Add(mass As Double, radius As Double, position As V, velocity As V) As Body
-        Dim i = G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.POFEPHJDBHJBHPMKNIIIMHKHINFDAONHBEPC.GEIDFNFPFGGBKILKFGKEIPFMKAJLCAMOJCKJ()
-        Dim b = G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(i)
-        b.Mass = mass
-        b.JMAPJLBHMDENJDGLEPNONMEMOFMEICHLEEHK = radius
-        b.Position = position
-        b.Velocity = velocity
-        Return b
+        Return NewWorld(timeStep)
     End Function
 
     ' One frame as the tick runs it while time goes on.
@@ -56,8 +27,8 @@ Public Class SimJobsTests
     <InlineData(True)>
     Public Sub FramesMoveTheBodiesUnderGravity(rk4 As Boolean)
         Dim s = Sim(0.001)
-        Add(1, 0.01, New V(0, 0, 0), New V(0, 0, 0))
-        Add(0, 0.01, New V(1, 0, 0), New V(0, 0, 1))
+        AddBody(1, 0.01, New V(0, 0, 0), New V(0, 0, 0))
+        AddBody(0, 0.01, New V(1, 0, 0), New V(0, 0, 1))
         G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.CEPNHLPKFCBBEOLEAEBKKACHDPKHOCKDBGEM = rk4
         For n = 1 To 500
             Frame(s)
@@ -75,8 +46,8 @@ Public Class SimJobsTests
     <InlineData(True)>
     Public Sub TouchingBodiesMerge(rk4 As Boolean)
         Dim s = Sim(0.000001)
-        Add(3, 1, New V(0, 0, 0), New V(1, 0, 0))
-        Add(1, 1, New V(1.5, 0, 0), New V(-3, 0, 0))
+        AddBody(3, 1, New V(0, 0, 0), New V(1, 0, 0))
+        AddBody(1, 1, New V(1.5, 0, 0), New V(-3, 0, 0))
         G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.CEPNHLPKFCBBEOLEAEBKKACHDPKHOCKDBGEM = rk4
         Frame(s)
         Dim a = G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(1), b = G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(2)
@@ -94,8 +65,8 @@ Public Class SimJobsTests
     Public Sub ImpactExplodesWhenTheSettingIsOn(explosions As Boolean)
         Dim s = Sim(0.000001)
         G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.GJNPNCIINFDKLLMEAEEPKDHBHCNCMOIBPODA = explosions
-        Add(3, 1, New V(0, 0, 0), New V(0, 0, 0))
-        Add(1, 1, New V(1.5, 0, 0), New V(-100, 0, 0))
+        AddBody(3, 1, New V(0, 0, 0), New V(0, 0, 0))
+        AddBody(1, 1, New V(1.5, 0, 0), New V(-100, 0, 0))
         Frame(s)
         Assert.Equal(4.0, G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(1).Mass)
         Dim live = G.NHIDCHKAAFEHPOADMGGFDKKCBGIDFIGGMJAL.Count(Function(e) e IsNot Nothing AndAlso e.DKCLAFKAJDPHFHIKAEEAEMINHBDPLMEJDIBJ())
@@ -114,8 +85,8 @@ Public Class SimJobsTests
     Public Sub NoMergeWithoutContact(distance As Double, collide As Boolean, repulsion As Boolean)
         Dim s = Sim(0.000001)
         G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.PDOHOOABCIPNNNGNIBEDMEHIEMLLLHPEBDKI = repulsion
-        Add(3, 1, New V(0, 0, 0), New V(0, 0, 0))
-        Add(1, 1, New V(distance, 0, 0), New V(0, 0, 0)).IBJHEDOLJBEEFJCLMDOODDADNANNOLOEDIBG = collide
+        AddBody(3, 1, New V(0, 0, 0), New V(0, 0, 0))
+        AddBody(1, 1, New V(distance, 0, 0), New V(0, 0, 0)).IBJHEDOLJBEEFJCLMDOODDADNANNOLOEDIBG = collide
         G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(1).IBJHEDOLJBEEFJCLMDOODDADNANNOLOEDIBG = collide
         Frame(s)
         Assert.True(G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(2).PEEBBIINFPJGJLPDNDIEELEONKAPJNKMLMJJ)
@@ -148,9 +119,9 @@ Public Class SimJobsTests
     ' moon on a circular orbit around the body that pulls it hardest, "stop" halts it.
     <Fact> Public Sub SelectedBodyOrbitsItsParentAndStops()
         Dim s = Sim(0.001)
-        Add(4, 0.1, New V(0, 0, 0), New V(0, 0, 0))
-        Add(0.001, 0.01, New V(1, 0, 0), New V(0, 0, 0))
-        Add(0.001, 0.01, New V(100, 0, 0), New V(0, 0, 0))
+        AddBody(4, 0.1, New V(0, 0, 0), New V(0, 0, 0))
+        AddBody(0.001, 0.01, New V(1, 0, 0), New V(0, 0, 0))
+        AddBody(0.001, 0.01, New V(100, 0, 0), New V(0, 0, 0))
         Dim selection = G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.PCBADGKMGDMAGAIOFPBBBFDOGCGPIFLKKDBF
         selection.ALJLEJOILDNOGAKBABKPDLMKLEIDBHBDFHBP({2})
         s.DEGDEMIDFJNJOLLOFJKDANDDBNNDBBDLKOED(selection.OOKONHCBBLLHBJHPLPKBFGAABMGMOJDDCGGB())
@@ -168,7 +139,7 @@ Public Class SimJobsTests
         Dim s = Sim(0.001)
         G.PFBCOFHJPJDBLMDMMAAOLAIAPKKDPEHGCKND = New NDDFPMIOPKNEPMHENJIKJEKMECJBBPDGJBIC(0) {}
         G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.OEJJJHEBGCFGDBEDNHLPKCAGJDMJLKDNNMHC = 0.25F
-        Add(1, 0.1, New V(5, 0, 0), New V(0, 1, 0))
+        AddBody(1, 0.1, New V(5, 0, 0), New V(0, 1, 0))
         s.MFMCCOPFIEPAEOHLLMBMKBJNJAEDIDBNIPJM(1)
         Assert.False(G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(1).PEEBBIINFPJGJLPDNDIEELEONKAPJNKMLMJJ)
         Assert.Equal(250, G.PFBCOFHJPJDBLMDMMAAOLAIAPKKDPEHGCKND(1).FFGLIOPDNPKDGLIKFNDLDPFNJNMPNLACGDNG())
@@ -181,7 +152,7 @@ Public Class SimJobsTests
     <InlineData(Body.JIHPHLFHEJHHIPBADOFJKBIJKPMOGFCCDDEK.PLANET, Body.JIHPHLFHEJHHIPBADOFJKBIJKPMOGFCCDDEK.PLANET)>
     Public Sub LightStarBecomesAPlanet(kind As Body.JIHPHLFHEJHHIPBADOFJKBIJKPMOGFCCDDEK, expected As Body.JIHPHLFHEJHHIPBADOFJKBIJKPMOGFCCDDEK)
         Sim(0.001)
-        Dim b = Add(29000, 1, New V(0, 0, 0), New V(0, 0, 0))
+        Dim b = AddBody(29000, 1, New V(0, 0, 0), New V(0, 0, 0))
         b.Type = kind
         b.FPNLBGEPGLMENFENCOCNCJIJGMFFFIIPFFKD()
         Assert.Equal(expected, b.Type)

@@ -379,32 +379,26 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 
     ' A window of three buttons the tutorial points at; MFFDHIEK… takes the marks off them.
     Public Class ButtonWindow
-        Inherits FCGKDFPCBELMDHKFEIPHIIHLLHFEMCIGMACN
-
-        Private ReadOnly buttons As KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI() = {New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI, New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI, New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI}
+        Inherits ButtonRowWindow
 
         Public Sub New()
-            For i = 0 To 2
-                buttons(i).Size = New Squid.Point(40, 40)
-                buttons(i).Position = New Squid.Point(i * 45, 0)
-                Controls.Add(buttons(i))
-            Next
+            MyBase.New(3)
         End Sub
 
         Public Function NMNBDKIFLGIIBPAPPAFGNEJBNBMNFDGJLNDG() As Squid.Control
-            Return buttons(0)
+            Return Part(0)
         End Function
 
         Public Function BBBNGMIGKNODHCLBKMJGGJOEMCPECIKAAJJB() As Squid.Control
-            Return buttons(1)
+            Return Part(1)
         End Function
 
         Public Function NCOMPGFMFPGEGNJBANNPEBEOIDEENCHCJKJL() As Squid.Control
-            Return buttons(2)
+            Return Part(2)
         End Function
 
         Public Sub MFFDHIEKJDHDDDEKBFBOEGBJIDPIAACGGEHO()
-            For Each b In buttons : b.Checked = False : Next
+            For i = 0 To 2 : CType(Part(i), KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI).Checked = False : Next
         End Sub
     End Class
 
