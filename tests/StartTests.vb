@@ -119,8 +119,9 @@ Public Class StartTests
         Assert.Equal(expected, Core.Stats.LaunchCount.GetValue())
     End Sub
     ' The interface as the start builds and shows it (Startup.Initialize's GUI set-up and first page,
-    ' CreateFrameObjects' manager), with the screen, camera controller and input the frame step reads.
-    Private Shared Function ShownInterface(Optional show As Boolean = True) As HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD
+    ' CreateFrameObjects' manager), with the screen, camera controller and input the frame step reads
+    ' (ViewJobs7Tests starts from it too).
+    Friend Shared Function ShownInterface(Optional show As Boolean = True) As HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD
         G.HEAJJCCJFMPCLBIHIPICDFGGGCCHEPBOFDMD = New KBDFODBNBHKMOOFDJNCAFGPJADHDECOOLCJI
         G.DBHIBOLICFMDDAMBCDFNFFJIDINHCDPPNLAB = New PNBNJKEJCEOJDFFDIMEAPCGHIPFNBJJBBGNB
         AppState.Controllers.Attach(IntPtr.Zero)
