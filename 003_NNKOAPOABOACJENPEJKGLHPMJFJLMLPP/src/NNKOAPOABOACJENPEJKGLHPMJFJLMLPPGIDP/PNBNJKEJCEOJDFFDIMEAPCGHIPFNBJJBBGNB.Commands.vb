@@ -4,12 +4,15 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Partial Public Class PNBNJKEJCEOJDFFDIMEAPCGHIPFNBJJBBGNB
     Dim lastCommandFlag As Boolean
 
-    ' Called before entering focus mode; the code shows nothing more.
+    ' Called before entering focus mode: the target area that focus mode places each frame and hides on leaving
+    ' is made first (BNMPHP…, the camera's own maker; the callers give it no name).
     Public Sub JPCNEDBMLFOHBEPMPGHDCICIFKBBAOPKMIPN()
+        BNMPHPHFGCBICACOEOAOFAFBHBOABGPAIMCL("")
     End Sub
 
-    ' Called before entering focus mode by the second focus command; the code shows nothing more.
+    ' The same before entering focus mode by the second focus command.
     Public Sub LINBOHDFBLNBAJJJFCOLMLBNKAKLCJPLNPPL()
+        BNMPHPHFGCBICACOEOAOFAFBHBOABGPAIMCL("")
     End Sub
 
     ' Keeps the value it is given; the code shows nothing more.

@@ -1,5 +1,6 @@
 ' The parts of the program's labelled check box (IGMOBL…: its label and check button) and number box
-' (AMPKML…: its text box, whose keys it handles), which nothing else makes: made when the control is, as the panels expect.
+' (AMPKML…: its text box, filling the box so a click lands in it, whose keys it handles), which nothing else makes: made when the control is, as the panels expect.
+' A choice from the number box's pop-up list goes to its own handler, which puts the choice in the box.
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     Partial Public Class IGMOBLMPOBAIAOPGECMPPDGPPEGCONOJPNMO
         Protected Overrides Sub Initialize()
@@ -14,8 +15,9 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     Partial Public Class AMPKMLPGGAGIIPLDNCMHDBNKNGNHDNONLLPL
         Protected Overrides Sub Initialize()
             MyBase.Initialize()
-            _TextBOX = New Squid.TextBox
+            _TextBOX = New Squid.TextBox With {.Dock = Squid.DockStyle.Fill}
             AddHandler _TextBOX.OnKeyEvent, AddressOf KOMKCLHPKDNCPOLKAJJDLLDAIKCFGOHOKFLL
+            AddHandler PopupValueChanged, AddressOf TextBox_TextChanged
             Controls.Add(_TextBOX)
         End Sub
     End Class

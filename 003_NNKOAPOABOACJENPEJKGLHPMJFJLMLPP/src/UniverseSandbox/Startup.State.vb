@@ -264,7 +264,7 @@ Public NotInheritable Class AppState
 
     Public Class SettingsState
         Public Effects As EffectSettings
-        Public PanelWidth, PanelHeight, PanelOpacity, MaxTerrainLod, TerrainLod, AutosaveInterval As Integer
+        Public PanelHeight, PanelOpacity, MaxTerrainLod, TerrainLod, AutosaveInterval As Integer
         Public ShowToolbar, ShowGrid, ShowLabels, ShowTrails, ShowOrbits, ShowStars, CapTerrainLod, ShowHelp, DebugMode, ShadersUnavailable, ReducedQuality As Boolean
         Public AppTitle As String = Application.ProductName
         Public Sub SetAutosaveInterval(ByVal frames As Integer)

@@ -1,0 +1,57 @@
+Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
+Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
+
+' Handlers whose hooks decompiling dropped, driven as the user reaches them on the interface the start shows.
+<Collection("Program globals")>
+Public Class AuditHandlersTests
+    Implements IDisposable
+    ' The program's flags as they were: a shown interface's first frame marks the start ready on them, once per
+    ' instance of the part that marks it, which a fresh start makes new.
+    Private ReadOnly Flags As EJELFGOOGJJEOEOJJNDPNJFKNNAJHDBLANEH = G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Squid.GUI.Renderer = Nothing
+        G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH = Flags
+        G.JNOOBGMEOPJDFFMMJAKMOCPEMCKEGBNBAIPC = New IHJDHMFPJEEGADNNMJEKCIJLJDHOEJGAEAFB
+    End Sub
+
+    ' The mass/radius/density section as the object-properties tab holds it (given the selected body under its
+    ' index name; nothing in the program makes that tab, so the section is put on the desktop here): a mass typed
+    ' in its box and ended with Return becomes the body's mass.
+    <Fact> Public Sub TypedMassEndedWithReturnSetsTheBodyMass()
+        ViewJobs7Tests.StartInterface()
+        Dim root = G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.UIClsInstance
+        Dim body = TestWorld.AddBody(1, 1, New ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(0, 0, 0))
+        Dim section As New PMPALGKIFJLIKJHBOEGJJNDFCAKOHNENEGJL
+        section.AFKADEHOMOCBLAKLMNNJLILLCPGPNPDLKGKM(Array.IndexOf(G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO, body))
+        root.Controls.Add(section)
+        Dim box = CType(CType(section.FNFJPHKEIMLLKLIHOPJJKMDCNFOHGCKPOLPP(), AMPKMLPGGAGIIPLDNCMHDBNKNGNHDNONLLPL).GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM, Squid.TextBox)
+        box.Focus()
+        box.Text = "5"
+        Squid.GUI.SetKeyboard({New Squid.KeyData With {.Scancode = Squid.Keys.RETURN, .Pressed = True}})
+        root.Update()
+        Squid.GUI.SetKeyboard({New Squid.KeyData With {.Scancode = Squid.Keys.RETURN, .Released = True}})
+        Assert.Equal(G.PLOOPLJPAILOLCHGCCBIKACFKFFCJFKKKAKI("5"), body.Mass)
+    End Sub
+
+    ' The placement panel's velocity box in the add-body window, once the panel's setup has filled it (the window's
+    ' text step runs that; nothing in the program runs the interface's text step yet): a click in the box opens its
+    ' pop-up list of speeds, and a click on an entry puts that entry's value in the box.
+    <Fact> Public Sub PopupChoicePutsTheSpeedInTheVelocityBox()
+        ViewJobs7Tests.StartInterface()
+        Dim root = G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.UIClsInstance
+        root.KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM.Position = New Squid.Point(600, 560)
+        Dim panel = root.GNIHCJNGHLDKCKKOAFIOKKDMIPAKFNGFFIPB.FCIPPKHMMMEJMEJOLEACEEGBPNDAAEGNHDEI()
+        panel.FCCCOKJJPAIPAPAGNGNBMOKPADCGKHNIGMME()
+        ViewJobs7Tests.Click(root.KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM.cmdNew)
+        ViewJobs7Tests.Frame(900, 900)
+        Dim number = panel.Velocity
+        Dim box = CType(number.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM, Squid.TextBox)
+        ViewJobs7Tests.Click(box)
+        Assert.True(box.IsFocused)
+        Dim entry = number.AGGMMNHEBBEALPCKGPELFKLEALCGDFKPIAMF().Controls(1)
+        Assert.NotEqual(CStr(entry.Tag), box.Text)
+        ViewJobs7Tests.Click(entry)
+        Assert.Equal(CStr(entry.Tag), box.Text)
+    End Sub
+End Class

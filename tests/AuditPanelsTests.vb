@@ -1,0 +1,30 @@
+Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
+Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
+
+' Session 5 audit, panels: values set under one name and read under another, restored through the program's own
+' interface code (the started interface as ViewJobs7Tests builds it).
+<Collection("Program globals")>
+Public Class AuditPanelsTests
+    Implements IDisposable
+
+    Public Sub New()
+        ViewJobs7Tests.StartInterface()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Squid.GUI.Renderer = Nothing
+    End Sub
+
+    ' The two web panels' page views each draw into their own pair of textures: when the main panel lays its
+    ' view out at a new height (the view's size pass frees its old textures by name and makes new ones), the
+    ' second panel's textures stay.
+    <Fact> Public Sub ResizedPageViewKeepsTheOtherPanelsTextures()
+        Dim root = G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.UIClsInstance
+        Dim main = root.NAIAEPKANFBGILDEPPEDLNDLGPAKKBFLJENL.Browser, other = root.AEIFACIAEIOJDKNJFJAEBBFDNFPEFHGMBEPK.Browser
+        main.Size = New Squid.Point(main.Size.x, main.Size.y - 100)
+        main.KKAJNDDJJCJFBPBIFJGGJANCMBONNAILOGFA()
+        For Each t In {other.JPHBAEGDAJLOFPCOHFMBHHGDBOFILPDGIPCO, other.KJBGHNBBHDFDGKABBOIMPJNMJLPNFCCLEHDK}
+            Assert.Equal(other.Size.y, G.FDGOLEHIEGDKFCELEEJLJJBKJGKMFPGLANBO.GetTextureInfo(t).Height)
+        Next
+    End Sub
+End Class
