@@ -11,16 +11,8 @@ Public Class Fader
         LBBMNGDPAJJLDOJCOOEMPDJBEANBLDFDLNIP()
     End Sub
 
-    Public Sub HideNow()
-        PPBIPFEPBFHIDFKAKPKJJOFLFOJAJFLBIOLN()
-    End Sub
-
     Public Sub Reset()
         PPBIPFEPBFHIDFKAKPKJJOFLFOJAJFLBIOLN()
-    End Sub
-
-    Public Sub ShowNow()
-        OIDFMANNKINLGHBEDMLNOJAICNIGCMMNIGMM(1)
     End Sub
 
     Public Function IsShown() As Boolean
@@ -59,12 +51,6 @@ Public Class Fader
     End Sub
     Public Sub SetMode(ByVal mode As FadeTypes.FadeMode)
         pending = mode
-    End Sub
-
-    ' A full fade takes this many seconds.
-    Public Sub SetDuration(ByVal seconds As Single)
-        ABFJMLNOBMJJPBFEDLJMNLPMNPBGEEMLKJHJ(AKCNDFELLIALOJGDPGJMPGPIDNLFFPDGAGKD.Constant)
-        LILLEOPHGHOMGNEIOOIKPNOMBBCAOBBCHIHA(1 / Math.Max(seconds, 0.001))
     End Sub
 End Class
 

@@ -105,7 +105,8 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 
         ' The frame step, then, once the interface is shown, the GUI's own: the browser panels (their pages copied
         ' into their textures), the open windows, the desktop (input routing and layout, on the input UpdateFrame fed in)
-        ' and the hover hints (on the control the desktop found under the pointer).
+        ' and the hover hints (on the control the desktop found under the pointer); then the updater's step, which shows
+        ' its queued prompts and the notice after an update through the interface.
         Public Sub HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL()
             UpdateFrame()
             If Not DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.KLAHABONAMPIFOHDOPNKLDIJBPLOKDFIEIMB Then Return
@@ -117,6 +118,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             UIClsInstance.Update()
             DPBBODAJAGMFOOJFCKBFDKJKIGNKHDNOOEEM.Initialize()
             DPBBODAJAGMFOOJFCKBFDKJKIGNKHDNOOEEM.Update()
+            DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.PCHHOCMFKNKCHCIENCLHINAEAGFEMBMJIJPL.BGLGGKOOOHDCIAOLGHMPGAELCLHLGPGGPBFE()
         End Sub
 
         ' The pointer tool; choosing one puts the cursor back to normal.

@@ -157,10 +157,6 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             target = 1
         End Sub
 
-        Public Sub LDKEHKFAEIBIPMCMCODLGFMCHNPPEODPEFFB()
-            target = 1
-        End Sub
-
         Public Sub LBBMNGDPAJJLDOJCOOEMPDJBEANBLDFDLNIP()
             target = 0
         End Sub
