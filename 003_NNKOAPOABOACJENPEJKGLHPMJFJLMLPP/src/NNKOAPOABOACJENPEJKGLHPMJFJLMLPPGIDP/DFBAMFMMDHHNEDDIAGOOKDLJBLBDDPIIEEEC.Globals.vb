@@ -276,10 +276,6 @@ Public Class LockManager
     Public Shared Function DMEGPAMCMANBHDNOFAPMJAEHBHJPCECAJECI() As Boolean
         Return OHMPBKHDFFONKCPLKGFEBMDMHBCDMHEKNEII > 0 AndAlso FNIAAMDEEKFJIBEIEGOLHMDCLLMPMIJMNFEO() <= 0
     End Function
-    ' Restarts the trial clock after the trial values change.
-    Public Shared Sub BNMELECNAPAOHLGHIGIHLDKFMFJGIIEIHCBG()
-        trialStart = Now
-    End Sub
     ' Licence-server actions (check, refresh, activation page): no licence server is reached, nothing changes.
     Public Shared Sub DGOIHNENKEPECDAOLJAEDEPBNFEGGOPHOBIH() : End Sub
     Public Shared Sub PPENCKEOLDFHCEDJIAOEGCEFMGLDLPIIIBDP() : End Sub

@@ -34,9 +34,6 @@ Namespace UniverseSandbox
         Public Sub HGOJJODFBHFDIKDMBFGDMIOPLLLHDDLDJGIN(ByVal material As Integer)
             ReleaseMaterial(material)
         End Sub
-        Public Sub CIEBHHGMABHKLLEBKMHIGFPJENMLGGLEPKJK(ByVal material As Integer, ByVal color As MTV3D65.TV_COLOR)
-            SetFlatColor(material, color)
-        End Sub
         Public Sub IIBNGFJDDDEINOMDKAJCKBONLCKPENCCCDGB(ByVal material As Integer, ByVal transp As Single)
             SetMaterialTransparency(material, transp)
         End Sub

@@ -150,12 +150,6 @@ Public NotInheritable Class LAAPPKPMHGPGPINFHNAGHCGANKHMKKLFHDII
         Return StrDup(Math.Max(1, digits), "0"c) & If(decimals > 0, "." & StrDup(decimals, "0"c), "")
     End Function
 End Class
-' The same builder under the name the debug log uses.
-Public NotInheritable Class NumberFormat
-    Public Shared Function Build(ByVal digits As Integer, ByVal decimals As Integer) As String
-        Return LAAPPKPMHGPGPINFHNAGHCGANKHMKKLFHDII.NAOLKEIHBGLENJNIMOIGIDABJFFHJALJKEKH(digits, decimals)
-    End Function
-End Class
 
 ' The background internet check held as CL_object. Its full form stands in OGAHNH….vb, which stays out for the
 ' foreign panel beside it; nothing calls its members, so only the type is built.

@@ -55,22 +55,6 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
             Return file.Name
         End Function
 
-        ' A size x size texture of one packed colour, loaded under the name given.
-        Public Function DOPMLEGHIAHABECPGGLJAIEEMKOEGDJDFDME(ByVal color As Integer, ByVal size As Integer, ByVal name As String) As Integer
-            Using bmp As New Bitmap(size, size)
-                Using g As Graphics = Graphics.FromImage(bmp)
-                    g.Clear(Drawing.Color.FromArgb(color))
-                End Using
-                ' Handed over as a PNG file, which the factory reads at once.
-                Dim file As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".png")
-                bmp.Save(file, Imaging.ImageFormat.Png)
-                Try
-                    Return Factory().LoadTexture(file, name)
-                Finally
-                    System.IO.File.Delete(file)
-                End Try
-            End Using
-        End Function
     End Class
 End Module
 End Namespace

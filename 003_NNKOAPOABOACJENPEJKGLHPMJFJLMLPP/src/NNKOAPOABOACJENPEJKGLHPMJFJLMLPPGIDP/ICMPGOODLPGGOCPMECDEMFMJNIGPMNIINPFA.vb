@@ -67,10 +67,6 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                 Return Me / l
             End Function
 
-            Public Function Normalise() As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-                Return HLCIALELNIOCLLBHBALBIKBNHPNJMOEGJDKN()
-            End Function
-
             ' Scaled copy.
             Public Function AJDHMLBPDKEOKDOGINLFKGNBPLPIBFFPDAAL(ByVal s As Double) As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
                 Return Me * s

@@ -122,12 +122,11 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         End Function
 
         Public Function DHKMIPCOAMMHMAHDCMIDFMGCJFKONELCKNCE(ByVal Name As String) As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM
-            ' Only the argument is lowercased. The stored value is compared as is, so it matches
-            ' only if it is already lowercase. The first matching slot wins.
+            ' Both sides are compared lowercased. The first matching slot wins.
             Name = Name.ToLower
             For i As Integer = 1 To IKCDKINFNPIMLDPKKINICMOCIJBPDNBCKHNM()
                 If BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.HBOODJEEFLMCJLCNPDFDJGDFANOOBCMCABEM(i) Then
-                    If Name = HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(i).LHNAAKABJCFPOLLFELEOIPAHDEPIBHCLCOPA Then
+                    If Name = LCase(HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(i).LHNAAKABJCFPOLLFELEOIPAHDEPIBHCLCOPA) Then
                         Return HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(i)
                     End If
                 End If

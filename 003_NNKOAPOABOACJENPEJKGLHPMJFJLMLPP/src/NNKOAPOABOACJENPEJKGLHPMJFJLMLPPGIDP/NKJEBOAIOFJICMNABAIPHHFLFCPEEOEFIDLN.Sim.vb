@@ -41,10 +41,6 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
         Return r
     End Function
 
-    Public Function IsValidIndex(ByVal index As Integer) As Boolean
-        Return Active(index)
-    End Function
-
 #Region "Gravity"
     ' Pull at point x from every active attracting body except skip. Each body is taken at its own
     ' trial position (position plus stage rate times dt), as the four-stage step needs.

@@ -83,7 +83,6 @@ Public NotInheritable Class AppState
     Public Shared ReadOnly Preferences As New PreferencesState
     Public Shared ReadOnly Bodies As New BodiesState, Trails As New Subsystem, Controllers As New ControllersState, TextRenderer As New Subsystem
     Public Shared ReadOnly MainForm As New MainFormState
-    Public Shared ReadOnly Log As New LogState
     ' What the tour scripts switch: the timeline's speed, the menu, overlay and trail options, the view mode.
     Public Shared ReadOnly Timeline As New TimelineState, Menu As New ToggleState, OverlayOptions As New ToggleState, TrailOptions As New ToggleState, ViewControl As New ViewControlState
     Public Shared MaterialFactory As UniverseSandbox.MaterialManager
@@ -437,15 +436,6 @@ Public NotInheritable Class AppState
         Public Mode As Integer
         Public Sub SetMode(ByVal value As Integer)
             Mode = value
-        End Sub
-    End Class
-
-    Public Class LogState
-        Public Sub AddMessage(ByVal text As String, ByVal fileOnly As Boolean)
-            logger.Log(text, fileOnly)
-        End Sub
-        Public Sub AddError(ByVal text As String, ByVal ex As Exception)
-            logger.LogError(text, ex)
         End Sub
     End Class
 End Class
