@@ -27,4 +27,13 @@ Public Class AuditPanelsTests
             Assert.Equal(other.Size.y, G.FDGOLEHIEGDKFCELEEJLJJBKJGKMFPGLANBO.GetTextureInfo(t).Height)
         Next
     End Sub
+
+    ' The tool bar where the start leaves it: the tutorial's button windows stay hidden until opened, so a click on
+    ' the bar's normal-pointer button reaches it and gives the selector back.
+    <Fact> Public Sub ToolBarFirstButtonTakesAClickWhereTheStartLeavesIt()
+        Dim ui = G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK
+        ui.JOKCBEFABOCIKIJOHDDIFFCKHADEDLHIAMHP(HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD.AJNBEDJEFIIJCAPEPEINCKBBPOLIBKFODIGA.Hand)
+        ViewJobs7Tests.Click(ui.UIClsInstance.KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM.cmdNormal)
+        Assert.Equal(HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD.AJNBEDJEFIIJCAPEPEINCKBBPOLIBKFODIGA.Selector, ui.EMNGODHEBLEMOMAALMIMILHKMPGCMLMLCNFM())
+    End Sub
 End Class

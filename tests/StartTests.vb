@@ -141,6 +141,8 @@ Public Class StartTests
     ' interface ready; only then does the load step carry out a queued file (it leaves the request
     ' pending before).
     <Fact> Public Sub FirstInterfaceFrameLetsTheQueuedFileLoad()
+        ' A fresh marker, as a fresh start makes it (it marks the start ready once per instance).
+        G.JNOOBGMEOPJDFFMMJAKMOCPEMCKEGBNBAIPC = New IHJDHMFPJEEGADNNMJEKCIJLJDHOEJGAEAFB
         Dim ui = ShownInterface()
         Dim flags = G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH
         flags.HKFGPIILPAEFNFEPJGHICAMGFOLKIBLAIMPJ = True
@@ -161,7 +163,7 @@ Public Class StartTests
     End Sub
 
     ' Job: a press of the mouse, as the input step read it, goes through the frame step's feed to the GUI:
-    ' the control under the pointer (a window's button in the top-left corner) takes the press and the focus.
+    ' the control under the pointer (the tool bar's first button in the top-left corner) takes the press and the focus.
     <Fact> Public Sub MousePressReachesTheGui()
         Dim ui = ShownInterface()
         Dim desk = ui.UIClsInstance
@@ -169,7 +171,7 @@ Public Class StartTests
         GetType(JKLBIHABODDCIMOECLPEKCFGPDJKMDFHMEGL).GetField("AKDPLNFIEAKFCBEAMHHJCLLHPFEGMMAHHBLL", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(G.DDCIBICOAKGGABNJMCMJGPJDHJHIIPIMLFNK, read)
         ' The input step's first frame only sets its baseline (pointer at the corner, no button); the press comes next.
         ui.HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL()
-        Dim button = Assert.IsType(Of KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI)(desk.HotControl)
+        Dim button = Assert.IsType(Of GLOPAFJECAFBGCEOEMBLJBDAMMJDNNAKHPOK)(desk.HotControl)
         Dim pressed = False
         AddHandler button.OnMouseDown, Sub(c As Squid.Control) pressed = True
         ui.HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL()

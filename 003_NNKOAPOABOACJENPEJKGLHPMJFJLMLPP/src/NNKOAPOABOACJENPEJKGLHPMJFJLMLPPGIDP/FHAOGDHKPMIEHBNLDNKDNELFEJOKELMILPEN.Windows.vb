@@ -23,7 +23,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         End Sub
     End Class
 
-    ' A window holding a row of buttons; Part(i) hands out the i-th.
+    ' A window holding a row of buttons; Part(i) hands out the i-th. It stays hidden until opened.
     Public Class ButtonRowWindow
         Inherits FCGKDFPCBELMDHKFEIPHIIHLLHFEMCIGMACN
 
@@ -38,6 +38,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                 Controls.Add(b)
             Next
             Size = New Squid.Point(count * 45, 40)
+            Visible = False
         End Sub
 
         Protected Function Part(ByVal i As Integer) As Squid.Control
