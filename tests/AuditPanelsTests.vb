@@ -1,8 +1,8 @@
 Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
 
-' Session 5 audit, panels: values set under one name and read under another, restored through the program's own
-' interface code (the started interface as ViewJobs7Tests builds it).
+' Session 5 audit, panels and settings: values set under one name and read under another, restored through the
+' program's own interface code (the started interface as ViewJobs7Tests builds it).
 <Collection("Program globals")>
 Public Class AuditPanelsTests
     Implements IDisposable
@@ -35,5 +35,14 @@ Public Class AuditPanelsTests
         ui.JOKCBEFABOCIKIJOHDDIFFCKHADEDLHIAMHP(HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD.AJNBEDJEFIIJCAPEPEINCKBBPOLIBKFODIGA.Hand)
         ViewJobs7Tests.Click(ui.UIClsInstance.KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM.cmdNormal)
         Assert.Equal(HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD.AJNBEDJEFIIJCAPEPEINCKBBPOLIBKFODIGA.Selector, ui.EMNGODHEBLEMOMAALMIMILHKMPGCMLMLCNFM())
+    End Sub
+
+    ' Job: the UI width the start sets as its default (Startup.Initialize: Settings.PanelWidth = 352) is the
+    ' width the browser panel's layout gives its page view.
+    <Fact> Public Sub StartUiWidthIsTheBrowserPageWidth()
+        AppState.Settings.PanelWidth = 352
+        Dim panel = G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.UIClsInstance.NAIAEPKANFBGILDEPPEDLNDLGPAKKBFLJENL
+        panel.KKAJNDDJJCJFBPBIFJGGJANCMBONNAILOGFA()
+        Assert.Equal(352, panel.Browser.Size.x)
     End Sub
 End Class

@@ -49,16 +49,9 @@ Public Class SimJobs5Tests
     <Fact> Public Sub SavedListWithoutBodiesLoadsAsAnEmptyWorld()
         Sim()
         Add(1, 1, 1)
-        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString() & ".ubox")
         Dim clock = G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG
         clock.EGBMHMINDLINNJHFOLJKOCEBHNELKCGPHEMF(60)
-        KGEKJNKOCBNLBIBFJAFBENEFLEKJHNJGGMJM.DNLHNFNFJDGNNBFDIJIFNEGCINNNGJLBABEG(path)
-        clock.EGBMHMINDLINNJHFOLJKOCEBHNELKCGPHEMF(1)
-        Try
-            Assert.True(HPHDGAKNCKJNHLIBKDOBPOPHCFIGONADIDDK.LoadSimulation(path))
-        Finally
-            IO.File.Delete(path)
-        End Try
+        Assert.True(SaveAndLoad(Sub() clock.EGBMHMINDLINNJHFOLJKOCEBHNELKCGPHEMF(1)))
         Assert.Equal(0, G.IKCDKINFNPIMLDPKKINICMOCIJBPDNBCKHNM())
         Assert.Equal(60.0, clock.OJCGMKCHBKEDDMGPAOOGNCEGKBIMNPIACMMH())
     End Sub

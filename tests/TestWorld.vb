@@ -38,4 +38,17 @@ Friend Module TestWorld
         b.Velocity = velocity
         Return b
     End Function
+
+    ' The simulation saved to a new .ubox, then (after between, if given) opened again through the program's load
+    ' path; the file is removed after. True when it loads.
+    Friend Function SaveAndLoad(Optional between As Action = Nothing) As Boolean
+        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString() & ".ubox")
+        KGEKJNKOCBNLBIBFJAFBENEFLEKJHNJGGMJM.DNLHNFNFJDGNNBFDIJIFNEGCINNNGJLBABEG(path)
+        If between IsNot Nothing Then between()
+        Try
+            Return HPHDGAKNCKJNHLIBKDOBPOPHCFIGONADIDDK.LoadSimulation(path)
+        Finally
+            IO.File.Delete(path)
+        End Try
+    End Function
 End Module

@@ -20,14 +20,7 @@ Public Class UncalledSim2Tests
         Dim ring = groups.ANOKOBEFFPGFAMEIODMNPILDMPNOCFEOLHGG()
         ring.GEMDHDIMNPGIJBOOJHCPDNGLGIADFPMCKDMC(1, "", 2, 3, 20)
         Dim saved = Particles(ring).Select(Function(p) p.BKLEJBELHJKEEGCDMCNEPMAMDOJFNDAFLCKO).ToArray()
-        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString() & ".ubox")
-        KGEKJNKOCBNLBIBFJAFBENEFLEKJHNJGGMJM.DNLHNFNFJDGNNBFDIJIFNEGCINNNGJLBABEG(path)
-        groups.EHDPOKOBKDOMPEPDLCHKBJFFNJFLJNEPEJMN()
-        Try
-            Assert.True(HPHDGAKNCKJNHLIBKDOBPOPHCFIGONADIDDK.LoadSimulation(path))
-        Finally
-            IO.File.Delete(path)
-        End Try
+        Assert.True(SaveAndLoad(AddressOf groups.EHDPOKOBKDOMPEPDLCHKBJFFNJFLJNEPEJMN))
         Assert.Equal(1, groups.PFEAFIEMDEENEHFKMLFJHKOHCNMBHNAHKBEA())
         Assert.Equal(saved, Particles(groups.LGILDNJGMNIMDOGBPBHIOAAGFGDDDLLFKOBK(1)).Select(Function(p) p.BKLEJBELHJKEEGCDMCNEPMAMDOJFNDAFLCKO).ToArray())
     End Sub
@@ -51,13 +44,7 @@ Public Class UncalledSim2Tests
             s.CNBNJNEDCJGILLEIPCHMIGJGBDONBCFCPBPE()
             G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.EJBEBJAJJDPKCMBKJJBADCLCFOFBGNONHHJO()
         Next
-        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString() & ".ubox")
-        KGEKJNKOCBNLBIBFJAFBENEFLEKJHNJGGMJM.DNLHNFNFJDGNNBFDIJIFNEGCINNNGJLBABEG(path)
-        Try
-            Assert.True(HPHDGAKNCKJNHLIBKDOBPOPHCFIGONADIDDK.LoadSimulation(path))
-        Finally
-            IO.File.Delete(path)
-        End Try
+        Assert.True(SaveAndLoad())
         Dim trail = G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.INPBOFKDDFOCPCOMONIPMPPPONEKGDPEENPE.GIGPLMDHDBEILFKDNLCLJBEHBCOKPEHOKPJI.Single()
         Assert.Equal("Earth", trail.BKNIGNKBAOPLLEKOJNJJFBBLGBKJBGLCKBHI)
     End Sub
