@@ -2,23 +2,47 @@ Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
 Imports T = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN
 
-' Session 5 audit of the added Subs left empty: the ones whose callers expect work, run through the program's code.
+' Session 5 audit of added Subs left empty and of first-commit methods nothing called: focus mode's target area,
+' run through the command handler (the view's command lines) and the camera's own steps.
 <Collection("Program globals")>
 Public Class AuditEmptiesTests
-    ' The two focus commands of the command handler (the view's command lines) make the camera's target area before
-    ' focus mode starts: the camera's frame step places it each frame, and a command with a false value leaves focus.
+    ' A world with one body and the scene's lights, and a command handler.
+    Private Shared Function FocusWorld() As DHNHNOCLHMMDNDHAGFPFBHMEBMGCENEIHPFI
+        G.KNLJEGMFNJPGDMMOGLECIABCKFGOOFCLOLNN = New SceneLights
+        AddBody(1, 1, New ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(0, 0, 0))
+        Return New DHNHNOCLHMMDNDHAGFPFBHMEBMGCENEIHPFI
+    End Function
+
+    ' The focus command (key of its text) with the value given; the camera it acts on.
+    Private Shared Function Send(commands As DHNHNOCLHMMDNDHAGFPFBHMEBMGCENEIHPFI, key As Integer, value As Integer) As PNBNJKEJCEOJDFFDIMEAPCGHIPFNBJJBBGNB
+        commands.INDGFBHCLLGOMKALPMBOLKJIPPKLHKPHIMLN(T.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(key) & "=" & value)
+        Return G.LFIMOIPHPNIPKEJCDPLJLPJHJNOFMEIDFDAF
+    End Function
+
+    ' The two focus commands make the camera's target area before focus mode starts: the camera's frame step places
+    ' it each frame, and a command with a false value leaves focus.
     <Theory>
     <InlineData(86294)>
     <InlineData(86322)>
     Public Sub FocusCommandPlacesTheTargetAreaAndLeaves(key As Integer)
         NewWorld(0.5)
-        G.KNLJEGMFNJPGDMMOGLECIABCKFGOOFCLOLNN = New SceneLights
-        AddBody(1, 1, New ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(0, 0, 0))
-        Dim camera = G.LFIMOIPHPNIPKEJCDPLJLPJHJNOFMEIDFDAF, commands = New DHNHNOCLHMMDNDHAGFPFBHMEBMGCENEIHPFI
-        commands.INDGFBHCLLGOMKALPMBOLKJIPPKLHKPHIMLN(T.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(key) & "=1")
+        Dim commands = FocusWorld()
+        Dim camera = Send(commands, key, 1)
         Assert.True(camera.DKCLAFKAJDPHFHIKAEEAEMINHBDPLMEJDIBJ())
         camera.HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL()
-        commands.INDGFBHCLLGOMKALPMBOLKJIPPKLHKPHIMLN(T.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(key) & "=0")
+        Send(commands, key, 0)
         Assert.True(camera.MDMKACLCIFNENBOEGMHAHJCJHLGMJIFEGFFJ)
+    End Sub
+
+    ' With the view turned, focus mode's layout step turns the target area the way its turn step works out from the
+    ' view (a quarter turn about the view's forward line), so the flat grid stands up.
+    <Fact> Public Sub FocusModeTurnsTheTargetAreaWithTheView()
+        NewWorld(0.5)
+        Dim yaw As MTV3D65.TV_3DMATRIX
+        G.CKGKBBDAMPLJOFLOJAJDCHBIJIDKKKIKAFEG.TVMatrixRotationY(yaw, 30)
+        G.ANDFDBIGBELBJGNFAIFBJKCOIGKAKBIHLHCI.LPDLMBMPMKJIIBDDBHDLDCCCFECFNFGEJLAP.SetRotationMatrix(yaw)
+        Dim camera = Send(FocusWorld(), 86294, 1)
+        Dim area = CType(GetType(PNBNJKEJCEOJDFFDIMEAPCGHIPFNBJJBBGNB).GetField("targetArea", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(camera), MTV3D65.TVMesh)
+        Assert.InRange(Math.Abs(area.GetRotationMatrix().m22), 0, 0.001)
     End Sub
 End Class
