@@ -48,4 +48,15 @@ Public Class UncalledSim2Tests
         Dim trail = G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.INPBOFKDDFOCPCOMONIPMPPPONEKGDPEENPE.GIGPLMDHDBEILFKDNLCLJBEHBCOKPEHOKPJI.Single()
         Assert.Equal("Earth", trail.BKNIGNKBAOPLLEKOJNJJFBBLGBKJBGLCKBHI)
     End Sub
+
+    ' A loaded simulation's render scale fits its farthest body (it lands at 5000 render units): before, nothing set
+    ' the scale, so every body was drawn at the origin.
+    <Fact> Public Sub LoadFitsTheRenderScaleToTheFarthestBody()
+        NewWorld(0.01)
+        For Each x In {0.0, 2.0E+12}
+            AddBody(1, 0.1, New V(x, 0, 0)).Type = FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM.JIHPHLFHEJHHIPBADOFJKBIJKPMOGFCCDDEK.PLANET
+        Next
+        Assert.True(SaveAndLoad(Sub() G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.AJDHMLBPDKEOKDOGINLFKGNBPLPIBFFPDAAL = 0))
+        Assert.Equal(5000 / 2.0E+12, G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.AJDHMLBPDKEOKDOGINLFKGNBPLPIBFFPDAAL, 15)
+    End Sub
 End Class

@@ -55,8 +55,10 @@ Partial Public Module Startup
         N.ABOHMKMEFAAGFLHMCGICPCMMKPKAEPHJALCP.PMKLEHIPMKMJIKEPGFNCEKGDIPNELKPHLJLA()
         ' The far-body point sprites the body update switches on (their mesh is made once the scene exists).
         N.CADLPHDAIFLLKANIPHOCGICPMDKBAGMIJJBE.NNMGCJLGFCKNIAMBCGFNEBAGPENMOIHFCIMG()
-        ' The simulation's physics start fresh (switched on, with its statistics gauges) once the window objects exist.
+        ' The simulation's physics start fresh (switched on, with its statistics gauges) once the window objects exist,
+        ' with the render scale fitted to its bodies (the default scale while there are none).
         N.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.ResetPhysics()
+        N.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.AutoFitRenderScale()
     End Sub
 
     ' The view camera of the scene and the main camera handler.
