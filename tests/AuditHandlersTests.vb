@@ -40,7 +40,6 @@ Public Class AuditHandlersTests
     <Fact> Public Sub PopupChoicePutsTheSpeedInTheVelocityBox()
         ViewJobs7Tests.StartInterface()
         Dim root = G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.UIClsInstance
-        root.KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM.Position = New Squid.Point(600, 560)
         Dim panel = root.GNIHCJNGHLDKCKKOAFIOKKDMIPAKFNGFFIPB.FCIPPKHMMMEJMEJOLEACEEGBPNDAAEGNHDEI()
         panel.FCCCOKJJPAIPAPAGNGNBMOKPADCGKHNIGMME()
         ViewJobs7Tests.Click(root.KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM.cmdNew)

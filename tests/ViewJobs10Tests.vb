@@ -10,13 +10,10 @@ Public Class ViewJobs10Tests
     Implements IDisposable
     Private ReadOnly Ui As HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD
 
-    ' The interface and world as ViewJobs7Tests builds them, the side window and tool bar moved clear of the other
-    ' windows.
+    ' The interface and world as ViewJobs7Tests builds them, the windows where the start leaves them.
     Public Sub New()
         ViewJobs7Tests.StartInterface()
         Ui = G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK
-        Ui.UIClsInstance.PEKCPCMOEPNHAIHKPKDFAGFAKMCMDFGKNJHE.Position = New Squid.Point(300, 300)
-        Ui.UIClsInstance.KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM.Position = New Squid.Point(600, 560)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
