@@ -6,6 +6,13 @@ Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPI
 ' lines, the impact and dust lists, the settings, the world (with its clock step when one is given), no bodies and a
 ' fresh, switched-on simulation.
 Friend Module TestWorld
+    ' The globals the start makes first (Splash.Start): the log, the frame clock and the global state.
+    Friend Sub StartGlobals()
+        G.JKCMOBBIGCHNGJNKKPODGOIJPIENIOHOJENC = New ALGGCMBNJNBAEFHAHIHPFCINGGNCEDHGCICO
+        G.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG = New LLCJNCBMJPABPBGKBGOBIIEDDGBFKOCOAKIM
+        G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH = New EJELFGOOGJJEOEOJJNDPNJFKNNAJHDBLANEH
+    End Sub
+
     Friend Function NewWorld(Optional timeStep As Double? = Nothing) As NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
         G.JKCMOBBIGCHNGJNKKPODGOIJPIENIOHOJENC = New ALGGCMBNJNBAEFHAHIHPFCINGGNCEDHGCICO
         G.DFHJEAFHPNMAPGFAFHFHENIGNEJFFLAPPJOA = New MTV3D65.TVScene

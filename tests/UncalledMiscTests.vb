@@ -8,9 +8,7 @@ Public Class UncalledMiscTests
     ' since the start, the stored flag of an update the user let install itself opens the updater's page in the
     ' web-page panel (open at the start, so it switches to that page), once, and the flag is cleared.
     <Fact> Public Sub InterfaceFrameShowsTheNoticeAfterAnUpdate()
-        G.JKCMOBBIGCHNGJNKKPODGOIJPIENIOHOJENC = New ALGGCMBNJNBAEFHAHIHPFCINGGNCEDHGCICO
-        G.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG = New LLCJNCBMJPABPBGKBGOBIIEDDGBFKOCOAKIM
-        G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH = New EJELFGOOGJJEOEOJJNDPNJFKNNAJHDBLANEH
+        StartGlobals()
         Dim ui = StartTests.ShownInterface()
         Dim flag = G.KCAIHOECKIKLDBEMMPLNFPGEEDMJPPHLPOLI.IMGMHMPMPAAHIDOGMBOIEAFCKKHPHBGNGEMC
         flag.NFDANLLNCOMBNMFMBGKCBFPBCEMHCEFMDBCO(True)

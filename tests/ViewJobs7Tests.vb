@@ -18,9 +18,7 @@ Public Class ViewJobs7Tests
 
     ' The interface as the start makes and shows it, over an empty world (ViewJobs10Tests starts from it too).
     Friend Shared Sub StartInterface()
-        G.JKCMOBBIGCHNGJNKKPODGOIJPIENIOHOJENC = New ALGGCMBNJNBAEFHAHIHPFCINGGNCEDHGCICO
-        G.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG = New LLCJNCBMJPABPBGKBGOBIIEDDGBFKOCOAKIM
-        G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH = New EJELFGOOGJJEOEOJJNDPNJFKNNAJHDBLANEH
+        StartGlobals()
         StartTests.ShownInterface()
         G.BKMNBCKKAEIILNHMCKJFEANLEDPDKAPGBDPN = New MTV3D65.TVScreen2DText
         ' An empty world as SimJobs2Tests makes it, which the side window's add-body step reads.

@@ -9,7 +9,7 @@ Public Class AchievementManager
     ''' counter but still store the stats and re-check achievements.
     ''' </summary>
     Public Sub AchThread(ByVal M As AchievementInfo.EventKind, Optional ByVal t As AchievementInfo.EventFlag = Nothing)
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(104) Then
+        If ProtectedData.GetFlag(104) Then
             Select Case M
                 Case AchievementInfo.EventKind.Collision
                     Globals.Stats.Collisions.Value += 1
@@ -23,14 +23,14 @@ Public Class AchievementManager
                     ' scene, e.g. saved 40 plus a scene sum of 12 gives 52.
                     Globals.Stats.TotalBodies.Value = Globals.Profile.SavedTotal + Globals.Scene.Categories(1).Total + Globals.Scene.Categories(2).Total + Globals.Scene.Categories(3).Total + Globals.Scene.Categories(4).Total + Globals.Scene.Categories(5).Total
                 Case AchievementInfo.EventKind.SimulationShared
-                    Globals.Tracker.Report(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(3344))
+                    Globals.Tracker.Report(ProtectedData.GetString(3344))
                     Globals.Stats.SimulationsShared.Value += 1
                 Case AchievementInfo.EventKind.SimulationOpened
-                    Globals.Tracker.Report(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(3370))
+                    Globals.Tracker.Report(ProtectedData.GetString(3370))
                     Globals.Stats.SimulationsOpened.Value += 1
                 Case AchievementInfo.EventKind.Screenshot
                     Globals.Stats.Screenshots.Value += 1
-                    Globals.Ui.Notifier.Notify(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(3642))
+                    Globals.Ui.Notifier.Notify(ProtectedData.GetString(3642))
                 Case AchievementInfo.EventKind.SimulationRun
                     Globals.Stats.SimulationsRun.Value += 1
                     ' Copies the play time and body total from the last TimeUpdate into the
@@ -46,18 +46,18 @@ Public Class AchievementManager
                 Case AchievementInfo.EventKind.BodyDeleted
                     Globals.Stats.BodiesDeleted.Value += 1
                 Case AchievementInfo.EventKind.Help
-                    Globals.Ui.Notifier.Notify(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(3668))
+                    Globals.Ui.Notifier.Notify(ProtectedData.GetString(3668))
                 Case AchievementInfo.EventKind.Credits
-                    Globals.Ui.Notifier.Notify(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(3698))
+                    Globals.Ui.Notifier.Notify(ProtectedData.GetString(3698))
                 Case AchievementInfo.EventKind.TutorialCompleted
                     Globals.Stats.TutorialsCompleted.Value += 1
                 Case AchievementInfo.EventKind.Message
                     ' When t is omitted it holds the enum's zero value, so the second message is
                     ' shown unless Alternate is passed.
                     If t = AchievementInfo.EventFlag.Alternate Then
-                        Globals.Overlay.Show(MessageOverlay.MessageKind.Notice, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(3734))
+                        Globals.Overlay.Show(MessageOverlay.MessageKind.Notice, ProtectedData.GetString(3734))
                     Else
-                        Globals.Overlay.Show(MessageOverlay.MessageKind.Notice, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(3762))
+                        Globals.Overlay.Show(MessageOverlay.MessageKind.Notice, ProtectedData.GetString(3762))
                     End If
             End Select
             ' Stats are stored before achievements are checked, so the checks read the counts that
@@ -72,56 +72,56 @@ Public Class AchievementManager
     ''' each call.
     ''' </summary>
     Public Sub PostAchievements()
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(108) Then
+        If ProtectedData.GetFlag(108) Then
             If Globals.Stats.SimulationsRun.Value > 0 Then
-                GiveAchievement(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(3792))
+                GiveAchievement(ProtectedData.GetString(3792))
             End If
             If Globals.Stats.SimulationsRun.Value >= 10 Then
-                GiveAchievement(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(3810))
+                GiveAchievement(ProtectedData.GetString(3810))
             End If
             If Globals.Stats.SimulationsRun.Value >= 100 Then
-                GiveAchievement(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(3830))
+                GiveAchievement(ProtectedData.GetString(3830))
             End If
             If Globals.Stats.SimulationsRun.Value >= 1000 Then
-                GiveAchievement(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(3852))
+                GiveAchievement(ProtectedData.GetString(3852))
             End If
             If Globals.Stats.SimulationsRun.Value >= 10000 Then
-                GiveAchievement(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(3876))
+                GiveAchievement(ProtectedData.GetString(3876))
             End If
             ' Play time is in seconds: 1 minute, 1 hour, 1 day, 30.4375 days (365.25 / 12) and
             ' 365.25 days.
             If Globals.Stats.TimePlayed.Value >= 60 Then
-                GiveAchievement(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(3902))
+                GiveAchievement(ProtectedData.GetString(3902))
             End If
             If Globals.Stats.TimePlayed.Value >= 3600 Then
-                GiveAchievement(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(3928))
+                GiveAchievement(ProtectedData.GetString(3928))
             End If
             If Globals.Stats.TimePlayed.Value >= 86400 Then
-                GiveAchievement(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(3950))
+                GiveAchievement(ProtectedData.GetString(3950))
             End If
             If Globals.Stats.TimePlayed.Value >= 2629800 Then
-                GiveAchievement(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(3970))
+                GiveAchievement(ProtectedData.GetString(3970))
             End If
             If Globals.Stats.TimePlayed.Value >= 31557600 Then
-                GiveAchievement(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(3994))
+                GiveAchievement(ProtectedData.GetString(3994))
             End If
             If Globals.Stats.SimulationsShared.Value > 0 Then
-                GiveAchievement(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(4016))
+                GiveAchievement(ProtectedData.GetString(4016))
             End If
             If Globals.Stats.SimulationsOpened.Value > 0 Then
-                GiveAchievement(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(4042))
+                GiveAchievement(ProtectedData.GetString(4042))
             End If
             If Globals.Stats.TutorialsCompleted.Value > 0 Then
-                GiveAchievement(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(4076))
+                GiveAchievement(ProtectedData.GetString(4076))
             End If
             If Globals.Stats.BlackHolesCreated.Value >= 5 Then
-                GiveAchievement(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(4116))
+                GiveAchievement(ProtectedData.GetString(4116))
             End If
             If Globals.Stats.BodiesDeleted.Value >= 100 Then
-                GiveAchievement(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(4140))
+                GiveAchievement(ProtectedData.GetString(4140))
             End If
             If Globals.Stats.VideosWatched.Value > 0 Then
-                GiveAchievement(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(4172))
+                GiveAchievement(ProtectedData.GetString(4172))
             End If
         End If
     End Sub

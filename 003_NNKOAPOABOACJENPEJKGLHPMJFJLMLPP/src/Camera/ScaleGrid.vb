@@ -1,5 +1,5 @@
 Imports MTV3D65
-Imports DVector3 = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+Imports Maths
 
 Namespace Camera
 Public Class ScaleGrid
@@ -11,7 +11,7 @@ Public Class ScaleGrid
     ''' mEnabled starts False, so a new grid stays hidden until Show, Toggle or Enabled turns it on.
     ''' </summary>
     Public Sub New()
-        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
+        Startup.Instance.EnsureInitialized()
         Fade = New Fader()
         Fade.SetDuration(1.0F)
         Fade.Reset()
@@ -80,7 +80,7 @@ Public Class ScaleGrid
     End Sub
 
     Public Sub DrawBodyMarker(body As Body, planePoint As DVector3, vector As TV_3DVECTOR, alpha As Double)
-        If (FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1408)) Then
+        If (DrawSettings.Current.Allows(1408)) Then
             ' Same X and Z as the body but at the plane's height, so the line drops straight onto
             ' the plane.
             Dim octreeCurrentPoint As DVector3 = New DVector3(body.Position.X, planePoint.Y, body.Position.Z)
@@ -92,7 +92,7 @@ Public Class ScaleGrid
     End Sub
 
     Public Sub DrawScaleRings(position As DVector3, vector As TV_3DVECTOR, alpha As Double)
-        If (FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1412)) Then
+        If (DrawSettings.Current.Allows(1412)) Then
             ' Twice the world-space width visible at position, so the ring sizes follow the zoom
             ' level rather than any body's size.
             Dim distance As Double = Core.Scale.ToWorldDistance(Core.Scale.ViewWidth(Core.Scale.ToView(position), CSng(Core.ViewCamera.FieldOfView()))) * 2.0
@@ -163,7 +163,7 @@ Public Class ScaleGrid
         ' Drawing continues while the fade is still visible, so hiding the grid fades it out
         ' instead of cutting it off. Zooming or scrolling also shows it. Brightness comes from
         ' Core.Grid's fader, not from this instance's Fade.
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1416) AndAlso (Core.Settings.ShowGrid Or Core.Grid.Fade.IsVisible() Or Core.Controls.IsZooming() Or Core.Controls.IsScrolling) Then
+        If DrawSettings.Current.Allows(1416) AndAlso (Core.Settings.ShowGrid Or Core.Grid.Fade.IsVisible() Or Core.Controls.IsZooming() Or Core.Controls.IsScrolling) Then
 
             Dim focus As DVector3 = Core.View.Center
             Dim center As DVector3 = Core.Scale.ToRender(focus)
@@ -256,7 +256,7 @@ Public Class ScaleGrid
     ''' which expect render coordinates. Draws three great circles of segs chords each.
     ''' </summary>
     Public Sub DrawWireSphere(center As DVector3, radius As Double, segs As Integer, color As Integer)
-        If (FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1420)) Then Return
+        If (DrawSettings.Current.Allows(1420)) Then Return
 
         Dim aPosition As DVector3 = Core.Scale.ToRender(center)
         Dim renderRadius As Single = Core.Scale.ToRenderDistance(radius)
@@ -302,7 +302,7 @@ Public Class ScaleGrid
     ''' segs draws nothing.
     ''' </summary>
     Public Sub DrawCircle(center As DVector3, radius As Single, segs As Single, color As Integer)
-        If (FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1424)) Then
+        If (DrawSettings.Current.Allows(1424)) Then
             Dim positionNext As DVector3 = Core.PointOnSphere(center, CDbl(radius), 0.0F, 0.0F)
 
             For N As Integer = 1 To CInt(segs)
@@ -320,7 +320,7 @@ Public Class ScaleGrid
     ''' coordinates.
     ''' </summary>
     Public Sub DrawBox(a As DVector3, b As DVector3, color As Integer)
-        If Not (FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1428)) Then Return
+        If Not (DrawSettings.Current.Allows(1428)) Then Return
         Core.Screen2D.Draw_Line3D(CSng(a.X), CSng(a.Y), CSng(a.Z), CSng(b.X), CSng(a.Y), CSng(a.Z), color)
         Core.Screen2D.Draw_Line3D(CSng(a.X), CSng(a.Y), CSng(a.Z), CSng(a.X), CSng(b.Y), CSng(a.Z), color)
         Core.Screen2D.Draw_Line3D(CSng(a.X), CSng(a.Y), CSng(a.Z), CSng(a.X), CSng(a.Y), CSng(b.Z), color)

@@ -25,16 +25,16 @@ Public Class BodyImporter
     Dim bodies() As BodyImporter.BodyRecord
 
     Public Sub New()
-        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
+        Startup.Guard.Initialize()
     End Sub
 
     Public Sub ImportFile(a As String)
 
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(348) Then Return
+        If Protection.Runtime.IsSkipped(348) Then Return
 
         ' A missing file is reported and the import stops here, so no XML file is written.
         If FileUtil.Exists(a) = False Then
-            Globals.Status.ShowMessage(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26050) + a, True)
+            Globals.Status.ShowMessage(Protection.Runtime.GetString(26050) + a, True)
             Exit Sub
         End If
 
@@ -46,8 +46,8 @@ Public Class BodyImporter
 
         Dim i As Integer
 
-        Dim mod_string As String = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26114)
-        Dim teste1 As String = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26120)
+        Dim mod_string As String = Protection.Runtime.GetString(26114)
+        Dim teste1 As String = Protection.Runtime.GetString(26120)
         Dim becuz As String = ""
         Dim broke_line1 As String = ""
         Dim broke_line2 As String = ""
@@ -61,120 +61,120 @@ Public Class BodyImporter
         Dim flag1 As String = ""
         Dim flag2 As String = ""
 
-        Dim che As Integer = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26128).Length
+        Dim che As Integer = Protection.Runtime.GetString(26128).Length
 
         For i = 0 To reader.GetUpperBound(0)
 
-            If reader(i).ToString.IndexOf(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26196)) > -1 Then
+            If reader(i).ToString.IndexOf(Protection.Runtime.GetString(26196)) > -1 Then
                 becuz = reader(i)
-                becuz = TextUtil.CutBefore(becuz, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26234))
-                becuz = TextUtil.CutAfter(becuz, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26240))
+                becuz = TextUtil.CutBefore(becuz, Protection.Runtime.GetString(26234))
+                becuz = TextUtil.CutAfter(becuz, Protection.Runtime.GetString(26240))
                 becuz = becuz.Trim(" ")
             End If
 
-            If reader(i).ToString.LastIndexOf(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26246)) > -1 Then
+            If reader(i).ToString.LastIndexOf(Protection.Runtime.GetString(26246)) > -1 Then
                 ' The position line is two lines below this marker and the velocity line three
                 ' lines below. They are only read once a later line closes the record.
                 broke_line1 = reader(i + 2)
                 broke_line2 = reader(i + 3)
             End If
 
-            Dim H As Integer = reader(i).ToString.IndexOf(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26260))
-            If H > -1 AndAlso reader(i - 1).ToString.Contains(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26278)) Then
+            Dim H As Integer = reader(i).ToString.IndexOf(Protection.Runtime.GetString(26260))
+            If H > -1 AndAlso reader(i - 1).ToString.Contains(Protection.Runtime.GetString(26278)) Then
                 ' Only the last 9 characters of the line are examined, so a longer value there is
                 ' cut to its tail.
                 start1 = Right(reader(i), 9)
-                start1 = TextUtil.CutBefore(start1, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26292))
-                start1 = TextUtil.CutAfter(start1, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26298)).Trim(" ")
+                start1 = TextUtil.CutBefore(start1, Protection.Runtime.GetString(26292))
+                start1 = TextUtil.CutAfter(start1, Protection.Runtime.GetString(26298)).Trim(" ")
             End If
 
-            H = reader(i).ToString.IndexOf(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26304))
+            H = reader(i).ToString.IndexOf(Protection.Runtime.GetString(26304))
             If H > -1 Then
-                tmp1 = TextUtil.ValueOf(reader(i), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26320))
-                tmp1 = TextUtil.CutBefore(tmp1, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26336))
+                tmp1 = TextUtil.ValueOf(reader(i), Protection.Runtime.GetString(26320))
+                tmp1 = TextUtil.CutBefore(tmp1, Protection.Runtime.GetString(26336))
                 ' The value is capped at 10 characters before the trailing cut.
                 tmp1 = Left(tmp1, 10)
-                tmp1 = TextUtil.CutAfter(tmp1, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26342)).Trim(" ")
+                tmp1 = TextUtil.CutAfter(tmp1, Protection.Runtime.GetString(26342)).Trim(" ")
             End If
 
-            H = reader(i).ToString.IndexOf(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26348))
+            H = reader(i).ToString.IndexOf(Protection.Runtime.GetString(26348))
             If H > -1 Then
-                tmp2 = TextUtil.ValueOf(reader(i), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26366))
+                tmp2 = TextUtil.ValueOf(reader(i), Protection.Runtime.GetString(26366))
                 tmp2 = TextUtil.Squeeze(tmp2)
-                tmp2 = TextUtil.CutAfter(tmp2, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26384))
-                tmp2 = TextUtil.CutAfter(tmp2, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26390))
-                If tmp2 = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26396) _
-                Or tmp2 = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26408) Then tmp2 = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26426)
+                tmp2 = TextUtil.CutAfter(tmp2, Protection.Runtime.GetString(26384))
+                tmp2 = TextUtil.CutAfter(tmp2, Protection.Runtime.GetString(26390))
+                If tmp2 = Protection.Runtime.GetString(26396) _
+                Or tmp2 = Protection.Runtime.GetString(26408) Then tmp2 = Protection.Runtime.GetString(26426)
             End If
 
-            H = reader(i).ToString.IndexOf(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26432))
+            H = reader(i).ToString.IndexOf(Protection.Runtime.GetString(26432))
             If H > -1 Then
-                tmp3 = TextUtil.ValueOf(reader(i), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26458))
+                tmp3 = TextUtil.ValueOf(reader(i), Protection.Runtime.GetString(26458))
                 tmp3 = TextUtil.Squeeze(tmp3)
-                tmp3 = TextUtil.CutAfter(tmp3, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26484))
-                tmp3 = TextUtil.CutAfter(tmp3, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26490))
-                tmp3 = TextUtil.CutBefore(tmp3, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26496))
+                tmp3 = TextUtil.CutAfter(tmp3, Protection.Runtime.GetString(26484))
+                tmp3 = TextUtil.CutAfter(tmp3, Protection.Runtime.GetString(26490))
+                tmp3 = TextUtil.CutBefore(tmp3, Protection.Runtime.GetString(26496))
             End If
 
-            H = reader(i).ToString.IndexOf(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26502))
+            H = reader(i).ToString.IndexOf(Protection.Runtime.GetString(26502))
             If H > -1 Then
-                tmp3 = TextUtil.ValueOf(reader(i), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26520))
+                tmp3 = TextUtil.ValueOf(reader(i), Protection.Runtime.GetString(26520))
                 tmp3 = TextUtil.Squeeze(tmp3)
-                tmp3 = TextUtil.CutAfter(tmp3, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26538))
-                tmp3 = TextUtil.CutAfter(tmp3, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26544))
-                tmp3 = TextUtil.CutAfter(tmp3, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26550))
-                tmp3 = TextUtil.CutBefore(tmp3, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26556))
+                tmp3 = TextUtil.CutAfter(tmp3, Protection.Runtime.GetString(26538))
+                tmp3 = TextUtil.CutAfter(tmp3, Protection.Runtime.GetString(26544))
+                tmp3 = TextUtil.CutAfter(tmp3, Protection.Runtime.GetString(26550))
+                tmp3 = TextUtil.CutBefore(tmp3, Protection.Runtime.GetString(26556))
             End If
 
-            H = reader(i).ToString.IndexOf(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26562))
+            H = reader(i).ToString.IndexOf(Protection.Runtime.GetString(26562))
             If H > -1 Then
-                tmp3 = TextUtil.ValueOf(reader(i), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26582))
+                tmp3 = TextUtil.ValueOf(reader(i), Protection.Runtime.GetString(26582))
                 tmp3 = TextUtil.Squeeze(tmp3)
-                tmp3 = TextUtil.CutAfter(tmp3, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26602))
-                tmp3 = TextUtil.CutAfter(tmp3, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26608))
-                tmp3 = TextUtil.CutAfter(tmp3, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26614))
-                tmp3 = TextUtil.CutBefore(tmp3, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26620))
+                tmp3 = TextUtil.CutAfter(tmp3, Protection.Runtime.GetString(26602))
+                tmp3 = TextUtil.CutAfter(tmp3, Protection.Runtime.GetString(26608))
+                tmp3 = TextUtil.CutAfter(tmp3, Protection.Runtime.GetString(26614))
+                tmp3 = TextUtil.CutBefore(tmp3, Protection.Runtime.GetString(26620))
             End If
-            If tmp3 = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26626) Then tmp3 = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26644)
+            If tmp3 = Protection.Runtime.GetString(26626) Then tmp3 = Protection.Runtime.GetString(26644)
 
-            H = reader(i).ToString.IndexOf(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26650))
+            H = reader(i).ToString.IndexOf(Protection.Runtime.GetString(26650))
             If H > -1 Then
-                tmp4 = TextUtil.ValueOf(reader(i), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26664))
+                tmp4 = TextUtil.ValueOf(reader(i), Protection.Runtime.GetString(26664))
                 flag1 = TextUtil.FirstPart(tmp4)
                 flag2 = TextUtil.SecondPart(tmp4)
                 tmp4 = TextUtil.Squeeze(tmp4)
-                tmp4 = TextUtil.CutAfter(tmp4, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26678))
+                tmp4 = TextUtil.CutAfter(tmp4, Protection.Runtime.GetString(26678))
             End If
 
-            H = reader(i).ToString.IndexOf(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26684))
+            H = reader(i).ToString.IndexOf(Protection.Runtime.GetString(26684))
             If H > -1 Then
-                tmp4 = TextUtil.ValueOf(reader(i), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26700))
+                tmp4 = TextUtil.ValueOf(reader(i), Protection.Runtime.GetString(26700))
                 flag1 = TextUtil.FirstPart(tmp4)
                 flag2 = TextUtil.SecondPart(tmp4)
                 tmp4 = TextUtil.Squeeze(tmp4)
-                tmp4 = TextUtil.CutAfter(tmp4, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26716))
+                tmp4 = TextUtil.CutAfter(tmp4, Protection.Runtime.GetString(26716))
             End If
 
-            H = reader(i).ToString.IndexOf(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26722))
+            H = reader(i).ToString.IndexOf(Protection.Runtime.GetString(26722))
             If H > -1 Then
-                tmp4 = TextUtil.ValueOf(reader(i), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26746))
+                tmp4 = TextUtil.ValueOf(reader(i), Protection.Runtime.GetString(26746))
                 flag1 = TextUtil.FirstPart(tmp4)
                 flag2 = TextUtil.SecondPart(tmp4)
                 tmp4 = TextUtil.Squeeze(tmp4)
-                tmp4 = TextUtil.CutAfter(tmp4, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26770))
+                tmp4 = TextUtil.CutAfter(tmp4, Protection.Runtime.GetString(26770))
             End If
 
-            If tmp4 = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26776) Then tmp4 = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26798)
+            If tmp4 = Protection.Runtime.GetString(26776) Then tmp4 = Protection.Runtime.GetString(26798)
 
             ' A single trailing character is dropped so that CDbl can parse this part when the
             ' mass is built below.
-            If flag2.EndsWith(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26804)) = True Then
+            If flag2.EndsWith(Protection.Runtime.GetString(26804)) = True Then
                 flag2 = flag2.Substring(0, flag2.Length - 1)
             End If
 
             ' This line closes a record. The entry uses whatever name, description, position,
             ' velocity and mass parts were last seen on earlier lines.
-            If reader(i).ToString.LastIndexOf(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26810)) > -1 Then
+            If reader(i).ToString.LastIndexOf(Protection.Runtime.GetString(26810)) > -1 Then
                 depth += 1
 
                 ' Records start at index 1, and slot 0 is left empty. BuildDocument starts its
@@ -222,12 +222,12 @@ Public Class BodyImporter
                 ' start1 takes priority over tmp1, and fixed text is used only when both are
                 ' empty.
                 If start1 = "" And tmp1 = "" Then
-                    bodies(depth).Description = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26844)
+                    bodies(depth).Description = Protection.Runtime.GetString(26844)
                 ElseIf Not start1 = "" Then
                     bodies(depth).Description = start1
                 Else
                     bodies(depth).Description =
-                        tmp1 + FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26864)
+                        tmp1 + Protection.Runtime.GetString(26864)
                 End If
 
                 bodies(depth).Name = becuz
@@ -248,16 +248,16 @@ Public Class BodyImporter
                     ' number, then scaled down by 10^20. If the joined text parses as 5.97E+24,
                     ' the stored mass is 59700. CDbl uses the current culture and throws on text
                     ' it cannot parse.
-                    mod_both_in_sec = (CDbl(CStr(mod_both_in_sec) + FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26870) + mod_amt1)) / (10 ^ 20)
+                    mod_both_in_sec = (CDbl(CStr(mod_both_in_sec) + Protection.Runtime.GetString(26870) + mod_amt1)) / (10 ^ 20)
                 Else
                     mod_both_in_sec = 0
                 End If
 
-                If tmp2 = "" Then tmp2 = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26876)
+                If tmp2 = "" Then tmp2 = Protection.Runtime.GetString(26876)
 
                 bodies(depth).Mass = CStr(mod_both_in_sec)
 
-                If tmp3 = "" Then tmp3 = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26882)
+                If tmp3 = "" Then tmp3 = Protection.Runtime.GetString(26882)
 
                 ' Per-record values are cleared so they do not carry into the next body. becuz and
                 ' the two position and velocity lines are not cleared, so a body without its own
@@ -276,9 +276,9 @@ Public Class BodyImporter
 
         ' A path is passed, so the dated default name in SaveXml applies only if this argument is
         ' empty.
-        SaveXml(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26888))
+        SaveXml(Protection.Runtime.GetString(26888))
         ' SaveXml handles its own errors, so this message is shown even when saving failed.
-        Globals.Status.ShowInfo(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26914))
+        Globals.Status.ShowInfo(Protection.Runtime.GetString(26914))
     End Sub
 
     ''' <summary>
@@ -289,19 +289,19 @@ Public Class BodyImporter
 
         Dim moddity As XmlElement = Nothing
 
-        If Not FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(352) Then
-            moddity = a.CreateElement(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26958))
+        If Not Protection.Runtime.IsSkipped(352) Then
+            moddity = a.CreateElement(Protection.Runtime.GetString(26958))
 
-            moddity.AppendChild(XmlUtil.TextElement(a, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26970), bodies(b).Name))
-            moddity.AppendChild(XmlUtil.TextElement(a, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(26996), bodies(b).Description))
-            moddity.AppendChild(XmlUtil.TextElement(a, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(27018), bodies(b).X))
-            moddity.AppendChild(XmlUtil.TextElement(a, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(27040), bodies(b).Y))
-            moddity.AppendChild(XmlUtil.TextElement(a, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(27062), bodies(b).Z))
+            moddity.AppendChild(XmlUtil.TextElement(a, Protection.Runtime.GetString(26970), bodies(b).Name))
+            moddity.AppendChild(XmlUtil.TextElement(a, Protection.Runtime.GetString(26996), bodies(b).Description))
+            moddity.AppendChild(XmlUtil.TextElement(a, Protection.Runtime.GetString(27018), bodies(b).X))
+            moddity.AppendChild(XmlUtil.TextElement(a, Protection.Runtime.GetString(27040), bodies(b).Y))
+            moddity.AppendChild(XmlUtil.TextElement(a, Protection.Runtime.GetString(27062), bodies(b).Z))
         End If
-        moddity.AppendChild(XmlUtil.TextElement(a, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(27084), bodies(b).VX))
-        moddity.AppendChild(XmlUtil.TextElement(a, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(27106), bodies(b).VY))
-        moddity.AppendChild(XmlUtil.TextElement(a, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(27128), bodies(b).VZ))
-        moddity.AppendChild(XmlUtil.TextElement(a, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(27150), bodies(b).Mass))
+        moddity.AppendChild(XmlUtil.TextElement(a, Protection.Runtime.GetString(27084), bodies(b).VX))
+        moddity.AppendChild(XmlUtil.TextElement(a, Protection.Runtime.GetString(27106), bodies(b).VY))
+        moddity.AppendChild(XmlUtil.TextElement(a, Protection.Runtime.GetString(27128), bodies(b).VZ))
+        moddity.AppendChild(XmlUtil.TextElement(a, Protection.Runtime.GetString(27150), bodies(b).Mass))
 
         Return moddity
 
@@ -309,11 +309,11 @@ Public Class BodyImporter
 
     Public Sub SaveXml(Optional ByVal file_loc As String = "")
 
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(356) Then Return
+        If Protection.Runtime.IsSkipped(356) Then Return
 
         ' The default file name combines the save folder, the current date and the simulation
         ' frame count.
-        If file_loc = "" Then file_loc = Globals.Paths.SaveFolder & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(27162) & Globals.FormatDate(Now, False) & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(27172) & Globals.World.FrameCount & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(27182)
+        If file_loc = "" Then file_loc = Globals.Paths.SaveFolder & Protection.Runtime.GetString(27162) & Globals.FormatDate(Now, False) & Protection.Runtime.GetString(27172) & Globals.World.FrameCount & Protection.Runtime.GetString(27182)
 
         Dim completefile As String = FileUtil.FullPath(file_loc)
 
@@ -324,8 +324,8 @@ Public Class BodyImporter
             xmlin = BuildDocument()
             xmlin.Save(completefile)
         Catch ex As Exception
-            Globals.Status.ShowMessage(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(27194) & completefile, True)
-            Globals.Log.WriteError(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(27254), ex)
+            Globals.Status.ShowMessage(Protection.Runtime.GetString(27194) & completefile, True)
+            Globals.Log.WriteError(Protection.Runtime.GetString(27254), ex)
         End Try
 
     End Sub
@@ -334,7 +334,7 @@ Public Class BodyImporter
 
         Dim xmldoc As XmlDocument = New XmlDocument()
         Dim xmlnode As XmlElement
-        xmlnode = xmldoc.CreateElement(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(27310))
+        xmlnode = xmldoc.CreateElement(Protection.Runtime.GetString(27310))
         Dim i As Integer
         For i = 1 To bodies.GetUpperBound(0)
             xmlnode.AppendChild(CreateBodyElement(xmldoc, i))

@@ -20,7 +20,7 @@ Partial Public Class SimulationLoader
     Private currentSnapshot As Persistence.Snapshot
 
     Private Sub ApplyTargets(ByVal parentIndex As Integer)
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(388) Then
+        If StringVault.Instance.Flag(388) Then
             Dim bodyIndex, recordIndex As Integer
             For bodyIndex = 1 To Simulation.BodyCount()
                 If Simulation.Bodies(bodyIndex).ParentIndex = parentIndex Then
@@ -28,13 +28,13 @@ Partial Public Class SimulationLoader
                     If bodyRecords(recordIndex).TargetName <> Nothing Then
                         ' Either of these two target names means the body targets its own parent
                         ' rather than a body looked up by name.
-                        If bodyRecords(recordIndex).TargetName.ToLower() = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28646) Or bodyRecords(recordIndex).TargetName.ToLower() = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28658) Then
-                            If Simulation.Bodies(bodyIndex).Name = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28674) And linkEnabled Then
+                        If bodyRecords(recordIndex).TargetName.ToLower() = StringVault.Instance.Text(28646) Or bodyRecords(recordIndex).TargetName.ToLower() = StringVault.Instance.Text(28658) Then
+                            If Simulation.Bodies(bodyIndex).Name = StringVault.Instance.Text(28674) And linkEnabled Then
                                 Simulation.Mechanics.LinkTo(bodyIndex, parentIndex)
                             Else
                                 Simulation.Mechanics.AttachTo(bodyIndex, parentIndex)
                             End If
-                        ElseIf Simulation.Bodies(bodyIndex).Name = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28684) And linkEnabled Then
+                        ElseIf Simulation.Bodies(bodyIndex).Name = StringVault.Instance.Text(28684) And linkEnabled Then
                             Simulation.Mechanics.LinkTo(bodyIndex, Simulation.FindBodyIndex(bodyRecords(recordIndex).TargetName))
                         Else
                             Simulation.Mechanics.AttachTo(bodyIndex, Simulation.FindBodyIndex(bodyRecords(recordIndex).TargetName))
@@ -76,7 +76,7 @@ Partial Public Class SimulationLoader
     End Function
 
     Public Sub DistributeParticles()
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(392) Then
+        If StringVault.Instance.Flag(392) Then
         Else
             Dim totalParticles As Integer = 10000
             Dim particleCount As Integer = 0
@@ -102,7 +102,7 @@ Partial Public Class SimulationLoader
     End Sub
 
     Public Sub PlaceOrbitingBodies()
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(396) Then
+        If StringVault.Instance.Flag(396) Then
             Dim bodyIndex, recordIndex As Integer
             Dim elements As Simulation.OrbitalElements
             Dim state As Simulation.StateVector
@@ -117,7 +117,7 @@ Partial Public Class SimulationLoader
                         Dim message As String
                         If Simulation.Mechanics.IsValidBody(bodyIndex) Then
                             Dim log As MessageLog = Simulation.Console
-                            message = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28694) & Simulation.Bodies(elements.ParentIndex).Name & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28770) & Simulation.FormatValue(Simulation.Bodies(elements.ParentIndex).Mass, 3)
+                            message = StringVault.Instance.Text(28694) & Simulation.Bodies(elements.ParentIndex).Name & StringVault.Instance.Text(28770) & Simulation.FormatValue(Simulation.Bodies(elements.ParentIndex).Mass, 3)
                             log.Write(message, False)
                             state = Simulation.Mechanics.ElementsToStateVector(elements, Simulation.Bodies(elements.ParentIndex).Mass, Simulation.Bodies(bodyIndex).Mass)
                             ' The state vector is relative to the parent, so the parent's position
@@ -126,7 +126,7 @@ Partial Public Class SimulationLoader
                             Simulation.Bodies(bodyIndex).Velocity = state.Velocity + Simulation.Bodies(elements.ParentIndex).Velocity
                         Else
                             Dim errorLog As MessageLog = Simulation.Console
-                            message = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28792)
+                            message = StringVault.Instance.Text(28792)
                             errorLog.Write(message, False)
                         End If
                     End If

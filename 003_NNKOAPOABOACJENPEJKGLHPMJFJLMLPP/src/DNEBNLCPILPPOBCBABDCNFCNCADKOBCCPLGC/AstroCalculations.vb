@@ -6,7 +6,7 @@ Namespace DNEBNLCPILPPOBCBABDCNFCNCADKOBCCPLGC
         Public Sub New()
             ' All other members are Shared, so calling them never runs this constructor or its
             ' initialization.
-            FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
+            FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.Bootstrap.Initialize()
         End Sub
         ''' <summary>
         ''' Converts an absolute magnitude to luminosity.

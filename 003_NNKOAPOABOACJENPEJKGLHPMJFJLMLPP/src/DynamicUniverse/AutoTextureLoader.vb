@@ -30,7 +30,7 @@ Public Class AutoTextureLoader
         AddTexture(filePath, PathTools.GetTextureName(filePath))
     End Sub
     Public Sub AddTexture(ByVal filePath As String, ByVal textureName As String)
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1568) Then Exit Sub
+        If ProtectedValues.Store.GetFlag(1568) Then Exit Sub
         If initialized = False Then Initialize()
         If filePath = "" Or filePath Is Nothing Then Exit Sub
 
@@ -105,7 +105,7 @@ Public Class AutoTextureLoader
         End Set
     End Property
     Private Sub Worker_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1572) Then
+        If ProtectedValues.Store.GetFlag(1572) Then
 
 
             ' Polls every 0.05 s with no timeout, and cancellation is not checked until the engine
@@ -132,7 +132,7 @@ Public Class AutoTextureLoader
 
                             ' The format setting is shared, so it is set before every load to
                             ' match that file.
-                            If textures(i).FilePath.ToLower.Contains(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(116344)) Then
+                            If textures(i).FilePath.ToLower.Contains(ProtectedValues.Store.GetString(116344)) Then
                                 AppState.TextureSettings.SetTextureFormat(TextureTypes.Format.Alpha)
                             Else
 

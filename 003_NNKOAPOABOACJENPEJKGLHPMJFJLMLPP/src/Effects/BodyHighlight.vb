@@ -12,7 +12,7 @@ Public Class BodyHighlight
 #Region "Methods"
 
     Public Sub New()
-        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
+        StartupCheck.Current.Run()
     End Sub
     ''' <summary>
     ''' Must run before any other method. Until then Billboard and Fader are Nothing, and FadeIn,
@@ -29,7 +29,7 @@ Public Class BodyHighlight
     End Sub
 
     Public Sub Create()
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1276) Then
+        If GameSettings.Instance.GetFlag(1276) Then
             Return
         End If
         Billboard.Create(Textures.Halo(0))

@@ -5,7 +5,7 @@ Partial Public Class ScenarioSettings
     <System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)>
     Public Sub ApplyLoadedSettings()
         ' When this check passes, nothing below runs and every current setting stays as it was.
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(484) Then
+        If Loader.Strings.Skip(484) Then
             Return
         End If
         ' The gravitational parameter scales linearly with MassScale, so doubling MassScale
@@ -20,7 +20,7 @@ Partial Public Class ScenarioSettings
             Globals.Settings.TimeStepLocked = False
             Globals.Simulation.Controls.SetTimeStep(LoadedSettings.TimeStep)
         End If
-        If LoadedSettings.CollisionMode = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(33314) Or LoadedSettings.CollisionMode = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(33320) Then
+        If LoadedSettings.CollisionMode = Loader.Strings.Get(33314) Or LoadedSettings.CollisionMode = Loader.Strings.Get(33320) Then
             Globals.Simulation.MergeCollisions = True
         Else
             Globals.Simulation.MergeCollisions = False
@@ -30,22 +30,22 @@ Partial Public Class ScenarioSettings
             Globals.Simulation.Trails.Length = LoadedSettings.TrailLength
         End If
         ' Matching ignores case. Any other value hides the labels.
-        If LoadedSettings.ShowLabels.ToLower() = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(33336) Then
+        If LoadedSettings.ShowLabels.ToLower() = Loader.Strings.Get(33336) Then
             Globals.Settings.LabelsVisible = True
         Else
             Globals.Settings.LabelsVisible = False
         End If
         ' A view mode matching no case leaves ViewModeName unchanged.
         Select Case LoadedSettings.ViewMode
-            Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(33348)
-                Globals.Settings.ViewModeName = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(33362)
-            Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(33376), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(33396)
-                Globals.Settings.ViewModeName = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(33418)
-            Case 0, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(33438), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(33450)
+            Case Loader.Strings.Get(33348)
+                Globals.Settings.ViewModeName = Loader.Strings.Get(33362)
+            Case Loader.Strings.Get(33376), Loader.Strings.Get(33396)
+                Globals.Settings.ViewModeName = Loader.Strings.Get(33418)
+            Case 0, Loader.Strings.Get(33438), Loader.Strings.Get(33450)
                 Globals.Camera.SetFollowing(False)
-                Globals.Settings.ViewModeName = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(33464)
-            Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(33478)
-                Globals.Settings.ViewModeName = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(33500)
+                Globals.Settings.ViewModeName = Loader.Strings.Get(33464)
+            Case Loader.Strings.Get(33478)
+                Globals.Settings.ViewModeName = Loader.Strings.Get(33500)
         End Select
         Globals.Simulation.Controls.SetCameraTarget(LoadedSettings.CameraTarget)
         Globals.Simulation.Controls.SelectObject(0)

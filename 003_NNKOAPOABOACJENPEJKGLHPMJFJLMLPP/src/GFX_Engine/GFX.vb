@@ -163,7 +163,7 @@ Public Class GFX
         Dim noise As Integer = NoiseToTexture(imgNoise, 1024, 512)
 
         Dim archivo As String
-        archivo = Paths.Normalize(Paths.TempFolder() & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(92132))
+        archivo = Paths.Normalize(Paths.TempFolder() & Protection.StringTable.GetString(92132))
 
         Engine.TexFactory.SaveTexture(noise, archivo, CType(3, MTV3D65.CONST_TV_IMAGEFORMAT))
         Return Paths.ToEnginePath(archivo)
@@ -195,30 +195,30 @@ Public Class GFX
             Dim texture As Single(,) = tg.Generate(1024, 512)
             Dim bmpp As Bitmap = AForge.Imaging.Textures.TextureTools.ToBitmap(texture)
             MakeSeamless(bmpp)
-            Dim s As String = Paths.Normalize(Paths.TempFolder() & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(92158))
+            Dim s As String = Paths.Normalize(Paths.TempFolder() & Protection.StringTable.GetString(92158))
             bmpp.Save(s, ImageFormat.Png)
 
             Return Paths.ToEnginePath(s)
         Catch ex As Exception
-            Engine.ErrorLog.TrackError(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(92184), ex)
+            Engine.ErrorLog.TrackError(Protection.StringTable.GetString(92184), ex)
         End Try
     End Function
 
     Public Shared Function MakeSeamlessTexture(ByVal index As Integer) As Integer 'convierte un textura, tex, en una textura 2D.
         Try
             Dim tmp As Bitmap = TextureToBitmap(index)
-            tmp.Save(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(92238), ImageFormat.Png)
+            tmp.Save(Protection.StringTable.GetString(92238), ImageFormat.Png)
             ' The bitmap is reloaded from the saved file, then redrawn as 24bpp RGB before
             ' filtering.
-            tmp = CType(System.Drawing.Image.FromFile(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(92272)), Bitmap)
+            tmp = CType(System.Drawing.Image.FromFile(Protection.StringTable.GetString(92272)), Bitmap)
             tmp = ConvertPixelFormat(tmp, PixelFormat.Format24bppRgb)
             Image.FormatImage(tmp)
 
             Dim fty As PixelFormat = tmp.PixelFormat
 
             MakeSeamless(tmp)
-            tmp.Save(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(92306), ImageFormat.Png)
-            Return BitmapToTexture(tmp, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(92334))
+            tmp.Save(Protection.StringTable.GetString(92306), ImageFormat.Png)
+            Return BitmapToTexture(tmp, Protection.StringTable.GetString(92334))
         Catch ex As Exception
             Dim a As Integer = 123
         End Try
@@ -246,7 +246,7 @@ Public Class GFX
         Dim info As ImageCodecInfo = Nothing
 
         For Each ice As ImageCodecInfo In ImageCodecInfo.GetImageEncoders()
-            If ice.MimeType = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(92354) Then
+            If ice.MimeType = Protection.StringTable.GetString(92354) Then
                 info = ice
             End If
         Next
@@ -279,7 +279,7 @@ Public Class GFX
     End Sub
 
     Public Shared Sub ConvertToCloudTexture() ' convierte una textura dura a una textura de nubes. Tenga paciencia... Alpha version.
-        Dim tex As Integer = Engine.Globals.GetTex(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(92378))
+        Dim tex As Integer = Engine.Globals.GetTex(Protection.StringTable.GetString(92378))
         Dim bmp As Bitmap = TextureToBitmap(tex)
         ' The texture is deleted once read back, so from here the bitmap is the only copy of the
         ' image.
@@ -290,8 +290,8 @@ Public Class GFX
         ' Input 115..135 is stretched to 0..255: 115 or lower becomes 0, 135 or higher becomes
         ' 255, and 125 becomes about 127.
         bc.ApplyInPlace(bmp)
-        bmp.Save(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(92400), ImageFormat.Png)
-        tex = BitmapToTexture(bmp, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(92420))
+        bmp.Save(Protection.StringTable.GetString(92400), ImageFormat.Png)
+        tex = BitmapToTexture(bmp, Protection.StringTable.GetString(92420))
     End Sub
 
 End Class

@@ -32,7 +32,7 @@ Namespace GameManager
                     ' A name already in use gets a suffix and the new index, so the name stays
                     ' distinct.
                     If GetSimilarNameCount(.Name) > 0 Then
-                        Body(k).Name = .Name & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(122592) & k.ToString
+                        Body(k).Name = .Name & LanguageManager.DefaultPack.Value(122592) & k.ToString
                     Else
                         Body(k).Name = .Name
                     End If
@@ -46,13 +46,13 @@ Namespace GameManager
                     If mass < 1 Then
                         Body(k).ObjectClass = ""
                     ElseIf mass < 17.1 Then
-                        Body(k).ObjectClass = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(122598)
+                        Body(k).ObjectClass = LanguageManager.DefaultPack.Value(122598)
                     ElseIf mass < 317.8317932235168 Then
-                        Body(k).ObjectClass = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(122612)
+                        Body(k).ObjectClass = LanguageManager.DefaultPack.Value(122612)
                     ElseIf mass < 29526.57359046471 Then
-                        Body(k).ObjectClass = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(122630)
+                        Body(k).ObjectClass = LanguageManager.DefaultPack.Value(122630)
                     Else
-                        Body(k).ObjectClass = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(122648)
+                        Body(k).ObjectClass = LanguageManager.DefaultPack.Value(122648)
                     End If
                 End If
 

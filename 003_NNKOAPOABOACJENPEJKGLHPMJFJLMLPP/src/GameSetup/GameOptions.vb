@@ -2,12 +2,12 @@ Namespace GameSetup
 Public Class GameOptions
 
     Public Sub New()
-        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
+        StartupCheck.Instance.Run()
     End Sub
 
     Public Shared Sub ApplyOptions()
         ' While IsLocked(936) holds, this returns before any setting is changed.
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(936) Then
+        If Locks.Current.IsLocked(936) Then
             Exit Sub
         End If
 
@@ -53,7 +53,7 @@ Public Class GameOptions
 
     Public Shared Sub LoadOptions()
 
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(940) Then
+        If Locks.Current.IsLocked(940) Then
             Exit Sub
         End If
 
@@ -82,7 +82,7 @@ Public Class GameOptions
 
     Public Shared Sub StoreDefaults()
         ' Nothing is copied unless IsLocked(944) is true.
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(944) Then
+        If Locks.Current.IsLocked(944) Then
 
             Globals.DefaultsForm.txtAliensPerHomeworld.Value = Globals.SetupForm.txtAliensPerHomeworld.Value
             Globals.DefaultsForm.txtAliensPerOceanworld.Value = Globals.SetupForm.txtAliensPerOceanworld.Value

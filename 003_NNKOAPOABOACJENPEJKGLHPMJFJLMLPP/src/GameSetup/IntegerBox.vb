@@ -2,7 +2,7 @@ Namespace GameSetup
 Public Class IntegerBox : Inherits ValueBox
 
     Public Sub New()
-        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
+        StartupCheck.Instance.Run()
     End Sub
 
     ''' <summary>

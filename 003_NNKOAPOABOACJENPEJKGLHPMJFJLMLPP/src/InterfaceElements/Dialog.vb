@@ -6,7 +6,7 @@ Public Class DialogPanel
     Public Sub New()
 
         ' Constructor
-        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
+        RuntimeCheck.Current.Run()
 
         Me.Content.AutoSize = Squid.AutoSize.None
 
@@ -15,7 +15,7 @@ Public Class DialogPanel
     Private Sub UpdateContentSize()
 
 
-        If (FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2440)) Then
+        If (FeatureSwitch.Current.IsOn(2440)) Then
             Return
         End If
 
@@ -139,7 +139,7 @@ Public Class ScrollPanel
 
     Public Sub ScrollToOffset(ByVal amount As Integer, Optional ByVal immediate As Boolean = True)
 
-        If (FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2448)) Then
+        If (FeatureSwitch.Current.IsOn(2448)) Then
             Return
         End If
 
@@ -187,7 +187,7 @@ Public Class ScrollPanel
 
     Protected Overrides Sub OnUpdate()
 
-        If (FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2452)) Then
+        If (FeatureSwitch.Current.IsOn(2452)) Then
 
             ' Set The Alpha Value of the Scroll Bar based on the activity
             Me.UpdateScrollBar()
@@ -253,7 +253,7 @@ Public Class ScrollPanel
 
     Private Sub HandleMouseWheel()
 
-        If (FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2456)) Then
+        If (FeatureSwitch.Current.IsOn(2456)) Then
             Return
         End If
 
@@ -305,7 +305,7 @@ Public Class ScrollPanel
 
     Public Sub UpdateScrollBar()
 
-        If (FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2460)) Then
+        If (FeatureSwitch.Current.IsOn(2460)) Then
 
             If (Me.Content.Size.y = 0) Then
                 Return
@@ -363,7 +363,7 @@ Public MustInherit Class OptionGroup
 
         MyBase.New()
 
-        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
+        RuntimeCheck.Current.Run()
 
         activeValue = True
         ActiveUnchanged = True
@@ -405,7 +405,7 @@ Public MustInherit Class OptionGroup
     Public Sub FitSize()
 
 
-        If (FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2464)) Then
+        If (FeatureSwitch.Current.IsOn(2464)) Then
 
             Dim bottom As Integer = 0
             For Each item As Squid.Control In Me.Controls

@@ -91,7 +91,7 @@ Partial Public Class ANJNLDMONIKLPGAHEJCGDJAHHELJGDMMOJLA
     ''' Nothing happens unless the check on 1588 passes, and the stored flag is not updated either.
     ''' </summary>
     Public Sub NIBNNPHLNAINBBPDMMDLHHGIFDJBPKECMMLO(ByVal value As Boolean)
-        If (Not FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1588)) = True Then
+        If OPAMBBLLGPCBLJICMCLHDCBANIHKILDNICHB.JDKAKJNJJAKPNAPHMANKMMDEMPDBMIBILMHI.ONDGPEKDOMILIIFBFNFKLBEIBNKCFIPDGLOL(1588) = True Then
             ' The work runs only when the object exists and the value actually changes. The flag
             ' at the end is still stored when the object is missing.
             If Not MNPOLPIFBHCGKPPFCMJKKMPALLFJFPMPMDCG() Is Nothing And CPJGPIIBFIOANFCFPIHMFMKHMGAHJKOPOIAG <> value Then

@@ -79,7 +79,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             End Get
             Set(ByVal a As HsvColor)
                 ' When option 1480 is not set, assigning a target has no effect on any channel.
-                If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1480) Then
+                If Options.Current.IsSet(1480) Then
                     H.Value = MathHelper.WrapUnit(H.Value)
                     ' Shift the target hue by a whole turn so it lies within half a turn of the
                     ' current hue, making the animation take the shorter way round. For example, a

@@ -42,7 +42,7 @@ Partial Class CelestialBodies
     Public Function DistanceToParentSurface() As Double
         Dim parentRadius As Double
         ' With flag 1516 set, the parent is not checked and its radius counts as 0.
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1516) Then
+        If Not AppStrings.Current.GetFlag(1516) Then
             If Not frmMain.Simulation.BodyExists(m_Data.OrbitsBody) Then Return 0
             ' Stars and black holes count as radius 0, so the distance is measured to their
             ' centre.
@@ -101,12 +101,12 @@ Partial Class CelestialBodies
     Public Function UpdateForceCache(ByVal bodyID As Integer, ByVal force As Double) As Double
         Dim i As Integer
         Dim oldForce As Double
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1520) Then
+        If AppStrings.Current.GetFlag(1520) Then
             If m_Data.CacheIndex > MaxCachedForces Then m_Data.CacheIndex = 1
         Else
             ' NaN is logged and stored as 0.
             If Double.IsNaN(force) Then
-                frmMain.ErrorLog.Add(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(120580), Nothing)
+                frmMain.ErrorLog.Add(AppStrings.Current.GetString(120580), Nothing)
                 force = 0
             End If
             For i = 1 To m_Data.ForceCache.GetUpperBound(0)

@@ -31,7 +31,7 @@ Public Class DebugLog
     End Enum
     'Function to get log file path
     Public Function LogFilePath() As String
-        Return FileUtil.GetAppDataFile(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(116596))
+        Return FileUtil.GetAppDataFile(StringEncryption.Decrypt(116596))
     End Function
     'Open write
     Private Sub OpenNewLog()
@@ -51,7 +51,7 @@ Public Class DebugLog
             toWrite = ""
         Catch
             'Show error
-            MsgBox(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(116630) & LogFilePath())
+            MsgBox(StringEncryption.Decrypt(116630) & LogFilePath())
         End Try
     End Sub
     'Close write
@@ -78,7 +78,7 @@ Public Class DebugLog
             End If
         Catch ex As Exception
             'Show error
-            MsgBox(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(116696) & LogFilePath())
+            MsgBox(StringEncryption.Decrypt(116696) & LogFilePath())
         End Try
     End Sub
     'Write a debug line
@@ -104,23 +104,23 @@ Public Class DebugLog
                 toWrite &= Text
             Else
                 'Add
-                toWrite = toWrite & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(116766) & Text
+                toWrite = toWrite & StringEncryption.Decrypt(116766) & Text
             End If
         End If
     End Function
     'Log exception
     Public Sub LogError(ByVal message As String, Optional ByVal x As Exception = Nothing)
         'If we're not doing debug
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1576) Then Return
+        If StringEncryption.DecryptBoolean(1576) Then Return
         'Set flag
         Globals.AppState.ErrorLogged = True
         'Check
         If x Is Nothing Then
             'Write
-            Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(116774) & message)
+            Print(StringEncryption.Decrypt(116774) & message)
         Else
             'Write
-            Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(116792) & message & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(116810) & x.Message & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(116820) & x.StackTrace)
+            Print(StringEncryption.Decrypt(116792) & message & StringEncryption.Decrypt(116810) & x.Message & StringEncryption.Decrypt(116820) & x.StackTrace)
         End If
     End Sub
     'Write space
@@ -131,7 +131,7 @@ Public Class DebugLog
     'Debug print
     Public Sub DebugPrint(ByVal Text As String)
         'Skip?
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1580) Then Return
+        If StringEncryption.DecryptBoolean(1580) Then Return
         'Last
         Static LastMsg As String = ""
         Static LastMsgCount As Integer = 0
@@ -152,7 +152,7 @@ Public Class DebugLog
                 ' nested call then sees a zero count and a different text, so it writes one line
                 ' and does not recurse again.
                 LastMsgCount = 0
-                Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(116830) & Count_ & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(116876) & LastMsg)
+                Print(StringEncryption.Decrypt(116830) & Count_ & StringEncryption.Decrypt(116876) & LastMsg)
             End If
             ' This is set after the count line is printed. The nested call had stored the count
             ' line as the last message, and this overwrites it.
@@ -162,17 +162,17 @@ Public Class DebugLog
             ' LastMsgpf starts at 0, so the first line's gap equals the full current time. Later
             ' gaps run from the moment the previous line finished writing.
             Dim So As Double = Globals.Timing.GetTime() - LastMsgpf
-            Dim Sf As String = So.ToString(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(116890)).PadLeft(10) & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(116902)
+            Dim Sf As String = So.ToString(StringEncryption.Decrypt(116890)).PadLeft(10) & StringEncryption.Decrypt(116902)
             Dim Total As String
             ' Lines with this prefix are also appended to gpuReport, in addition to being written
             ' to the log.
-            If Text.StartsWith(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(116910)) Then
+            If Text.StartsWith(StringEncryption.Decrypt(116910)) Then
                 ' The frame count is padded to 6 characters and the time fields to 10, so the
                 ' columns line up across lines.
-                Total = CStr(Globals.Timing.FrameCount).PadLeft(6) & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(116926) & Ft & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(116936) & Sf & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(116946) & Text
-                gpuReport &= FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(116956) & Total
+                Total = CStr(Globals.Timing.FrameCount).PadLeft(6) & StringEncryption.Decrypt(116926) & Ft & StringEncryption.Decrypt(116936) & Sf & StringEncryption.Decrypt(116946) & Text
+                gpuReport &= StringEncryption.Decrypt(116956) & Total
             Else
-                Total = CStr(Globals.Timing.FrameCount).PadLeft(6) & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(116964) & Ft & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(116974) & Sf & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(116984) & Text
+                Total = CStr(Globals.Timing.FrameCount).PadLeft(6) & StringEncryption.Decrypt(116964) & Ft & StringEncryption.Decrypt(116974) & Sf & StringEncryption.Decrypt(116984) & Text
             End If
             WriteLine(Total)
             'For perfomance
@@ -187,143 +187,143 @@ Public Class DebugLog
         ' concatenates as empty text.
         Select Case level
             Case FilterLevel.None
-                levelName = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(116994)
+                levelName = StringEncryption.Decrypt(116994)
             Case FilterLevel.Normal
-                levelName = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117008)
+                levelName = StringEncryption.Decrypt(117008)
             Case FilterLevel.Low
-                levelName = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117022)
+                levelName = StringEncryption.Decrypt(117022)
             Case FilterLevel.High
-                levelName = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117036)
+                levelName = StringEncryption.Decrypt(117036)
         End Select
         'Note which
-        DebugPrint(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117050) & levelName & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117072) & resolution)
+        DebugPrint(StringEncryption.Decrypt(117050) & levelName & StringEncryption.Decrypt(117072) & resolution)
     End Sub
     'Write line
     Public Sub Print(ByRef Text As String)
         ' Every Print passes through DebugPrint. It therefore gets the frame and time prefix, the
         ' repeat merging and the skip flag.
-        DebugPrint(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117082) & Text)
+        DebugPrint(StringEncryption.Decrypt(117082) & Text)
     End Sub
     'Write line, integer
     Public Sub PrintValue(ByRef Text As String, ByRef value As Integer, Optional ByRef digits As Integer = 1)
         Dim format_str As String = NumberFormat.Build(digits, 0)
-        Print(Text & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117104) & Format(value, format_str))
+        Print(Text & StringEncryption.Decrypt(117104) & Format(value, format_str))
     End Sub
     'Write line, float
     Public Sub PrintValue(ByRef Text As String, ByRef value As Single, Optional ByRef decimals As Integer = 1, Optional ByRef digits As Integer = 1)
         Dim format_str As String = NumberFormat.Build(digits, decimals)
-        Print(Text & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117118) & Format(value, format_str))
+        Print(Text & StringEncryption.Decrypt(117118) & Format(value, format_str))
     End Sub
     'Write line, double
     Public Sub PrintValue(ByRef Text As String, ByRef value As Double, Optional ByRef decimals As Integer = 1, Optional ByRef digits As Integer = 1)
         Dim format_str As String = NumberFormat.Build(digits, decimals)
-        Print(Text & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117132) & Format(value, format_str))
+        Print(Text & StringEncryption.Decrypt(117132) & Format(value, format_str))
     End Sub
     'Write line, vector
     Public Sub PrintValue(ByRef Text As String, ByRef value As Geometry.Vector3D, Optional ByRef decimals As Integer = 1, Optional ByRef digits As Integer = 1)
         ' This overload prints only when the flag returns True.
-        If Not FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1584) Then Exit Sub
+        If Not StringEncryption.DecryptBoolean(1584) Then Exit Sub
         Dim format_str As String = NumberFormat.Build(digits, decimals)
-        Print(Text & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117146) & Format(value.X, format_str) & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117160) & Format(value.Y, format_str) & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117166) & Format(value.Z, format_str))
+        Print(Text & StringEncryption.Decrypt(117146) & Format(value.X, format_str) & StringEncryption.Decrypt(117160) & Format(value.Y, format_str) & StringEncryption.Decrypt(117166) & Format(value.Z, format_str))
     End Sub
     'Write line, TV3
     Public Sub PrintValue(ByRef Text As String, ByRef value As MTV3D65.TV_3DVECTOR, Optional ByRef decimals As Integer = 1, Optional ByRef digits As Integer = 1)
         ' This overload skips when the flag returns True.
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1588) Then Exit Sub
+        If StringEncryption.DecryptBoolean(1588) Then Exit Sub
         Dim format_str As String = NumberFormat.Build(digits, decimals)
-        Print(Text & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117172) & Format(value.x, format_str) & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117186) & Format(value.y, format_str) & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117192) & Format(value.z, format_str))
+        Print(Text & StringEncryption.Decrypt(117172) & Format(value.x, format_str) & StringEncryption.Decrypt(117186) & Format(value.y, format_str) & StringEncryption.Decrypt(117192) & Format(value.z, format_str))
     End Sub
     'Write line, coordinate
     Public Sub PrintValue(ByRef Text As String, ByRef x As Single, ByRef y As Single, Optional ByRef decimals As Integer = 1, Optional ByRef digits As Integer = 1)
         Dim format_str As String = NumberFormat.Build(digits, decimals)
-        Print(Text & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117198) & Format(x, format_str) & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117212) & Format(y, format_str))
+        Print(Text & StringEncryption.Decrypt(117198) & Format(x, format_str) & StringEncryption.Decrypt(117212) & Format(y, format_str))
     End Sub
     'Log PC details
     Public Sub LogSystemDetails()
         Dim texHeight As Integer, texWidth As Integer
         ' This returns before the log is opened. When it exits here, later output stays buffered
         ' until OpenLog is called.
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1592) Then Exit Sub
+        If StringEncryption.DecryptBoolean(1592) Then Exit Sub
         'Create hardware details if needed
         If hardware Is Nothing Then hardware = New HardwareInfo
         'Create a report
-        renderReport &= FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117218)
-        renderReport &= FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117230)
+        renderReport &= StringEncryption.Decrypt(117218)
+        renderReport &= StringEncryption.Decrypt(117230)
         renderReport &= VersionInfo.Describe(False)
-        renderReport &= FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117248) & Globals.World.Bodies.Count() & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117256) & Globals.FormatAmount(Globals.World.Trails.Count(), 0) & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117276) & Globals.FormatAmount(Globals.License.Seats, 0)
+        renderReport &= StringEncryption.Decrypt(117248) & Globals.World.Bodies.Count() & StringEncryption.Decrypt(117256) & Globals.FormatAmount(Globals.World.Trails.Count(), 0) & StringEncryption.Decrypt(117276) & Globals.FormatAmount(Globals.License.Seats, 0)
         'OS details
-        renderReport &= FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117286) & Globals.GetWindowsName() & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117294) & Environment.OSVersion.VersionString
-        renderReport &= FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117304) & Globals.AppState.VersionText
-        gpuReport &= FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117312) & Application.StartupPath
-        gpuReport &= FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117332) & FileUtil.GetUserFolder("")
-        gpuReport &= FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117340)
+        renderReport &= StringEncryption.Decrypt(117286) & Globals.GetWindowsName() & StringEncryption.Decrypt(117294) & Environment.OSVersion.VersionString
+        renderReport &= StringEncryption.Decrypt(117304) & Globals.AppState.VersionText
+        gpuReport &= StringEncryption.Decrypt(117312) & Application.StartupPath
+        gpuReport &= StringEncryption.Decrypt(117332) & FileUtil.GetUserFolder("")
+        gpuReport &= StringEncryption.Decrypt(117340)
         ' This creates the file afresh, replacing any earlier log. Anything printed before this
         ' point sits in toWrite and is flushed into the new file.
         OpenNewLog()
-        Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117358))
-        Print(Globals.AppState.ProductTitle & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117450))
-        Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117478))
-        Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117570) & VersionInfo.Describe(False))
-        Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117622) & Application.StartupPath)
-        Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117674) & FileUtil.GetUserFolder(""))
-        Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117726) & Globals.GetWindowsName() & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117778) & Environment.OSVersion.VersionString)
-        Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117788) & RuntimeInfo.GetFrameworkVersion())
-        Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117840) & RuntimeInfo.GetClrVersion())
-        Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117892) & Globals.AppState.VersionText)
-        Print(MakeTab(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117944)))
+        Print(StringEncryption.Decrypt(117358))
+        Print(Globals.AppState.ProductTitle & StringEncryption.Decrypt(117450))
+        Print(StringEncryption.Decrypt(117478))
+        Print(StringEncryption.Decrypt(117570) & VersionInfo.Describe(False))
+        Print(StringEncryption.Decrypt(117622) & Application.StartupPath)
+        Print(StringEncryption.Decrypt(117674) & FileUtil.GetUserFolder(""))
+        Print(StringEncryption.Decrypt(117726) & Globals.GetWindowsName() & StringEncryption.Decrypt(117778) & Environment.OSVersion.VersionString)
+        Print(StringEncryption.Decrypt(117788) & RuntimeInfo.GetFrameworkVersion())
+        Print(StringEncryption.Decrypt(117840) & RuntimeInfo.GetClrVersion())
+        Print(StringEncryption.Decrypt(117892) & Globals.AppState.VersionText)
+        Print(MakeTab(StringEncryption.Decrypt(117944)))
         ' The device queries share one Try. A failure stops the remaining device lines, but the
         ' screen and hardware sections below still run.
         Try
-            Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(117970) & Screen.PrimaryScreen.Bounds.Width & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(118022) & Screen.PrimaryScreen.Bounds.Height & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(118032) & Globals.DeviceInfo.GetCurrentDisplayMode().Format & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(118042) & Screen.PrimaryScreen.WorkingArea.Width & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(118060) & Screen.PrimaryScreen.WorkingArea.Height)
-            Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(118070) & Globals.DeviceInfo.GetAdapterName() & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(118122) & Globals.DeviceInfo.GetDriverName())
+            Print(StringEncryption.Decrypt(117970) & Screen.PrimaryScreen.Bounds.Width & StringEncryption.Decrypt(118022) & Screen.PrimaryScreen.Bounds.Height & StringEncryption.Decrypt(118032) & Globals.DeviceInfo.GetCurrentDisplayMode().Format & StringEncryption.Decrypt(118042) & Screen.PrimaryScreen.WorkingArea.Width & StringEncryption.Decrypt(118060) & Screen.PrimaryScreen.WorkingArea.Height)
+            Print(StringEncryption.Decrypt(118070) & Globals.DeviceInfo.GetAdapterName() & StringEncryption.Decrypt(118122) & Globals.DeviceInfo.GetDriverName())
             Globals.DeviceInfo.GetMaxTextureSize(texWidth, texHeight)
-            Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(118132) & texWidth.ToString() & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(118188) & texHeight.ToString())
-            Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(118202) & Globals.DeviceInfo.IsVertexShaderSupported() & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(118254) & Globals.DeviceInfo.IsPixelShaderSupported())
-            Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(118264) & Globals.DeviceInfo.GetMaxVertexShaderVersion() & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(118322) & Globals.DeviceInfo.GetMaxPixelShaderVersion())
-            Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(118338) & Globals.DeviceInfo.IsAntialiasingSupported(MTV3D65.CONST_TV_MULTISAMPLE_TYPE.TV_MULTISAMPLE_2_SAMPLES) & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(118366) & Globals.DeviceInfo.IsBumpmappingSupported() & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(118390) & Globals.DeviceInfo.IsDoubleSidedStencilSupported() & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(118422) & Globals.DeviceInfo.IsReflectionSupported() & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(118458) & Globals.DeviceInfo.IsStencilShadowsSupported())
+            Print(StringEncryption.Decrypt(118132) & texWidth.ToString() & StringEncryption.Decrypt(118188) & texHeight.ToString())
+            Print(StringEncryption.Decrypt(118202) & Globals.DeviceInfo.IsVertexShaderSupported() & StringEncryption.Decrypt(118254) & Globals.DeviceInfo.IsPixelShaderSupported())
+            Print(StringEncryption.Decrypt(118264) & Globals.DeviceInfo.GetMaxVertexShaderVersion() & StringEncryption.Decrypt(118322) & Globals.DeviceInfo.GetMaxPixelShaderVersion())
+            Print(StringEncryption.Decrypt(118338) & Globals.DeviceInfo.IsAntialiasingSupported(MTV3D65.CONST_TV_MULTISAMPLE_TYPE.TV_MULTISAMPLE_2_SAMPLES) & StringEncryption.Decrypt(118366) & Globals.DeviceInfo.IsBumpmappingSupported() & StringEncryption.Decrypt(118390) & Globals.DeviceInfo.IsDoubleSidedStencilSupported() & StringEncryption.Decrypt(118422) & Globals.DeviceInfo.IsReflectionSupported() & StringEncryption.Decrypt(118458) & Globals.DeviceInfo.IsStencilShadowsSupported())
         Catch ex As Exception
-            Globals.Simulation.LogError(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(118490), ex)
+            Globals.Simulation.LogError(StringEncryption.Decrypt(118490), ex)
         End Try
         'Screens
         If Screen.AllScreens.Length > 1 Then
-            Print(MakeTab(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(118544)))
+            Print(MakeTab(StringEncryption.Decrypt(118544)))
             For Each display As Screen In Screen.AllScreens
                 ' This keeps the text before the marker, so every screen's ToString text must
                 ' contain it. Otherwise IndexOf gives -1 and Substring throws, and this is outside
                 ' the Try.
-                Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(118582) & display.ToString().Substring(0, display.ToString().IndexOf(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(118634))))
+                Print(StringEncryption.Decrypt(118582) & display.ToString().Substring(0, display.ToString().IndexOf(StringEncryption.Decrypt(118634))))
             Next
         End If
         Print(MakeTab(""))
-        Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(118660) & hardware.GetManufacturer())
-        Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(118692) & hardware.GetSystemType())
-        Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(118724) & hardware.Model)
-        Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(118756) & hardware.GetProcessor())
-        Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(118788) & hardware.GetProcessorSpeed())
-        Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(118820) & hardware.GetVideoCard())
-        Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(118852) & Globals.FormatBytes(CLng(hardware.GetTotalMemory())))
-        Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(118884) & Globals.FormatDate(Now, True))
+        Print(StringEncryption.Decrypt(118660) & hardware.GetManufacturer())
+        Print(StringEncryption.Decrypt(118692) & hardware.GetSystemType())
+        Print(StringEncryption.Decrypt(118724) & hardware.Model)
+        Print(StringEncryption.Decrypt(118756) & hardware.GetProcessor())
+        Print(StringEncryption.Decrypt(118788) & hardware.GetProcessorSpeed())
+        Print(StringEncryption.Decrypt(118820) & hardware.GetVideoCard())
+        Print(StringEncryption.Decrypt(118852) & Globals.FormatBytes(CLng(hardware.GetTotalMemory())))
+        Print(StringEncryption.Decrypt(118884) & Globals.FormatDate(Now, True))
         Print(MakeTab(""))
     End Sub
     'Log renderer details
     Public Sub LogRenderer()
         ' This needs both the flag and an engine. With either missing, no renderer section is
         ' written at all.
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1596) AndAlso Globals.Engine IsNot Nothing Then
+        If StringEncryption.DecryptBoolean(1596) AndAlso Globals.Engine IsNot Nothing Then
             Try
-                Print(MakeTab(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(118916)))
-                Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(118954) & Globals.Viewport.GetWidth() & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(119010) & Globals.Viewport.GetHeight())
+                Print(MakeTab(StringEncryption.Decrypt(118916)))
+                Print(StringEncryption.Decrypt(118954) & Globals.Viewport.GetWidth() & StringEncryption.Decrypt(119010) & Globals.Viewport.GetHeight())
             Catch ex As Exception
-                LogError(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(119020), ex)
+                LogError(StringEncryption.Decrypt(119020), ex)
             End Try
             ' Texture memory has its own Try, so it is still logged when the viewport lookup
             ' fails.
             If Globals.TextureFactory IsNot Nothing Then
                 Try
-                    Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(119054) & Globals.FormatBytes(Globals.TextureFactory.GetFreeTextureMemory()))
-                    Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(119110) & Globals.FormatBytes(Globals.TextureFactory.GetUsedTextureMemory()))
+                    Print(StringEncryption.Decrypt(119054) & Globals.FormatBytes(Globals.TextureFactory.GetFreeTextureMemory()))
+                    Print(StringEncryption.Decrypt(119110) & Globals.FormatBytes(Globals.TextureFactory.GetUsedTextureMemory()))
                 Catch ex As Exception
-                    LogError(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(119166), ex)
+                    LogError(StringEncryption.Decrypt(119166), ex)
                 End Try
             End If
             Print(MakeTab(""))
@@ -332,39 +332,39 @@ Public Class DebugLog
     'Make tab
     Public Function MakeTab(ByVal title As String) As String
         If title <> "" Then
-            MakeTab = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(119210) & title & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(119220)
+            MakeTab = StringEncryption.Decrypt(119210) & title & StringEncryption.Decrypt(119220)
         Else
-            MakeTab = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(119230)
+            MakeTab = StringEncryption.Decrypt(119230)
         End If
         ' MakeTab is the return value. One piece is appended for each count from the current
         ' length up to 30. A 20-character header gets 11 pieces, and a header already longer than
         ' 30 gets none.
         For i As Integer = MakeTab.Length To 30
-            MakeTab &= FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(119270)
+            MakeTab &= StringEncryption.Decrypt(119270)
         Next
     End Function
     'Log scene contents
     Public Sub LogScene()
-        If Not FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1600) Then Exit Sub
-        Print(MakeTab(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(119276)))
-        Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(119296) & Globals.World.Bodies.Count())
-        Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(119336) & Globals.FormatAmount(Globals.World.Trails.Count(), 0))
-        Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(119376) & Globals.FormatAmount(Globals.License.Seats, 0))
-        Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(119416) & Globals.Scene.Cameras.Count())
-        Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(119456) & Globals.World.Groups.Count())
-        Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(119496) & Globals.World.Collisions.Count() & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(119536) & Globals.Scene.Lights.Count())
-        Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(119542) & Globals.World.Fragments.Count() & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(119582) & Globals.World.Particles.Count())
-        Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(119588) & Globals.World.Effects.Count())
-        Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(119628) & Globals.World.Labels.Count())
-        Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(119668) & Globals.Scene.Meshes.Count())
+        If Not StringEncryption.DecryptBoolean(1600) Then Exit Sub
+        Print(MakeTab(StringEncryption.Decrypt(119276)))
+        Print(StringEncryption.Decrypt(119296) & Globals.World.Bodies.Count())
+        Print(StringEncryption.Decrypt(119336) & Globals.FormatAmount(Globals.World.Trails.Count(), 0))
+        Print(StringEncryption.Decrypt(119376) & Globals.FormatAmount(Globals.License.Seats, 0))
+        Print(StringEncryption.Decrypt(119416) & Globals.Scene.Cameras.Count())
+        Print(StringEncryption.Decrypt(119456) & Globals.World.Groups.Count())
+        Print(StringEncryption.Decrypt(119496) & Globals.World.Collisions.Count() & StringEncryption.Decrypt(119536) & Globals.Scene.Lights.Count())
+        Print(StringEncryption.Decrypt(119542) & Globals.World.Fragments.Count() & StringEncryption.Decrypt(119582) & Globals.World.Particles.Count())
+        Print(StringEncryption.Decrypt(119588) & Globals.World.Effects.Count())
+        Print(StringEncryption.Decrypt(119628) & Globals.World.Labels.Count())
+        Print(StringEncryption.Decrypt(119668) & Globals.Scene.Meshes.Count())
         If Globals.License.OwnLicense Then
-            Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(119708) & Globals.License.Holder & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(119748) & Globals.License.Edition & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(119758) & Globals.License.Expiry)
+            Print(StringEncryption.Decrypt(119708) & Globals.License.Holder & StringEncryption.Decrypt(119748) & Globals.License.Edition & StringEncryption.Decrypt(119758) & Globals.License.Expiry)
         Else
-            Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(119768))
+            Print(StringEncryption.Decrypt(119768))
         End If
         Print(MakeTab(""))
-        Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(119806) & Globals.Scene.ActiveObjects.Count())
-        Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(119854) & Globals.Scene.HiddenObjects.Count())
+        Print(StringEncryption.Decrypt(119806) & Globals.Scene.ActiveObjects.Count())
+        Print(StringEncryption.Decrypt(119854) & Globals.Scene.HiddenObjects.Count())
         Print(MakeTab(""))
         ' The renderer section always follows the scene section, under the same conditions
         ' LogRenderer checks.
@@ -372,14 +372,14 @@ Public Class DebugLog
     End Sub
     'Log scripting file locations
     Public Sub LogScripting()
-        If Not FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1604) Then Exit Sub
-        Print(MakeTab(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(119902)))
-        Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(119916) & Globals.AppState.ScriptFolder)
+        If Not StringEncryption.DecryptBoolean(1604) Then Exit Sub
+        Print(MakeTab(StringEncryption.Decrypt(119902)))
+        Print(StringEncryption.Decrypt(119916) & Globals.AppState.ScriptFolder)
         ' Folders must have entries at indices 1, 2 and 3.
-        Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(119952) & Globals.Options.Scripting.Folders(1).Path & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(119988) & Globals.Options.Scripting.Folders(2).Path & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(119998) & Globals.Options.Scripting.Folders(3).Path)
-        Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(120008) & Globals.Simulation.CountSystems().ToString(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(120044)))
-        Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(120054) & Globals.FormatAmount(Globals.Timing.ScriptRunTime(), 0))
-        Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(120090) & Globals.FormatAmount(Globals.Timing.ScriptTotalTime(), 0))
+        Print(StringEncryption.Decrypt(119952) & Globals.Options.Scripting.Folders(1).Path & StringEncryption.Decrypt(119988) & Globals.Options.Scripting.Folders(2).Path & StringEncryption.Decrypt(119998) & Globals.Options.Scripting.Folders(3).Path)
+        Print(StringEncryption.Decrypt(120008) & Globals.Simulation.CountSystems().ToString(StringEncryption.Decrypt(120044)))
+        Print(StringEncryption.Decrypt(120054) & Globals.FormatAmount(Globals.Timing.ScriptRunTime(), 0))
+        Print(StringEncryption.Decrypt(120090) & Globals.FormatAmount(Globals.Timing.ScriptTotalTime(), 0))
         Print(MakeTab(""))
     End Sub
 End Class

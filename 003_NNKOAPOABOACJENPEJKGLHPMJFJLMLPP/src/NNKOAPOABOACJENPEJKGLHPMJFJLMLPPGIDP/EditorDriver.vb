@@ -9,7 +9,7 @@ Partial Public Class EditorDriver
 
     Public Sub DoHousekeeping()
 
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(460) Then
+        If Protection.Guard.Check(460) Then
 
             ' Calling Rnd with a negative argument right before Randomize reseeds the generator,
             ' so every call replays the same random sequence.
@@ -29,7 +29,7 @@ Partial Public Class EditorDriver
 
                     If arrObjects(j).Category = Nothing Then
                         Common.Engine.Scene.SetRenderFlag(False)
-                    ElseIf arrObjects(j).Category.StartsWith(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(32068)) Then
+                    ElseIf arrObjects(j).Category.StartsWith(Protection.Guard.GetString(32068)) Then
                         Common.Engine.Scene.SetRenderFlag(True)
                     Else
                         Common.Engine.Scene.SetRenderFlag(False)
@@ -75,14 +75,14 @@ Partial Public Class EditorDriver
 
                         Dim MeshAndMaterialName As String = arrObjects(j).ClassName.ToLower
 
-                        If MeshAndMaterialName = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(32086) OrElse MeshAndMaterialName = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(32098) Then
+                        If MeshAndMaterialName = Protection.Guard.GetString(32086) OrElse MeshAndMaterialName = Protection.Guard.GetString(32098) Then
                             MaxMoveAmount = Common.ComputeOffset(XStepCurr, ZStepTrue, XStepTrue, 0.0001F)
-                        ElseIf MeshAndMaterialName = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(32110) Then
+                        ElseIf MeshAndMaterialName = Protection.Guard.GetString(32110) Then
                             MaxMoveAmount = Common.ComputeOffset(XStepCurr, ZStepTrue, XStepTrue, 1.0F)
                         Else
                             ' An unknown class is logged once per copy, and that copy is still
                             ' added with a zero offset.
-                            Common.Log.Write(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(32126) + arrObjects(j).ClassName + FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(32152), Nothing)
+                            Common.Log.Write(Protection.Guard.GetString(32126) + arrObjects(j).ClassName + Protection.Guard.GetString(32152), Nothing)
                         End If
 
                         ObjTempData.vPos1 = MaxMoveAmount.X
@@ -97,7 +97,7 @@ Partial Public Class EditorDriver
                         ObjTempData.ParentName = arrObjects(j).ParentName
                         ' The loop index is appended to the name, so the copies are numbered 1 to
                         ' MaxLoops.
-                        ObjTempData.Name = arrObjects(j).Name & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(32176) & i
+                        ObjTempData.Name = arrObjects(j).Name & Protection.Guard.GetString(32176) & i
 
                         ObjTempData.PosInitial = arrObjects(j).PosInitial
                         ObjTempData.RotInitial = arrObjects(j).RotInitial
@@ -122,7 +122,7 @@ Partial Public Class EditorDriver
                     Next
                 End If
                 ' Objects with this tag are cleared so they expand again on the next call.
-                If arrObjects(j).UserTag = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(32182) Then arrObjects(j).EyePosCacheValid = False
+                If arrObjects(j).UserTag = Protection.Guard.GetString(32182) Then arrObjects(j).EyePosCacheValid = False
 
             Next
         End If
@@ -132,10 +132,10 @@ Partial Public Class EditorDriver
 
     Private Sub ReadIniFile()
 
-        If System.IO.File.Exists(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(32198)) Then
+        If System.IO.File.Exists(Protection.Guard.GetString(32198)) Then
             Dim PropertyTxt As String
 
-            Dim arrAllText As Array = File.ReadAllLines(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(32226))
+            Dim arrAllText As Array = File.ReadAllLines(Protection.Guard.GetString(32226))
             ' Only the first line is used, so the file must contain at least one line.
             PropertyTxt = arrAllText(0).ToString.Trim
 
@@ -152,7 +152,7 @@ Partial Public Class EditorDriver
         Dim z As Integer
         Dim arrValuePair As Array
 
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(464) Then
+        If Protection.Guard.Check(464) Then
 
             If arrObjects(i).UserTag = "" Then Exit Sub
 
@@ -183,7 +183,7 @@ Partial Public Class EditorDriver
                         Dim PropName As String = arrValuePair(0).ToString.ToLower.Trim(" ")
 
                         ' If the key repeats, the last value wins.
-                        If PropName = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(32254) Then
+                        If PropName = Protection.Guard.GetString(32254) Then
                             arrObjects(i).ClassType = PropValue
                         End If
                     End If

@@ -15,7 +15,7 @@ Partial Public Class Engine
 
     Public Sub Reset()
 
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1788) Then
+        If Protection.Runtime.Check(1788) Then
             History.Clear()
             Paths.Clear()
             Paths.Reset()
@@ -71,14 +71,14 @@ Partial Public Class Engine
 
         Dim i As Integer
 
-        If Not FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1796) Then
+        If Not Protection.Runtime.Check(1796) Then
             i = GetFreeMesh()
 
-            Meshes(i) = Device.CreateBillboard(Globals.GetTex(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(124736)), 0, 0, 0, 1, 1)
+            Meshes(i) = Device.CreateBillboard(Globals.GetTex(Protection.Runtime.GetText(124736)), 0, 0, 0, 1, 1)
             Meshes(i).SetTag(True)
             Meshes(i).Enable(True)
             Meshes(i).SetBillboardType(CONST_TV_BILLBOARDTYPE.TV_BILLBOARD_FREEROTATION)
-            Meshes(i).SetTexture(Globals.GetTex(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(124756)))
+            Meshes(i).SetTexture(Globals.GetTex(Protection.Runtime.GetText(124756)))
         End If
 
         Meshes(i).SetMeshCenter(0, 0.5F, 0)
@@ -94,18 +94,18 @@ Partial Public Class Engine
 
         Dim i As Integer
 
-        If Not FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1800) Then
+        If Not Protection.Runtime.Check(1800) Then
             i = GetFreeMeshBuilder()
 
             ' Both billboard sides scale with rad, e.g. rad 4 gives a 4 x 4 quad with its center
             ' lifted 2 units.
-            MeshBuilders(i) = Device.CreateBillboard(Globals.GetTex(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(124776)), 0, 0, 0, 1 * rad, 1 * rad)
+            MeshBuilders(i) = Device.CreateBillboard(Globals.GetTex(Protection.Runtime.GetText(124776)), 0, 0, 0, 1 * rad, 1 * rad)
             MeshBuilders(i).SetTag(True)
             MeshBuilders(i).Enable(True)
             MeshBuilders(i).SetBillboardType(CONST_TV_BILLBOARDTYPE.TV_BILLBOARD_NOROTATION)
         End If
 
-        MeshBuilders(i).SetTexture(Globals.GetTex(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(124796)))
+        MeshBuilders(i).SetTexture(Globals.GetTex(Protection.Runtime.GetText(124796)))
         MeshBuilders(i).SetMeshCenter(0, 0.5 * rad, 0)
         MeshBuilders(i).SetBlendingMode(CONST_TV_BLENDINGMODE.TV_BLEND_ADD)
         MeshBuilders(i).SetAlphaTest(False)
@@ -134,7 +134,7 @@ Partial Public Class Engine
         Dim first As Integer = 0
         Dim last As Integer = 0
 
-        If Not FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1804) Then
+        If Not Protection.Runtime.Check(1804) Then
             first = 1
             last = Meshes.GetUpperBound(0)
         End If
@@ -170,7 +170,7 @@ Partial Public Class Engine
         Dim first As Integer = 0
         Dim last As Integer = 0
 
-        If Not FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1808) Then
+        If Not Protection.Runtime.Check(1808) Then
             first = 1
             last = MeshBuilders.GetUpperBound(0)
         End If
@@ -216,7 +216,7 @@ Partial Public Class Engine
                      ByRef right As TV_3DVECTOR, _
                      ByRef up As TV_3DVECTOR)
 
-        If Not FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1812) Then
+        If Not Protection.Runtime.Check(1812) Then
 
             ' The helper axis is Y when view leans toward X and X otherwise, so the cross products
             ' below never start from a nearly parallel pair.
@@ -264,7 +264,7 @@ Partial Public Class Engine
 
         Dim v As New TV_3DVECTOR
 
-        If Not FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1816) Then
+        If Not Protection.Runtime.Check(1816) Then
 
             Dim fPI As Single = 90 + (Rnd() * 45 - 22.5)
 

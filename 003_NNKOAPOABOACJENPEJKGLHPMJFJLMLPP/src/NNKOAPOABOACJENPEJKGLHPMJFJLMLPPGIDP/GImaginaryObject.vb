@@ -45,8 +45,8 @@ Partial Public Class GImaginaryObject
 #Region "Initialization"
     <MethodImpl(MethodImplOptions.NoInlining)>
     Public Sub SetupDefaultVariables()
-        Title.SetValue(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(88486))
-        Description.SetValue(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(88504))
+        Title.SetValue(StringTable.Instance.GetString(88486))
+        Description.SetValue(StringTable.Instance.GetString(88504))
         Scale.SetValue(1.5)
         Flags.SetValue(0)
         Rotation.SetValue(0R)

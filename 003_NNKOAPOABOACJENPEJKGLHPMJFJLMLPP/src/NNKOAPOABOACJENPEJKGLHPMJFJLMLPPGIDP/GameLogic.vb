@@ -5,7 +5,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 
         Public Sub ProcessHotkeys()
             Dim cursorPoint As Point
-            If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1336) Then
+            If TextResources.TextTable.IsEnabled(1336) Then
 
                 If Globals.Game.IsLoaded AndAlso (Globals.Game.Gui.RunButton.IsDown And Globals.Game.Gui.PauseButton.WasPressed) Then
                     SimulationActions.TogglePause()
@@ -23,7 +23,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                 ' input is active or modifiers are held.
                 If Globals.Game.Input.KeyStates(57).WasPressed And Not Globals.Game.IsTextInputActive() And Globals.Game.Input.NoModifiers Or Globals.Game.Input.KeyStates(197).WasPressed Then
                     SimulationActions.ResetView()
-                    Globals.Ui.StatusBar.SetText(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(98854))
+                    Globals.Ui.StatusBar.SetText(TextResources.TextTable.GetText(98854))
                 End If
 
                 If Globals.Game.Gui.LockCursor Then
@@ -41,10 +41,10 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                     ' pinned to the in-view pointer.
                     Cursor.Position = cursorPoint
 
-                    Globals.DebugOverlay.AddLine(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(98888), Globals.Game.Gui.CursorWorldPosition, 1, True, 1)
-                    Globals.DebugOverlay.AddLine(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(98904), CStr(Cursor.Position.X) & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(98920) & CStr(Cursor.Position.Y), "", 1, True, 1)
-                    Globals.DebugOverlay.AddLine(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(98930), CStr(Globals.MainWindow.Left) & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(98950) & CStr(Globals.MainWindow.Top), "", 1, True, 1)
-                    Globals.DebugOverlay.AddLine(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(98960), Globals.MainWindow.TitleBarHeight(), "", True, 1)
+                    Globals.DebugOverlay.AddLine(TextResources.TextTable.GetText(98888), Globals.Game.Gui.CursorWorldPosition, 1, True, 1)
+                    Globals.DebugOverlay.AddLine(TextResources.TextTable.GetText(98904), CStr(Cursor.Position.X) & TextResources.TextTable.GetText(98920) & CStr(Cursor.Position.Y), "", 1, True, 1)
+                    Globals.DebugOverlay.AddLine(TextResources.TextTable.GetText(98930), CStr(Globals.MainWindow.Left) & TextResources.TextTable.GetText(98950) & CStr(Globals.MainWindow.Top), "", 1, True, 1)
+                    Globals.DebugOverlay.AddLine(TextResources.TextTable.GetText(98960), Globals.MainWindow.TitleBarHeight(), "", True, 1)
                 End If
 
                 ' Key 87 alone also toggles pause, because the Control check applies only to key
@@ -60,10 +60,10 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                 If Globals.Game.Input.KeyStates(41).WasPressed And Globals.Game.Input.AltDown Then
                     If Globals.DebugOverlay.Enabled Then
                         Globals.DebugOverlay.Enabled = False
-                        Globals.Ui.ShowNotice(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(98970))
+                        Globals.Ui.ShowNotice(TextResources.TextTable.GetText(98970))
                     Else
                         Globals.DebugOverlay.Enabled = True
-                        Globals.Ui.ShowNotice(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(99002))
+                        Globals.Ui.ShowNotice(TextResources.TextTable.GetText(99002))
                     End If
                 End If
 
@@ -82,16 +82,16 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                 End If
 
                 If Globals.Game.Input.KeyStates(59).WasPressed Then
-                    Globals.Ui.ShowMessage(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(99032), True, False)
+                    Globals.Ui.ShowMessage(TextResources.TextTable.GetText(99032), True, False)
                 End If
 
                 ' Key 60 needs no modifier. Alt applies only to key 24.
                 If Globals.Game.Input.KeyStates(60).WasPressed Or Globals.Game.Input.KeyStates(24).WasPressed And Globals.Game.Input.AltDown Then
-                    Globals.Ui.ShowMessage(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(99072), True, False)
+                    Globals.Ui.ShowMessage(TextResources.TextTable.GetText(99072), True, False)
                 End If
 
                 If Globals.Game.Input.KeyStates(31).WasPressed And Globals.Game.Input.AltDown Then
-                    Globals.Ui.ShowMessage(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(99104), True, False)
+                    Globals.Ui.ShowMessage(TextResources.TextTable.GetText(99104), True, False)
                 End If
 
                 If Globals.Game.Input.KeyStates(41).WasPressed And Globals.Game.Input.ControlDown Then
@@ -102,7 +102,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                 End If
 
                 If Globals.Game.Input.KeyStates(46).IsDown And Globals.Game.Input.ControlDown And Globals.Game.Input.AltDown And Globals.Game.Input.ShiftDown And Globals.Game.Input.KeyStates(14).WasPressed Then
-                    Globals.DebugOverlay.Log(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(99136), False)
+                    Globals.DebugOverlay.Log(TextResources.TextTable.GetText(99136), False)
                     Dim divisor As Integer = 0
                     ' "/" is floating-point division, so 5 / 0 gives Infinity. CInt then throws
                     ' OverflowException, not DivideByZeroException.

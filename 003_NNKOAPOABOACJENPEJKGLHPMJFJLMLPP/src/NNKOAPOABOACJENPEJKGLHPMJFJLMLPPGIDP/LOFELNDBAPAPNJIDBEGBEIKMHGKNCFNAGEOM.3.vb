@@ -12,7 +12,7 @@ Partial Public Class LOFELNDBAPAPNJIDBEGBEIKMHGKNCFNAGEOM
     Public Sub ENGINE_InitVirtualPlanetsXML(aFN As String)
         'init virtual planets from a xml file
 
-        If Not FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(420) Then Exit Sub
+        If Not firstEvent(420) Then Exit Sub
 
         ' Resets the table, so a new call drops all earlier entries. Slot 0 stays empty and the
         ' first planet goes to index 1.
@@ -64,7 +64,7 @@ Partial Public Class LOFELNDBAPAPNJIDBEGBEIKMHGKNCFNAGEOM
         Dim n As Integer
         Dim subn As Xml.XmlNode = Nothing
 
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(424) Then Exit Sub
+        If firstEvent(424) Then Exit Sub
 
         Try
             Dim xmldoc As New Xml.XmlDocument
@@ -141,7 +141,7 @@ Partial Public Class LOFELNDBAPAPNJIDBEGBEIKMHGKNCFNAGEOM
 
     Sub ReLoadSDBObjectData()
 
-        If Not FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(428) Then Exit Sub
+        If Not firstEvent(428) Then Exit Sub
 
         Dim fn As String = Universe_Planetdata_Directory() & "SDBObjectData.xml"
 
@@ -223,14 +223,14 @@ Partial Public Class LOFELNDBAPAPNJIDBEGBEIKMHGKNCFNAGEOM
 
     Public Sub UpdateSceneType()
 
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(432) Then Exit Sub
+        If firstEvent(432) Then Exit Sub
 
         ' An explicit scenario SceneType overrides the object-based checks below.
         If Not KCAIHOECKIKLDBEMMPLNFPGEEDMJPPHLPOLI.SceneType Is Nothing Then
-            If KCAIHOECKIKLDBEMMPLNFPGEEDMJPPHLPOLI.SceneType.ToLower = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(30800) Then
-                CurrentSettings.SceneType = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(30816)
+            If KCAIHOECKIKLDBEMMPLNFPGEEDMJPPHLPOLI.SceneType.ToLower = DecryptString(30800) Then
+                CurrentSettings.SceneType = DecryptString(30816)
             Else
-                CurrentSettings.SceneType = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(30832)
+                CurrentSettings.SceneType = DecryptString(30832)
             End If
             Exit Sub
         End If
@@ -238,8 +238,8 @@ Partial Public Class LOFELNDBAPAPNJIDBEGBEIKMHGKNCFNAGEOM
         Dim a, b As Integer
 
         For a = 1 To CBAHIJNBNBCBAILBDAENLPPLMNACBPPPAHKG.GetUpperBound(0)
-            If CBAHIJNBNBCBAILBDAENLPPLMNACBPPPAHKG(a).Name = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(30846) Then
-                CurrentSettings.SceneType = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(30864)
+            If CBAHIJNBNBCBAILBDAENLPPLMNACBPPPAHKG(a).Name = DecryptString(30846) Then
+                CurrentSettings.SceneType = DecryptString(30864)
                 Exit Sub
             End If
         Next
@@ -247,13 +247,13 @@ Partial Public Class LOFELNDBAPAPNJIDBEGBEIKMHGKNCFNAGEOM
         For a = 1 To CBAHIJNBNBCBAILBDAENLPPLMNACBPPPAHKG.GetUpperBound(0)
             b = ObjectLookup.IndexOf(CBAHIJNBNBCBAILBDAENLPPLMNACBPPPAHKG(a).ObjectId)
             ' An index of -99 is treated as no match and skipped before SceneObjects is indexed.
-            If b <> -99 AndAlso SceneObjects(b).Name.ToLower = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(30880) Then
-                CurrentSettings.SceneType = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(30896)
+            If b <> -99 AndAlso SceneObjects(b).Name.ToLower = DecryptString(30880) Then
+                CurrentSettings.SceneType = DecryptString(30896)
                 Exit Sub
             End If
         Next
 
-        CurrentSettings.SceneType = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(30912)
+        CurrentSettings.SceneType = DecryptString(30912)
     End Sub
 
 #End Region

@@ -59,7 +59,7 @@ Public Class LightManager
 
     Public Sub GenerateLights()
         ' When flag 1060 is set, nothing is rebuilt, not even the mesh shader reset below.
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1060) Then Exit Sub
+        If AppData.Store.GetFlag(1060) Then Exit Sub
 
         LightEngine.DeleteAllLights()
         LightEngine.SetGlobalAmbient(0, 0, 0)
@@ -82,14 +82,14 @@ Public Class LightManager
         LightEngine.SetSpecularLighting(True)
 
         DebugConsole.WriteLine("About to start creating lights. Lights found: " & LightEngine.GetActiveCount, False)
-        DebugConsole.WriteValue(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(92470), LightEngine.GetActiveCount, "", True, 1)
+        DebugConsole.WriteValue(AppData.Store.GetText(92470), LightEngine.GetActiveCount, "", True, 1)
         '----------------------------- Generate lighting
 
         If LightEngine.GetActiveCount() = 0 Then
-            DebugConsole.WriteLine(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(92494), False)
+            DebugConsole.WriteLine(AppData.Store.GetText(92494), False)
 
             Dim tempa As Single = 0.8
-            RenderOptions.FallbackLightIndex = LightEngine.CreatePointLight(Vec3(100000.0F, 0.0F, 0.0F), tempa, tempa, tempa, 200000.0F, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(92524), 0.01)
+            RenderOptions.FallbackLightIndex = LightEngine.CreatePointLight(Vec3(100000.0F, 0.0F, 0.0F), tempa, tempa, tempa, 200000.0F, AppData.Store.GetText(92524), 0.01)
 
             LightEngine.EnableLight(RenderOptions.FallbackLightIndex, True)
         End If
@@ -139,7 +139,7 @@ Public Class LightManager
     End Property
 
     Public Sub InitLights()
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1064) Then
+        If AppData.Store.GetFlag(1064) Then
 
             ' Once the shader is built, repeat calls do nothing. After a failed build, a repeat
             ' call resets the colors and restarts the fader.
@@ -159,8 +159,8 @@ Public Class LightManager
             If Not RenderOptions.DisableShaders Then
                 Dim hurp As String
                 Try
-                    Lights_Shader = Scene.CreateShader(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(92586))
-                    hurp = ShaderLibrary.GetEffect(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(92606))
+                    Lights_Shader = Scene.CreateShader(AppData.Store.GetText(92586))
+                    hurp = ShaderLibrary.GetEffect(AppData.Store.GetText(92606))
                     Lights_Shader.CreateFromEffectString(hurp)
                     InitializedLightShader = True
                     ShaderAvailable = True
@@ -172,7 +172,7 @@ Public Class LightManager
                     Try
                         DebugConsole.WriteError("Last error: " & Lights_Shader.GetLastError(), Nothing)
                     Catch ex2 As Exception
-                        DebugConsole.WriteError(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(92756), ex2)
+                        DebugConsole.WriteError(AppData.Store.GetText(92756), ex2)
                     End Try
                 End Try
                 ' The version check runs even after a successful build. If the version is below 2,

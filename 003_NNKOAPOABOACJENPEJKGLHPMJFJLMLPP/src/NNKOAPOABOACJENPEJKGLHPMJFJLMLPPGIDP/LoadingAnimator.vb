@@ -25,7 +25,7 @@ Public Class LoadingAnimator
     Private cancelRequested As Boolean
 
     Public Sub New()
-        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
+        ProtectionLoader.Instance.Initialize()
         workerCreated = False
     End Sub
 
@@ -36,13 +36,13 @@ Public Class LoadingAnimator
 			worker.WorkerSupportsCancellation = True
 			AddHandler worker.DoWork, AddressOf Worker_DoWork
 		Catch ex As Exception
-			MO.Log.WriteError(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(152010), ex)
+			MO.Log.WriteError(Protection.Runtime.GetString(152010), ex)
 		End Try
 		updating = False
 	End Sub
 
 	Public Sub Start(Optional ByVal text As String = "Loading", Optional ByVal intervalInSeconds As Single = 0, Optional addExtraDrawIterations As Boolean = False)
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2704) = False Then Exit Sub
+        If Protection.Runtime.Check(2704) = False Then Exit Sub
 		extraDrawIterations = addExtraDrawIterations
         loadingText = text
 		descriptionText = ""
@@ -65,7 +65,7 @@ Public Class LoadingAnimator
 				worker.RunWorkerAsync()
 				If MO.Hud.Console IsNot Nothing Then MO.Hud.Console.SetState(ConsolePanel.DisplayMode.Busy)
 			Else
-                MO.Log.Write(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(152086), False)
+                MO.Log.Write(Protection.Runtime.GetString(152086), False)
                 workerFinished = True
             End If
         End If
@@ -118,7 +118,7 @@ Public Class LoadingAnimator
 	End Property
 
     Private Sub Worker_DoWork(ByVal sender As Object, ByVal e As DoWorkEventArgs)
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2708) = False Then Exit Sub
+        If Protection.Runtime.Check(2708) = False Then Exit Sub
         ' First draw waits intervalMs; a cancel during this wait ends the run without drawing
         ' anything.
         Thread.Sleep(intervalMs)
@@ -151,7 +151,7 @@ Public Class LoadingAnimator
         Dim ImageWidth As Integer = MO.Display.GetWidth() / 2
         Dim ImageHeight As Integer = MO.Display.GetHeight() / 2.1
 
-        MO.LoadingScreen.Initialize(False, ImageWidth, ImageHeight, ColorUtil.Parse(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(152150)), ColorUtil.Parse(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(152174)))
+        MO.LoadingScreen.Initialize(False, ImageWidth, ImageHeight, ColorUtil.Parse(Protection.Runtime.GetString(152150)), ColorUtil.Parse(Protection.Runtime.GetString(152174)))
 
         MO.LoadingScreen.SetText(loadingText)
         MO.LoadingScreen.SetDescription(descriptionText)
@@ -218,7 +218,7 @@ Public Class LoadingAnimator
                     Exit Do
                 End If
             Catch ex As Exception
-                MO.Log.WriteError(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(152196), ex)
+                MO.Log.WriteError(Protection.Runtime.GetString(152196), ex)
                 updating = False
                 Exit Do
             End Try
@@ -234,7 +234,7 @@ Public Class LoadingAnimator
 			workerCreated = False
 
         Catch ex As Exception
-            MO.Log.WriteError(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(152250), ex)
+            MO.Log.WriteError(Protection.Runtime.GetString(152250), ex)
         End Try
     End Sub
 End Class

@@ -37,11 +37,11 @@ Partial Public Class NebulaTextureLoader
             Modules.Scene.CurrentNebula.Density = Modules.Bodies.CalculateDensity(Modules.Scene.CurrentNebula.Mass, Modules.Scene.CurrentNebula.BodyScaleMod)
         End If
 
-        RelativePath = FullPath & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(152870)
-        ModelPath = Paths.GetDataPath() & RelativePath & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(152888)
+        RelativePath = FullPath & EncodedStrings.Table.GetString(152870)
+        ModelPath = Paths.GetDataPath() & RelativePath & EncodedStrings.Table.GetString(152888)
         ' ModelName is both the texture cache key and the return value, so callers must use it to
         ' find the texture.
-        ModelName = RelativePath & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(152900)
+        ModelName = RelativePath & EncodedStrings.Table.GetString(152900)
 
         If Paths.FileExists(ModelPath) Then
             Modules.TextureSettings.SetLoadMode(TextureOptions.LoadMode.Normal)

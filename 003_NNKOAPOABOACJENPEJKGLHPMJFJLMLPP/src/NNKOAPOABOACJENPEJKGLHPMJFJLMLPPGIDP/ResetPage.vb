@@ -7,7 +7,7 @@ Public Class ResetPage
     Public Sub New()
 
 
-        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
+        AppRuntime.Instance.Initialize()
         Controls.Add(AutoReset)
         Controls.Add(TotalMass)
         Controls.Add(LangTest)
@@ -18,9 +18,9 @@ Public Class ResetPage
     End Sub
 
     Public Sub DefaultValues()
-        AutoReset.Text = Globals.Language.Translate(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(200494))
-        TotalMass.SetCaption(Globals.Language.Translate(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(200524)))
-        LangTest.Text = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(200554)
+        AutoReset.Text = Globals.Language.Translate(EncodedStrings.Table.Read(200494))
+        TotalMass.SetCaption(Globals.Language.Translate(EncodedStrings.Table.Read(200524)))
+        LangTest.Text = EncodedStrings.Table.Read(200554)
     End Sub
 
     Private WithEvents AutoReset As New MenuButton
@@ -29,7 +29,7 @@ Public Class ResetPage
 
 
     Private Sub AutoReset_Click(ByVal sender As Squid.Control) Handles AutoReset.OnMouseClick
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(3608) Then
+        If EncodedStrings.Table.ReadBoolean(3608) Then
             If Globals.Focus.BodyIndex = 0 Then Return
             ' The spread is 100 times the focused body's radius. For example, a radius of 10 gives
             ' a range of 1000.
@@ -61,11 +61,11 @@ Public Class ResetPage
     End Sub
 
     Private Sub LangTest_Click(ByVal sender As Squid.Control) Handles LangTest.OnMouseClick
-        Globals.Messages.Show(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(200582))
+        Globals.Messages.Show(EncodedStrings.Table.Read(200582))
         If Rnd() > 0.5 Then
-            Globals.Messages.Show(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(200590))
+            Globals.Messages.Show(EncodedStrings.Table.Read(200590))
         Else
-            Globals.Messages.Show(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(200598))
+            Globals.Messages.Show(EncodedStrings.Table.Read(200598))
         End If
     End Sub
 

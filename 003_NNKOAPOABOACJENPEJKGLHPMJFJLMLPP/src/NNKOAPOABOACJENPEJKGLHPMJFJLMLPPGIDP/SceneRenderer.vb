@@ -5,7 +5,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Partial Public Class SceneRenderer
 
     Public Sub DrawMarkers()
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2016) Then
+        If ObfuscationRuntime.Helper.IsActive(2016) Then
 
             If Globals.Options.ShowAllMarkers Then
                 For i = 1 To Globals.BodyCount()
@@ -15,7 +15,7 @@ Partial Public Class SceneRenderer
                         Try
                             Call DrawMarker(i, 1.0F)
                         Catch ex As Exception
-                            Globals.Log.Write(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(127252) & ex.Message, False)
+                            Globals.Log.Write(ObfuscationRuntime.Helper.DecodeString(127252) & ex.Message, False)
                         End Try
                     End If
                 Next
@@ -48,7 +48,7 @@ Partial Public Class SceneRenderer
     End Sub
 
     Public Sub DrawOrbits()
-        If Not FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2020) Then
+        If Not ObfuscationRuntime.Helper.IsActive(2020) Then
             ' Static keeps the last hovered index across frames, so the old highlight is removed
             ' only when the hover target changes.
             Static Prev As Integer = 0
@@ -79,7 +79,7 @@ Partial Public Class SceneRenderer
                         ' The hint appears only when more than 10 child orbits were drawn and the
                         ' frame rate is below 10 per second.
                         If childCount > 10 And Globals.Performance.FramesPerSecond() < 10.0F And Not Globals.Scene.Options.ChildOrbitsHidden Then
-                            Call Globals.Ui.ShowHint(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(127286))
+                            Call Globals.Ui.ShowHint(ObfuscationRuntime.Helper.DecodeString(127286))
                         End If
                     End If
                     Call Globals.Overlay.Clear()
@@ -94,7 +94,7 @@ Partial Public Class SceneRenderer
                             End If
                         Next
                         If childCount > 10 And Globals.Performance.FramesPerSecond() < 10.0F And Not Globals.Scene.Options.ChildOrbitsHidden Then
-                            Call Globals.Ui.ShowHint(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(127368))
+                            Call Globals.Ui.ShowHint(ObfuscationRuntime.Helper.DecodeString(127368))
                         End If
                     End If
                 Else
@@ -107,7 +107,7 @@ Partial Public Class SceneRenderer
 
     Public Sub DrawOrbit(ByVal index As Integer, Optional ByVal opacity As Single = 1.0F)
 
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2024) Then
+        If ObfuscationRuntime.Helper.IsActive(2024) Then
 
             Dim color As TV_COLOR = Globals.Bodies(index).Color
             Dim sections As Integer = 64
@@ -169,7 +169,7 @@ Partial Public Class SceneRenderer
         Dim primaryMass As Double
         Dim secondaryMass As Double
 
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2028) Then
+        If Not ObfuscationRuntime.Helper.IsActive(2028) Then
             MinSections = 8
             MaxSections = 14
 

@@ -14,7 +14,7 @@ Partial Public Class Simulator
 #Region " collision & physics "
 
     Public Sub Update()
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1976) Then
+        If Protection.StringTable.IsEnabled(1976) Then
             Dim i As Integer
 
             If refreshBodies Then
@@ -23,9 +23,9 @@ Partial Public Class Simulator
                 Next
             End If
 
-            Stats.AddLine(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(126618), BodyCount(), "", True, 1)
-            Stats.AddLine(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(126640), Engine.Meshes.MeshCount(), "", False, 1)
-            Stats.AddLine(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(126674), Engine.Particles.ParticleCount(), "", True, 1)
+            Stats.AddLine(Protection.StringTable.GetText(126618), BodyCount(), "", True, 1)
+            Stats.AddLine(Protection.StringTable.GetText(126640), Engine.Meshes.MeshCount(), "", False, 1)
+            Stats.AddLine(Protection.StringTable.GetText(126674), Engine.Particles.ParticleCount(), "", True, 1)
 
             ' Hidden particles are cleared rather than left alone, so none build up while they are
             ' not shown.
@@ -35,7 +35,7 @@ Partial Public Class Simulator
                 Engine.Particles.Update()
             End If
 
-            Stats.AddLine(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(126702), TrailCount(), "", True, 1)
+            Stats.AddLine(Protection.StringTable.GetText(126702), TrailCount(), "", True, 1)
 
             For i = 1 To TrailCount()
                 Trails(i).Refresh()
@@ -44,7 +44,7 @@ Partial Public Class Simulator
     End Sub
 
     Public Sub HandleCollisions()
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1980) Then
+        If Protection.StringTable.IsEnabled(1980) Then
             Exit Sub
         End If
 
@@ -66,7 +66,7 @@ Partial Public Class Simulator
                     Helpers.Swap(a, b)
                 End If
 
-                If Bodies(a).Name = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(126720) AndAlso Bodies(b).Name = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(126730) Then
+                If Bodies(a).Name = Protection.StringTable.GetText(126720) AndAlso Bodies(b).Name = Protection.StringTable.GetText(126730) Then
                     AchievementTracker.Award(Achievements.AchievementId.SpecialCollision, Achievements.AchievementTier.Standard)
                 End If
 

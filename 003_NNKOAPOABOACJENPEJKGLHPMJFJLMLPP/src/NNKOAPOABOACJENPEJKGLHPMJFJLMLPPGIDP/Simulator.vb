@@ -4,7 +4,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Partial Public Class Simulator
     Sub Shoot(ByVal a As Integer, ByVal II As Integer)
         ' When this flag is set, shooting returns before any camera or follow state changes.
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1128) = True Then Exit Sub
+        If TextTable.Instance.GetFlag(1128) = True Then Exit Sub
         Shooting = False
         ' Setting this makes CamRefSet apply AimMatrix, which needs FollowedObject and WhatWeWant
         ' set here.
@@ -15,7 +15,7 @@ Partial Public Class Simulator
         Dim targetRadius As Double
         Dim zdir As VectorMath.Vector
         Dim aimDir As VectorMath.Vector = (Objects(WhatWeWant).Position - Objects(FollowedObject).Position).Normalized()
-        Hud.SetArrow(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(94006), Objects(FollowedObject).Position, aimDir * 1737530.0, ColorHelper.RGBA(1, 0, 0, 1))
+        Hud.SetArrow(TextTable.Instance.GetText(94006), Objects(FollowedObject).Position, aimDir * 1737530.0, ColorHelper.RGBA(1, 0, 0, 1))
         LaserEffect.Reset()
         LaserEffect.Start()
         LaserEffect.SetLifetime(5)
@@ -24,7 +24,7 @@ Partial Public Class Simulator
         ' AimMatrix turns -Y onto aimDir, so the rotated +X axis is perpendicular to the aim line,
         ' not along it.
         zdir = TransformVector(zdir, AimMatrix)
-        Hud.SetArrow(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(94040), Objects(FollowedObject).Position, zdir * 1737530.0, ColorHelper.RGBA(1, 0, 1, 1))
+        Hud.SetArrow(TextTable.Instance.GetText(94040), Objects(FollowedObject).Position, zdir * 1737530.0, ColorHelper.RGBA(1, 0, 1, 1))
         targetRadius = Objects(WhatWeWant).Radius
         ' A zero radius would put the launch point on the shooter's own position, so 1000 keeps it
         ' offset.
@@ -69,7 +69,7 @@ Partial Public Class Simulator
     Sub CamCHMove(ByVal LatMove As Double, ByVal HiMove As Double, ByVal BackFor As Double, Optional ByVal HonorRot As Boolean = False)
 
         Dim AAA, BBB, FinalVector, CCC As TV_3DVECTOR
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1136) = False Then Exit Sub
+        If TextTable.Instance.GetFlag(1136) = False Then Exit Sub
         Cam.GetBasisVectors(AAA, BBB, CCC)
 
         ' Normalizing makes each argument an exact distance, so BackFor=10 with the rest 0 moves
@@ -95,7 +95,7 @@ Partial Public Class Simulator
 
     Sub CamCHRot(ByVal LatSeperation As Double, ByVal HiSeperation As Double, ByVal BackFor As Double)
         Dim Offset As VectorMath.Vector
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1140) = False Then
+        If TextTable.Instance.GetFlag(1140) = False Then
 
             Exit Sub
         End If
@@ -137,7 +137,7 @@ Partial Public Class Simulator
     End Sub
 
     Sub CamRotate(ByVal a As Single, ByVal b As Single, ByVal c As Single, Optional ByVal CameraOnly As Boolean = False)
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1144) = False Then Exit Sub
+        If TextTable.Instance.GetFlag(1144) = False Then Exit Sub
         If a = 0 And b = 0 And c = 0 Then Exit Sub
         Dim wheel As Single = 0.4
         Dim RadiusGlide As Single
@@ -176,7 +176,7 @@ Partial Public Class Simulator
         If FollowedObject > 0 Then
             Zoom.AnimateTo(Objects(FollowedObject).Radius * 25)
         Else
-            Hud.ShowMessage(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(94330), False)
+            Hud.ShowMessage(TextTable.Instance.GetText(94330), False)
         End If
     End Sub
 
@@ -224,13 +224,13 @@ Partial Public Class Simulator
             Return Objects(HoverIndex).Name
         End If
         If HoverIndex = -2 Then
-            Return FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(94402)
+            Return TextTable.Instance.GetText(94402)
         End If
         Return ""
     End Function
 
     Function HoverText() As String
-        Return FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(94418) & HoverDetails() & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(94460)
+        Return TextTable.Instance.GetText(94418) & HoverDetails() & TextTable.Instance.GetText(94460)
     End Function
 
 End Class

@@ -16,7 +16,7 @@ Public Class UnitDataTable
 
 #Region " Method:  New - Constructor "
     Public Sub New()
-        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
+        Startup.Runtime.Initialize()
     End Sub
 #End Region
 
@@ -37,7 +37,7 @@ Public Class UnitDataTable
 
         Dim UnitRow As Integer = 0  '  first data row
         For UnitRow = 0 To UnitFile.GetUpperBound(0)
-            If UnitFile(UnitRow).StartsWith(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28014)) Then Continue For
+            If UnitFile(UnitRow).StartsWith(TextStore.Table.GetText(28014)) Then Continue For
             ' Split on bare commas with no quoting, so a value cannot itself contain a comma.
             Me.FieldNames = UnitFile(UnitRow).Split(",")
             UnitRow += 1
@@ -71,7 +71,7 @@ Public Class UnitDataTable
         Dim ColumnIndex As Integer = Array.IndexOf(Me.FieldNames, FieldName)
         GetFieldValue = UnitData(UnitRow, ColumnIndex).Trim
         ' A trimmed value equal to the placeholder text is returned as empty.
-        If GetFieldValue = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28020) Then Return ""
+        If GetFieldValue = TextStore.Table.GetText(28020) Then Return ""
 
     End Function
 #End Region
@@ -79,63 +79,63 @@ Public Class UnitDataTable
 #Region " Method #4:  CreateCurrentUnitXMLElement - create xml for one units attributes "
     Private Function CreateCurrentUnitXMLElement(ByRef xmlDoc As Xml.XmlDocument, ByVal UnitRow As Integer) As Xml.XmlElement
 
-        Dim CreateRootForEachAttempt As XmlElement = xmlDoc.CreateElement(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28026))
+        Dim CreateRootForEachAttempt As XmlElement = xmlDoc.CreateElement(TextStore.Table.GetText(28026))
         ' Units are numbered from 1 in file order.
-        CreateRootForEachAttempt.AppendChild(CreateXmlDataElement(xmlDoc, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28042), UnitRow + 1))
-        CreateRootForEachAttempt.AppendChild(CreateXmlDataElement(xmlDoc, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28050), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28062)))
+        CreateRootForEachAttempt.AppendChild(CreateXmlDataElement(xmlDoc, TextStore.Table.GetText(28042), UnitRow + 1))
+        CreateRootForEachAttempt.AppendChild(CreateXmlDataElement(xmlDoc, TextStore.Table.GetText(28050), TextStore.Table.GetText(28062)))
 
-        Dim data As String = GetFieldValue(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28074), UnitRow)
+        Dim data As String = GetFieldValue(TextStore.Table.GetText(28074), UnitRow)
         If Not data = "" Then
-            CreateRootForEachAttempt.AppendChild(CreateXmlDataElement(xmlDoc, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28090), data))
+            CreateRootForEachAttempt.AppendChild(CreateXmlDataElement(xmlDoc, TextStore.Table.GetText(28090), data))
         End If
 
-        Dim LeftValue As String = GetFieldValue(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28102), UnitRow)
-        Dim RightValue As String = GetFieldValue(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28120), UnitRow)
+        Dim LeftValue As String = GetFieldValue(TextStore.Table.GetText(28102), UnitRow)
+        Dim RightValue As String = GetFieldValue(TextStore.Table.GetText(28120), UnitRow)
         ' LeftValue needs at least four characters, so an empty value throws here.
         data = LeftValue.Remove(0, 4)
-        data = data.Replace(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28140), "")
-        data = data.Replace(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28146), "")
-        data = data.Replace(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28152), "")
-        data = data.Replace(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28158), "")
-        data = data.Replace(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28164), "")
+        data = data.Replace(TextStore.Table.GetText(28140), "")
+        data = data.Replace(TextStore.Table.GetText(28146), "")
+        data = data.Replace(TextStore.Table.GetText(28152), "")
+        data = data.Replace(TextStore.Table.GetText(28158), "")
+        data = data.Replace(TextStore.Table.GetText(28164), "")
         ' The element name depends on whether the cleaned left value matches the right value.
         If data = RightValue Then
-            CreateRootForEachAttempt.AppendChild(CreateXmlDataElement(xmlDoc, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28170), data))
+            CreateRootForEachAttempt.AppendChild(CreateXmlDataElement(xmlDoc, TextStore.Table.GetText(28170), data))
         Else
-            CreateRootForEachAttempt.AppendChild(CreateXmlDataElement(xmlDoc, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28184), data))
+            CreateRootForEachAttempt.AppendChild(CreateXmlDataElement(xmlDoc, TextStore.Table.GetText(28184), data))
         End If
 
-        data = GetFieldValue(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28216), UnitRow)
+        data = GetFieldValue(TextStore.Table.GetText(28216), UnitRow)
         If Not data = "" Then
-            CreateRootForEachAttempt.AppendChild(CreateXmlDataElement(xmlDoc, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28234), data & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28246)))
+            CreateRootForEachAttempt.AppendChild(CreateXmlDataElement(xmlDoc, TextStore.Table.GetText(28234), data & TextStore.Table.GetText(28246)))
         End If
 
-        Dim FirstValue As String = GetFieldValue(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28254), UnitRow)
+        Dim FirstValue As String = GetFieldValue(TextStore.Table.GetText(28254), UnitRow)
         If Not FirstValue = "" Then
-            CreateRootForEachAttempt.AppendChild(CreateXmlDataElement(xmlDoc, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28270), FirstValue))
+            CreateRootForEachAttempt.AppendChild(CreateXmlDataElement(xmlDoc, TextStore.Table.GetText(28270), FirstValue))
         End If
 
-        Dim SecondValue As String = GetFieldValue(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28294), UnitRow)
+        Dim SecondValue As String = GetFieldValue(TextStore.Table.GetText(28294), UnitRow)
         If Not SecondValue = "" Then
-            CreateRootForEachAttempt.AppendChild(CreateXmlDataElement(xmlDoc, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28314), SecondValue))
+            CreateRootForEachAttempt.AppendChild(CreateXmlDataElement(xmlDoc, TextStore.Table.GetText(28314), SecondValue))
         End If
 
         ' Both values must parse as numbers under the current culture for CDbl.
         If Not FirstValue = "" And Not SecondValue = "" Then
-            data = Physics.Formulas.Combine(CDbl(FirstValue), CDbl(SecondValue)).ToString(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28340)) & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28354)
-            CreateRootForEachAttempt.AppendChild(CreateXmlDataElement(xmlDoc, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28362), data))
+            data = Physics.Formulas.Combine(CDbl(FirstValue), CDbl(SecondValue)).ToString(TextStore.Table.GetText(28340)) & TextStore.Table.GetText(28354)
+            CreateRootForEachAttempt.AppendChild(CreateXmlDataElement(xmlDoc, TextStore.Table.GetText(28362), data))
         End If
 
         ' These last three elements are written even when empty. The last one gets its suffix
         ' either way.
-        data = GetFieldValue(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28382), UnitRow)
-        CreateRootForEachAttempt.AppendChild(CreateXmlDataElement(xmlDoc, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28390), data))
+        data = GetFieldValue(TextStore.Table.GetText(28382), UnitRow)
+        CreateRootForEachAttempt.AppendChild(CreateXmlDataElement(xmlDoc, TextStore.Table.GetText(28390), data))
 
-        data = GetFieldValue(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28398), UnitRow)
-        CreateRootForEachAttempt.AppendChild(CreateXmlDataElement(xmlDoc, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28408), data))
+        data = GetFieldValue(TextStore.Table.GetText(28398), UnitRow)
+        CreateRootForEachAttempt.AppendChild(CreateXmlDataElement(xmlDoc, TextStore.Table.GetText(28408), data))
 
-        data = GetFieldValue(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28418), UnitRow) & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28436)
-        CreateRootForEachAttempt.AppendChild(CreateXmlDataElement(xmlDoc, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28446), data))
+        data = GetFieldValue(TextStore.Table.GetText(28418), UnitRow) & TextStore.Table.GetText(28436)
+        CreateRootForEachAttempt.AppendChild(CreateXmlDataElement(xmlDoc, TextStore.Table.GetText(28446), data))
         Return CreateRootForEachAttempt
 
     End Function
@@ -148,7 +148,7 @@ Public Class UnitDataTable
         Dim e As System.Exception
         ' The default name is built from the simulation title, a timestamp and the frame count.
         If mfileToSave = "" Then
-            mfileToSave = Main.Simulation.Title & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28466) & Main.FormatTimestamp(Now, False) & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28476) & CStr(Main.Renderer.FrameCount) & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28486)
+            mfileToSave = Main.Simulation.Title & TextStore.Table.GetText(28466) & Main.FormatTimestamp(Now, False) & TextStore.Table.GetText(28476) & CStr(Main.Renderer.FrameCount) & TextStore.Table.GetText(28486)
         End If
         ' The data folder string is prefixed as-is, with no separator added.
         MdcfileToSave = Storage.GetDataFolder() & mfileToSave
@@ -170,7 +170,7 @@ Public Class UnitDataTable
     Private Function CreateXMLDataDoc() As Xml.XmlDocument
 
         Dim xmlDoc As New XmlDocument()
-        Dim CreateCompleteXMLRoot As XmlElement = xmlDoc.CreateElement(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(28630))
+        Dim CreateCompleteXMLRoot As XmlElement = xmlDoc.CreateElement(TextStore.Table.GetText(28630))
         Dim UnitRow As Integer = 0
         For UnitRow = 0 To UnitData.GetUpperBound(0)
             CreateCompleteXMLRoot.AppendChild(CreateCurrentUnitXMLElement(xmlDoc, UnitRow))

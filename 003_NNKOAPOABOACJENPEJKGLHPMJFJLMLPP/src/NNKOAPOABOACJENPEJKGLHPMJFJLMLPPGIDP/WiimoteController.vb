@@ -25,7 +25,7 @@ Public Class WiimoteController
         wiimoteDevice.SetLEDs(led1, led2, led3, led4)
     End Sub
     Public Sub Connect()
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1360) Then Exit Sub
+        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.Misc.IsBlocked(1360) Then Exit Sub
         Try
             ' Handlers are attached before Connect so the first reports are not lost. Calling
             ' Connect again attaches them a second time.
@@ -35,14 +35,14 @@ Public Class WiimoteController
             wiimoteDevice.SetReportType(WiimoteLib.InputReport.IRAccel, True)
             wiimoteDevice.SetLEDs(True, False, False, True)
             wiimoteDevice.GetStatus()
-            Globals.Notifier.ShowMessage(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(102742))
+            Globals.Notifier.ShowMessage(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.Misc.GetString(102742))
             ' Set only after every device call succeeded. If any call throws, the flag stays False
             ' and the event handlers ignore reports.
             isConnected = True
             Globals.InputManager.WiimoteConnected = True
         Catch ex As Exception
             Globals.InputManager.WiimoteConnected = False
-            Globals.DebugText.Log(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(102780), False)
+            Globals.DebugText.Log(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.Misc.GetString(102780), False)
         End Try
     End Sub
     Private Sub Wiimote_ExtensionChanged(ByVal sender As Object, ByVal args As WiimoteLib.WiimoteExtensionChangedEventArgs)
@@ -78,7 +78,7 @@ Public Class WiimoteController
     End Sub
     Private Sub Wiimote_Changed(ByVal sender As Object, ByVal args As WiimoteLib.WiimoteChangedEventArgs)
         Static lastFrame As Integer
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1364) Then Exit Sub
+        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.Misc.IsBlocked(1364) Then Exit Sub
         lastFrame = Globals.Engine.FrameCount
         Dim state As WiimoteState = args.WiimoteState
         ' The reported value is halved and rounded for display. For example, 181 becomes 90.5, and
@@ -98,7 +98,7 @@ Public Class WiimoteController
         Globals.InputManager.Wiimote.Accel.x = state.AccelState.Values.X
         Globals.InputManager.Wiimote.Accel.y = state.AccelState.Values.Y
         Globals.InputManager.Wiimote.Accel.z = state.AccelState.Values.Z
-        Globals.DebugText.SetText(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(102850), Globals.InputManager.Wiimote.Accel, 2, True, 1)
+        Globals.DebugText.SetText(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.Misc.GetString(102850), Globals.InputManager.Wiimote.Accel, 2, True, 1)
         ' Both dots are required. With fewer, Pointer keeps its last value and only PointerDelta
         ' is zeroed.
         If state.IRState.IRSensors(0).Found And state.IRState.IRSensors(1).Found Then

@@ -5,7 +5,7 @@ Public Class Update
     ''' Only creating an instance runs the initializer; the shared update methods never call it.
     ''' </summary>
     Public Sub New()
-        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
+        Startup.Initializer.Run()
     End Sub
 
     ''' <summary>

@@ -54,7 +54,7 @@ Public Class BrowserToolbar
     ''' </summary>
     Public Sub EnterCloseMode()
 
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2336) Then
+        If TextTable.GetFlag(2336) Then
             Me.txtTitle.Position = PointHelper.Create(0, 0)
             Me.txtTitle.Size = PointHelper.Create(200, 20)
             Me.Controls.Add(Me.txtTitle)
@@ -88,25 +88,25 @@ Public Class BrowserToolbar
 
     Public Sub UpdateToolTips()
         ' With flag 2340 set, tooltips already assigned stay unchanged.
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2340) Then
+        If TextTable.GetFlag(2340) Then
             Exit Sub
         End If
 
 
-        Globals.GuiManager.ToolTips.SetToolTip(Me.cmdNext, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(136514))
-        Globals.GuiManager.ToolTips.SetToolTip(Me.cmdClose, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(136536))
-        Globals.GuiManager.ToolTips.SetToolTip(Me.cmdHome, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(136560))
-        Globals.GuiManager.ToolTips.SetToolTip(Me.cmdReload, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(136572))
-        Globals.GuiManager.ToolTips.SetToolTip(Me.cmdPrev, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(136588))
+        Globals.GuiManager.ToolTips.SetToolTip(Me.cmdNext, TextTable.GetText(136514))
+        Globals.GuiManager.ToolTips.SetToolTip(Me.cmdClose, TextTable.GetText(136536))
+        Globals.GuiManager.ToolTips.SetToolTip(Me.cmdHome, TextTable.GetText(136560))
+        Globals.GuiManager.ToolTips.SetToolTip(Me.cmdReload, TextTable.GetText(136572))
+        Globals.GuiManager.ToolTips.SetToolTip(Me.cmdPrev, TextTable.GetText(136588))
 
             ' Must come after the general calls above: in close mode these replace the reload and
             ' close tooltips set there.
             If Me.inCloseState Then
-                Globals.GuiManager.ToolTips.SetToolTip(Me.cmdReload, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(136618))
-                Globals.GuiManager.ToolTips.SetToolTip(Me.cmdClose, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(136654))
+                Globals.GuiManager.ToolTips.SetToolTip(Me.cmdReload, TextTable.GetText(136618))
+                Globals.GuiManager.ToolTips.SetToolTip(Me.cmdClose, TextTable.GetText(136654))
             End If
 
-            Globals.GuiManager.ToolTips.SetToolTip(Me.cmdOpenInExternal, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(136686))
+            Globals.GuiManager.ToolTips.SetToolTip(Me.cmdOpenInExternal, TextTable.GetText(136686))
 
     End Sub
 

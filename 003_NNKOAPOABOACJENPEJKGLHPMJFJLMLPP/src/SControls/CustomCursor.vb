@@ -12,7 +12,7 @@ Namespace SControls
 
 		Public Sub New()
 			MyBase.New()
-			FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
+			Startup.Runtime.Initialize()
 			cursors = New CursorSet()
 		End Sub
 
@@ -116,7 +116,7 @@ Namespace SControls
 		''' feature 2740 is enabled.
 		''' </summary>
 		Public Sub SetTo(Optional ByVal cursorType As CursorType = CursorType.Current)
-			If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2740) = True Then
+			If Features.Current.IsEnabled(2740) = True Then
 				If cursorType <> CursorType.Current Then
 					CurrentCursor = cursorType
 				End If
@@ -285,7 +285,7 @@ Namespace SControls
 
 		Public Function IsInsideDisplay() As Boolean
 			' With feature 2744 enabled, the pointer never counts as inside.
-			If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2744) = True Then
+			If Features.Current.IsEnabled(2744) = True Then
 				Return False
 			Else
 				' An enabled Wiimote decides alone, and the mouse is not checked. Inside means 0

@@ -38,7 +38,7 @@ Namespace Simulation
     Sub New()
         ' XmlSerializer calls this parameterless constructor before it sets Groups, so the
         ' application is initialized before any loaded group is built.
-        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
+        AppInit.Current.EnsureInitialized()
         groupList = New List(Of DustGroup)
     End Sub
 

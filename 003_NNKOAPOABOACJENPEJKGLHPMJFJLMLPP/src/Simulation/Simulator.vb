@@ -7,57 +7,57 @@ Partial Public Class Simulator
     Public Function ResolveType(ByVal a As String) As Integer
         Dim typeId As Integer
         Dim name As String
-        If Not FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1776) Then
+        If Not Protection.Guard.IsSkipped(1776) Then
             typeId = 0
             name = a.ToLower()
 
             ' The name is lowercased first, so callers may pass any case.
             Select Case name
-                Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(122942)
-                    typeId = Globals.LookupId(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(122958))
+                Case Protection.Guard.GetString(122942)
+                    typeId = Globals.LookupId(Protection.Guard.GetString(122958))
                     If typeId = 0 Then
-                        typeId = Globals.LookupId(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(122976))
+                        typeId = Globals.LookupId(Protection.Guard.GetString(122976))
                     End If
                     If typeId = 0 Then
-                        typeId = Globals.LookupId(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(122986))
+                        typeId = Globals.LookupId(Protection.Guard.GetString(122986))
                     End If
                     If typeId = 0 Then
-                        typeId = Globals.LookupId(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(123008))
+                        typeId = Globals.LookupId(Protection.Guard.GetString(123008))
                     End If
                     Return typeId
                 ' This case has no Return, so when all four lookups give 0 it falls through to the
                 ' shared fallback below.
-                Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(123022)
-                    typeId = Globals.LookupId(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(123038))
+                Case Protection.Guard.GetString(123022)
+                    typeId = Globals.LookupId(Protection.Guard.GetString(123038))
                     If typeId = 0 Then
-                        typeId = Globals.LookupId(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(123058))
+                        typeId = Globals.LookupId(Protection.Guard.GetString(123058))
                     End If
                     If typeId = 0 Then
-                        typeId = Globals.LookupId(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(123076))
+                        typeId = Globals.LookupId(Protection.Guard.GetString(123076))
                     End If
                     If typeId = 0 Then
-                        typeId = Globals.LookupId(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(123090))
+                        typeId = Globals.LookupId(Protection.Guard.GetString(123090))
                     End If
-                Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(123126)
-                    typeId = Globals.LookupId(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(123144))
+                Case Protection.Guard.GetString(123126)
+                    typeId = Globals.LookupId(Protection.Guard.GetString(123144))
                     If typeId = 0 Then
-                        typeId = Globals.LookupId(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(123162))
-                    End If
-                    Return typeId
-                Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(123180)
-                    typeId = Globals.LookupId(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(123198))
-                    If typeId = 0 Then
-                        typeId = Globals.LookupId(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(123212))
-                    End If
-                    If typeId = 0 Then
-                        typeId = Globals.LookupId(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(123232))
-                    End If
-                    If typeId = 0 Then
-                        typeId = Globals.LookupId(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(123248))
+                        typeId = Globals.LookupId(Protection.Guard.GetString(123162))
                     End If
                     Return typeId
-                Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(123256)
-                    typeId = Globals.LookupId(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(123270))
+                Case Protection.Guard.GetString(123180)
+                    typeId = Globals.LookupId(Protection.Guard.GetString(123198))
+                    If typeId = 0 Then
+                        typeId = Globals.LookupId(Protection.Guard.GetString(123212))
+                    End If
+                    If typeId = 0 Then
+                        typeId = Globals.LookupId(Protection.Guard.GetString(123232))
+                    End If
+                    If typeId = 0 Then
+                        typeId = Globals.LookupId(Protection.Guard.GetString(123248))
+                    End If
+                    Return typeId
+                Case Protection.Guard.GetString(123256)
+                    typeId = Globals.LookupId(Protection.Guard.GetString(123270))
                     Return typeId
                 ' Unknown names return 0 at once and never reach the fallback.
                 Case Else
@@ -67,7 +67,7 @@ Partial Public Class Simulator
         ' This is reached only from the case above or when IsSkipped(1776) is true, since typeId
         ' keeps its default of 0.
         If typeId = 0 Then
-            typeId = Globals.LookupId(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(123108))
+            typeId = Globals.LookupId(Protection.Guard.GetString(123108))
         End If
         Return typeId
     End Function
@@ -87,31 +87,31 @@ Partial Public Class Simulator
     ''' each followed by its own console command.
     ''' </summary>
     Public Sub RefreshBodyTypes()
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1780) Then
+        If Protection.Guard.IsSkipped(1780) Then
 
             For i As Integer = 1 To Globals.BodyCount()
 
                 Dim str As String = Globals.Bodies(i).Name.ToLower()
 
-                If str = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(123282) Then
-                    Dim typeId As Integer = ResolveType(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(123298))
+                If str = Protection.Guard.GetString(123282) Then
+                    Dim typeId As Integer = ResolveType(Protection.Guard.GetString(123298))
                     AssignType(i, typeId)
-                    Globals.ScriptConsole.RunCommand(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(123314), False)
+                    Globals.ScriptConsole.RunCommand(Protection.Guard.GetString(123314), False)
 
-                ElseIf str = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(123346) Then
-                    Dim typeId As Integer = ResolveType(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(123362))
+                ElseIf str = Protection.Guard.GetString(123346) Then
+                    Dim typeId As Integer = ResolveType(Protection.Guard.GetString(123362))
                     AssignType(i, typeId)
-                    Globals.ScriptConsole.RunCommand(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(123378), False)
+                    Globals.ScriptConsole.RunCommand(Protection.Guard.GetString(123378), False)
 
-                ElseIf str = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(123410) Then
-                    Dim typeId As Integer = ResolveType(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(123428))
+                ElseIf str = Protection.Guard.GetString(123410) Then
+                    Dim typeId As Integer = ResolveType(Protection.Guard.GetString(123428))
                     AssignType(i, typeId)
-                    Globals.ScriptConsole.RunCommand(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(123446), False)
+                    Globals.ScriptConsole.RunCommand(Protection.Guard.GetString(123446), False)
 
-                ElseIf str = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(123480) Then
-                    Dim typeId As Integer = ResolveType(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(123498))
+                ElseIf str = Protection.Guard.GetString(123480) Then
+                    Dim typeId As Integer = ResolveType(Protection.Guard.GetString(123498))
                     AssignType(i, typeId)
-                    Globals.ScriptConsole.RunCommand(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(123516), False)
+                    Globals.ScriptConsole.RunCommand(Protection.Guard.GetString(123516), False)
                 End If
 
             Next
@@ -135,7 +135,7 @@ Partial Public Class Simulator
     ''' Moves every body into the frame of body a.
     ''' </summary>
     Public Sub CenterOnBody(ByVal a As Integer)
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1784) Then Return
+        If Protection.Guard.IsSkipped(1784) Then Return
         If Globals.BodyManager.Exists(a) Then
             ' Body a is skipped here so its position and velocity stay intact until every other
             ' body has been shifted. Zeroing it first would make these subtractions do nothing.
@@ -149,7 +149,7 @@ Partial Public Class Simulator
             Globals.Bodies(a).Position = New MathUtil.Vector3D(0.0, 0.0, 0.0)
             Globals.Bodies(a).Velocity = New MathUtil.Vector3D(0.0, 0.0, 0.0)
         Else
-            Globals.ScriptConsole.WriteError(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(123550), Nothing)
+            Globals.ScriptConsole.WriteError(Protection.Guard.GetString(123550), Nothing)
         End If
     End Sub
     Public Sub ResetSlots()

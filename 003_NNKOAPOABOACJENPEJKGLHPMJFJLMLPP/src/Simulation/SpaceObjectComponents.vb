@@ -15,7 +15,7 @@ Partial Public Class SpaceObject
 	Private _data As SpaceObjectData
 
 	Public Sub UpdatePlacement()
-		If (FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1580)) Then
+		If (AppState.Guard.IsSet(1580)) Then
 			Exit Sub
 		End If
 		If _data.Kind = ObjectKind.Placed Then
@@ -83,7 +83,7 @@ Partial Public Class SpaceObject
 	End Sub
 
 	Public Sub Update()
-		If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1584) Then
+		If AppState.Guard.IsSet(1584) Then
 			If Not _isActive Then Exit Sub
 			' A lifetime of zero or less means no age limit, so only the expiry flag can end the
 			' object.

@@ -16,7 +16,7 @@ Partial Public Class SurfaceModels
     <System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)>
     Public Sub VehicleMeshGenerate(ByVal modelcount As Integer, ByVal vehicleheightavgm As String, ByVal spread As Integer)
 
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2008) Then Exit Sub
+        If TextStore.Table.Check(2008) Then Exit Sub
 
         ' A zero or negative spread returns before LastFace or the vehicle map are touched, so the
         ' previous state stays.
@@ -29,7 +29,7 @@ Partial Public Class SurfaceModels
 
         Dim extraspread As Double = 1
         Dim vehiclebitmapname As String
-        Dim vehicleheight As String = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(127004)
+        Dim vehicleheight As String = TextStore.Table.GetText(127004)
         ' The kind is lowercased, so matching ignores case, and any unlisted kind uses
         ' map_other.png.
         Dim mvtype As String = App.spaceobjects(modelcount).GetKind().ToLower
@@ -186,7 +186,7 @@ Partial Public Class SurfaceModels
                 ' If no pixel is accepted, the colours keep their defaults. The position then
                 ' reuses the offset left from the previous model, or zero for the first.
                 If counter > 500000 Then
-                    App.Log.ReportError(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(127614) & vehiclebitmapname, Nothing)
+                    App.Log.ReportError(TextStore.Table.GetText(127614) & vehiclebitmapname, Nothing)
                     Exit While
                 End If
 
@@ -225,7 +225,7 @@ Partial Public Class SurfaceModels
 
         Next
 
-        If App.spaceobjects(modelcount).GetKind().ToLower = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(127728) Then
+        If App.spaceobjects(modelcount).GetKind().ToLower = TextStore.Table.GetText(127728) Then
             Dim landermatrix As TV_3DMATRIX
             ' Landers always use a fixed yaw of -47 for the height map.
             App.TriDEngine.TVMatrixRotationY(landermatrix, -47)

@@ -22,13 +22,13 @@ Public Class JournalData
                         ' The empty array has an upper bound of -1, so each match grows it by one
                         ' element (-1 → 0 gives length 1, 0 → 1 gives length 2).
                         ReDim Preserve result(result.GetUpperBound(0) + 1)
-                        MsgBox(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(129940))
+                        MsgBox(StringTable.Store.GetText(129940))
                     End If
                 Next
             Catch ex As Exception
                 ' Any exception in the loop is reported here, and whatever was built before it is
                 ' still returned.
-                Sim.ErrorLog.Report(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(129960), ex)
+                Sim.ErrorLog.Report(StringTable.Store.GetText(129960), ex)
             End Try
 
             If result.Length > 0 Then
@@ -152,7 +152,7 @@ Public Class JournalHandler
     Private ReadOnly Property NextId() As ULong
         Get
             If _lastId > ULong.MaxValue Then
-                Throw New System.ArgumentOutOfRangeException(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(130342), New Exception())
+                Throw New System.ArgumentOutOfRangeException(StringTable.Store.GetText(130342), New Exception())
             End If
 
             ' Increments before returning, so the first identifier is 1.
@@ -181,7 +181,7 @@ Public Class JournalHandler
     ''' </summary>
     ''' <param name="frameRate">The current frame rate.</param>
     Public Sub AdjustPlaybackSpeed(ByVal frameRate As Single)
-        If (Not FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2104)) Then
+        If StringTable.Store.GetFlag(2104) Then
             ' Static locals are initialised only on the first call and keep their value between
             ' calls.
             Static lastChange As Double = Sim.Timer.GetTime()
@@ -321,7 +321,7 @@ Public Class JournalHandler
     ''' Goes through each object in the trail collection and collects their data.
     ''' </summary>
     Public Sub Collect()
-        If (Not FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2108)) Then
+        If StringTable.Store.GetFlag(2108) Then
             Exit Sub
         End If
 

@@ -127,7 +127,7 @@ Public Class RotatedIconFrame
     End Sub
     Protected Overrides Sub DrawStyle(ByVal a As Squid.Style, ByVal b As Single)
         ' When this feature is on, nothing is drawn, not even the base style.
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2404) Then
+        If Features.Current.IsOn(2404) Then
             Return
         End If
         ' TextureId -99 means "not resolved yet". A lookup result of 0 is treated as not found and

@@ -105,7 +105,7 @@ Namespace UniverseSandbox
             index = World.Api.Factory.CreateBody()
             World.NewBody.Type = World.BodyType.Marker
             World.NewBody.Visible = False
-            World.Bodies(index).Name = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(127938)
+            World.Bodies(index).Name = ProtectedStrings.Store.Lookup(127938)
             Dim coords(1) As Integer
             coords(0) = x
             coords(1) = y
@@ -128,7 +128,7 @@ Namespace UniverseSandbox
             ' A marker at the index returned by the previous call is not reused; a new hidden
             ' marker is added instead.
             If index = -99 Or index = lastIndex Then
-                index = World.Api.AddHiddenMarker(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(127962))
+                index = World.Api.AddHiddenMarker(ProtectedStrings.Store.Lookup(127962))
             End If
             lastIndex = index
             World.Bodies(index).Position = position
@@ -140,7 +140,7 @@ Namespace UniverseSandbox
             Dim ind As Integer
             Dim i As Integer
             Dim last As Integer
-            If Not FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2076) Then
+            If Not ProtectedStrings.Store.Check(2076) Then
                 ind = -99
                 last = World.BodyCount()
                 i = 1
@@ -157,7 +157,7 @@ Namespace UniverseSandbox
                 i += 1
             Loop
             If ind = -99 Then
-                ind = World.Api.AddHiddenMarker(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(127994))
+                ind = World.Api.AddHiddenMarker(ProtectedStrings.Store.Lookup(127994))
             End If
             World.Bodies(ind).Helper().Gizmo.MoveTo(World.Physics.CenterOfMass(Nothing))
             World.Bodies(ind).Dirty = True
@@ -202,7 +202,7 @@ Namespace UniverseSandbox
 
         Public Function AddMoon(Name As String, mass As Double, velocity As Double) As Integer
             Dim index As Integer
-            If Not FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2080) Then
+            If Not ProtectedStrings.Store.Check(2080) Then
                 If Not World.Interface.Selection.HasBody() Then
                     ' Returns 0 when nothing is selected.
                     Return 0
@@ -211,9 +211,9 @@ Namespace UniverseSandbox
                 World.NewBody.Type = World.BodyType.Planet
                 World.NewBody.Visible = True
                 World.Bodies(index).Name = Name
-                World.Bodies(index).Mass = World.ParseMass(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(128024))
+                World.Bodies(index).Mass = World.ParseMass(ProtectedStrings.Store.Lookup(128024))
             End If
-            World.Bodies(index).Radius = World.ParseDistance(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(128040), 0)
+            World.Bodies(index).Radius = World.ParseDistance(ProtectedStrings.Store.Lookup(128040), 0)
             ' The moon gets the selected body's velocity plus the given speed along Y. For
             ' example, a parent moving at (10,0,0) with velocity 30 gives (10,30,0).
             World.Bodies(index).Velocity = World.Bodies(World.Interface.Selection.BodyIndex()).Velocity + New Geometry.Vector3D(0, velocity, 0)

@@ -14,22 +14,22 @@ Partial Public Class AsteroidField
     Sub GetRingParameters(ByVal index As Integer, ByVal name As String, ByRef radius As Double, ByRef color1 As TV_COLOR, ByRef color2 As TV_COLOR)
         ' When this flag is off nothing is assigned, so the ByRef radius and colors keep whatever
         ' the caller passed in.
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2152) = True Then
+        If StringTable.GetFlag(2152) = True Then
             Select Case name
-                Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(129792)
-                Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(129808)
+                Case StringTable.GetString(129792)
+                Case StringTable.GetString(129808)
                     radius = RandomRange(0, 1)
-                    color1 = GradientColor(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(129826), radius, 0, 1)
-                    color2 = GradientColor(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(129860), radius, 0, 1)
-                Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(129894)
+                    color1 = GradientColor(StringTable.GetString(129826), radius, 0, 1)
+                    color2 = GradientColor(StringTable.GetString(129860), radius, 0, 1)
+                Case StringTable.GetString(129894)
                     radius = RandomRange(0, 1)
-                    color1 = GradientColor(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(129912), radius, 0, 1)
-                    color2 = GradientColor(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(129946), radius, 0, 1)
-                Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(129980)
+                    color1 = GradientColor(StringTable.GetString(129912), radius, 0, 1)
+                    color2 = GradientColor(StringTable.GetString(129946), radius, 0, 1)
+                Case StringTable.GetString(129980)
                     color1 = ColorHelper.VaryColor(Bodies(index).ColorVivid, 0.05)
                     radius = RandomRange(20000000, 426000000)
                     radius = MapRange(radius, 20000000, 426000000, 0, 1)
-                Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(129996)
+                Case StringTable.GetString(129996)
                     color1 = ColorHelper.VaryColor(ColorHelper.FromHsl(0.05555555555555555, 0.11, 0.85, 1), 0.1)
                     ' The ElseIf draws a fresh Rnd(), so the three distances come out at about
                     ' 34%, 33% and 33%.
@@ -41,19 +41,19 @@ Partial Public Class AsteroidField
                         radius = RandomRange(2020000, 2020000)
                     End If
                     radius = MapRange(radius, 1615000, 2020000, 0, 1)
-                Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(130008)
+                Case StringTable.GetString(130008)
                     ' This style keeps the physical radius from mass and density rather than a
                     ' value mapped onto 0..1 like the other styles.
                     radius = Physics.RadiusFromMass(Bodies(index).Mass, Bodies(index).Density)
                     If Physics.DistanceScale = 0 Then
-                        Logger.Write(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(130018))
+                        Logger.Write(StringTable.GetString(130018))
                     ElseIf radius = 0 Then
-                        Logger.Write(Bodies(index).Name & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(130102))
+                        Logger.Write(Bodies(index).Name & StringTable.GetString(130102))
                         Remove()
                         Exit Sub
                     End If
                     color1 = ColorHelper.RandomRockColor()
-                Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(130152)
+                Case StringTable.GetString(130152)
                     ' The wider outer band is taken about 20% of the time.
                     If Rnd() > 0.8 Then
                         radius = RandomRange(129000000, 226000000)
@@ -61,7 +61,7 @@ Partial Public Class AsteroidField
                         radius = RandomRange(122500000, 129000000)
                     End If
                     radius = MapRange(radius, 122500000, 226000000, 0, 1)
-                Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(130170)
+                Case StringTable.GetString(130170)
                     ' Int(Rnd() * 7) + 1 gives 1..7 evenly, so cases 5 to 7 together are taken
                     ' about 3 times in 7.
                     Select Case CInt(Int(Rnd() * 7) + 1)
@@ -80,7 +80,7 @@ Partial Public Class AsteroidField
                             color1 = ColorHelper.VaryColor(color1, 0.1)
                     End Select
                     radius = MapRange(radius, 41900, 62933, 0, 1)
-                Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(130188)
+                Case StringTable.GetString(130188)
                     ' Rnd() is in [0,1), so Rnd() * 28 + 1 is in [1,29) and CInt rounds it to
                     ' 1..29. The end values 1 and 29 get about half the weight of the others, and
                     ' 29 reaches Case Else.
@@ -135,25 +135,25 @@ Partial Public Class AsteroidField
                             radius = RandomRange(86000, 103000)
                     End Select
                     radius = MapRange(radius, 32000, 103000, 0, 1)
-                Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(130204)
+                Case StringTable.GetString(130204)
                     radius = RandomRange(74500000, 136780000)
                     ' The colors are taken from the raw distance before it is remapped, so the
                     ' gradients use the same 74500000..136780000 band.
-                    color1 = GradientColor(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(130220), radius, 74500000, 136780000)
-                    color2 = GradientColor(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(130254), radius, 74500000, 136780000)
+                    color1 = GradientColor(StringTable.GetString(130220), radius, 74500000, 136780000)
+                    color2 = GradientColor(StringTable.GetString(130254), radius, 74500000, 136780000)
                     radius = MapRange(radius, 74500000, 136780000, 0, 1)
                 Case Else
-                    ErrorReporter.Report(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(130290) & name, Nothing)
+                    ErrorReporter.Report(StringTable.GetString(130290) & name, Nothing)
             End Select
         End If
     End Sub
 
     Sub GenerateRocks()
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2156) = False Then
+        If StringTable.GetFlag(2156) = False Then
             Dim generator As RockGenerator = New RockGenerator
             Dim num_rocks As Integer = generator.Count()
             ' Exits before CreateRocks, so the existing rocks and mesh are left as they were.
-            If num_rocks = 0 Then ErrorReporter.Report(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(130366), Nothing) : Exit Sub
+            If num_rocks = 0 Then ErrorReporter.Report(StringTable.GetString(130366), Nothing) : Exit Sub
             CreateRocks(num_rocks)
             PositionsChanged = False
             ColorsChanged = False

@@ -11,7 +11,7 @@ Public Class CameraController
 
 #Region " Initialization "
 
-        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
+        FunctionSetup.Instance.CreateFunctions()
         _CameraController = New Transition()
 
         _CameraController.Duration = 2

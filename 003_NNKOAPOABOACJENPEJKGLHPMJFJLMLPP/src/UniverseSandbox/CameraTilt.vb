@@ -75,7 +75,7 @@ Public Class CameraTilt
     Public Sub SmoothTiltCam()
 
         ' Does nothing while that function flag is set.
-        If (FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2684) = True) Then Exit Sub
+        If (FunctionMatrix.Instance.GetFunction(2684) = True) Then Exit Sub
         If (TiltCalculating = True) Then
             'first check to see if value is above max
             If (Tilt > MaxTilt) Then Tilt = MaxTilt
@@ -106,7 +106,7 @@ Public Class CameraTilt
 
     Public Sub SmoothTiltCam_old()
 
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2688) AndAlso TiltCalculating Then
+        If FunctionMatrix.Instance.GetFunction(2688) AndAlso TiltCalculating Then
             'first check to see if value is above max
             If (Tilt > MaxTilt) Then Tilt = MaxTilt
             If (Tilt < 0) Then Tilt = 0
@@ -132,7 +132,7 @@ Public Class CameraTilt
 
     Public Sub New()
 
-        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
+        FunctionSetup.Instance.CreateFunctions()
 
         'ini basic values for speed.
         MaxTilt = 2

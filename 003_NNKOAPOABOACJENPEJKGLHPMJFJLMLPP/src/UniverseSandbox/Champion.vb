@@ -68,7 +68,7 @@ Namespace UniverseSandbox
         Private Const TRAIL_SEGMENTS As Integer = 15
 
         Public Sub New()
-            FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
+            RuntimeGuard.Loader.Initialize()
             m_Tag = Nothing
             Appearance = New BodyAppearance()
             ' Default surface material values are set before Initialize runs.

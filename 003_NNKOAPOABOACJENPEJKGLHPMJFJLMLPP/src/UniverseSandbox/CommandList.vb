@@ -8,7 +8,7 @@ Public Class CommandList
 #Region "Main Function"
 
     Public Sub New()
-        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
+        AppGuard.Startup.Initialize()
         counter = 0
         Entries = New List(Of CommandEntry)
     End Sub

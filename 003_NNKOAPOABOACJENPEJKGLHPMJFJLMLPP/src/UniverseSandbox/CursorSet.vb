@@ -14,7 +14,7 @@ Friend Class CursorSet
     Public IsLoaded As Boolean
 
     Public Sub New()
-        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
+        AppStartup.Current.EnsureStarted()
     End Sub
     ''' <summary>
     ''' Creates a Cursor from a fixed file, then uses reflection to overwrite a field with the
@@ -22,15 +22,15 @@ Friend Class CursorSet
     ''' written.
     ''' </summary>
     Private Sub LoadCursor(ByRef a As Cursor, ByVal b As String)
-        a = New Cursor(Paths.GetCursorFolder() & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(151470))
+        a = New Cursor(Paths.GetCursorFolder() & AppRuntime.Current.GetString(151470))
         Dim ptr As IntPtr
         ptr = NativeMethods.LoadCursorFromFile(Paths.GetCursorFolder() & b)
-        a.GetType.InvokeMember(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(151494), Reflection.BindingFlags.SetField Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance, Nothing, a, New Object() {ptr})
+        a.GetType.InvokeMember(AppRuntime.Current.GetString(151494), Reflection.BindingFlags.SetField Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance, Nothing, a, New Object() {ptr})
     End Sub
     Public Sub ReleaseAll()
         ' Release runs only when this check returns true; the two log lines bracket it.
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2696) Then
-            Globals.Log.Write(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(151510), False)
+        If AppRuntime.Current.Check(2696) Then
+            Globals.Log.Write(AppRuntime.Current.GetString(151510), False)
             CursorHelper.Release(Cursor01)
             CursorHelper.Release(Cursor02)
             CursorHelper.Release(Cursor03)
@@ -41,7 +41,7 @@ Friend Class CursorSet
             CursorHelper.Release(Cursor09)
             CursorHelper.Release(Cursor10)
             CursorHelper.Release(Cursor11)
-            Globals.Log.Write(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(151572), False)
+            Globals.Log.Write(AppRuntime.Current.GetString(151572), False)
         End If
     End Sub
     ''' <summary>
@@ -49,26 +49,26 @@ Friend Class CursorSet
     ''' every cursor loaded.
     ''' </summary>
     Public Sub LoadAll()
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2700) Then
+        If AppRuntime.Current.Check(2700) Then
             Exit Sub
         End If
 
         Try
             ' Loads run in this order. If one throws, the fields after it keep their previous
             ' values.
-            LoadCursor(Cursor01, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(151652))
-            LoadCursor(Cursor02, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(151678))
-            LoadCursor(Cursor05, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(151702))
-            LoadCursor(Cursor03, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(151726))
-            LoadCursor(Cursor04, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(151760))
-            LoadCursor(Cursor06, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(151788))
-            LoadCursor(Cursor07, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(151812))
-            LoadCursor(Cursor08, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(151846))
-            LoadCursor(Cursor09, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(151872))
-            LoadCursor(Cursor10, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(151910))
-            LoadCursor(Cursor11, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(151938))
+            LoadCursor(Cursor01, AppRuntime.Current.GetString(151652))
+            LoadCursor(Cursor02, AppRuntime.Current.GetString(151678))
+            LoadCursor(Cursor05, AppRuntime.Current.GetString(151702))
+            LoadCursor(Cursor03, AppRuntime.Current.GetString(151726))
+            LoadCursor(Cursor04, AppRuntime.Current.GetString(151760))
+            LoadCursor(Cursor06, AppRuntime.Current.GetString(151788))
+            LoadCursor(Cursor07, AppRuntime.Current.GetString(151812))
+            LoadCursor(Cursor08, AppRuntime.Current.GetString(151846))
+            LoadCursor(Cursor09, AppRuntime.Current.GetString(151872))
+            LoadCursor(Cursor10, AppRuntime.Current.GetString(151910))
+            LoadCursor(Cursor11, AppRuntime.Current.GetString(151938))
         Catch ex As Exception
-            Globals.Log.WriteError(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(151972), ex)
+            Globals.Log.WriteError(AppRuntime.Current.GetString(151972), ex)
         End Try
         IsLoaded = True
     End Sub

@@ -3,7 +3,7 @@ Namespace UniverseSandbox
         Private _isPaused, _reserved, _forcePause, _wasRunning, _savedControls As Boolean
 
         Public Sub New()
-            FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
+            AppGuard.Current.Initialize()
         End Sub
 
         Public ReadOnly Property IsPaused As Boolean
@@ -20,7 +20,7 @@ Namespace UniverseSandbox
                 Globals.Simulation.Pause()
                 _savedControls = Globals.Settings.ControlsEnabled
                 Globals.Settings.ControlsLocked = True
-                Globals.Log.Write(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(41740))
+                Globals.Log.Write(TextStore.Table.GetText(41740))
                 _isPaused = True
             End If
         End Sub
@@ -40,7 +40,7 @@ Namespace UniverseSandbox
         Public Title, Description, Author, Version, Created, Category, FileName, ImageFile, Link, Tags, Notes As String
 
         Public Sub New()
-            FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
+            AppGuard.Current.Initialize()
         End Sub
     End Class
 
@@ -48,18 +48,18 @@ Namespace UniverseSandbox
         Public Flag1, Flag2, SupportsLargeTextures As Boolean, MaxTextureHeight, MaxTextureWidth As Integer
 
         Public Sub New()
-            FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
+            AppGuard.Current.Initialize()
         End Sub
 
         Public Sub DetectTextureSupport()
             Dim height, width As Integer
-            If Not FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(608) Then
+            If Not TextStore.Table.IsSet(608) Then
                 Try
                     Globals.Engine.GetMaxTextureSize(width, height)
                     Globals.Settings.Graphics.MaxTextureHeight = height
                     Globals.Settings.Graphics.MaxTextureWidth = width
                 Catch wtf As Exception
-                    Globals.Messages.LogError(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(41762), wtf)
+                    Globals.Messages.LogError(TextStore.Table.GetText(41762), wtf)
                     Globals.Settings.Graphics.MaxTextureHeight = 1024
                     Globals.Settings.Graphics.MaxTextureWidth = 1024
                 End Try
@@ -69,7 +69,7 @@ Namespace UniverseSandbox
                 If width >= 4096 And height >= 2048 Then
                     Globals.Settings.Graphics.SupportsLargeTextures = True
                 Else
-                    Globals.Messages.ShowMessage(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(41838), False)
+                    Globals.Messages.ShowMessage(TextStore.Table.GetText(41838), False)
                     Globals.Settings.Graphics.SupportsLargeTextures = False
                 End If
             End If

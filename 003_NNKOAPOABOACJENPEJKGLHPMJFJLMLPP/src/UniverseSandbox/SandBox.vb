@@ -77,7 +77,7 @@ Partial Public Class SandBox
 
             ' The effect, alpha and style steps run for every body, whether or not its Texture is
             ' set.
-            Dim orbitEffect As String = Globals.ReadTextureTag(bodyMaterials(x).Texture, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(29100), 0)
+            Dim orbitEffect As String = Globals.ReadTextureTag(bodyMaterials(x).Texture, ResourceText.Table.GetText(29100), 0)
             If orbitEffect <> "" Then
                 Dim fx As BodyEffects = Globals.Engine.Effects.Create()
                 fx.SetEffect(i, orbitEffect, 3, 5)
@@ -123,7 +123,7 @@ Partial Public Class SandBox
     Public Function BodyCount() As Integer
         Dim c As Integer
         Dim t As Integer
-        systemInfo.Name = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(29182)
+        systemInfo.Name = ResourceText.Table.GetText(29182)
 
 
         For i = 1 To Globals.SystemEntries.GetUpperBound(0)

@@ -18,22 +18,22 @@ Partial Public Class SimulationEngine
     ''' </summary>
     <MethodImpl(MethodImplOptions.NoInlining)> _
     Public Sub GetPresetDefaults(particleIndex As Integer, presetName As String, ByRef value As Double, ByRef primaryColor As TV_COLOR, ByRef secondaryColor As TV_COLOR)
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2028) Then
+        If Protection.Strings.Check(2028) Then
             Select Case presetName
-                Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(128672)
+                Case Protection.Strings.GetString(128672)
                     ' The value is already 0 to 1, so the gradients use 0 and 1 as bounds.
                     value = Globals.RandomRange(0, 1)
-                    primaryColor = GradientColor(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(128690), CSng(value), 0, 1)
-                    secondaryColor = GradientColor(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(128724), CSng(value), 0, 1)
-                Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(128758)
+                    primaryColor = GradientColor(Protection.Strings.GetString(128690), CSng(value), 0, 1)
+                    secondaryColor = GradientColor(Protection.Strings.GetString(128724), CSng(value), 0, 1)
+                Case Protection.Strings.GetString(128758)
                     value = Globals.RandomRange(0, 1)
-                    primaryColor = GradientColor(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(128776), CSng(value), 0, 1)
-                    secondaryColor = GradientColor(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(128810), CSng(value), 0, 1)
-                Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(128844)
+                    primaryColor = GradientColor(Protection.Strings.GetString(128776), CSng(value), 0, 1)
+                    secondaryColor = GradientColor(Protection.Strings.GetString(128810), CSng(value), 0, 1)
+                Case Protection.Strings.GetString(128844)
                     primaryColor = ColorUtil.Vary(Globals.Particles(particleIndex).GetColor(), 0.05F)
                     value = Globals.RandomRange(20000000, 426000000)
                     value = Globals.MapRange(value, 20000000, 426000000, 0, 1)
-                Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(128860)
+                Case Protection.Strings.GetString(128860)
                     primaryColor = ColorUtil.Vary(ColorUtil.FromHSV(0.055555556F, 0.11F, 0.85F, 1.0F), 0.1F)
                     ' The second Rnd is a fresh draw, giving roughly 34%, 33% and 33% across the
                     ' three sizes.
@@ -47,21 +47,21 @@ Partial Public Class SimulationEngine
                     ' 1800000 maps to about 0.457, and the other two sizes map to 0 and 1.
                     value = Globals.MapRange(value, 1615000, 2020000, 0, 1)
 
-                Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(128872)
+                Case Protection.Strings.GetString(128872)
                     value = Globals.Planets.Classify(Globals.Particles(particleIndex).GetMass(), Globals.Particles(particleIndex).GetRadius())
 
                     ' A zero threshold shows a message but falls through to the random colour with
                     ' the classified value.
                     If Globals.Planets.Threshold = 0 Then
-                        Globals.Notifier.ShowMessage(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(128882))
+                        Globals.Notifier.ShowMessage(Protection.Strings.GetString(128882))
                     ElseIf value = 0 Then
-                        Globals.Notifier.ShowMessage(Globals.Particles(particleIndex).GetName() & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(128966))
+                        Globals.Notifier.ShowMessage(Globals.Particles(particleIndex).GetName() & Protection.Strings.GetString(128966))
                         ' The default replaces this preset, so the outputs are left unassigned.
                         ApplyDefaultPlanet()
                         Exit Sub
                     End If
                     primaryColor = ColorUtil.RandomColor()
-                Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(129016)
+                Case Protection.Strings.GetString(129016)
                     If Rnd() > 0.8 Then
                         value = Globals.RandomRange(129000000, 226000000)
                     Else
@@ -71,7 +71,7 @@ Partial Public Class SimulationEngine
                     ' 0.063.
                     value = Globals.MapRange(value, 122500000, 226000000, 0, 1)
 
-                Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(129034)
+                Case Protection.Strings.GetString(129034)
                     ' Int truncates, giving 1 to 7 evenly, so 3 in 7 draws land between 53200 and
                     ' 57200.
                     Select Case CInt(Int(Rnd() * 7) + 1)
@@ -91,7 +91,7 @@ Partial Public Class SimulationEngine
                     End Select
                     ' 41900 maps to 0, 62933 to 1, and 53200 to about 0.537.
                     value = Globals.MapRange(value, 41900, 62933, 0, 1)
-                Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(129052)
+                Case Protection.Strings.GetString(129052)
                     ' CInt rounds to nearest, so this yields 1 to 29 with 1 and 29 at half weight.
                     ' Case Else catches 29 and shares the range of 23 to 28.
                     Select Case CInt(Rnd() * 28 + 1)
@@ -146,12 +146,12 @@ Partial Public Class SimulationEngine
                     End Select
                     ' The span is 71000 wide, so 41837 maps to about 0.139.
                     value = Globals.MapRange(value, 32000, 103000, 0, 1)
-                Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(129068)
+                Case Protection.Strings.GetString(129068)
                     value = Globals.RandomRange(74500000, 136780000)
                     ' The gradient takes the raw size with its raw bounds, so the mapping to 0 to
                     ' 1 must come after both lookups.
-                    primaryColor = GradientColor(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(129084), CSng(value), 74500000.0F, 136780000.0F)
-                    secondaryColor = GradientColor(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(129118), CSng(value), 74500000.0F, 136780000.0F)
+                    primaryColor = GradientColor(Protection.Strings.GetString(129084), CSng(value), 74500000.0F, 136780000.0F)
+                    secondaryColor = GradientColor(Protection.Strings.GetString(129118), CSng(value), 74500000.0F, 136780000.0F)
 
                     value = Globals.MapRange(value, 74500000, 136780000, 0, 1)
 
@@ -159,7 +159,7 @@ Partial Public Class SimulationEngine
                     Exit Sub
                 Case Else
                     ' An unmatched preset only logs, and all outputs keep the caller's values.
-                    Globals.Log.WriteError(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(129154), Nothing)
+                    Globals.Log.WriteError(Protection.Strings.GetString(129154), Nothing)
             End Select
         End If
     End Sub

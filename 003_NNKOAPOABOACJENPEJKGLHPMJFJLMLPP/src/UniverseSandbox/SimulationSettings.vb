@@ -7,7 +7,7 @@ Namespace UniverseSandbox
 <System.Xml.Serialization.XmlType("settings")> Public Class SimulationSettings
 
     Public Sub New()
-        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
+        RuntimeGuard.Loader.Initialize()
     End Sub
 
     ''' <summary>
@@ -37,15 +37,15 @@ Namespace UniverseSandbox
     <System.Xml.Serialization.XmlElement("timestep")> Public Property Timestep() As String
         Get
             If Simulation.Options.AutoTimestep Then
-                Return FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(130432)
+                Return Protection.StringTable.Get(130432)
             Else
-                Return CStr(Simulation.Simulator.Clock.GetTimestep()) + FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(130444)
+                Return CStr(Simulation.Simulator.Clock.GetTimestep()) + Protection.StringTable.Get(130444)
             End If
         End Get
         Set(ByVal value As String)
             ' Trimmed and lowercased first, so surrounding whitespace never blocks a match.
             value = value.Trim.ToLower
-            If value = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(130464) Then
+            If value = Protection.StringTable.Get(130464) Then
                 Simulation.Options.AutoTimestep = True
                 Simulation.Options.FixedTimestep = False
             Else
@@ -61,16 +61,16 @@ Namespace UniverseSandbox
     <System.Xml.Serialization.XmlElement("collisionmode")> Public Property CollisionMode() As String
         Get
             If Simulation.Simulator.CollisionsEnabled Then
-                Return FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(130476)
+                Return Protection.StringTable.Get(130476)
             Else
-                Return FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(130492)
+                Return Protection.StringTable.Get(130492)
             End If
         End Get
         Set(ByVal value As String)
             value = value.Trim.ToLower
 
             ' Any other value, including an empty one, turns collisions off.
-            If value = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(130510) Then
+            If value = Protection.StringTable.Get(130510) Then
                 Simulation.Simulator.CollisionsEnabled = True
             Else
                 Simulation.Simulator.CollisionsEnabled = False
@@ -95,7 +95,7 @@ Namespace UniverseSandbox
                 Simulation.Options.CenterBodyID = body.ID
             Else
                 ' An unknown name is only logged, and the previous center stays.
-                Simulation.MessageLog.Print(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(130526) & value, Nothing)
+                Simulation.MessageLog.Print(Protection.StringTable.Get(130526) & value, Nothing)
             End If
         End Set
     End Property
@@ -122,7 +122,7 @@ Namespace UniverseSandbox
 
     <System.Xml.Serialization.XmlElement("timeelapsed")> Public Property TimeElapsed() As String
         Get
-            Return Simulation.Simulator.Clock.GetElapsed() & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(130582)
+            Return Simulation.Simulator.Clock.GetElapsed() & Protection.StringTable.Get(130582)
         End Get
         Set(ByVal value As String)
             Simulation.Simulator.Clock.SetElapsed(value)
@@ -159,7 +159,7 @@ Namespace UniverseSandbox
         End Get
         Set(ByVal value As String)
             ' While this feature is locked, the background is never changed.
-            If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2176) Then
+            If Protection.StringTable.IsFeatureLocked(2176) Then
                 Return
             End If
 
@@ -167,17 +167,17 @@ Namespace UniverseSandbox
 
             ' An unmatched value leaves the background as it was.
             Select Case value
-                Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(130602)
-                    Simulation.Options.Background = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(130616)
-                Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(130630), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(130650)
-                    Simulation.Options.Background = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(130672)
-                Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(130692), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(130704)
+                Case Protection.StringTable.Get(130602)
+                    Simulation.Options.Background = Protection.StringTable.Get(130616)
+                Case Protection.StringTable.Get(130630), Protection.StringTable.Get(130650)
+                    Simulation.Options.Background = Protection.StringTable.Get(130672)
+                Case Protection.StringTable.Get(130692), Protection.StringTable.Get(130704)
                     Simulation.Skybox.SetCustomImage(False)
-                    Simulation.Options.Background = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(130718)
-                Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(130732)
-                    Simulation.Options.Background = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(130754)
-                Case FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(130776)
-                    Simulation.Options.Background = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(130790)
+                    Simulation.Options.Background = Protection.StringTable.Get(130718)
+                Case Protection.StringTable.Get(130732)
+                    Simulation.Options.Background = Protection.StringTable.Get(130754)
+                Case Protection.StringTable.Get(130776)
+                    Simulation.Options.Background = Protection.StringTable.Get(130790)
             End Select
         End Set
     End Property

@@ -17,7 +17,7 @@ Public Class TextureButton
     Dim iconFade As FadeAnimation
     Public Sub New()
         MyBase.New()
-        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
+        ProtectionLoader.Current.Start()
         iconFade = New FadeAnimation()
     End Sub
     Public Sub SetColor(ByVal color As GuiColor)
@@ -29,7 +29,7 @@ Public Class TextureButton
         End If
     End Sub
     Private Sub DrawLoadingIcon(ByVal FADE_AMOUNT As Single)
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2388) Then
+        If Protection.Runtime.Check(2388) Then
             Dim id As Integer
             Dim bounds As Squid.Rectangle
             ' The loading icon is a fixed 30x30 square centred on the button. For example, a 50x40
@@ -48,7 +48,7 @@ Public Class TextureButton
         End If
     End Sub
     Protected Overrides Sub DrawStyle(ByVal style As Squid.Style, ByVal ALPHA_AMOUNT As Single)
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2392) = True Then
+        If Protection.Runtime.Check(2392) = True Then
             Exit Sub
         End If
         Dim bounds As Squid.Rectangle
@@ -108,7 +108,7 @@ Public Class TextureButton
         End If
     End Sub
     Public Sub Setup(ByVal texturePath As String, ByVal x As Integer, ByVal y As Integer, ByVal width As Integer, ByVal height As Integer, Optional ByVal atlasSize As Integer = 256)
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2396) Then
+        If Protection.Runtime.Check(2396) Then
             iconFade.Reset()
             iconFade.SetDuration(2.0F)
             useCustomTexture = True
@@ -122,7 +122,7 @@ Public Class TextureButton
             ElseIf atlasSize = 64 Then
                 customUV = SquidHelpers.UVFrom64(x, y, x + width, y + height)
             Else
-                Globals.ErrorLog.Report(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(137060), Nothing)
+                Globals.ErrorLog.Report(Protection.Runtime.GetString(137060), Nothing)
             End If
             Me.Style = Globals.Gui.Styles.IconButton
             Me.NoEvents = False
@@ -132,7 +132,7 @@ Public Class TextureButton
         End If
     End Sub
     Public Sub Setup(ByVal layout As SquidHelpers.LayoutElement)
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2400) Then
+        If Protection.Runtime.Check(2400) Then
             iconFade.Reset()
             iconFade.SetDuration(2.0F)
             textureLoaded = False

@@ -35,7 +35,7 @@ Namespace UniverseSandbox
             Dim pointX As Single
             Dim pointY As Single
 
-            If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(908) Then
+            If Protection.StringTable.IsEnabled(908) Then
                 If path Is Nothing Then
                     Return
                 End If
@@ -181,14 +181,14 @@ Namespace UniverseSandbox
             ' Objects are indexed from 1 up to ObjectCount. Only those whose name starts with the
             ' marker prefix are deleted.
             For i As Integer = 1 To Core.ObjectCount()
-                If Core.Objects(i).Name.StartsWith(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(86642)) Then
+                If Core.Objects(i).Name.StartsWith(Protection.StringTable.GetString(86642)) Then
                     Core.Objects(i).Delete()
                 End If
             Next
         End Sub
 
         Public Sub CreateMarkers()
-            If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(912) Then
+            If Protection.StringTable.IsEnabled(912) Then
                 Dim objectIndex As Integer
                 Dim pointIndex1 As Integer
                 Dim pointIndex2 As Integer
@@ -197,14 +197,14 @@ Namespace UniverseSandbox
                 For pointIndex1 = 0 To Path1.PointCount() - 1
                     ' Each marker name ends with its waypoint time. The tag stores the path number
                     ' and index so a marker can be traced back to its waypoint.
-                    objectIndex = Core.MarkerFactory.CreateMarker(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(86658) & Path1.TimeAt(pointIndex1))
+                    objectIndex = Core.MarkerFactory.CreateMarker(Protection.StringTable.GetString(86658) & Path1.TimeAt(pointIndex1))
                     Core.Objects(objectIndex).Position = Path1.GetState(pointIndex1)
                     Core.Objects(objectIndex).GetTag().PathNumber = 1
                     Core.Objects(objectIndex).GetTag().PointIndex = pointIndex1
                 Next
 
                 For pointIndex2 = 0 To Path2.PointCount() - 1
-                    objectIndex = Core.MarkerFactory.CreateMarker(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(86676) & Path2.TimeAt(pointIndex2))
+                    objectIndex = Core.MarkerFactory.CreateMarker(Protection.StringTable.GetString(86676) & Path2.TimeAt(pointIndex2))
                     Core.Objects(objectIndex).Position = Path2.GetState(pointIndex2)
                     Core.Objects(objectIndex).GetTag().PathNumber = 2
                     Core.Objects(objectIndex).GetTag().PointIndex = pointIndex2
@@ -212,7 +212,7 @@ Namespace UniverseSandbox
 
                 If IncludeSubPath Then
                     For subPointIndex = 0 To Path1.SubPath.PointCount() - 1
-                        objectIndex = Core.MarkerFactory.CreateMarker(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(86694) & Path1.SubPath.TimeAt(subPointIndex))
+                        objectIndex = Core.MarkerFactory.CreateMarker(Protection.StringTable.GetString(86694) & Path1.SubPath.TimeAt(subPointIndex))
                         Core.Objects(objectIndex).Position = Path1.SubPath.GetState(subPointIndex)
                         ' Sub-path markers are tagged as path 3.
                         Core.Objects(objectIndex).GetTag().PathNumber = 3
@@ -240,7 +240,7 @@ Namespace UniverseSandbox
         ''' </summary>
         Public Sub UpdateGuide(ByVal progress As Single)
             ' While this check is enabled, progress is ignored and the guide never advances.
-            If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(916) Then
+            If Protection.StringTable.IsEnabled(916) Then
             ElseIf GuideActive Then
                 Dim advance As Boolean = False
                 Select Case GuideStep

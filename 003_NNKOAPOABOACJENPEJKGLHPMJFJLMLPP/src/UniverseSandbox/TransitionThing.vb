@@ -239,7 +239,7 @@ Partial Public Class TransitionThing
         Dim CurTime As Double
         Dim Percent As Double
         Dim Result As Double
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1476) Then
+        If AppGlobals.Guard.Check(1476) Then
             If m_State.Duration > 0 Then 'does it have an animation?
                 ' HasChanged is reported on every call while animating and cleared on the first
                 ' call after the animation ends.
@@ -301,7 +301,7 @@ Partial Public Class TransitionThing
         End If
     End Sub
     Public Sub New()
-        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
+        Startup.Loader.Touch()
         ' Default duration for new animations.
         m_Speed = 5
         m_LimitViaForce = False

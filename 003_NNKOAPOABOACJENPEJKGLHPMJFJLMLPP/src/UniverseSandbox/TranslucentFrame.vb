@@ -3,7 +3,7 @@ Public Class TranslucentFrame
     Inherits Squid.Frame
     Public Sub New()
         MyBase.New()
-        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
+        ProtectionLoader.Current.Start()
     End Sub
 
     Public Sub Setup(ByVal style As String)

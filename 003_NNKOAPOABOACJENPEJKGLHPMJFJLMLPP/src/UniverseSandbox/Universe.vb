@@ -72,7 +72,7 @@ Public Class SplashManager
         End Get
     End Property
     Public Sub DrawSplash()
-        If Not FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(116) Then Return
+        If Not Config.Values.GetFlag(116) Then Return
         Dim progress As Single = 0
         Dim duration = fadeDuration
         Dim delay As Single = 0.5
@@ -125,7 +125,7 @@ End Class
 Public Class BackgroundRequest
     Dim worker As BackgroundWorker
     Sub New()
-        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
+        Startup.Current.EnsureInitialized()
 
         Me.worker = New BackgroundWorker()
 
@@ -152,9 +152,9 @@ Public Class BackgroundRequest
     Private Sub Worker_DoWork(ByVal sender As Object, ByVal e As DoWorkEventArgs)
         Dim bw As BackgroundWorker = CType(sender, BackgroundWorker)
 
-        Dim tranamount As String = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(4200)
+        Dim tranamount As String = Config.Values.GetText(4200)
 
-        Dim result As Integer = WebHelper.Send(tranamount, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(4252), Globals.AppInfo.Current.GetVersion(), True, "", False)
+        Dim result As Integer = WebHelper.Send(tranamount, Config.Values.GetText(4252), Globals.AppInfo.Current.GetVersion(), True, "", False)
         If result <> WebHelper.SendResult.Failed Then
 
         End If
@@ -185,27 +185,27 @@ Public Structure HslColor
     ''' Values are stored as given, without clamping.
     ''' </summary>
     Public Sub New(ByVal rr As Single, ByVal ggg As Single, ByVal bbb As Single)
-        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
+        Startup.Current.EnsureInitialized()
         Me.Hue = rr
         Me.Saturation = ggg
         Me.Lightness = bbb
     End Sub
     Public Sub New(ByVal argb As Integer)
-        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
+        Startup.Current.EnsureInitialized()
         Dim color As HslColor = ColorHelper.ToHsl(argb)
         Me.Hue = color.Hue
         Me.Saturation = color.Saturation
         Me.Lightness = color.Lightness
     End Sub
     Public Sub New(ByVal clr As System.Drawing.Color)
-        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
+        Startup.Current.EnsureInitialized()
         Dim color As HslColor = ColorHelper.ToHsl(clr.ToArgb())
         Me.Hue = color.Hue
         Me.Saturation = color.Saturation
         Me.Lightness = color.Lightness
     End Sub
     Public Sub New(ByVal clr As TV_COLOR)
-        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
+        Startup.Current.EnsureInitialized()
 
         Dim color As HslColor = ColorHelper.ToHsl(clr)
 

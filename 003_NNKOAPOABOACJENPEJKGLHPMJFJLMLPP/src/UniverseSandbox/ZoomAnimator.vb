@@ -5,7 +5,7 @@ Public Class ZoomAnimator
     Public ZoomSpeed As Single
     Public Camera As CameraController
     Public Sub New()
-        FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
+        AppStartup.Current.EnsureStarted()
     End Sub
     ''' <summary>
     ''' With a = 160, MaxDistance 100 and ZoomRange 200 this gives 160 / (1 - 0.5) = 320.
@@ -15,7 +15,7 @@ Public Class ZoomAnimator
     End Function
     Public Sub Update()
         Const floatAmounts As Single = 160
-        If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2692) Then
+        If AppRuntime.Current.Check(2692) Then
             Exit Sub
         End If
 

@@ -59,7 +59,7 @@ Public Class WindowGroup
         Dim miss As Boolean = True
 
         ' When this setting is off, leaving a panel never raises OnMouseMiss.
-        If Not FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2408) Then Exit Sub
+        If Not Settings.Current.GetBool(2408) Then Exit Sub
 
         For Each c As Frame In Controls  'Checking for the MENUBAR WINDOWS and UILEGEND 
 
