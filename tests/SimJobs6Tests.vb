@@ -10,15 +10,6 @@ Public Class SimJobs6Tests
         Return SimJobs4Tests.Sim(timeStep)
     End Function
 
-    Private Shared Sub Add(mass As Double, position As V, velocity As V)
-        Dim i = G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.POFEPHJDBHJBHPMKNIIIMHKHINFDAONHBEPC.GEIDFNFPFGGBKILKFGKEIPFMKAJLCAMOJCKJ()
-        Dim b = G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(i)
-        b.Mass = mass
-        b.JMAPJLBHMDENJDGLEPNONMEMOFMEICHLEEHK = 1
-        b.Position = position
-        b.Velocity = velocity
-    End Sub
-
     ' A running frame as the frame step runs it: the simulation step, the bodies' step, the display
     ' pass, then the world's pass that moves the clock on.
     Private Shared Sub Frame(s As NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN)
@@ -34,8 +25,8 @@ Public Class SimJobs6Tests
     <Fact> Public Sub ImpactEffectFadesAndEndsOverFrames()
         Dim s = Sim(0.000001)
         G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.GJNPNCIINFDKLLMEAEEPKDHBHCNCMOIBPODA = True
-        Add(3, New V(0, 0, 0), New V(0, 0, 0))
-        Add(1, New V(1.5, 0, 0), New V(-100, 0, 0))
+        AddBody(3, 1, New V(0, 0, 0), New V(0, 0, 0))
+        AddBody(1, 1, New V(1.5, 0, 0), New V(-100, 0, 0))
         Frame(s)
         Dim effect = G.NHIDCHKAAFEHPOADMGGFDKKCBGIDFIGGMJAL.Single(Function(e) e IsNot Nothing AndAlso e.DKCLAFKAJDPHFHIKAEEAEMINHBDPLMEJDIBJ())
         Dim mesh = effect.GetType().GetField("m_Mesh", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(effect)

@@ -16,11 +16,7 @@ Public Class ViewJobs4Tests
         G.KNLJEGMFNJPGDMMOGLECIABCKFGOOFCLOLNN = New SceneLights
         Global.AppState.MaterialFactory = New UniverseSandbox.MaterialManager
         ' A planet heavy enough to be promoted to a star in its update (as SimJobs3Tests makes one).
-        Dim index = G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.POFEPHJDBHJBHPMKNIIIMHKHINFDAONHBEPC.GEIDFNFPFGGBKILKFGKEIPFMKAJLCAMOJCKJ()
-        Star = G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(index)
-        Star.Mass = 30000
-        Star.JMAPJLBHMDENJDGLEPNONMEMOFMEICHLEEHK = 1
-        Star.Position = New V(0, 0, 0)
+        Star = AddBody(30000, 1, New V(0, 0, 0))
         Star.Type = Body.JIHPHLFHEJHHIPBADOFJKBIJKPMOGFCCDDEK.PLANET
         Star.FPNLBGEPGLMENFENCOCNCJIJGMFFFIIPFFKD()
     End Sub

@@ -133,14 +133,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             labInfo = New Squid.Label
             cmdCreate = New DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL
             Simulator = New GLNFNBPPMCMPCBBAPBMOPMHPALAGHAPPFKAI
-            Dim y = 0
-            For Each c As Squid.Control In {AddMode, Velocity, chkRelative, labInfo, cmdCreate}
-                c.Position = New Squid.Point(0, y)
-                c.Size = New Squid.Point(200, 25)
-                Controls.Add(c)
-                y += 30
-            Next
-            Size = New Squid.Point(200, y)
+            Panels.Stack(Me, 200, AddMode, Velocity, chkRelative, labInfo, cmdCreate)
         End Sub
 
         Public Sub FCCCOKJJPAIPAPAGNGNBMOKPADCGKHNIGMME()

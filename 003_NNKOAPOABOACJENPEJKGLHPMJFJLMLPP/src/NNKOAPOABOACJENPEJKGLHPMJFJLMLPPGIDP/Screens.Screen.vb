@@ -66,6 +66,14 @@ Namespace Panels
                 owner.Controls.Add(items(i))
             Next
         End Sub
+        ' The same in a column of the given width, each control 20 high, the owner as high as the column.
+        Public Sub Stack(ByVal owner As Squid.Control, ByVal width As Integer, ByVal ParamArray items() As Squid.Control)
+            For Each c In items
+                c.Size = New Squid.Point(width, 20)
+            Next
+            Stack(owner, items)
+            owner.Size = New Squid.Point(width, items.Length * 25)
+        End Sub
     End Module
 
     Public NotInheritable Class ViewCommands

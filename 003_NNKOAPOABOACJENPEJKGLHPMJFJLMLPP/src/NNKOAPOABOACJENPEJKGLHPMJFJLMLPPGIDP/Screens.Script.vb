@@ -51,14 +51,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             chkUseSpeed = New UCheckBox : chkSlowDistance = New UCheckBox : chkUsePosCurve = New UCheckBox
             chkDrawUsingPosCurve = New UCheckBox : chkDrawUsingSpeedCurve = New UCheckBox : chkRestartSim = New UCheckBox
             txtDrawRes = New UComboBox : cmdQueue = New UButton
-            Dim y As Integer = 0
-            For Each c As Squid.Control In New Squid.Control() {labMovieTime, sldTime, cmdPlay, cmdPlayFrom, cmdRecord, cmdQueue, cmdLoad, cmdGetScript, cmdAddPoint, cmdDel, cmdCreatePosCurve, chkScriptEditMode, chkDraw, chkDrawPos, chkFollowPathinRelativeTime, chkShowAt, chkUseSpeed, chkSlowDistance, chkUsePosCurve, chkDrawUsingPosCurve, chkDrawUsingSpeedCurve, chkRestartSim, txtDrawRes}
-                c.Position = New Squid.Point(0, y)
-                c.Size = New Squid.Point(200, 20)
-                Controls.Add(c)
-                y += 22
-            Next
-            Size = New Squid.Point(200, y)
+            Panels.Stack(Me, 200, labMovieTime, sldTime, cmdPlay, cmdPlayFrom, cmdRecord, cmdQueue, cmdLoad, cmdGetScript, cmdAddPoint, cmdDel, cmdCreatePosCurve, chkScriptEditMode, chkDraw, chkDrawPos, chkFollowPathinRelativeTime, chkShowAt, chkUseSpeed, chkSlowDistance, chkUsePosCurve, chkDrawUsingPosCurve, chkDrawUsingSpeedCurve, chkRestartSim, txtDrawRes)
         End Sub
     End Class
 

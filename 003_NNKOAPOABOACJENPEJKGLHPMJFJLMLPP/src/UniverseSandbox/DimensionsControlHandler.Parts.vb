@@ -164,14 +164,7 @@ Namespace UniverseSandbox
         Public Sub New()
             Delete = New ConfirmButton : AddExplosion = New ConfirmButton
             DelRing = New MenuButton : LightPulse = New MenuButton : BlackHole = New MenuButton
-            Dim y As Integer = 0
-            For Each c As Squid.Control In New Squid.Control() {Delete, AddExplosion, DelRing, LightPulse, BlackHole}
-                c.Position = New Squid.Point(0, y)
-                c.Size = New Squid.Point(160, 20)
-                Controls.Add(c)
-                y += 22
-            Next
-            Size = New Squid.Point(160, y)
+            Global.Panels.Stack(Me, 160, Delete, AddExplosion, DelRing, LightPulse, BlackHole)
         End Sub
     End Class
 End Namespace
