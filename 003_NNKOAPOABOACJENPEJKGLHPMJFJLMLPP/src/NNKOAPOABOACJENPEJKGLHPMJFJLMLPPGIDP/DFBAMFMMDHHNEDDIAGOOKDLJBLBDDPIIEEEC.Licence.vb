@@ -24,6 +24,9 @@ Partial Public Class LockManager
     ' Nothing is stored: no licence is owned.
     Public Shared Sub Save()
     End Sub
+    ' Stores the trial state the debug panel (ILEPCJ…) sets: nothing is stored.
+    Public Shared Sub BNMELECNAPAOHLGHIGIHLDKFMFJGIIEIHCBG()
+    End Sub
     ' No licence server is reached, so no server lock confirms a licence.
     Public Shared Function CheckServerLockLicense() As Boolean
         Return False

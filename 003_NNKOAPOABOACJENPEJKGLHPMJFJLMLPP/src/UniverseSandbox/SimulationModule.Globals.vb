@@ -37,6 +37,10 @@ Partial Public Class Globals
         Public Sub Clear()
             N.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.CBJBLJHNPPFEFOPJDAMEBFKEMOGIOEILDEPL()
         End Sub
+        ' True when the id is a slot of the body array that holds a body.
+        Public Function Exists(ByVal id As Integer) As Boolean
+            Return id >= 0 AndAlso id <= N.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO.GetUpperBound(0) AndAlso N.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(id) IsNot Nothing
+        End Function
     End Class
 
     Public Class AppLogParts

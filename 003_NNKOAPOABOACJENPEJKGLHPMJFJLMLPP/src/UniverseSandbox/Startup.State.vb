@@ -92,6 +92,8 @@ Public NotInheritable Class AppState
     Public Shared Tools As ToolManager
     Public Shared StatusGradient, MonoGradient As Gradient
     Public Shared LastErrorMessage As String = ""
+    ' The start's messages (the content loader writes here).
+    Public Shared ReadOnly Log As New Universe_Sandbox.Messages
 
     Public Shared Property Engine As TVEngine
         Get
@@ -200,6 +202,9 @@ Public NotInheritable Class AppState
 
     Public Shared Sub Wait(ByVal seconds As Single)
         N.ADIEJAELKGGNOJNFEJOICPHHIEJDPADAKCNL(seconds)
+    End Sub
+    Public Shared Sub WaitSeconds(ByVal seconds As Single)
+        Wait(seconds)
     End Sub
 
     Public Shared Function FormatBytes(ByVal bytes As Double) As String

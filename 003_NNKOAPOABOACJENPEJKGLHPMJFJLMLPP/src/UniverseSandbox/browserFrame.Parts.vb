@@ -320,6 +320,8 @@ Partial Public Class Globals
     End Class
 
     Public Class SceneParts
+        ' The body under the mouse, as the selection (N/Selection.vb) clears it: -99 is none.
+        Public HoverActive As Boolean, HoverId As Integer = -99
         Public Sub Refresh()
             G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.MOHLJHIKHDCLOCHLNIAPGLCEBNMPPJEOHAHJ(True)
         End Sub

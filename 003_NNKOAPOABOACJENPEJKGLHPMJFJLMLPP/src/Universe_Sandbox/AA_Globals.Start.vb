@@ -225,6 +225,9 @@ Public NotInheritable Class Messages
     End Sub
     Public Shared Sub Flush()
     End Sub
+    ' Messages are written at once: none is pending.
+    Public Shared Sub ProcessPending()
+    End Sub
     Public Shared Sub Close()
     End Sub
 End Class
