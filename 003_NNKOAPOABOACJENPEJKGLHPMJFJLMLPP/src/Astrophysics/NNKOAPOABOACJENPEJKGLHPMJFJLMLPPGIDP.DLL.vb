@@ -1,4 +1,3 @@
-Imports DVector3 = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
 Namespace Astrophysics
 '================================================================================
 

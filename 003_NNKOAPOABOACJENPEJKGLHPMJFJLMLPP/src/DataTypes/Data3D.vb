@@ -1,4 +1,3 @@
-Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Namespace DataTypes
 
     <Serializable()> _

@@ -1,4 +1,3 @@
-Imports UiCheckBox = OptionCheckBox
 Namespace Gui
     ''' <summary>
     ''' Options panel for the scene backdrop; its controls mirror Simulation.Background and

@@ -6,7 +6,6 @@ Imports System.Xml
 Imports Microsoft.VisualBasic
 Imports System.Runtime.Serialization.Formatters.Binary
 Imports System.Xml.Serialization
-Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 
 
 #End Region 'Imports 
