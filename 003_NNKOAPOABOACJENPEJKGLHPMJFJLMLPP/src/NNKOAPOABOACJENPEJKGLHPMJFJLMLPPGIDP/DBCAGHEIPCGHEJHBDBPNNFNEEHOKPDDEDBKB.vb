@@ -6,7 +6,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         ' A region of a skin texture: its name, UV rectangle (256-pixel atlas) and pixel size.
         Public Structure MMFCIJHLCFMPEHLLMJKJOBCOCKPJOADBCKFE
             Public CDAPADEHFGCJLPPMDJECHKLKDEKJLLKPDCHD As String
-            Public LEAPDPPIPKFDLKPAFMKEGEDHCBKOGOILKHOJ As Squid.UVCoords
+            Public Property LEAPDPPIPKFDLKPAFMKEGEDHCBKOGOILKHOJ As Squid.UVCoords
             Public BLBLFFANCPGALJCGOCKGAJLIGLADNKFBNEPL As Squid.Point
 
             Public Sub New(ByVal texture As String, ByVal x As Integer, ByVal y As Integer, ByVal width As Integer, ByVal height As Integer)

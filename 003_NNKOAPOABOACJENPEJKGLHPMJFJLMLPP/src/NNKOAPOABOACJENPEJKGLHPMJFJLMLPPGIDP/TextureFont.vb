@@ -1,5 +1,5 @@
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
-Public Class TextureFont
+Partial Public Class TextureFont
 
 #Region "Properties"
     Private SquidTextures As Boolean
