@@ -1,6 +1,6 @@
 ' Parts of the side panels written from their owners' calls: the browser page view (ELGLBHMA…, a
-' scrolling panel), the status label (PBDNNLDM…), a panel's sub-window (BNCAAALM…), the hover/click area
-' (HCLEIAKD…), the pair of panel buttons (BCHMEPED…) and two plain frames (MHAACHIO…, GKIPBKMM…).
+' scrolling panel), the status label (PBDNNLDM…), the hover/click area (HCLEIAKD…), the pair of panel
+' buttons (BCHMEPED…) and two plain frames (MHAACHIO…, GKIPBKMM…).
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     ' The scrolling page view of the browser panel.
     Public Class ELGLBHMAGGABNEPGMOAGDCINHNNDHBJNKHNO
@@ -18,27 +18,6 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         Public Sub LMLLJFFHEPIBGAFPHKDPPDDNBCEIPEHHFPKK()
             Visible = Text <> ""
         End Sub
-    End Class
-
-    ' A sub-window of a panel: it fades with its owner and has no texts of its own; hidden until it fades in.
-    Public Class BNCAAALMANMHEOFDJHKBKIPCLBDNMFKFIJHN
-        Inherits FCGKDFPCBELMDHKFEIPHIIHLLHFEMCIGMACN
-
-        Public Sub New()
-            Visible = False
-        End Sub
-
-        Public Sub FCCCOKJJPAIPAPAGNGNBMOKPADCGKHNIGMME()
-        End Sub
-
-        Public Sub LMLLJFFHEPIBGAFPHKDPPDDNBCEIPEHHFPKK()
-            BaseUpdate()
-        End Sub
-
-        ' The control focused when the find mode opens this window; the code shows nothing more, so the window itself.
-        Public Function IBBMFIBDKMJJAIJOCOIFBAHFDGJGBMMNPHFO() As Squid.Control
-            Return Me
-        End Function
     End Class
 
     ' An area that reports the pointer entering, leaving, pressing and clicking, with a hover hint.
