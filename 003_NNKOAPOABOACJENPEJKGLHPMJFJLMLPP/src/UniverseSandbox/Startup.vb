@@ -30,6 +30,7 @@ Partial Public Module Startup
         AppState.Timing.Open(False)
         AppState.Assets.Initialize()
         AppState.Assets.Load()
+        NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.BDHFPNNHJOCELEOEGJPOKNLLMLCJFJFEGPEI.AAEEIPKOCCPPFBOBDKBAPNDCMNCEACEGFMFO()
         AppState.DevConsole.Start()
         AppState.Settings.Effects = New EffectSettings
         AppState.Settings.Effects.ShadersEnabled = True
