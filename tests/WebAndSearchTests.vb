@@ -13,6 +13,49 @@ Public Class WebAndSearchTests
         G.JNOOBGMEOPJDFFMMJAKMOCPEMCKEGBNBAIPC = New IHJDHMFPJEEGADNNMJEKCIJLJDHOEJGAEAFB
     End Sub
 
+    ' Job: a tutorial page handed to the tour panel (as a help page's tutorial link is handed over; pages load nothing
+    ' here) opens in the tutorial web frame, which fades in, reads the tutorial's details from the data folder and
+    ' plays its start script, the intro.
+    <Fact> Public Sub TutorialPageOpensTheWebFrameAndRunsItsIntroScript()
+        ViewJobs7Tests.StartInterface()
+        ' The render pipeline and the camera-path manager, as the start makes and sets them up.
+        G.GHBFMIIMPKECLMBGEPEPJHDJGHGELACOHDAA = New GBPKNDNGNADFBNACECFMFKODGKEJJMMHFOEH
+        G.NLOOEDJCFAPOECCJGJFOOCLKFIOLAFLHBGDP = New DHNHNOCLHMMDNDHAGFPFBHMEBMGCENEIHPFI
+        G.NLOOEDJCFAPOECCJGJFOOCLKFIOLAFLHBGDP.NNMGCJLGFCKNIAMBCGFNEBAGPENMOIHFCIMG()
+        Dim file = UniverseSandbox.AppPaths.DataFolder() & "tour-test.xml"
+        IO.Directory.CreateDirectory(UniverseSandbox.AppPaths.DataFolder())
+        IO.File.WriteAllText(file, "<tutorials><tutorial id=""tour-test"" name=""Tour"" startscript=""intro""/></tutorials>")
+        Try
+            Dim ui = G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK
+            ui.UIClsInstance.AEIFACIAEIOJDKNJFJAEBBFDNFPEFHGMBEPK.BKAFOOOBHBPOEHCPKFLPAFOMKNABGDLJPOLK("tour-test.xml")
+            For i = 1 To 30 : ViewJobs7Tests.Frame(900, 900) : Next
+            Assert.True(ui.TutorialFrame.Visible)
+            Assert.Equal("Tour", Globals.Interface.TutorialPanel.Name)
+            Assert.Contains(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(85718), G.NLOOEDJCFAPOECCJGJFOOCLKFIOLAFLHBGDP.KBOEFIICNJLKFOGIFELIPCNCBIDNLOLIICKN.Entries.Values)
+            Assert.True(G.NLOOEDJCFAPOECCJGJFOOCLKFIOLAFLHBGDP.BEMEEJPJOMMEDBCMJOGFMNMHGJNJCDMBDCNC)
+        Finally
+            IO.File.Delete(file)
+        End Try
+    End Sub
+
+    ' Job: the tutorial pointer the interface start made follows the tour: a tutorial's command (the web frame's
+    ' tutorial panel passes it on) shows the tour panel's next button, and the pointer's step to that button puts
+    ' the pointer on the button's centre, where the frames keep it.
+    <Fact> Public Sub TutorialPointerFollowsATourCommand()
+        ViewJobs7Tests.StartInterface()
+        Dim ui = G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK
+        Dim nextButton = ui.UIClsInstance.AEIFACIAEIOJDKNJFJAEBBFDNFPEFHGMBEPK.FOOOKJEONDNPOBPAGLEFEEOHMOEKOEJFFIOF()
+        Globals.Interface.TutorialPanel.RunCommand(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(156608))
+        Assert.True(nextButton.Visible)
+        ui.TutorialPointer.RunAction(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(156878))
+        ViewJobs7Tests.Frame(900, 900)
+        ' A new step hands the pointer over to its second tab.
+        Dim tab = ui.UIClsInstance.Controls.OfType(Of APABJFICPKGOOKFGMKOJHPJKKPMILLAJJPDC)().Last()
+        Assert.True(ui.TutorialPointer.IsActive)
+        Assert.Equal(CInt(nextButton.Size.x / 2 + nextButton.Location.x), tab.Position.x + tab.Size.x \ 2)
+        Assert.Equal(CInt(nextButton.Size.y / 2 + nextButton.Location.y), tab.Position.y + tab.Size.y \ 2)
+    End Sub
+
     ' Job: the tool bar's Find fades in the find window with its name box focused; a part of a body's name typed
     ' there (taken when the box loses the focus, here by a click on the empty scene) turns the camera to that body.
     <Fact> Public Sub FindShowsTheSearchBoxAndFindsABodyByName()

@@ -1,5 +1,5 @@
 ' The view side's fading window (FCGKDFPC…, on the fading frame FGIAMILB…), the skin check button
-' (GLOPAFJE…), the skin button's picture from a texture region, and the console's turning tab
+' (GLOPAFJE…), the skin button's picture from a texture region, and the tutorial pointer's turning tab
 ' (APABJFIC…), written from their callers.
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     ' A window that fades in and out; DNPFDKJB… is its fader.
@@ -70,11 +70,16 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         End Sub
     End Class
 
-    ' A tab of the console drawn from a texture region and turned by DDHKIOFM… degrees.
+    ' A tab of the tutorial pointer drawn from a texture region and turned by DDHKIOFM… degrees; a click on it
+    ' goes through to the control it points at.
     Public Class APABJFICPKGOOKFGMKOJHPJKKPMILLAJJPDC
         Inherits Squid.Frame
 
         Public DDHKIOFMAALGMCMBOFFMICDHPMNKLJMKKJJK As Single
+
+        Public Sub New()
+            NoEvents = True
+        End Sub
 
         Public Sub NNMGCJLGFCKNIAMBCGFNEBAGPENMOIHFCIMG(ByVal region As DBCAGHEIPCGHEJHBDBPNNFNEEHOKPDDEDBKB.MMFCIJHLCFMPEHLLMJKJOBCOCKPJOADBCKFE)
             Style = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.GPIOONJLKBMHJKDDEPBFBBNPIJALEMMEKBBM.KJDDAOKPANMFHBCEPMEFFNMJEMKJLJKGBNIP(region)

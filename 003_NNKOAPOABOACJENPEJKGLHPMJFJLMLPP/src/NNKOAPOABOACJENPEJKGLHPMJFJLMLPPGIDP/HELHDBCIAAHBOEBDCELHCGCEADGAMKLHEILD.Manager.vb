@@ -114,6 +114,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                 panel.LMLLJFFHEPIBGAFPHKDPPDDNBCEIPEHHFPKK()
                 panel.MGFHPBDGKPBOCJBEINBJBPJPHLPFHDEDNDCD()
             Next
+            UpdateTutorials()
             UIClsInstance.LMLLJFFHEPIBGAFPHKDPPDDNBCEIPEHHFPKK()
             UIClsInstance.Update()
             DPBBODAJAGMFOOJFCKBFDKJKIGNKHDNOOEEM.Initialize()

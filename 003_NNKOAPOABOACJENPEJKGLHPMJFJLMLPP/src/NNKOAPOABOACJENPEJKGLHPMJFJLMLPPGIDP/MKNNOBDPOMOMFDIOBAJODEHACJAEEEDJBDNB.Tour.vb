@@ -1,5 +1,5 @@
 ' The web-page panel as the guided tour drives it: its next and close buttons, a step forward,
-' back to the home page, and a page opened by address.
+' back to the home page, and a page opened by address (a tutorial page: it opens in the tutorial web frame).
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     Partial Public Class MKNNOBDPOMOMFDIOBAJODEHACJAEEEDJBDNB
         Public Function FOOOKJEONDNPOBPAGLEFEEOHMOEKOEJFFIOF() As Squid.Control
@@ -19,7 +19,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         End Sub
 
         Public Sub BKAFOOOBHBPOEHCPKFLPAFOMKNABGDLJPOLK(ByVal address As String)
-            DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.BKAFOOOBHBPOEHCPKFLPAFOMKNABGDLJPOLK(address)
+            DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.TutorialFrame.Open(address)
         End Sub
     End Class
 End Namespace

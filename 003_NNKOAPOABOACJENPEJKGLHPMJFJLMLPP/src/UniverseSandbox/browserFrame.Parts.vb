@@ -109,6 +109,9 @@ Namespace UniverseSandbox
         Public Sub CloseView()
             fader.LBBMNGDPAJJLDOJCOOEMPDJBEANBLDFDLNIP()
         End Sub
+        Public Sub OpenView()
+            fader.BIOOFFDHIMEFKDMMIEJDNDKMILNKDDNJNHFN()
+        End Sub
     End Class
 
     ' The panel's place on screen, eased towards where it is sent.
@@ -148,11 +151,11 @@ Namespace UniverseSandbox
         End Function
     End Class
 
-    ' A tutorial's start script: the program holds one script, the intro (Simulation.Scripts); it is
-    ' loaded and played from its start.
+    ' A tutorial's start script, loaded and played from its start: a named one is the intro (Simulation.Scripts),
+    ' the discovery tutorial (no name) the tours (Universe_Sandbox.Universe).
     Public NotInheritable Class Scripts
         Public Shared Sub Run(ByVal name As String)
-            Call New Simulation.Scripts().LoadIntroScript()
+            If name Is Nothing Then Call New Universe_Sandbox.Universe().LoadTourScripts() Else Call New Simulation.Scripts().LoadIntroScript()
             G.NLOOEDJCFAPOECCJGJFOOCLKFIOLAFLHBGDP.StartPlayback(0)
         End Sub
     End Class
@@ -203,6 +206,13 @@ Namespace UniverseSandbox
             WebView = New WebViewHost(Browser) : UI = New FrameAnimator
             Controls.Add(Browser) : Controls.Add(BrowserCtrls) : Controls.Add(TutorialNext) : Controls.Add(TutorialEnd)
         End Sub
+        ' A tutorial page opened by address: the frame fades in at the screen's right edge and the page loads
+        ' with its tutorial's details (and start script).
+        Public Sub Open(ByVal url As String)
+            UI.X.NABHGMKGAGLDHOBLEOKGGHBBHAHLAACHGOKI(RightEdge()) : UI.Y.NABHGMKGAGLDHOBLEOKGGHBBHAHLAACHGOKI(TopOffset())
+            WebView.OpenView()
+            Navigate(url)
+        End Sub
     End Class
 End Namespace
 
@@ -239,7 +249,7 @@ Partial Public Class Globals
         End Sub
     End Class
 
-    ' The tutorial's details as the panel shows them; its commands go to the camera-path manager.
+    ' The tutorial's details as the panel shows them; its commands go to the tutorial pointer.
     Public Class TutorialParts
         Public LastDate, SubmitDate, Screenshots, Name, Language As String
         Public Completed, Started As Boolean
@@ -263,7 +273,7 @@ Partial Public Class Globals
             Started = False
         End Sub
         Public Sub RunCommand(ByVal command As String)
-            G.NLOOEDJCFAPOECCJGJFOOCLKFIOLAFLHBGDP.INDGFBHCLLGOMKALPMBOLKJIPPKLHKPHIMLN(command)
+            G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.TutorialPointer.RunCommands(command)
         End Sub
     End Class
 
