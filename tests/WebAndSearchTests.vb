@@ -15,8 +15,11 @@ Public Class WebAndSearchTests
 
     ' Job: a tutorial page handed to the tour panel (as a help page's tutorial link is handed over; pages load nothing
     ' here) opens in the tutorial web frame, which fades in, reads the tutorial's details from the data folder and
-    ' plays its start script, the intro.
-    <Fact> Public Sub TutorialPageOpensTheWebFrameAndRunsItsIntroScript()
+    ' plays its start script: a named one is the intro, the discovery tutorial's the tours (told by a first caption).
+    <Theory>
+    <InlineData("intro", 85718)>
+    <InlineData("disc_discovery", 55610)>
+    Public Sub TutorialPageOpensTheWebFrameAndRunsItsStartScript(script As String, caption As Integer)
         ViewJobs7Tests.StartInterface()
         ' The render pipeline and the camera-path manager, as the start makes and sets them up.
         G.GHBFMIIMPKECLMBGEPEPJHDJGHGELACOHDAA = New GBPKNDNGNADFBNACECFMFKODGKEJJMMHFOEH
@@ -24,14 +27,14 @@ Public Class WebAndSearchTests
         G.NLOOEDJCFAPOECCJGJFOOCLKFIOLAFLHBGDP.NNMGCJLGFCKNIAMBCGFNEBAGPENMOIHFCIMG()
         Dim file = UniverseSandbox.AppPaths.DataFolder() & "tour-test.xml"
         IO.Directory.CreateDirectory(UniverseSandbox.AppPaths.DataFolder())
-        IO.File.WriteAllText(file, "<tutorials><tutorial id=""tour-test"" name=""Tour"" startscript=""intro""/></tutorials>")
+        IO.File.WriteAllText(file, "<tutorials><tutorial id=""tour-test"" name=""Tour"" startscript=""" & script & """/></tutorials>")
         Try
             Dim ui = G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK
             ui.UIClsInstance.AEIFACIAEIOJDKNJFJAEBBFDNFPEFHGMBEPK.BKAFOOOBHBPOEHCPKFLPAFOMKNABGDLJPOLK("tour-test.xml")
             For i = 1 To 30 : ViewJobs7Tests.Frame(900, 900) : Next
             Assert.True(ui.TutorialFrame.Visible)
             Assert.Equal("Tour", Globals.Interface.TutorialPanel.Name)
-            Assert.Contains(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(85718), G.NLOOEDJCFAPOECCJGJFOOCLKFIOLAFLHBGDP.KBOEFIICNJLKFOGIFELIPCNCBIDNLOLIICKN.Entries.Values)
+            Assert.Contains(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(caption), G.NLOOEDJCFAPOECCJGJFOOCLKFIOLAFLHBGDP.KBOEFIICNJLKFOGIFELIPCNCBIDNLOLIICKN.Entries.Values)
             Assert.True(G.NLOOEDJCFAPOECCJGJFOOCLKFIOLAFLHBGDP.BEMEEJPJOMMEDBCMJOGFMNMHGJNJCDMBDCNC)
         Finally
             IO.File.Delete(file)
