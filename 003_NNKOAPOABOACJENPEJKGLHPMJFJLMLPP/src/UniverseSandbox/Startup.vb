@@ -30,6 +30,7 @@ Partial Public Module Startup
         AppState.Timing.Open(False)
         AppState.Assets.Initialize()
         AppState.Assets.Load()
+        ' The object catalogue: its files are queued here and read in the background once the interface is ready.
         NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.BDHFPNNHJOCELEOEGJPOKNLLMLCJFJFEGPEI.AAEEIPKOCCPPFBOBDKBAPNDCMNCEACEGFMFO()
         AppState.DevConsole.Start()
         AppState.Settings.Effects = New EffectSettings
