@@ -25,30 +25,6 @@ Public Class ScreensTests
         box.POBFNKBEEIEKOEDPGNFNGEANOPDCCELCMEAF(value)
     End Sub
 
-    ' Display tab: ticking a box switches its setting; the FPS box sets the meter from its state.
-    <Fact> Public Sub DisplayTabBoxesSwitchTheirSettings()
-        Dim f As New Game.GraphicsOptionsFrame
-        Dim s = Game.GameWorld.Settings
-        s.GlowEnabled = False : s.ShowFPS = False : Game.GameWorld.Grid.Enabled = False
-        Click(f.chkGlow, True)
-        Click(f.chkGrid, True)
-        Click(f.chkFPS, True)
-        Assert.True(s.GlowEnabled And Game.GameWorld.Grid.Enabled And s.ShowFPS)
-        Click(f.chkFPS, False)
-        Assert.False(s.ShowFPS)
-    End Sub
-
-    ' The tab's refresh shows each setting in its box without switching the setting again.
-    <Fact> Public Sub DisplayTabRefreshShowsTheSettings()
-        Dim f As New Game.GraphicsOptionsFrame
-        Game.GameWorld.Settings.GlowEnabled = True
-        Game.GameWorld.Grid.Enabled = False
-        f.RefreshValues()
-        Assert.True(f.chkGlow.Checked)
-        Assert.False(f.chkGrid.Checked)
-        Assert.True(Game.GameWorld.Settings.GlowEnabled)
-    End Sub
-
     ' Background group: the slider sets the sky's brightness; zero hides the sky, and showing it
     ' again from zero raises the brightness to 0.35.
     <Fact> Public Sub BackgroundSliderSetsBrightnessAndZeroHidesTheSky()
@@ -77,23 +53,6 @@ Public Class ScreensTests
     Private Shared Function Trails() As TrailsPanel
         Return New Panels.TrailsPrefs
     End Function
-
-    ' Trails panel: the refresh shows the trail manager's state; the auto box switches auto length
-    ' and the trails box hides the trails and disables the length controls.
-    <Fact> Public Sub TrailsPanelEditsTheTrailManager()
-        Dim manager = G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.INPBOFKDDFOCPCOMONIPMPPPONEKGDPEENPE
-        manager.NLJGOADKHNMMPJJHGLBAEDMHGIKLDLGCJKDD = 120
-        Dim p = Trails()
-        p.UpdatePanel()
-        Assert.True(p.chkTrails.GetChecked())
-        Assert.Equal(120.0, p.txtMinSegments.GetValue())
-        Click(p.chkAuto, True)
-        Assert.True(manager.MBJDMAPKNDPHGFLPEJKOEDKHJMGFPDHKDKFJ)
-        Click(p.chkTrails, False)
-        Assert.False(manager.NPPKGFBBCPDJEEBDJDNLDBBOKCDOEENKMADJ)
-        Assert.False(p.txtMinSegments.Enabled)
-        Assert.False(p.chkAuto.Enabled)
-    End Sub
 
     ' A length typed into the trails box and ended with Return reaches the trail manager.
     <Fact> Public Sub ReturnCommitsTheTypedLength()

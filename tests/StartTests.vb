@@ -124,6 +124,8 @@ Public Class StartTests
         G.DBHIBOLICFMDDAMBCDFNFFJIDINHCDPPNLAB = New PNBNJKEJCEOJDFFDIMEAPCGHIPFNBJJBBGNB
         AppState.Controllers.Attach(IntPtr.Zero)
         AppState.TextureFactory = New MTV3D65.TVTextureFactory
+        ' The renderer, which the start makes with the interface (the interface's frame step hands it the active slot).
+        G.GHBFMIIMPKECLMBGEPEPJHDJGHGELACOHDAA = New GBPKNDNGNADFBNACECFMFKODGKEJJMMHFOEH
         Dim gui As New GuiManager
         gui.Initialize()
         G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.Initialize()

@@ -1,6 +1,10 @@
 ' The panel steps its holder (POBBGB…) calls on the view options panel, as the other side panels have them.
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Partial Public Class BDIFOLHPLCBGAOHNENMDCOINBEMGEHMCJPLL
+    ' The display options (glow, grid, frame-rate meter, stereo, background) and the screen options (labels, trails,
+    ' light...) under its own controls.
+    Public Display As Game.GraphicsOptionsFrame, ScreenOptions As Panels.ScreenPrefs
+
     ' Its boxes, slider, list and buttons, which nothing else makes, in a column (UpdateLabels gives them their
     ' texts); hidden until it fades in.
     Public Sub New()
@@ -18,15 +22,20 @@ Partial Public Class BDIFOLHPLCBGAOHNENMDCOINBEMGEHMCJPLL
             Controls.Add(c)
             y += 25
         Next
+        Display = New Game.GraphicsOptionsFrame With {.Position = New Squid.Point(10, y), .Size = New Squid.Point(200, 150)}
+        ScreenOptions = New Panels.ScreenPrefs With {.Position = New Squid.Point(10, y + 150), .Visible = True}
+        Controls.Add(Display) : Controls.Add(ScreenOptions)
         Visible = False
     End Sub
     ' Texts and tooltips again.
     Public Sub FCCCOKJJPAIPAPAGNGNBMOKPADCGKHNIGMME()
         UpdateLabels()
+        Display.ApplyLanguage() : ScreenOptions.LoadStrings()
     End Sub
-    ' The per-frame step of the panel.
+    ' The per-frame step of the panel; the option frames show the settings while it is shown.
     Public Sub LMLLJFFHEPIBGAFPHKDPPDDNBCEIPEHHFPKK()
         MyBase.BaseUpdate()
+        If Visible Then Display.RefreshValues() : ScreenOptions.UpdateState()
     End Sub
     ' After the camera's defaults are set again the controls show the settings.
     Public Sub CMJAMPIAHKGJIGFJHOFPAAMNMAJAGIFPEPLG()

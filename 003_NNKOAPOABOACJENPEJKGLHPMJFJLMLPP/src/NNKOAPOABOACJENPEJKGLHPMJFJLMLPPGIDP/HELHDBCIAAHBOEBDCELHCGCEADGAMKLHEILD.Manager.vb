@@ -116,6 +116,8 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             Next
             UIClsInstance.LMLLJFFHEPIBGAFPHKDPPDDNBCEIPEHHFPKK()
             UIClsInstance.Update()
+            ' The body under the pointer (none while the pointer is on the GUI) is the active slot: it gets its marker.
+            ActiveSlot = If(UIClsInstance.AILBAACADPLPJFDGJKCFCBPBBCMILJAKPOKI(), -99, HoveredBody())
             DPBBODAJAGMFOOJFCKBFDKJKIGNKHDNOOEEM.Initialize()
             DPBBODAJAGMFOOJFCKBFDKJKIGNKHDNOOEEM.Update()
             DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.PCHHOCMFKNKCHCIENCLHINAEAGFEMBMJIJPL.BGLGGKOOOHDCIAOLGHMPGAELCLHLGPGGPBFE()

@@ -1,7 +1,7 @@
 ' The option screens' readable names (display tab Game.GraphicsOptionsFrame, background group
 ' Gui.BackgroundOptionsFrame), written from their calls: the widgets are the program's own check box,
 ' slider and stereo panel; the background is the program's sky and its key commands (KENCAK…); what the
-' program keeps nowhere (glow, grid, FPS meter, sky brightness and picture) is held here. The frames' designer
+' program keeps nowhere (glow, sky brightness and picture) is held here. The frames' designer
 ' parts are missing: their constructors make the controls they declare.
 Namespace Game
     Partial Public Class GraphicsOptionsFrame
@@ -50,13 +50,27 @@ Namespace Game
         End Sub
     End Class
 
+    ' The display flags: the frame-rate meter is the program's (KHDHKG…, which the time bar's meter reads), the grid
+    ' the start's (AppState.Settings.ShowGrid); the program keeps no glow flag, so it is held here.
     Public Module GameWorld
         Public ReadOnly Settings As New DisplaySettings, Grid As New GridState
         Public Class DisplaySettings
-            Public GlowEnabled, ShowFPS As Boolean
+            Public GlowEnabled As Boolean
+            Public ReadOnly Property ShowFPS As Boolean
+                Get
+                    Return NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.KHDHKGPOMMMPHEENBACLPMMJMJIAKNMBEKGH
+                End Get
+            End Property
         End Class
         Public Class GridState
-            Public Enabled As Boolean
+            Public Property Enabled As Boolean
+                Get
+                    Return Global.AppState.Settings.ShowGrid
+                End Get
+                Set(ByVal value As Boolean)
+                    Global.AppState.Settings.ShowGrid = value
+                End Set
+            End Property
         End Class
     End Module
 
@@ -67,9 +81,9 @@ Namespace Game
         Public Sub ToggleGrid()
             GameWorld.Grid.Enabled = Not GameWorld.Grid.Enabled
         End Sub
-        ' Any non-zero value (a checked box gives -1) shows the meter.
+        ' The program's meter switch: -1 (a checked box) shows the meter, 0 hides it.
         Public Sub SetShowFPS(ByVal value As Integer)
-            GameWorld.Settings.ShowFPS = value <> 0
+            NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.KENCAKNPLIPGPIOFHCMJHNGAMAJCOKLKAEKC.JGKONIICGCKJGIKABBDELJNMBJOEEBLAJHKC(value)
         End Sub
     End Module
 End Namespace

@@ -1,0 +1,80 @@
+Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
+Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
+Imports V = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+
+' Issue 15, jobs 2-4: the display and screen options (with the trails panel) in the side window's options panel, and
+' the marker of the body under the pointer, on the interface as the start builds it (ViewJobs7Tests), driven by the
+' pointer the input step reads and the interface's frame step.
+<Collection("Program globals")>
+Public Class OptionsAndToolsTests
+    Implements IDisposable
+    Private ReadOnly Ui As HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD
+    Private ReadOnly Options As BDIFOLHPLCBGAOHNENMDCOINBEMGEHMCJPLL
+
+    ' The options panel as the side window shows it.
+    Public Sub New()
+        ViewJobs7Tests.StartInterface()
+        Ui = G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK
+        Dim side = Ui.UIClsInstance.PEKCPCMOEPNHAIHKPKDFAGFAKMCMDFGKNJHE
+        Options = side.HGLLOLEDGPMNOHDFFIFOPEOLDOHGDOKBBNMH
+        side.DHKJGONBCBAODHCMIGOFDGGIBOONAPGMBJOK()
+        ViewJobs7Tests.Frame(900, 900) : ViewJobs7Tests.Frame(900, 900)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Squid.GUI.Renderer = Nothing
+    End Sub
+
+    ' Display options: the grid box switches the start's grid flag and the frame-rate box the program's meter (the
+    ' time bar's frame-rate line); the panel's step shows a flag switched elsewhere in its box.
+    <Fact> Public Sub DisplayBoxesSwitchTheGridAndTheFrameRateMeter()
+        Dim display = Options.Display, flags = G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH
+        Dim grid = AppState.Settings.ShowGrid
+        ViewJobs7Tests.Click(display.chkGrid)
+        Assert.NotEqual(grid, AppState.Settings.ShowGrid)
+        flags.KHDHKGPOMMMPHEENBACLPMMJMJIAKNMBEKGH = False
+        ViewJobs7Tests.Click(display.chkFPS)
+        Assert.True(flags.KHDHKGPOMMMPHEENBACLPMMJMJIAKNMBEKGH)
+        flags.KHDHKGPOMMMPHEENBACLPMMJMJIAKNMBEKGH = False
+        ViewJobs7Tests.Frame(900, 900)
+        Assert.False(display.chkFPS.Checked)
+    End Sub
+
+    ' Screen options: the trails panel in it shows the trail manager's state, and its box hides the trails (and disables
+    ' the length controls).
+    <Fact> Public Sub TrailsPanelInTheScreenOptionsSwitchesTheTrails()
+        Dim trails = G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.INPBOFKDDFOCPCOMONIPMPPPONEKGDPEENPE
+        trails.NLJGOADKHNMMPJJHGLBAEDMHGIKLDLGCJKDD = 120
+        ViewJobs7Tests.Frame(900, 900)
+        Dim panel = Options.ScreenOptions.grpTrails
+        Assert.Equal(120.0, panel.txtMinSegments.GetValue())
+        Assert.True(panel.chkTrails.GetChecked())
+        ViewJobs7Tests.Click(panel.chkTrails)
+        Assert.False(trails.NPPKGFBBCPDJEEBDJDNLDBBOKCDOEENKMADJ)
+        Assert.False(panel.chkAuto.Enabled)
+    End Sub
+
+    ' A frame with the pointer at (x, y), as the input step reads it for the interface and for the scene.
+    Private Shared Sub Pointer(x As Integer, y As Integer)
+        G.DDCIBICOAKGGABNJMCMJGPJDHJHIIPIMLFNK.ABKIBLPCLBFHMDMLNDAMHFJGKLNCGMIPHHMC.HDHLLGEMDMDKPOHBAHACMCMDEEJNPGPMKGLM = New MTV3D65.TV_3DVECTOR(x, y, 0)
+        ViewJobs7Tests.Frame(x, y)
+    End Sub
+
+    ' Marker: the body under the pointer becomes the interface's active slot and enters the renderer's marker list;
+    ' a pointer away from it takes the marker off.
+    <Fact> Public Sub HoveredBodyGetsItsMarker()
+        Dim b = AddBody(1, 0.1, New V(0, 0, 0))
+        Dim r = G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.OKHCELLKBGOLBEHBMCAABGEIOGGKKGKGFPFM(b.Position)
+        Dim camera = G.ANDFDBIGBELBJGNFAIFBJKCOIGKAKBIHLHCI.LPDLMBMPMKJIIBDDBHDLDCCCFECFNFGEJLAP
+        camera.SetPosition(r.x, r.y, r.z - 100)
+        Call New MTV3D65.TVEngine().SetCamera(camera)
+        Dim x, y As Single
+        G.CKGKBBDAMPLJOFLOJAJDCHBIJIDKKKIKAFEG.Project3DPointTo2D(r, x, y)
+        Dim markers = G.GHBFMIIMPKECLMBGEPEPJHDJGHGELACOHDAA.JKPHIAHKEFKGKOAGDKPAMDFEBGCFJKOEHOIB
+        Pointer(CInt(x) + 3, CInt(y))
+        Assert.Equal(1, Ui.ActiveSlot)
+        Assert.True(markers.IsOpen(1))
+        Pointer(CInt(x) + 100, CInt(y))
+        Assert.False(markers.IsOpen(1))
+    End Sub
+End Class
