@@ -117,6 +117,8 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             UpdateTutorials()
             UIClsInstance.LMLLJFFHEPIBGAFPHKDPPDDNBCEIPEHHFPKK()
             UIClsInstance.Update()
+            ' The body under the pointer (none while the pointer is on the GUI) is the active slot: it gets its marker.
+            ActiveSlot = If(UIClsInstance.AILBAACADPLPJFDGJKCFCBPBBCMILJAKPOKI(), -99, HoveredBody())
             DPBBODAJAGMFOOJFCKBFDKJKIGNKHDNOOEEM.Initialize()
             DPBBODAJAGMFOOJFCKBFDKJKIGNKHDNOOEEM.Update()
             DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.PCHHOCMFKNKCHCIENCLHINAEAGFEMBMJIJPL.BGLGGKOOOHDCIAOLGHMPGAELCLHLGPGGPBFE()
