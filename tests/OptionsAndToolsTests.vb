@@ -74,6 +74,10 @@ Public Class OptionsAndToolsTests
         Pointer(CInt(x) + 3, CInt(y))
         Assert.Equal(1, Ui.ActiveSlot)
         Assert.True(markers.IsOpen(1))
+        ' The marker draw sizes the body from the start's perspective: the body stays (a failed draw removes it).
+        G.LFIDKFOOLAPEHFMKBEICMILPCFIAOAIOLPAH = New MTV3D65.TVScreen2DImmediate
+        G.GHBFMIIMPKECLMBGEPEPJHDJGHGELACOHDAA.LMDCDIKLHMFMFFBOOMAKAPGBEKLIAFMHPLPG()
+        Assert.True(G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.HBOODJEEFLMCJLCNPDFDJGDFANOOBCMCABEM(1))
         Pointer(CInt(x) + 100, CInt(y))
         Assert.False(markers.IsOpen(1))
     End Sub

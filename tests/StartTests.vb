@@ -121,9 +121,8 @@ Public Class StartTests
     ' (ViewJobs7Tests starts from it too).
     Friend Shared Function ShownInterface(Optional show As Boolean = True) As HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD
         G.HEAJJCCJFMPCLBIHIPICDFGGGCCHEPBOFDMD = New KBDFODBNBHKMOOFDJNCAFGPJADHDECOOLCJI
-        G.DBHIBOLICFMDDAMBCDFNFFJIDINHCDPPNLAB = New PNBNJKEJCEOJDFFDIMEAPCGHIPFNBJJBBGNB
-        ' The view camera and the simulation (SetUpCamera, BodiesState), which the find window's frame step reads.
-        G.ANDFDBIGBELBJGNFAIFBJKCOIGKAKBIHLHCI = New OMCONGOHIPIOMMJMMAKGLBKOMENHMOIBPNJM With {.LPDLMBMPMKJIIBDDBHDLDCCCFECFNFGEJLAP = New MTV3D65.TVCamera}
+        ' The view camera (with its perspective) and the simulation, which the find window's frame step reads.
+        UniverseSandbox.Startup.SetUpCamera()
         G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE = New NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
         AppState.Controllers.Attach(IntPtr.Zero)
         AppState.TextureFactory = New MTV3D65.TVTextureFactory
