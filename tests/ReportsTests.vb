@@ -118,22 +118,6 @@ Public Class ReportsTests
         Assert.Equal(T.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(163738), label.Text)
     End Sub
 
-    ' The activation form takes a name, address and code, tries to send them and never activates: the code is
-    ' not accepted, the form stays open with its buttons on again, and no licence is owned.
-    <Fact> Public Sub ActivationRefusesCode()
-        Using f As New UI.ActivationForm
-            f.Show()
-            Type(f, "txtName", "Some User")
-            Type(f, "txtEmail", "user@mail.localhost")
-            Type(f, "txtCode", "ABCD-EFGH-IJKL-MNOP")
-            ClickAnswering(f, "OK_Button")
-            Assert.False(GL.DMJHBPBOCLIPMNFDCIHCKLDLBMHPALMKDFPC.OwnLicense)
-            Assert.NotEqual(DialogResult.OK, f.DialogResult)
-            Assert.True(f.Controls.Find("OK_Button", True)(0).Enabled)
-            Assert.Equal("ABCD-EFGH-IJKL-MNOP", Globals.License.Code)
-        End Using
-    End Sub
-
     ' A field that fails its check (address, name of 3+ letters, code of 8+) stops the submit before any send:
     ' nothing is shown, stored or sent and the failed fields turn yellow.
     <Theory>

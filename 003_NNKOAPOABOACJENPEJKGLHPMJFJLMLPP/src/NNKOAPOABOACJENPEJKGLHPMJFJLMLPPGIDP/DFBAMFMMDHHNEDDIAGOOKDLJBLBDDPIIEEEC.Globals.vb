@@ -276,8 +276,15 @@ Public Class LockManager
     Public Shared Function DMEGPAMCMANBHDNOFAPMJAEHBHJPCECAJECI() As Boolean
         Return OHMPBKHDFFONKCPLKGFEBMDMHBCDMHEKNEII > 0 AndAlso FNIAAMDEEKFJIBEIEGOLHMDCLLMPMIJMNFEO() <= 0
     End Function
-    ' Licence-server actions (check, refresh, activation page): no licence server is reached, nothing changes.
-    Public Shared Sub DGOIHNENKEPECDAOLJAEDEPBNFEGGOPHOBIH() : End Sub
+    ' The licence action the options' licence button asks for: its request is taken (as the report window's is), then
+    ' the activation form opens, which accepts no code.
+    Public Shared Sub DGOIHNENKEPECDAOLJAEDEPBNFEGGOPHOBIH()
+        DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.DGOIHNENKEPECDAOLJAEDEPBNFEGGOPHOBIH = False
+        Using form As New UI.ActivationForm
+            form.ShowDialog()
+        End Using
+    End Sub
+    ' Licence-server actions (check, refresh): no licence server is reached, nothing changes.
     Public Shared Sub PPENCKEOLDFHCEDJIAOEGCEFMGLDLPIIIBDP() : End Sub
     Public Shared Sub HBCPCPDFDFEBLKLGEHGNABHHKMFJMBMJALLD() : End Sub
     Public Shared Sub KHNIPKNLIKENIGOOKMKGALLJNEHKDGJEAIPJ() : End Sub

@@ -31,6 +31,25 @@ Public Class FOPNOIMNNALGIGELDMGBOIOLGLNIGPGODCBK
         Maximum
     End Enum
 
+    ' The controls, the list's fader and the four folders (in the user's folder, made when missing), then the layout.
+    Sub New()
+        lstFileGroups = New MCOAIOHAAKCNKCBDCDBHIJFCMDHGDGMAKKIM
+        cList = New FPDJIGHJBDBAINOHGJMNIHOAHGOJIDDBFBNF
+        cmdOpenSim = New DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL
+        PauseOnLoad = New IGMOBLMPOBAIAOPGECMPPDGPPEGCONOJPNMO
+        cmdOpenFolder = New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+        FuncLoad = New NFBGKEPJEOOLGPKCKIMFJLPNNJLGKPADMHFM
+        Dim folder As String = JGNIBCLLDFAPFNEHIGFOOHNLIIMMAHCOBNAI.JDLANDBBAHEEEOFJHAKEHDDBNLGHNDNIGAPI("")
+        ddModels = IO.Directory.CreateDirectory(IO.Path.Combine(folder, "Models"))
+        ddParts = IO.Directory.CreateDirectory(IO.Path.Combine(folder, "Parts"))
+        ddPlanets = IO.Directory.CreateDirectory(IO.Path.Combine(folder, "Planets"))
+        ddConstructions = IO.Directory.CreateDirectory(IO.Path.Combine(folder, "Constructions"))
+        For Each c As Squid.Control In {CType(cList, Squid.Control), lstFileGroups, cmdOpenFolder, PauseOnLoad, cmdOpenSim}
+            Controls.Add(c)
+        Next
+        LHKMGJJNLICDLDBLKPDCECAONIELAEBDFCII()
+    End Sub
+
     Public Sub LHKMGJJNLICDLDBLKPDCECAONIELAEBDFCII()
         If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(3052) Then
             Me.Size = DBCAGHEIPCGHEJHBDBPNNFNEEHOKPDDEDBKB.AOGJJNDDGLNDDOOBEPIKIOKOHBIGAGGBGGDF(312, 1000)

@@ -478,8 +478,9 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             Shown = True
         End Sub
 
+        ' The end of a busy step (AEJPKI… starts it, its kind is set in between): the pointer is the normal one again.
         Public Sub FECNNOPEGJNMEINMFAKJEKMLDOCIAAHLBJIO()
-            Shown = False
+            OCDKFHOMBIGNMJKLEHDFGOMIFBCNACOHJIAM()
         End Sub
 
         ' Drawn by the program itself (stereo views) rather than by the system.

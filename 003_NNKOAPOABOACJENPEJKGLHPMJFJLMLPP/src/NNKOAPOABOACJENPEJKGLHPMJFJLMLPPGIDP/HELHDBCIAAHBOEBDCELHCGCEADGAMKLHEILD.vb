@@ -546,6 +546,8 @@ Public Class HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD
         ' component instances must already be assigned, or these calls fail on Nothing. The
         ' interface must exist before its child controls are initialized below.
         StateClsInstance.PMKLEHIPMKMJIKEPGFNCEKGDIPNELKPHLJLA()
+        ' The theme's styles are registered before the controls that take them are made.
+        InputClsInstance.NNMGCJLGFCKNIAMBCGFNEBAGPENMOIHFCIMG()
 
         UIClsInstance = New FHAOGDHKPMIEHBNLDNKDNELFEJOKELMILPEN()
 

@@ -83,6 +83,8 @@ Friend Class LoadingIndicator
                 indicator.Refresh()
             End If
         Loop
+        ' The pop-up goes with the loop's end (its thread's end alone leaves it open here).
+        indicator.Close()
     End Sub
 
 End Class
