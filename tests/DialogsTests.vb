@@ -88,12 +88,13 @@ Public Class DialogsTests
         Assert.True(refused)
     End Sub
 
-    ' Job 7: the program's save shows the busy pop-up over the main window while it runs.
+    ' Job 7: the program's save shows the busy pop-up over the main window while it runs; the window is not left dimmed.
     <Fact> Public Sub BusyPopUpShowsDuringSave()
         Dim name = Guid.NewGuid().ToString()
         Dim shown = SeenDuring(Function() Application.OpenForms.OfType(Of NBNDIFOLENMCPONEIKDFBCHHJFLIBAMBEEIH)().Any(Function(f) f.Visible),
                                Sub() HPHDGAKNCKJNHLIBKDOBPOPHCFIGONADIDDK.FCKIFCEPFBIFEKINIIGIEHLEGDKONOFFKELJ(name))
         IO.File.Delete(IO.Path.Combine(JGNIBCLLDFAPFNEHIGFOOHNLIIMMAHCOBNAI.JDLANDBBAHEEEOFJHAKEHDDBNLGHNDNIGAPI(""), name & G.FILE_EXTENSION))
         Assert.True(shown)
+        Assert.Equal(1.0, G.KKADOLAACAHBKEHDPICHCFDDAPKGBEIIPFPF.Opacity)
     End Sub
 End Class
