@@ -25,9 +25,9 @@ Partial Public Class MCOAIOHAAKCNKCBDCDBHIJFCMDHGDGMAKKIM : Inherits IJDEKDDGGBD
         End Get
     End Property
     Public Sub Custom_Dropdown_Select_Item(id As String)
-        ' An id whose lookup has an empty id field is ignored, leaving text and selection as they
-        ' were. Selecting from code never raises the change event.
-        If Not AGGMMNHEBBEALPCKGPELFKLEALCGDFKPIAMF().MJABKAEHMLLOFHHLCPHMELOFCNKOCJLCAJCD(id).OOAKPOLIKEDPNAPLHFBFICFMDEHHKPPLPEPA = "" Then
+        ' An id that no entry has, or whose entry has an empty id field, is ignored, leaving text and selection
+        ' as they were. Selecting from code never raises the change event.
+        If Not AGGMMNHEBBEALPCKGPELFKLEALCGDFKPIAMF().MJABKAEHMLLOFHHLCPHMELOFCNKOCJLCAJCD(id)?.OOAKPOLIKEDPNAPLHFBFICFMDEHHKPPLPEPA = "" Then
             _Button.Text = AGGMMNHEBBEALPCKGPELFKLEALCGDFKPIAMF().MJABKAEHMLLOFHHLCPHMELOFCNKOCJLCAJCD(id).KBMIABNIMADKJKHGBPCGJNEMMIPOFLOOAFOK
             Custom_Dropdown_Selected = id
         End If

@@ -1,6 +1,8 @@
 ' The parts of the program's labelled check box (IGMOBL…: its label and check button) and number box
 ' (AMPKML…: its text box, filling the box so a click lands in it, whose keys it handles), which nothing else makes: made when the control is, as the panels expect.
-' A choice from the number box's pop-up list goes to its own handler, which puts the choice in the box.
+' A choice from the number box's pop-up list goes to its own handler, which puts the choice in the box. The box's
+' drag (pointer held and moved up or down) and press, its step on its arrows' click (jog) and wheel
+' (nudge), and its own change (which moves its value once events are on) are attached; the box drags from its set-up on.
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     Partial Public Class IGMOBLMPOBAIAOPGECMPPDGPPEGCONOJPNMO
         Protected Overrides Sub Initialize()
@@ -18,6 +20,12 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             _TextBOX = New Squid.TextBox With {.Dock = Squid.DockStyle.Fill}
             AddHandler _TextBOX.OnKeyEvent, AddressOf KOMKCLHPKDNCPOLKAJJDLLDAIKCFGOHOKFLL
             AddHandler PopupValueChanged, AddressOf TextBox_TextChanged
+            AddHandler _TextBOX.OnMouseDown, AddressOf PFDLCJNCJLBMPMAJKIOJFNKBGBCHNCONPEDP
+            AddHandler _TextBOX.OnMousePress, AddressOf KCIGLCBEKOOBLIKKGCOBGKHEEPKJEBDKJFDC
+            AddHandler ScaleNumericUpDownValueChanged, AddressOf JogValue
+            AddHandler ZoomValueChanged, AddressOf NudgeValue
+            AddHandler IMCANCNJNKHDDAMGGKIGMAKACPLEBJIMJGPE, AddressOf Jog_Changed
+            _Loading = True
             Controls.Add(_TextBOX)
         End Sub
     End Class

@@ -1,0 +1,99 @@
+' The desktop's bars, whose designer parts are missing: their constructors make the controls they declare and
+' run their own set-up (texts, layout), and each frame runs their own update. The camera bar (IFPJBD…: zoom,
+' photo, rotate and field-of-view toggles, colour mode, relative-to-body field, scale), the quick bar (AHANGJ…),
+' the fading button bar (PCGGAP…: it fades in when the pointer reaches its first button and out when it leaves
+' the bar) and the move/rotate gizmo (GBAMDC…: hidden until the move or rotate tool has a body to show under).
+' Each pop-up toggle gets the key its pop-up's case compares (PKIPCE…, UIAlerts.vb).
+Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
+    Partial Public Class IFPJBDKFPLCMNMIBFJMOKBOKFPEHONIDNBNB
+        Public Sub New()
+            txtScale = New AMPKMLPGGAGIIPLDNCMHDBNKNGNHDNONLLPL
+            cmdZoomIn = New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI : cmdZoomOut = New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+            cmdPhoto = New PKIPCELODLBODPGEFMEBBDCBADNJJLMOBGKM(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(136794))
+            cmdRotate = New PKIPCELODLBODPGEFMEBBDCBADNJJLMOBGKM(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(136830))
+            cmdFOV = New PKIPCELODLBODPGEFMEBBDCBADNJJLMOBGKM(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(136892))
+            cmdLab = New GLOPAFJECAFBGCEOEMBLJBDAMMJDNNAKHPOK : cmdTrail = New GLOPAFJECAFBGCEOEMBLJBDAMMJDNNAKHPOK
+            _Expand = New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI With {.Size = New Squid.Point(20, 20), .Position = New Squid.Point(5, 10)}
+            ColorMode = New MCOAIOHAAKCNKCBDCDBHIJFCMDHGDGMAKKIM
+            Relative = New ABIJFCFGAGCNIKNPOABFLFKOECBKIHKJHMPH
+            For Each c As Squid.Control In {CType(txtScale, Squid.Control), cmdZoomIn, cmdZoomOut, cmdPhoto, cmdRotate, cmdFOV, cmdLab, cmdTrail, _Expand, ColorMode, Relative}
+                Controls.Add(c)
+            Next
+            Size = New Squid.Point(160, 160)
+            Position = New Squid.Point(700, 0)
+            FCCCOKJJPAIPAPAGNGNBMOKPADCGKHNIGMME()
+            LHKMGJJNLICDLDBLKPDCECAONIELAEBDFCII()
+            ' The toggles' side parts take the room their layout leaves beside the main part.
+            For Each t In {cmdPhoto, cmdRotate}
+                t._Sub.Size = New Squid.Point(t.Size.x - t._Main.Size.x, t.Size.y)
+            Next
+        End Sub
+
+        Protected Overrides Sub OnUpdate()
+            MyBase.OnUpdate()
+            LMLLJFFHEPIBGAFPHKDPPDDNBCEIPEHHFPKK()
+        End Sub
+    End Class
+
+    Partial Public Class AHANGJAKKCKOFLOIOPLGEIEGAGBMDPNPPDFC
+        Public Sub New()
+            cmdSun = New GLOPAFJECAFBGCEOEMBLJBDAMMJDNNAKHPOK : cmdEdit = New GLOPAFJECAFBGCEOEMBLJBDAMMJDNNAKHPOK : cmdChart = New GLOPAFJECAFBGCEOEMBLJBDAMMJDNNAKHPOK
+            Dim x = 0
+            For Each b In {cmdSun, cmdEdit, cmdChart}
+                b.Size = New Squid.Point(40, 40) : b.Position = New Squid.Point(x, 0)
+                Controls.Add(b)
+                x += 45
+            Next
+            Size = New Squid.Point(x, 40)
+            Position = New Squid.Point(290, 0)
+            CreateQuickBar()
+        End Sub
+
+        Protected Overrides Sub OnUpdate()
+            MyBase.OnUpdate()
+            UpdateQuickBar()
+        End Sub
+    End Class
+
+    Partial Public Class PCGGAPJPHFAPHBGGKLGELJFDHIDFIJNCKNPH
+        Public Sub New()
+            cmdFullScreen = New GLOPAFJECAFBGCEOEMBLJBDAMMJDNNAKHPOK
+            cmdRestart = New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI : cmdOpen = New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+            cmdSave = New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI : cmdUI = New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+            ILKDPOHHMCFEPMCLDOIKMJNFLADLNEGPOPLN = New GLNFNBPPMCMPCBBAPBMOPMHPALAGHAPPFKAI
+            Dim x = 0
+            For Each b As Squid.Control In {CType(cmdFullScreen, Squid.Control), cmdRestart, cmdOpen, cmdSave, cmdUI}
+                b.Size = New Squid.Point(40, 40) : b.Position = New Squid.Point(x, 0)
+                Controls.Add(b)
+                x += 45
+            Next
+            Size = New Squid.Point(x, 40)
+            Position = New Squid.Point(440, 0)
+            AddHandler cmdFullScreen.OnMouseEnter, AddressOf cmdFullScreen_MouseEnter
+            AddHandler OnMouseLeave, AddressOf ControlPanel_MouseMove
+            FCCCOKJJPAIPAPAGNGNBMOKPADCGKHNIGMME()
+        End Sub
+
+        Protected Overrides Sub OnUpdate()
+            MyBase.OnUpdate()
+            LMLLJFFHEPIBGAFPHKDPPDDNBCEIPEHHFPKK()
+        End Sub
+    End Class
+
+    Partial Public Class GBAMDCLIBCIOJPFLPCKKNELCGIHMHBFGHEFJ
+        Public Sub New()
+            cmdMove = New GLOPAFJECAFBGCEOEMBLJBDAMMJDNNAKHPOK With {.Size = New Squid.Point(30, 30)}
+            cmdRotate = New GLOPAFJECAFBGCEOEMBLJBDAMMJDNNAKHPOK With {.Size = New Squid.Point(30, 30), .Position = New Squid.Point(35, 0)}
+            Controls.Add(cmdMove)
+            Controls.Add(cmdRotate)
+            Size = New Squid.Point(65, 30)
+            Visible = False
+            BaseCreate()
+        End Sub
+
+        Protected Overrides Sub OnUpdate()
+            MyBase.OnUpdate()
+            GizmoUpdate()
+        End Sub
+    End Class
+End Namespace

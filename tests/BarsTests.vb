@@ -1,0 +1,116 @@
+Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
+Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
+
+' Issue 15: the desktop's bars and pop-up toggles, and the number box's drag, on the interface the start shows
+' (ViewJobs7Tests.StartInterface), driven by the pointer the input step reads.
+<Collection("Program globals")>
+Public Class BarsTests
+    Implements IDisposable
+    Private ReadOnly Root As FHAOGDHKPMIEHBNLDNKDNELFEJOKELMILPEN
+
+    Public Sub New()
+        ViewJobs7Tests.StartInterface()
+        Root = G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.UIClsInstance
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Squid.GUI.Renderer = Nothing
+    End Sub
+
+    ' Job 5: pressing in the placement panel's velocity box and dragging the pointer up raises the box's value step,
+    ' upward (the panel's own handler picks the box by a name the stand-in lookup gives it differently, so the step
+    ' is read where the box hands it on).
+    <Fact> Public Sub DraggingUpInANumberBoxStepsItsValueUp()
+        Dim panel = Root.GNIHCJNGHLDKCKKOAFIOKKDMIPAKFNGFFIPB.FCIPPKHMMMEJMEJOLEACEEGBPNDAAEGNHDEI()
+        panel.FCCCOKJJPAIPAPAGNGNBMOKPADCGKHNIGMME()
+        ViewJobs7Tests.Click(Root.KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM.cmdNew)
+        ViewJobs7Tests.Frame(900, 900)
+        Dim box = panel.Velocity.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM, steps As New List(Of Double)
+        AddHandler panel.Velocity.IMCANCNJNKHDDAMGGKIGMAKACPLEBJIMJGPE, Sub(sender, amount, isAdd) steps.Add(amount)
+        Dim x = box.Location.x + 2, y = box.Location.y + 2
+        ViewJobs7Tests.Frame(x, y) : ViewJobs7Tests.Frame(x, y, True)
+        Assert.Empty(steps)
+        ' The input update's reading of the drag: the left button held since the press, the pointer 40 px higher.
+        Dim mouse = G.DDCIBICOAKGGABNJMCMJGPJDHJHIIPIMLFNK.ABKIBLPCLBFHMDMLNDAMHFJGKLNCGMIPHHMC
+        mouse.IPJLENIGOJEKPFJDBMNKCGKPCJNPPNNCOHBL(1).CCJMHHGDLFGGPHPMBIINMOIODNDFJIAFOFGJ = True
+        mouse.IPJLENIGOJEKPFJDBMNKCGKPCJNPPNNCOHBL(1).NMOIBIAFOAJJILIEHNJFBCAMMFDNOODIBHLN = New MTV3D65.TV_3DVECTOR(x, y, 0)
+        mouse.HDHLLGEMDMDKPOHBAHACMCMDEEJNPGPMKGLM = New MTV3D65.TV_3DVECTOR(x, y - 40, 0)
+        ViewJobs7Tests.Frame(x, y - 40, True)
+        mouse.IPJLENIGOJEKPFJDBMNKCGKPCJNPPNNCOHBL(1).CCJMHHGDLFGGPHPMBIINMOIODNDFJIAFOFGJ = False
+        Assert.True(steps.Count > 0 AndAlso steps(0) > 0)
+    End Sub
+
+    Private Function Bar(Of T As Squid.Control)() As T
+        Return Root.Controls.OfType(Of T)().Single()
+    End Function
+
+    Private Function Opened(Of T As Squid.Control)() As Boolean
+        Return Root.Controls.OfType(Of T)().Any()
+    End Function
+
+    ' A click in the middle of a control (the camera bar's rows overlap by a few pixels at their edges).
+    Private Shared Sub ClickMiddle(c As Squid.Control)
+        Dim x = c.Location.x + c.Size.x \ 2, y = c.Location.y + c.Size.y \ 2
+        ViewJobs7Tests.Frame(x, y) : ViewJobs7Tests.Frame(x, y, True) : ViewJobs7Tests.Frame(x, y)
+    End Sub
+
+    ' Job 1: the camera bar's pop-up toggles open their own pop-ups: the photo toggle's side part the screenshot
+    ' pop-up, the rotate toggle's the orbit pop-up, the field-of-view toggle the field-of-view pop-up.
+    <Fact> Public Sub CameraBarTogglesOpenTheirOwnPopups()
+        Dim cam = Bar(Of IFPJBDKFPLCMNMIBFJMOKBOKFPEHONIDNBNB)()
+        ViewJobs7Tests.Click(cam.cmdPhoto._Sub)
+        Assert.True(Opened(Of EPAPOPMBKHEBBJEAFNHJLLPJMIOMNHLDDABP)())
+        ViewJobs7Tests.Click(cam.cmdRotate._Sub)
+        Assert.True(Opened(Of HGDJLNIEKPMOCLDFMPDANPOCKKHCNONIGNGF)())
+        ViewJobs7Tests.Click(cam.cmdFOV._Main)
+        Assert.True(Opened(Of KPLPEIILHHJLFEBMBNBIFIEEPEEIIAFPPHMP)())
+    End Sub
+
+    ' Job 2, camera bar: it shows on the desktop, and its photo button asks the render loop for a screenshot.
+    <Fact> Public Sub CameraBarPhotoButtonAsksForAScreenshot()
+        Dim cam = Bar(Of IFPJBDKFPLCMNMIBFJMOKBOKFPEHONIDNBNB)()
+        Assert.True(cam.Visible)
+        G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.HPIGCDDDBEBLLJJCBAIJKNKFGDEDGOPFPDKK = False
+        ClickMiddle(cam.cmdPhoto._Main)
+        Assert.True(G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.HPIGCDDDBEBLLJJCBAIJKNKFGDEDGOPFPDKK)
+    End Sub
+
+    ' Job 2, quick bar: its chart button turns focus mode on.
+    <Fact> Public Sub QuickBarChartButtonTurnsOnFocusMode()
+        Dim quick = Bar(Of AHANGJAKKCKOFLOIOPLGEIEGAGBMDPNPPDFC)()
+        Assert.False(G.LFIMOIPHPNIPKEJCDPLJLPJHJNOFMEIDFDAF.DKCLAFKAJDPHFHIKAEEAEMINHBDPLMEJDIBJ())
+        ViewJobs7Tests.Click(quick.cmdChart)
+        Assert.True(G.LFIMOIPHPNIPKEJCDPLJLPJHJNOFMEIDFDAF.DKCLAFKAJDPHFHIKAEEAEMINHBDPLMEJDIBJ())
+    End Sub
+
+    ' Job 2, button bar: its buttons fade in once the pointer reaches its first button, and its interface button
+    ' hides the interface.
+    <Fact> Public Sub ButtonBarFadesInAndItsInterfaceButtonHidesTheInterface()
+        Dim buttons = Bar(Of PCGGAPJPHFAPHBGGKLGELJFDHIDFIJNCKNPH)()
+        ViewJobs7Tests.Frame(900, 900)
+        Assert.Equal(0F, buttons.cmdUI.Opacity)
+        ViewJobs7Tests.Frame(buttons.cmdFullScreen.Location.x + 2, buttons.cmdFullScreen.Location.y + 2)
+        Threading.Thread.Sleep(50)
+        ViewJobs7Tests.Frame(buttons.cmdFullScreen.Location.x + 2, buttons.cmdFullScreen.Location.y + 2)
+        Assert.True(buttons.cmdUI.Opacity > 0F)
+        ViewJobs7Tests.Click(buttons.cmdUI)
+        Assert.True(G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.KAIBFLHPGLFLOCJOHIHDFHOHFGDEJLKNJLDI())
+    End Sub
+
+    ' Job 2, gizmo: with a body selected in view and the move tool on (as the add-body window's entry sets it), the
+    ' gizmo shows under the body, and its rotate button switches to the rotate tool.
+    <Fact> Public Sub GizmoShowsUnderTheSelectedBodyAndSwitchesTool()
+        Dim gizmo = Bar(Of GBAMDCLIBCIOJPFLPCKKNELCGIHMHBFGHEFJ)()
+        Dim ui = G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK
+        G.ANDFDBIGBELBJGNFAIFBJKCOIGKAKBIHLHCI.LPDLMBMPMKJIIBDDBHDLDCCCFECFNFGEJLAP.SetPosition(0, 0, -100) ' looking at the body
+        Dim body = TestWorld.AddBody(1, 1, New MTV3D65.TV_3DVECTOR(0, 0, 0))
+        ui.PCBADGKMGDMAGAIOFPBBBFDOGCGPIFLKKDBF.AFKADEHOMOCBLAKLMNNJLILLCPGPNPDLKGKM(Array.IndexOf(G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO, body))
+        ViewJobs7Tests.Frame(900, 900)
+        Assert.False(gizmo.Visible)
+        ui.HGIFAIAHFKNHEOCMJKPEGHIOGDIKBDGEPFPP(HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD.AJNBEDJEFIIJCAPEPEINCKBBPOLIBKFODIGA.Move)
+        For i = 1 To 3 : ViewJobs7Tests.Frame(900, 900) : Threading.Thread.Sleep(30) : Next
+        Assert.True(gizmo.Visible)
+        ViewJobs7Tests.Click(gizmo.cmdRotate)
+        Assert.Equal(HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD.AJNBEDJEFIIJCAPEPEINCKBBPOLIBKFODIGA.Rotate, ui.EMNGODHEBLEMOMAALMIMILHKMPGCMLMLCNFM())
+    End Sub
+End Class
