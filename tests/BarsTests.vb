@@ -75,12 +75,13 @@ Public Class BarsTests
         Assert.True(G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.HPIGCDDDBEBLLJJCBAIJKNKFGDEDGOPFPDKK)
     End Sub
 
-    ' Job 2, quick bar: its chart button turns focus mode on.
+    ' Job 2, quick bar: its chart button turns focus mode on, and the camera's frame in focus mode runs.
     <Fact> Public Sub QuickBarChartButtonTurnsOnFocusMode()
         Dim quick = Bar(Of AHANGJAKKCKOFLOIOPLGEIEGAGBMDPNPPDFC)()
         Assert.False(G.LFIMOIPHPNIPKEJCDPLJLPJHJNOFMEIDFDAF.DKCLAFKAJDPHFHIKAEEAEMINHBDPLMEJDIBJ())
         ViewJobs7Tests.Click(quick.cmdChart)
         Assert.True(G.LFIMOIPHPNIPKEJCDPLJLPJHJNOFMEIDFDAF.DKCLAFKAJDPHFHIKAEEAEMINHBDPLMEJDIBJ())
+        G.LFIMOIPHPNIPKEJCDPLJLPJHJNOFMEIDFDAF.HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL() ' the camera's next frame places its target area
     End Sub
 
     ' Job 2, button bar: its buttons fade in once the pointer reaches its first button, and its interface button
