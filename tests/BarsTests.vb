@@ -17,9 +17,9 @@ Public Class BarsTests
         Squid.GUI.Renderer = Nothing
     End Sub
 
-    ' Job 5: pressing in the placement panel's velocity box and dragging the pointer up raises the box's value step,
-    ' upward (the panel's own handler picks the box by a name the stand-in lookup gives it differently, so the step
-    ' is read where the box hands it on).
+    ' Job 5: pressing in the placement panel's velocity box (in the add-body window the tool bar opens) and dragging the
+    ' pointer up raises the box's value step, upward (the panel's own handler picks the box by a name the stand-in
+    ' lookup gives it differently, so the step is read where the box hands it on).
     <Fact> Public Sub DraggingUpInANumberBoxStepsItsValueUp()
         Dim panel = Root.GNIHCJNGHLDKCKKOAFIOKKDMIPAKFNGFFIPB.FCIPPKHMMMEJMEJOLEACEEGBPNDAAEGNHDEI()
         panel.FCCCOKJJPAIPAPAGNGNBMOKPADCGKHNIGMME()

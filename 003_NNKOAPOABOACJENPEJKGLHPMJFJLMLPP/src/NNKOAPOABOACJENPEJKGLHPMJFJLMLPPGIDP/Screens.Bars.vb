@@ -3,7 +3,8 @@
 ' photo, rotate and field-of-view toggles, colour mode, relative-to-body field, scale), the quick bar (AHANGJ…),
 ' the fading button bar (PCGGAP…: it fades in when the pointer reaches its first button and out when it leaves
 ' the bar) and the move/rotate gizmo (GBAMDC…: hidden until the move or rotate tool has a body to show under).
-' Each pop-up toggle gets the key its pop-up's case compares (PKIPCE…, UIAlerts.vb).
+' Each pop-up toggle gets the key its pop-up's case compares (PKIPCE…, UIAlerts.vb). The screenshot and orbit
+' pop-ups (EPAPOP…, HGDJLN…) make their controls in a column and their texts.
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     Partial Public Class IFPJBDKFPLCMNMIBFJMOKBOKFPEHONIDNBNB
         Public Sub New()
@@ -94,6 +95,27 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         Protected Overrides Sub OnUpdate()
             MyBase.OnUpdate()
             GizmoUpdate()
+        End Sub
+    End Class
+
+    Partial Public Class EPAPOPMBKHEBBJEAFNHJLLPJMIOMNHLDDABP
+        Public Sub New()
+            cmdSS = New DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL : cmdSSwithUI = New DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL
+            cmdHHSS = New DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL : cmdLayerSS = New DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL
+            chkMovie = New IGMOBLMPOBAIAOPGECMPPDGPPEGCONOJPNMO : txtFrame = New AMPKMLPGGAGIIPLDNCMHDBNKNGNHDNONLLPL
+            cmdOpenFolder = New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI : cmdOpenLastScreenshot = New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+            cmdOpenMovieFolder = New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+            Panels.Stack(Me, 150, cmdSS, cmdSSwithUI, cmdHHSS, cmdLayerSS, chkMovie, txtFrame, cmdOpenFolder, cmdOpenLastScreenshot, cmdOpenMovieFolder)
+            LPFJFEDCKDHIMNFONECANNIELFGKDNMFGCJO()
+        End Sub
+    End Class
+
+    Partial Public Class HGDJLNIEKPMOCLDFMPDANPOCKKHCNONIGNGF
+        Public Sub New()
+            chkOrbit = New IGMOBLMPOBAIAOPGECMPPDGPPEGCONOJPNMO
+            txtH = New AMPKMLPGGAGIIPLDNCMHDBNKNGNHDNONLLPL : txtV = New AMPKMLPGGAGIIPLDNCMHDBNKNGNHDNONLLPL
+            Panels.Stack(Me, 150, chkOrbit, txtH, txtV)
+            LPFJFEDCKDHIMNFONECANNIELFGKDNMFGCJO()
         End Sub
     End Class
 End Namespace
