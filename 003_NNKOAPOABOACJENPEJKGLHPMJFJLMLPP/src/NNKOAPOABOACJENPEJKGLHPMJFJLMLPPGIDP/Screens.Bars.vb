@@ -39,13 +39,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     Partial Public Class AHANGJAKKCKOFLOIOPLGEIEGAGBMDPNPPDFC
         Public Sub New()
             cmdSun = New GLOPAFJECAFBGCEOEMBLJBDAMMJDNNAKHPOK : cmdEdit = New GLOPAFJECAFBGCEOEMBLJBDAMMJDNNAKHPOK : cmdChart = New GLOPAFJECAFBGCEOEMBLJBDAMMJDNNAKHPOK
-            Dim x = 0
-            For Each b In {cmdSun, cmdEdit, cmdChart}
-                b.Size = New Squid.Point(40, 40) : b.Position = New Squid.Point(x, 0)
-                Controls.Add(b)
-                x += 45
-            Next
-            Size = New Squid.Point(x, 40)
+            Panels.Row(Me, cmdSun, cmdEdit, cmdChart)
             Position = New Squid.Point(290, 0)
             CreateQuickBar()
         End Sub
@@ -62,13 +56,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             cmdRestart = New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI : cmdOpen = New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
             cmdSave = New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI : cmdUI = New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
             ILKDPOHHMCFEPMCLDOIKMJNFLADLNEGPOPLN = New GLNFNBPPMCMPCBBAPBMOPMHPALAGHAPPFKAI
-            Dim x = 0
-            For Each b As Squid.Control In {CType(cmdFullScreen, Squid.Control), cmdRestart, cmdOpen, cmdSave, cmdUI}
-                b.Size = New Squid.Point(40, 40) : b.Position = New Squid.Point(x, 0)
-                Controls.Add(b)
-                x += 45
-            Next
-            Size = New Squid.Point(x, 40)
+            Panels.Row(Me, cmdFullScreen, cmdRestart, cmdOpen, cmdSave, cmdUI)
             Position = New Squid.Point(440, 0)
             AddHandler cmdFullScreen.OnMouseEnter, AddressOf cmdFullScreen_MouseEnter
             AddHandler OnMouseLeave, AddressOf ControlPanel_MouseMove

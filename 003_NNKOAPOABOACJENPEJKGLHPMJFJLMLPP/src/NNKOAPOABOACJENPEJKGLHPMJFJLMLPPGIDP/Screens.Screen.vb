@@ -74,6 +74,15 @@ Namespace Panels
             Stack(owner, items)
             owner.Size = New Squid.Point(width, items.Length * 25)
         End Sub
+        ' Buttons in a row, 40 square and 45 apart, the owner as long as the row.
+        Public Sub Row(ByVal owner As Squid.Control, ByVal ParamArray items() As Squid.Control)
+            For i = 0 To items.Length - 1
+                items(i).Size = New Squid.Point(40, 40)
+                items(i).Position = New Squid.Point(i * 45, 0)
+                owner.Controls.Add(items(i))
+            Next
+            owner.Size = New Squid.Point(items.Length * 45, 40)
+        End Sub
     End Module
 
     Public NotInheritable Class ViewCommands

@@ -7,14 +7,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             cmdNormal = New GLOPAFJECAFBGCEOEMBLJBDAMMJDNNAKHPOK : cmdMultiSelect = New GLOPAFJECAFBGCEOEMBLJBDAMMJDNNAKHPOK
             cmdHand = New GLOPAFJECAFBGCEOEMBLJBDAMMJDNNAKHPOK : cmdFind = New GLOPAFJECAFBGCEOEMBLJBDAMMJDNNAKHPOK
             cmdNew = New GLOPAFJECAFBGCEOEMBLJBDAMMJDNNAKHPOK : cmdAction = New GLOPAFJECAFBGCEOEMBLJBDAMMJDNNAKHPOK
-            Dim x = 0
-            For Each b In {cmdNormal, cmdMultiSelect, cmdHand, cmdFind, cmdNew, cmdAction}
-                b.Size = New Squid.Point(40, 40)
-                b.Position = New Squid.Point(x, 0)
-                Controls.Add(b)
-                x += 45
-            Next
-            Size = New Squid.Point(x, 40)
+            Panels.Row(Me, cmdNormal, cmdMultiSelect, cmdHand, cmdFind, cmdNew, cmdAction)
         End Sub
 
         Public Function JKPFCIKCJLJBPNNNBAMBOIDLKGFMHCBKBBGN() As Squid.Control
