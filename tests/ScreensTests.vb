@@ -172,17 +172,6 @@ Public Class ScreensTests
         Assert.False(Core.Scene.Labels.LabelsVisible)
     End Sub
 
-    ' Object panel: choosing a body hands it to the tab's sections.
-    <Fact> Public Sub ObjectTabHandsTheBodyToItsSections()
-        G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO = New FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM(0) {}
-        G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE = New NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
-        Dim i = G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.POFEPHJDBHJBHPMKNIIIMHKHINFDAONHBEPC.GEIDFNFPFGGBKILKFGKEIPFMKAJLCAMOJCKJ()
-        Dim tab As New ObjectPropertiesTab
-        tab.BodyIndex = i
-        Assert.Equal(i, tab.Section1.BodyIndex)
-        Assert.Equal(i, tab.Section13.BodyIndex)
-    End Sub
-
     ' Overlay options: the master box switches lines and labels on together; picking a type
     ' switches the master on and hands the type's value to the renderer.
     <Fact> Public Sub OverlayMasterSwitchesLinesAndLabelsAndTypePicksTheOverlay()

@@ -145,8 +145,8 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             If UIClsInstance IsNot Nothing Then UIClsInstance.Visible = Not hidden
         End Sub
 
-        ' Screen extent left to the views: its right edge, the panel margin on the left, the width
-        ' between them.
+        ' Screen extent left to the views: its right edge, the panel margin on the left, and the width
+        ' of the properties panel on the right (300, as its layout takes it).
         Public Function NBCFAKOILCIPDEBPDCFCJEAKGDFOOIJEJAHP() As Integer
             Return CInt(ScreenWidth)
         End Function
@@ -160,7 +160,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         End Function
 
         Public Function EPCPPJFIGFPFKDELBIENINENJHCEMEEPGHGJ() As Integer
-            Return CInt(ScreenWidth) - PanelOffset
+            Return 300
         End Function
 
         ' The zone a drop at (x, y) with this many files goes to.
@@ -309,6 +309,8 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         Public NIMBHGFDMKBLEKHIABEPELIHKLGHBEKKCNLC As New TargetRowWindow, EJAFHCIIMGIKDFNILLLJNFAODLOIGCCAMBIK As New TargetHintWindow, ONKFMHAFOGMJFJGJKNKNBAFECNMPOHJGGHHI As New SingleButtonWindow, ANIONCNGAPMCMBLBGFCIONDHKMHMGMFKPAPI As New SingleButtonWindow
         Public KPDGOIBDDEJAKIJEAMOELGKBCJLDCJKBBPKN As New ScrollListWindow
         Public CBIMPFJLGCJJNOJKIDLBLKPELGAEEGKGAJNB, DOCBGINNNCJFMALBFNFNEENCADHCJBEHAHNJ As New FCGKDFPCBELMDHKFEIPHIIHLLHFEMCIGMACN
+        ' The selected body's properties tab (shown while a body is selected).
+        Public PropertiesTab As New ObjectPropertiesTab
         Private ReadOnly status As New Squid.Label
         Private ReadOnly warning As New Squid.Label
 
@@ -321,7 +323,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             GNIHCJNGHLDKCKKOAFIOKKDMIPAKFNGFFIPB = PEKCPCMOEPNHAIHKPKDFAGFAKMCMDFGKNJHE.POMMIHJOMLDNIFNNPLMEDKEHBEAPFMEDLGEM
             ' Each page view's mode flag names the panel its load calls go to (and picks its own texture names).
             NAIAEPKANFBGILDEPPEDLNDLGPAKKBFLJENL.Browser.MCNJHIONBEGAJADAFLDKGDPHMIHIDDCAKEFN = True : AEIFACIAEIOJDKNJFJAEBBFDNFPEFHGMBEPK.Browser.DJGNDIHFFPDMLEAEDNKOAALAFHCCENOCGFHF = True
-            For Each c As Squid.Control In {CType(NAIAEPKANFBGILDEPPEDLNDLGPAKKBFLJENL, Squid.Control), PEKCPCMOEPNHAIHKPKDFAGFAKMCMDFGKNJHE, FGFAIEJIJELPDBNABKMKNEHDHAMKIIAGLMPO, NIMBHGFDMKBLEKHIABEPELIHKLGHBEKKCNLC, KPDGOIBDDEJAKIJEAMOELGKBCJLDCJKBBPKN, KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM, ONKFMHAFOGMJFJGJKNKNBAFECNMPOHJGGHHI, EJAFHCIIMGIKDFNILLLJNFAODLOIGCCAMBIK, ANIONCNGAPMCMBLBGFCIONDHKMHMGMFKPAPI, CBIMPFJLGCJJNOJKIDLBLKPELGAEEGKGAJNB, DOCBGINNNCJFMALBFNFNEENCADHCJBEHAHNJ, status, warning}
+            For Each c As Squid.Control In {CType(NAIAEPKANFBGILDEPPEDLNDLGPAKKBFLJENL, Squid.Control), PEKCPCMOEPNHAIHKPKDFAGFAKMCMDFGKNJHE, FGFAIEJIJELPDBNABKMKNEHDHAMKIIAGLMPO, NIMBHGFDMKBLEKHIABEPELIHKLGHBEKKCNLC, KPDGOIBDDEJAKIJEAMOELGKBCJLDCJKBBPKN, KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM, ONKFMHAFOGMJFJGJKNKNBAFECNMPOHJGGHHI, EJAFHCIIMGIKDFNILLLJNFAODLOIGCCAMBIK, ANIONCNGAPMCMBLBGFCIONDHKMHMGMFKPAPI, CBIMPFJLGCJJNOJKIDLBLKPELGAEEGKGAJNB, DOCBGINNNCJFMALBFNFNEENCADHCJBEHAHNJ, PropertiesTab, status, warning}
                 Controls.Add(c)
             Next
             ' The side window (with the add-body window) sits under the tool bar, clear of it.
@@ -358,6 +360,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             status.Position = New Squid.Point(10, Size.y - 30)
             warning.Size = status.Size
             warning.Position = New Squid.Point(Size.x \ 2, Size.y - 30)
+            PropertiesTab.LayoutControls()
         End Sub
 
         ' Brings the open windows' values up to date (the tool bar with its own update, which marks the current tool, and
@@ -368,6 +371,8 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                     KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM.UpdateButtons()
                 ElseIf c Is PEKCPCMOEPNHAIHKPKDFAGFAKMCMDFGKNJHE Then
                     PEKCPCMOEPNHAIHKPKDFAGFAKMCMDFGKNJHE.LMLLJFFHEPIBGAFPHKDPPDDNBCEIPEHHFPKK()
+                ElseIf c Is PropertiesTab Then
+                    PropertiesTab.StepWithSelection()
                 ElseIf TypeOf c Is FCGKDFPCBELMDHKFEIPHIIHLLHFEMCIGMACN Then
                     CType(c, FCGKDFPCBELMDHKFEIPHIIHLLHFEMCIGMACN).BaseUpdate()
                 End If

@@ -27,25 +27,53 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             For Each c As Squid.Control In {tabList, SummaryPanel, InnerFrame, MessageLabel, Close, txtName}
                 Controls.Add(c)
             Next
+            ' The tab list's four pages, under the names ShowPage compares (and the language step looks up); a click
+            ' on one shows its page.
+            For Each page In {168236, 168266, 168352, 168430}
+                Dim name = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(page)
+                tabList.AddTabSegment(name, name)
+                AddHandler tabList.EFNPECDHCAFGOKGCHIAEFECFHGCPNGDFMEGC(name).OnMouseClick, Sub(c) ShowPage(c.Name)
+            Next
             For Each s As Squid.Control In {SummaryPanel, Section1, Section2, Section3, Section4, Section5, Section6, Section7, Section8, Section9, Section10, Section11, Section12, Section13, Section14, Section15, Section16, Section17, Section18, Section19}
                 MakeParts(s)
             Next
+            Visible = False
+        End Sub
+
+        ' The interface root's step: on the first, the tab's texts, default page and layout; the selected body is handed to
+        ' the tab when the selection changes, then the tab steps.
+        Private handedBody As Integer = -99, textsSet As Boolean
+        Public Sub StepWithSelection()
+            If Not textsSet Then textsSet = True : ApplyLanguage() : Setup() : LayoutControls()
+            Dim selected = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.PCBADGKMGDMAGAIOFPBBBFDOGCGPIFLKKDBF.IDJPLBGEDOIFJEMFAKDHDPACFCEIACLPDJBB()
+            ' A body still being placed by the add-body window is handed once placed (showing a page ends the placing).
+            If selected <> handedBody AndAlso Not DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.ABJFAGDIAGNAPPHBHOPLEEDFBLGIJPMAODNK.GNIHCJNGHLDKCKKOAFIOKKDMIPAKFNGFFIPB.ALNLMIMGIBBFACNMKCHENBHDJNNJNDFKCNBE Then
+                handedBody = selected : BodyIndex = selected
+            End If
+            UpdateTab()
         End Sub
 
         ' The sections' designer parts are missing: each control a section declares and has not made is made
-        ' here (with its constructor's defaults, or its field's name as the key), and stacked under the others.
+        ' here (with its constructor's defaults, or its field's name as the key), and stacked under the others, as is
+        ' one it has made and not placed.
         Private Shared Sub MakeParts(ByVal section As Squid.Control)
             Const Flags = Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.DeclaredOnly
             Dim y = 0
             Dim t = section.GetType()
             Do While GetType(BOPDHNKLHBKDFODMOLGPAHNJPLICANGOAPAI).IsAssignableFrom(t) OrElse t Is GetType(IGOIPAKAAKEDJIMJCCLOJKBNDKLKNBPOPMPD)
                 For Each f In t.GetFields(Flags)
-                    If Not GetType(Squid.Control).IsAssignableFrom(f.FieldType) OrElse f.FieldType.IsAbstract OrElse f.GetValue(section) IsNot Nothing Then Continue For
-                    Dim name = f.Name.TrimStart("_"c)
-                    Dim k = f.FieldType.GetConstructors().OrderBy(Function(x) x.GetParameters().Length).First()
-                    Dim c = CType(k.Invoke(k.GetParameters().Select(Function(a) If(a.IsOptional, a.DefaultValue, CObj(name))).ToArray()), Squid.Control)
-                    Dim p = t.GetProperty(name, Flags)
-                    If p IsNot Nothing AndAlso p.CanWrite Then p.SetValue(section, c) Else f.SetValue(section, c)
+                    If Not GetType(Squid.Control).IsAssignableFrom(f.FieldType) OrElse f.FieldType.IsAbstract Then Continue For
+                    Dim c = CType(f.GetValue(section), Squid.Control)
+                    If c Is Nothing Then
+                        Dim name = f.Name.TrimStart("_"c)
+                        Dim k = f.FieldType.GetConstructors().OrderBy(Function(x) x.GetParameters().Length).First()
+                        c = CType(k.Invoke(k.GetParameters().Select(Function(a) If(a.IsOptional, a.DefaultValue, CObj(name))).ToArray()), Squid.Control)
+                        ' A WithEvents field's property (its name without the one leading "_") attaches its handlers.
+                        Dim p = t.GetProperty(If(f.Name.StartsWith("_"), f.Name.Substring(1), f.Name), Flags)
+                        If p IsNot Nothing AndAlso p.CanWrite Then p.SetValue(section, c) Else f.SetValue(section, c)
+                    ElseIf c.Parent IsNot Nothing Then
+                        Continue For
+                    End If
                     c.Position = New Squid.Point(0, y)
                     y += c.Size.y + 5
                     section.Controls.Add(c)
