@@ -15,25 +15,6 @@ Public Class AuditHandlersTests
         G.JNOOBGMEOPJDFFMMJAKMOCPEMCKEGBNBAIPC = New IHJDHMFPJEEGADNNMJEKCIJLJDHOEJGAEAFB
     End Sub
 
-    ' The mass/radius/density section as the object-properties tab holds it (given the selected body under its
-    ' index name; nothing in the program makes that tab, so the section is put on the desktop here): a mass typed
-    ' in its box and ended with Return becomes the body's mass.
-    <Fact> Public Sub TypedMassEndedWithReturnSetsTheBodyMass()
-        ViewJobs7Tests.StartInterface()
-        Dim root = G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.UIClsInstance
-        Dim body = TestWorld.AddBody(1, 1, New ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(0, 0, 0))
-        Dim section As New PMPALGKIFJLIKJHBOEGJJNDFCAKOHNENEGJL
-        section.AFKADEHOMOCBLAKLMNNJLILLCPGPNPDLKGKM(Array.IndexOf(G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO, body))
-        root.Controls.Add(section)
-        Dim box = CType(CType(section.FNFJPHKEIMLLKLIHOPJJKMDCNFOHGCKPOLPP(), AMPKMLPGGAGIIPLDNCMHDBNKNGNHDNONLLPL).GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM, Squid.TextBox)
-        box.Focus()
-        box.Text = "5"
-        Squid.GUI.SetKeyboard({New Squid.KeyData With {.Scancode = Squid.Keys.RETURN, .Pressed = True}})
-        root.Update()
-        Squid.GUI.SetKeyboard({New Squid.KeyData With {.Scancode = Squid.Keys.RETURN, .Released = True}})
-        Assert.Equal(G.PLOOPLJPAILOLCHGCCBIKACFKFFCJFKKKAKI("5"), body.Mass)
-    End Sub
-
     ' The placement panel's velocity box in the add-body window, once the panel's setup has filled it (the window's
     ' text step runs that; nothing in the program runs the interface's text step yet): a click in the box opens its
     ' pop-up list of speeds, and a click on an entry puts that entry's value in the box.

@@ -29,4 +29,37 @@ Public Class PropertiesTabTests
         Assert.NotNull(tab.Section1.Parent)
         Assert.Equal(G.PLOOPLJPAILOLCHGCCBIKACFKFFCJFKKKAKI(CType(tab.Section1.Mass.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM, Squid.TextBox).Text), 3.0, 6)
     End Sub
+    ' A mass typed in the tab's mass box and ended with Return becomes the body's mass.
+    <Fact> Public Sub TypedMassReachesTheBody()
+        ViewJobs7Tests.StartInterface()
+        Dim body = TestWorld.AddBody(1, 1, New V(0, 0, 0))
+        Dim box = CType(Selected(body).Section1.Mass.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM, Squid.TextBox)
+        box.Focus()
+        box.Text = "5"
+        Squid.GUI.SetKeyboard({New Squid.KeyData With {.Scancode = Squid.Keys.RETURN, .Pressed = True}})
+        G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.UIClsInstance.Update()
+        Squid.GUI.SetKeyboard({New Squid.KeyData With {.Scancode = Squid.Keys.RETURN, .Released = True}})
+        Assert.Equal(G.PLOOPLJPAILOLCHGCCBIKACFKFFCJFKKKAKI("5"), body.Mass)
+    End Sub
+
+    ' With two bodies selected the tab shows the system section; a click on its rope button joins them.
+    <Fact> Public Sub RopeButtonJoinsTwoBodies()
+        ViewJobs7Tests.StartInterface()
+        Dim tab = Selected(TestWorld.AddBody(1, 1, New V(0, 0, 0)), TestWorld.AddBody(1, 1, New V(10, 0, 0)))
+        ViewJobs7Tests.Frame(900, 900)
+        G.GIFMKLCMDNOHGICGFGMKHFJCAAJGGCLKENFJ.PEEBBIINFPJGJLPDNDIEELEONKAPJNKMLMJJ = False
+        Dim rope = tab.Section3.Controls.OfType(Of PKIPCELODLBODPGEFMEBBDCBADNJJLMOBGKM)().Single()
+        ViewJobs7Tests.Click(rope.Controls(1))
+        Assert.True(G.GIFMKLCMDNOHGICGFGMKHFJCAAJGGCLKENFJ.PEEBBIINFPJGJLPDNDIEELEONKAPJNKMLMJJ)
+    End Sub
+
+    ' On the tab's second page the axis toggle, clicked, gives the body its axis layer.
+    <Fact> Public Sub LayerToggleAddsItsLayer()
+        ViewJobs7Tests.StartInterface()
+        Dim body = TestWorld.AddBody(1, 1, New V(0, 0, 0))
+        Dim tab = Selected(body)
+        ViewJobs7Tests.Click(tab.tabList.EFNPECDHCAFGOKGCHIAEFECFHGCPNGDFMEGC(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(168266)))
+        ViewJobs7Tests.Click(tab.Section13.chkAxis)
+        Assert.True(body.JIJJEDGDJDFIPIHKDOOIGEKIOIEEPMKOCMMN.KOGOLJMLPBKCCNFNHCGFELODLILFOLAKOEAO(DCEANKILNBIKHMEHFPCFCJDMNJPCNMHPOGAA.LHLHLLJEDPBOHHPPFIFJAMFHEPEMMEONCNPB.Axis))
+    End Sub
 End Class

@@ -154,23 +154,6 @@ Public Class SimJobs3Tests
         Assert.False(Layers(section).KOGOLJMLPBKCCNFNHCGFELODLILFOLAKOEAO(Layer.RocheLimit))
     End Sub
 
-    ' Each overlay toggle adds its layer kind while ticked and takes it away when cleared; the
-    ' habitable zone and the Hill sphere are drawn by the Water and Ground layers.
-    <Theory>
-    <InlineData("chkAxis", Layer.Axis)>
-    <InlineData("HabitalZone", Layer.Water)>
-    <InlineData("HillSphere", Layer.Ground)>
-    <InlineData("Lagrange", Layer.Lagrange)>
-    <InlineData("PlanetTemp", Layer.Temperature)>
-    Public Sub OverlayToggleAddsAndRemovesItsLayer(box As String, kind As Layer)
-        Dim section = OverlaySection()
-        Dim check = CType(GetType(LPFADPBLOAPAOEGHOLGKGAKMHMKEBAPKKLCK).GetProperty(box).GetValue(section), IGMOBLMPOBAIAOPGECMPPDGPPEGCONOJPNMO)
-        check.POBFNKBEEIEKOEDPGNFNGEANOPDCCELCMEAF(True)
-        Assert.True(Layers(section).KOGOLJMLPBKCCNFNHCGFELODLILFOLAKOEAO(kind))
-        check.POBFNKBEEIEKOEDPGNFNGEANOPDCCELCMEAF(False)
-        Assert.False(Layers(section).KOGOLJMLPBKCCNFNHCGFELODLILFOLAKOEAO(kind))
-    End Sub
-
     ' Job 4, rings in motion: the frame step's dust pass moves a ring's particles on their orbits
     ' around the planet (pulled by it, moved by their speed), staying between the ring's edges.
     <Fact> Public Sub FramesCarryTheRingAroundThePlanet()

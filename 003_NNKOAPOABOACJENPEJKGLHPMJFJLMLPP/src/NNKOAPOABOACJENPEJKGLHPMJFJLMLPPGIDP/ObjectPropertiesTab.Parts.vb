@@ -27,8 +27,9 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             For Each c As Squid.Control In {tabList, SummaryPanel, InnerFrame, MessageLabel, Close, txtName}
                 Controls.Add(c)
             Next
-            ' The tab list's four pages, under the names ShowPage compares (and the language step looks up); a click
-            ' on one shows its page.
+            ' The tab list, above the box (LayoutControls puts the box at 10, 70), and its four pages, under the names
+            ' ShowPage compares (and the language step looks up); a click on one shows its page.
+            tabList.Position = New Squid.Point(10, 10) : tabList.Size = New Squid.Point(280, 55)
             For Each page In {168236, 168266, 168352, 168430}
                 Dim name = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(page)
                 tabList.AddTabSegment(name, name)
@@ -80,6 +81,8 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                 Next
                 t = t.BaseType
             Loop
+            ' The section is as tall as its stacked parts (and as wide as the tab's box), so they take clicks.
+            If y > section.Size.y Then section.Size = New Squid.Point(Math.Max(section.Size.x, 280), y)
         End Sub
     End Class
 
