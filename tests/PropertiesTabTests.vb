@@ -62,4 +62,21 @@ Public Class PropertiesTabTests
         ViewJobs7Tests.Click(tab.Section13.chkAxis)
         Assert.True(body.JIJJEDGDJDFIPIHKDOOIGEKIOIEEPMKOCMMN.KOGOLJMLPBKCCNFNHCGFELODLILFOLAKOEAO(DCEANKILNBIKHMEHFPCFCJDMNJPCNMHPOGAA.LHLHLLJEDPBOHHPPFIFJAMFHEPEMMEONCNPB.Axis))
     End Sub
+    ' A semi-major axis typed in the orbit section and ended with Return puts the body on an orbit of that axis
+    ' around its parent (as the simulation reads the body's orbit back).
+    <Fact> Public Sub TypedOrbitAxisPlacesTheBody()
+        ViewJobs7Tests.StartInterface()
+        Dim sun = TestWorld.AddBody(1000, 1, New V(0, 0, 0))
+        Dim body = TestWorld.AddBody(1, 0.1, New V(5, 0, 0), New V(0, 0, 14))
+        body.MEMHIBBJPBHDFPDFEDLFDMGIEPFEAKIBHDAP = Array.IndexOf(G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO, sun)
+        Dim box = CType(Selected(body).Section4.oeAxis.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM, Squid.TextBox)
+        ViewJobs7Tests.Frame(900, 900)
+        box.Focus()
+        box.Text = "8"
+        Squid.GUI.SetKeyboard({New Squid.KeyData With {.Scancode = Squid.Keys.RETURN, .Pressed = True}})
+        G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.UIClsInstance.Update()
+        Squid.GUI.SetKeyboard({New Squid.KeyData With {.Scancode = Squid.Keys.RETURN, .Released = True}})
+        Dim orbit = G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.CDNCGHMJMACELFBLHBHFAKCDMMKAMOCOLJAJ(Array.IndexOf(G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO, body), body.MEMHIBBJPBHDFPDFEDLFDMGIEPFEAKIBHDAP)
+        Assert.Equal(G.CLCCKLILGLGJECHONBBIEHIIAOCJHPDBJLAB("8", 0), orbit.PKOCAMMEPIKMKEBKOOPGNBCDMFPCHBKPMKOA, 3)
+    End Sub
 End Class
