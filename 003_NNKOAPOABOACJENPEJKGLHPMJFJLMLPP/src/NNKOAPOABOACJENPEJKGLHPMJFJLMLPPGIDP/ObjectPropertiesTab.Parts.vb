@@ -1,7 +1,8 @@
 ' The object-properties tab's parts and its sections under the names the tab calls: the tab makes its list,
 ' scroll box, summary, sections, preview camera and buttons; each section takes the selected body under its
-' own index name and fills its texts under its own name. Six sections the tab names exist nowhere else:
-' written from the tab's calls, they are empty sections that keep the body index.
+' own index name and fills its texts under its own name. Five sections the tab names exist nowhere else:
+' written from the tab's calls, they are empty sections that keep the body index. The star page's first
+' section is the star temperature and luminosity panel (NMOONA…).
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     Partial Public Class ObjectPropertiesTab
         Public Sub New()
@@ -17,7 +18,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             Section9 = New EHKNOIABAPFNNNAELJDJEKEJMOOINKPKIKIH : Section10 = New BBFOLNKPDEEFPLJFIADDHJNDGFLEEJEGMGJM
             Section11 = New PGEFNNPELHAAKOIEEBBBCDHGNMDLBKCOBCLK : Section12 = New CBIEGJFEDGFOOGLFAGOLFFHFECIHJEJPAJOJ
             Section13 = New LPFADPBLOAPAOEGHOLGKGAKMHMKEBAPKKLCK : Section14 = New EFEGLGEFODIJNHEMHAAEDBONNGAFGBNGKNII
-            Section15 = New EIGIDBCEKMEENOPLEGNJNLELLALAHDONHAAE : Section16 = New HAKIJDNJEOOCCFLFKDGEHKOFHELNIANLDJAC
+            Section15 = New EIGIDBCEKMEENOPLEGNJNLELLALAHDONHAAE : Section16 = New NMOONAHEPDHDADFIMBLGFOCPCCGJCPCGDBOH
             Section17 = New PNEKCOFHBMFLOJKDPNNMGBEHFPBLNGPMAKNO : Section18 = New BGMIBHLNCCFKOHFBBKIOPMDOCBIECDANCJDE
             Section19 = New MLHFEMLLOFBDNLACGAAGNPAOLDIJPCMBMGDC
             PreviewCamera = New OMCONGOHIPIOMMJMMAKGLBKOMENHMOIBPNJM
@@ -99,7 +100,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         End Sub
     End Class
 
-    ' The six sections that exist only as the tab's fields.
+    ' The five sections that exist only as the tab's fields.
     Public Class BodySection
         Inherits BOPDHNKLHBKDFODMOLGPAHNJPLICANGOAPAI
         Protected BodyIndex As Integer
@@ -115,7 +116,6 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     Public Class JEBOKCOKNOEDEHIHIBCGCFKELKDPHEHOFFNH : Inherits BodySection : End Class
     Public Class AGHFAMLDAMEHOOLEHBICFBHNHCMAEBOGKLJB : Inherits BodySection : End Class
     Public Class EFEGLGEFODIJNHEMHAAEDBONNGAFGBNGKNII : Inherits BodySection : End Class
-    Public Class HAKIJDNJEOOCCFLFKDGEHKOFHELNIANLDJAC : Inherits BodySection : End Class
     Public Class PNEKCOFHBMFLOJKDPNNMGBEHFPBLNGPMAKNO : Inherits BodySection : End Class
 
     Partial Public Class PMPALGKIFJLIKJHBOEGJJNDFCAKOHNENEGJL
