@@ -1,7 +1,8 @@
 ' The object-properties tab's parts and its sections under the names the tab calls: the tab makes its list,
 ' scroll box, summary, sections, preview camera and buttons; each section takes the selected body under its
-' own index name and fills its texts under its own name. Six sections the tab names exist nowhere else:
-' written from the tab's calls, they are empty sections that keep the body index.
+' own index name and fills its texts under its own name. Five sections the tab names exist nowhere else:
+' written from the tab's calls, they are empty sections that keep the body index. The star page's first
+' section is the star temperature and luminosity panel (NMOONA…).
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     Partial Public Class ObjectPropertiesTab
         Public Sub New()
@@ -17,7 +18,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             Section9 = New EHKNOIABAPFNNNAELJDJEKEJMOOINKPKIKIH : Section10 = New BBFOLNKPDEEFPLJFIADDHJNDGFLEEJEGMGJM
             Section11 = New PGEFNNPELHAAKOIEEBBBCDHGNMDLBKCOBCLK : Section12 = New CBIEGJFEDGFOOGLFAGOLFFHFECIHJEJPAJOJ
             Section13 = New LPFADPBLOAPAOEGHOLGKGAKMHMKEBAPKKLCK : Section14 = New EFEGLGEFODIJNHEMHAAEDBONNGAFGBNGKNII
-            Section15 = New EIGIDBCEKMEENOPLEGNJNLELLALAHDONHAAE : Section16 = New HAKIJDNJEOOCCFLFKDGEHKOFHELNIANLDJAC
+            Section15 = New EIGIDBCEKMEENOPLEGNJNLELLALAHDONHAAE : Section16 = New NMOONAHEPDHDADFIMBLGFOCPCCGJCPCGDBOH
             Section17 = New PNEKCOFHBMFLOJKDPNNMGBEHFPBLNGPMAKNO : Section18 = New BGMIBHLNCCFKOHFBBKIOPMDOCBIECDANCJDE
             Section19 = New MLHFEMLLOFBDNLACGAAGNPAOLDIJPCMBMGDC
             PreviewCamera = New OMCONGOHIPIOMMJMMAKGLBKOMENHMOIBPNJM
@@ -27,31 +28,62 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             For Each c As Squid.Control In {tabList, SummaryPanel, InnerFrame, MessageLabel, Close, txtName}
                 Controls.Add(c)
             Next
+            ' The tab list, above the box (LayoutControls puts the box at 10, 70), and its four pages, under the names
+            ' ShowPage compares (and the language step looks up); a click on one shows its page.
+            tabList.Position = New Squid.Point(10, 10) : tabList.Size = New Squid.Point(280, 55)
+            For Each page In {168236, 168266, 168352, 168430}
+                Dim name = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(page)
+                tabList.AddTabSegment(name, name)
+                AddHandler tabList.EFNPECDHCAFGOKGCHIAEFECFHGCPNGDFMEGC(name).OnMouseClick, Sub(c) ShowPage(c.Name)
+            Next
             For Each s As Squid.Control In {SummaryPanel, Section1, Section2, Section3, Section4, Section5, Section6, Section7, Section8, Section9, Section10, Section11, Section12, Section13, Section14, Section15, Section16, Section17, Section18, Section19}
                 MakeParts(s)
             Next
+            Visible = False
+        End Sub
+
+        ' The interface root's step: on the first, the tab's texts, default page and layout; the selected body is handed to
+        ' the tab when the selection changes, then the tab steps.
+        Private handedBody As Integer = -99, textsSet As Boolean
+        Public Sub StepWithSelection()
+            If Not textsSet Then textsSet = True : ApplyLanguage() : Setup() : LayoutControls()
+            Dim selected = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.PCBADGKMGDMAGAIOFPBBBFDOGCGPIFLKKDBF.IDJPLBGEDOIFJEMFAKDHDPACFCEIACLPDJBB()
+            ' A body still being placed by the add-body window is handed once placed (showing a page ends the placing).
+            If selected <> handedBody AndAlso Not DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.ABJFAGDIAGNAPPHBHOPLEEDFBLGIJPMAODNK.GNIHCJNGHLDKCKKOAFIOKKDMIPAKFNGFFIPB.ALNLMIMGIBBFACNMKCHENBHDJNNJNDFKCNBE Then
+                handedBody = selected : BodyIndex = selected
+            End If
+            UpdateTab()
         End Sub
 
         ' The sections' designer parts are missing: each control a section declares and has not made is made
-        ' here (with its constructor's defaults, or its field's name as the key), and stacked under the others.
+        ' here (with its constructor's defaults, or its field's name as the key), and stacked under the others, as is
+        ' one it has made and not placed.
         Private Shared Sub MakeParts(ByVal section As Squid.Control)
             Const Flags = Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.DeclaredOnly
             Dim y = 0
             Dim t = section.GetType()
             Do While GetType(BOPDHNKLHBKDFODMOLGPAHNJPLICANGOAPAI).IsAssignableFrom(t) OrElse t Is GetType(IGOIPAKAAKEDJIMJCCLOJKBNDKLKNBPOPMPD)
                 For Each f In t.GetFields(Flags)
-                    If Not GetType(Squid.Control).IsAssignableFrom(f.FieldType) OrElse f.FieldType.IsAbstract OrElse f.GetValue(section) IsNot Nothing Then Continue For
-                    Dim name = f.Name.TrimStart("_"c)
-                    Dim k = f.FieldType.GetConstructors().OrderBy(Function(x) x.GetParameters().Length).First()
-                    Dim c = CType(k.Invoke(k.GetParameters().Select(Function(a) If(a.IsOptional, a.DefaultValue, CObj(name))).ToArray()), Squid.Control)
-                    Dim p = t.GetProperty(name, Flags)
-                    If p IsNot Nothing AndAlso p.CanWrite Then p.SetValue(section, c) Else f.SetValue(section, c)
+                    If Not GetType(Squid.Control).IsAssignableFrom(f.FieldType) OrElse f.FieldType.IsAbstract Then Continue For
+                    Dim c = CType(f.GetValue(section), Squid.Control)
+                    If c Is Nothing Then
+                        Dim name = f.Name.TrimStart("_"c)
+                        Dim k = f.FieldType.GetConstructors().OrderBy(Function(x) x.GetParameters().Length).First()
+                        c = CType(k.Invoke(k.GetParameters().Select(Function(a) If(a.IsOptional, a.DefaultValue, CObj(name))).ToArray()), Squid.Control)
+                        ' A WithEvents field's property (its name without the one leading "_") attaches its handlers.
+                        Dim p = t.GetProperty(If(f.Name.StartsWith("_"), f.Name.Substring(1), f.Name), Flags)
+                        If p IsNot Nothing AndAlso p.CanWrite Then p.SetValue(section, c) Else f.SetValue(section, c)
+                    ElseIf c.Parent IsNot Nothing Then
+                        Continue For
+                    End If
                     c.Position = New Squid.Point(0, y)
                     y += c.Size.y + 5
                     section.Controls.Add(c)
                 Next
                 t = t.BaseType
             Loop
+            ' The section is as tall as its stacked parts (and as wide as the tab's box), so they take clicks.
+            If y > section.Size.y Then section.Size = New Squid.Point(Math.Max(section.Size.x, 280), y)
         End Sub
     End Class
 
@@ -68,7 +100,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         End Sub
     End Class
 
-    ' The six sections that exist only as the tab's fields.
+    ' The five sections that exist only as the tab's fields.
     Public Class BodySection
         Inherits BOPDHNKLHBKDFODMOLGPAHNJPLICANGOAPAI
         Protected BodyIndex As Integer
@@ -84,7 +116,6 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     Public Class JEBOKCOKNOEDEHIHIBCGCFKELKDPHEHOFFNH : Inherits BodySection : End Class
     Public Class AGHFAMLDAMEHOOLEHBICFBHNHCMAEBOGKLJB : Inherits BodySection : End Class
     Public Class EFEGLGEFODIJNHEMHAAEDBONNGAFGBNGKNII : Inherits BodySection : End Class
-    Public Class HAKIJDNJEOOCCFLFKDGEHKOFHELNIANLDJAC : Inherits BodySection : End Class
     Public Class PNEKCOFHBMFLOJKDPNNMGBEHFPBLNGPMAKNO : Inherits BodySection : End Class
 
     Partial Public Class PMPALGKIFJLIKJHBOEGJJNDFCAKOHNENEGJL

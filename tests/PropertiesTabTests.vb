@@ -1,0 +1,82 @@
+Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
+Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
+Imports V = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+
+' Issue 14: the selected body's properties tab as the interface root makes it, handed the selection by the
+' root's frame step (the interface as the start shows it, ViewJobs7Tests.StartInterface).
+<Collection("Program globals")>
+Public Class PropertiesTabTests
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Squid.GUI.Renderer = Nothing
+    End Sub
+
+    ' The interface with a body selected and one frame stepped; the tab the root holds.
+    Private Shared Function Selected(ParamArray bodies As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM()) As ObjectPropertiesTab
+        G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.PCBADGKMGDMAGAIOFPBBBFDOGCGPIFLKKDBF.ALJLEJOILDNOGAKBABKPDLMKLEIDBHBDFHBP(bodies.Select(Function(b) Array.IndexOf(G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO, b)).ToArray())
+        ViewJobs7Tests.Frame(900, 900)
+        Return G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.UIClsInstance.PropertiesTab
+    End Function
+
+    ' Selecting a body shows the tab with its mass in the mass box.
+    <Fact> Public Sub SelectingABodyShowsItsValues()
+        ViewJobs7Tests.StartInterface()
+        Dim body = TestWorld.AddBody(3, 1, New V(0, 0, 0))
+        Dim tab = Selected(body)
+        ViewJobs7Tests.Frame(900, 900)
+        Assert.True(tab.Visible)
+        Assert.NotNull(tab.Section1.Parent)
+        Assert.Equal(G.PLOOPLJPAILOLCHGCCBIKACFKFFCJFKKKAKI(CType(tab.Section1.Mass.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM, Squid.TextBox).Text), 3.0, 6)
+    End Sub
+    ' A mass typed in the tab's mass box and ended with Return becomes the body's mass.
+    <Fact> Public Sub TypedMassReachesTheBody()
+        ViewJobs7Tests.StartInterface()
+        Dim body = TestWorld.AddBody(1, 1, New V(0, 0, 0))
+        Dim box = CType(Selected(body).Section1.Mass.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM, Squid.TextBox)
+        box.Focus()
+        box.Text = "5"
+        Squid.GUI.SetKeyboard({New Squid.KeyData With {.Scancode = Squid.Keys.RETURN, .Pressed = True}})
+        G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.UIClsInstance.Update()
+        Squid.GUI.SetKeyboard({New Squid.KeyData With {.Scancode = Squid.Keys.RETURN, .Released = True}})
+        Assert.Equal(G.PLOOPLJPAILOLCHGCCBIKACFKFFCJFKKKAKI("5"), body.Mass)
+    End Sub
+
+    ' With two bodies selected the tab shows the system section; a click on its rope button joins them.
+    <Fact> Public Sub RopeButtonJoinsTwoBodies()
+        ViewJobs7Tests.StartInterface()
+        Dim tab = Selected(TestWorld.AddBody(1, 1, New V(0, 0, 0)), TestWorld.AddBody(1, 1, New V(10, 0, 0)))
+        ViewJobs7Tests.Frame(900, 900)
+        G.GIFMKLCMDNOHGICGFGMKHFJCAAJGGCLKENFJ.PEEBBIINFPJGJLPDNDIEELEONKAPJNKMLMJJ = False
+        Dim rope = tab.Section3.Controls.OfType(Of PKIPCELODLBODPGEFMEBBDCBADNJJLMOBGKM)().Single()
+        ViewJobs7Tests.Click(rope.Controls(1))
+        Assert.True(G.GIFMKLCMDNOHGICGFGMKHFJCAAJGGCLKENFJ.PEEBBIINFPJGJLPDNDIEELEONKAPJNKMLMJJ)
+    End Sub
+
+    ' On the tab's second page the axis toggle, clicked, gives the body its axis layer.
+    <Fact> Public Sub LayerToggleAddsItsLayer()
+        ViewJobs7Tests.StartInterface()
+        Dim body = TestWorld.AddBody(1, 1, New V(0, 0, 0))
+        Dim tab = Selected(body)
+        ViewJobs7Tests.Click(tab.tabList.EFNPECDHCAFGOKGCHIAEFECFHGCPNGDFMEGC(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(168266)))
+        ViewJobs7Tests.Click(tab.Section13.chkAxis)
+        Assert.True(body.JIJJEDGDJDFIPIHKDOOIGEKIOIEEPMKOCMMN.KOGOLJMLPBKCCNFNHCGFELODLILFOLAKOEAO(DCEANKILNBIKHMEHFPCFCJDMNJPCNMHPOGAA.LHLHLLJEDPBOHHPPFIFJAMFHEPEMMEONCNPB.Axis))
+    End Sub
+    ' A semi-major axis typed in the orbit section and ended with Return puts the body on an orbit of that axis
+    ' around its parent (as the simulation reads the body's orbit back).
+    <Fact> Public Sub TypedOrbitAxisPlacesTheBody()
+        ViewJobs7Tests.StartInterface()
+        Dim sun = TestWorld.AddBody(1000, 1, New V(0, 0, 0))
+        Dim body = TestWorld.AddBody(1, 0.1, New V(5, 0, 0), New V(0, 0, 14))
+        body.MEMHIBBJPBHDFPDFEDLFDMGIEPFEAKIBHDAP = Array.IndexOf(G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO, sun)
+        Dim box = CType(Selected(body).Section4.oeAxis.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM, Squid.TextBox)
+        ViewJobs7Tests.Frame(900, 900)
+        box.Focus()
+        box.Text = "8"
+        Squid.GUI.SetKeyboard({New Squid.KeyData With {.Scancode = Squid.Keys.RETURN, .Pressed = True}})
+        G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.UIClsInstance.Update()
+        Squid.GUI.SetKeyboard({New Squid.KeyData With {.Scancode = Squid.Keys.RETURN, .Released = True}})
+        Dim orbit = G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.CDNCGHMJMACELFBLHBHFAKCDMMKAMOCOLJAJ(Array.IndexOf(G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO, body), body.MEMHIBBJPBHDFPDFEDLFDMGIEPFEAKIBHDAP)
+        Assert.Equal(G.CLCCKLILGLGJECHONBBIEHIIAOCJHPDBJLAB("8", 0), orbit.PKOCAMMEPIKMKEBKOOPGNBCDMFPCHBKPMKOA, 3)
+    End Sub
+End Class
