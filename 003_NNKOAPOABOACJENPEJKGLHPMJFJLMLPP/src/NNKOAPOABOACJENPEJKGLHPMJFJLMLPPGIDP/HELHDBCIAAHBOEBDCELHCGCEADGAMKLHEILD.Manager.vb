@@ -557,10 +557,11 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         End Sub
     End Class
 
-    ' The hover hints under the names their callers use.
+    ' The hover hints under the names their callers use (a control looked up under a name its owner does not have
+    ' gets no hint).
     Partial Public Class IGCURAdvanced
         Public Sub IONDIDBIAEPBJCOJHDOHBBFCMGIGJHMHGNHF(ByVal control As Squid.Control, ByVal hint As String, Optional ByVal secondaryHint As String = "")
-            AddHint(control, hint, secondaryHint)
+            If control IsNot Nothing Then AddHint(control, hint, secondaryHint)
         End Sub
 
         Public Sub ToolTip(ByVal control As Squid.Control, ByVal hint As String, Optional ByVal secondaryHint As String = "")

@@ -29,13 +29,14 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                 Controls.Add(c)
             Next
             ' The tab list, above the box (LayoutControls puts the box at 10, 70), and its four pages, under the names
-            ' ShowPage compares (and the language step looks up); a click on one shows its page.
+            ' ShowPage compares; a click on one shows its page, and the first is chosen to begin with.
             tabList.Position = New Squid.Point(10, 10) : tabList.Size = New Squid.Point(280, 55)
             For Each page In {168236, 168266, 168352, 168430}
                 Dim name = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(page)
                 tabList.AddTabSegment(name, name)
                 AddHandler tabList.EFNPECDHCAFGOKGCHIAEFECFHGCPNGDFMEGC(name).OnMouseClick, Sub(c) ShowPage(c.Name)
             Next
+            tabList.JKGPEFDANHDICFGKMOOIIKHPKBNNBPBJGIBG(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(168236))
             For Each s As Squid.Control In {SummaryPanel, Section1, Section2, Section3, Section4, Section5, Section6, Section7, Section8, Section9, Section10, Section11, Section12, Section13, Section14, Section15, Section16, Section17, Section18, Section19}
                 MakeParts(s)
             Next
