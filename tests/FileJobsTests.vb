@@ -48,12 +48,12 @@ Public Class FileJobsTests
         GL.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(e).JPOJNOAMCHGFDONDKJDLCBPEJJCNJGMMNGFK = New V(0, 0.5, 0)
         Dim clock = GL.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG
         clock.EGBMHMINDLINNJHFOLJKOCEBHNELKCGPHEMF(60)
-        clock.AdvanceSimulationTime()
+        clock.Update(False)
         Dim path = IO.Path.Combine(Folder, "s.ubox")
         Z.DNLHNFNFJDGNNBFDIJIFNEGCINNNGJLBABEG(path)
         ' The world changes after the save; the load puts the saved one back.
         clock.EGBMHMINDLINNJHFOLJKOCEBHNELKCGPHEMF(1)
-        clock.AdvanceSimulationTime()
+        clock.Update(False)
         AddBody("Moon", New V(5, 5, 5), New V(0, 0, 0), 0.0123, 1737)
         Assert.True(HPHDGAKNCKJNHLIBKDOBPOPHCFIGONADIDDK.LoadSimulation(path))
         Assert.Equal(2, GL.IKCDKINFNPIMLDPKKINICMOCIJBPDNBCKHNM())

@@ -43,12 +43,10 @@ Public Class SimJobs5Tests
         Assert.Equal(expected, G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(1).Type)
     End Sub
 
-    ' Clearing all bodies by loading: the save leaves out bodies of no kind (as a new body, or a
-    ' planet read back from a file, is), so its body list is empty; that list loads as no bodies
-    ' and the world is left empty, with the saved clock.
+    ' Clearing all bodies by loading: a world saved with no bodies has an empty body list; that list
+    ' loads as no bodies and the world is left empty, with the saved clock.
     <Fact> Public Sub SavedListWithoutBodiesLoadsAsAnEmptyWorld()
         Sim()
-        Add(1, 1, 1)
         Dim clock = G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG
         clock.EGBMHMINDLINNJHFOLJKOCEBHNELKCGPHEMF(60)
         Assert.True(SaveAndLoad(Sub() clock.EGBMHMINDLINNJHFOLJKOCEBHNELKCGPHEMF(1)))

@@ -29,8 +29,8 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                 Dim enviroitems As New List(Of FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM)
                 'Заполняем настоящие обЪекты
                 For i As Integer = 1 To IKCDKINFNPIMLDPKKINICMOCIJBPDNBCKHNM()
-                    ' Inactive slots and objects of type None are left out of the saved file.
-                    If HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(i).PEEBBIINFPJGJLPDNDIEELEONKAPJNKMLMJJ AndAlso (HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(i).Type <> FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM.JIHPHLFHEJHHIPBADOFJKBIJKPMOGFCCDDEK.None) Then
+                    ' Inactive slots are left out of the saved file.
+                    If HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(i).PEEBBIINFPJGJLPDNDIEELEONKAPJNKMLMJJ Then
                         enviroitems.Add(HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(i))
                     End If
                 Next
