@@ -1,0 +1,100 @@
+Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
+Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
+Imports V = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+Imports Body = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM
+
+' Issue 13: the time bar the interface root makes (play, reset, gravity box), the world's simulated clock, the kinds
+' and bodies a save keeps, and the saved-simulation list's open, on the interface and world the start builds.
+<Collection("Program globals")>
+Public Class TimeAndSaveTests
+    Implements IDisposable
+
+    Public Sub New()
+        ViewJobs7Tests.StartInterface()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Squid.GUI.Renderer = Nothing
+    End Sub
+
+    Private Shared ReadOnly Property Bar As JLHEMOFEKLCGOKFCKBKOJFLBJIEHDKKOHKPF
+        Get
+            Return G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.UIClsInstance.TimeBar
+        End Get
+    End Property
+
+    ' One program frame: the simulation step while time runs, the world's clock, then the interface.
+    Private Shared Sub RunFrame()
+        If Not G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.NFGIAEICIHGJHCMPIPHPLDKJDGGADEKLIIJL() Then G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.ELBCLPJCIOHPOMLNLHJEMNBINHNGEHOGHNEH() : G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.CAIPKFPPDFDMNLNKGIKPCADKHFBIPJBDOFKG()
+        G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.EJBEBJAJJDPKCMBKJJBADCLCFOFBGNONHHJO()
+        ViewJobs7Tests.Frame(1, 1)
+    End Sub
+
+    ' Jobs 1, 2 and 6: a planet at circular speed round a star (at the gravity the program starts with), time started
+    ' from the time bar's own play button: the distance stays, the angle grows and the shown time advances.
+    <Fact> Public Sub PlanetGoesRoundOnceTimeIsStartedFromTheTimeBar()
+        G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.JJDDKKFAPNKOJMAALIEJGHMEIKFKLPFCDFOG = True
+        Dim mu = G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.BOPCDJEKEFALLFOCIAONAMOGANJBPPBIHJBG * 1000
+        AddBody(1000, 1, New V(0, 0, 0))
+        AddBody(0.000001, 1, New V(10000000.0, 0, 0), New V(0, 0, Math.Sqrt(mu / 10000000.0)))
+        G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG.EGBMHMINDLINNJHFOLJKOCEBHNELKCGPHEMF(0.5)
+        RunFrame()
+        Dim shown = CType(GetType(JLHEMOFEKLCGOKFCKBKOJFLBJIEHDKKOHKPF).GetProperty("labDate", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Bar), Squid.Label)
+        Dim before = shown.Text
+        ViewJobs7Tests.Click(Bar.PlayPause)
+        Assert.False(G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.JJDDKKFAPNKOJMAALIEJGHMEIKFKLPFCDFOG)
+        For i = 1 To 200 : RunFrame() : Next
+        Dim p = G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(2).Position - G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(1).Position
+        Assert.Equal(1.0, p.EDIMFAICMKDPLNAEBDMBMKIGOJHDJABOFFEI() / 10000000.0, 2)
+        Assert.InRange(Math.Atan2(p.Z, p.X), 0.1, Math.PI)
+        Assert.NotEqual(before, shown.Text)
+        Assert.Equal(100.0, G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG.MGJCDEDJFBLKINKAMLICMOBBGCALAGGJMCEN(), 3)
+    End Sub
+
+    ' Job 2: the gravity box shows 1 at the start, and that value committed back leaves the pull as it was.
+    <Fact> Public Sub GravityBoxShowsTheStartingPull()
+        RunFrame()
+        Dim s = G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE, start = s.BOPCDJEKEFALLFOCIAONAMOGANJBPPBIHJBG
+        Dim box = CType(Bar.txtGravity.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM, Squid.TextBox)
+        Assert.Equal(1.0, G.AADFJGLPHDNOFPCEPEAICBPNGPIJADGHKBEN(box.Text))
+        box.Focus()
+        Squid.GUI.SetKeyboard({New Squid.KeyData With {.Scancode = Squid.Keys.RETURN, .Pressed = True}})
+        G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.UIClsInstance.Update()
+        Squid.GUI.SetKeyboard({})
+        Assert.Equal(1.0, s.BOPCDJEKEFALLFOCIAONAMOGANJBPPBIHJBG / start, 9)
+    End Sub
+
+    ' Job 3: a world opened and saved again keeps every body and its kind, a body of no kind included.
+    <Fact> Public Sub SavedWorldKeepsEveryBodyAndItsKind()
+        AddBody(1, 1, New V(0, 0, 0))
+        AddBody(1, 1, New V(5, 0, 0)).Type = Body.JIHPHLFHEJHHIPBADOFJKBIJKPMOGFCCDDEK.DUMMY
+        Assert.True(SaveAndLoad())
+        Assert.Equal(2, G.IKCDKINFNPIMLDPKKINICMOCIJBPDNBCKHNM())
+        Assert.Equal(Body.JIHPHLFHEJHHIPBADOFJKBIJKPMOGFCCDDEK.NONE, G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(1).Type)
+        Assert.Equal(Body.JIHPHLFHEJHHIPBADOFJKBIJKPMOGFCCDDEK.DUMMY, G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(2).Type)
+    End Sub
+
+    ' Job 5: choosing an entry of the saved-simulation list makes it the current file and asks for its load.
+    <Fact> Public Sub SavedListEntryIsAskedToLoad()
+        Dim page = G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.UIClsInstance.NAIAEPKANFBGILDEPPEDLNDLGPAKKBFLJENL.GAMJGPGCDFKFAPKNAPLIPOCCOEAKDFBDNNKO
+        Dim entry As New BDABGEJOGCPLCEHJLIJKKCHIEBOJAKEFHPBA
+        entry.IOLJIFLLCDEMFOEIDEBPGKCPLPIHNAOAKHLJ("/saves/a.ubox")
+        G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.HKFGPIILPAEFNFEPJGHICAMGFOLKIBLAIMPJ = False
+        GetType(KPDANFMNLCJOMNGDOOPMEBNFENDMEIJNIHJF).GetMethod("PiPanCallBack", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(page, {entry})
+        Assert.Equal("/saves/a.ubox", G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.GHCAGODANJHNPJIMBJHBBPPGAEBGMJCFBPPF)
+        Assert.True(G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.HKFGPIILPAEFNFEPJGHICAMGFOLKIBLAIMPJ)
+    End Sub
+
+    ' Job 6: the world's clock counts the time step on each running frame from its start, and the time bar's reset
+    ' button takes it back to no time gone.
+    <Fact> Public Sub TimeBarResetTakesTheClockBack()
+        Dim clock = G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG
+        clock.EGBMHMINDLINNJHFOLJKOCEBHNELKCGPHEMF(60)
+        G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.JJDDKKFAPNKOJMAALIEJGHMEIKFKLPFCDFOG = False
+        RunFrame() : RunFrame()
+        Assert.Equal(120.0, clock.MGJCDEDJFBLKINKAMLICMOBBGCALAGGJMCEN())
+        G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.JJDDKKFAPNKOJMAALIEJGHMEIKFKLPFCDFOG = True
+        ViewJobs7Tests.Click(Bar.ResetTime)
+        Assert.Equal(0.0, clock.MGJCDEDJFBLKINKAMLICMOBBGCALAGGJMCEN())
+    End Sub
+End Class
