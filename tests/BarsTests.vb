@@ -98,6 +98,14 @@ Public Class BarsTests
         Assert.True(G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.KAIBFLHPGLFLOCJOHIHDFHOHFGDEJLKNJLDI())
     End Sub
 
+    ' Job 2, button bar: its Open opens a page in the web-page panel (the root's page opener, OpenPage), so the pointer
+    ' state becomes the page state.
+    <Fact> Public Sub ButtonBarOpenOpensAPage()
+        Dim buttons = Bar(Of PCGGAPJPHFAPHBGGKLGELJFDHIDFIJNCKNPH)()
+        ViewJobs7Tests.Click(buttons.cmdOpen)
+        Assert.Equal(BAINDEEKHIAMPKIKMNOPFGHOGAMEHMHDAIEI.NHMCCKKMMNHCBBOCJHEECBPGGEPEHCAFDFGG.Documentation, G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.StateClsInstance.Kind)
+    End Sub
+
     ' Job 2, gizmo: with a body selected in view and the move tool on (as the add-body window's entry sets it), the
     ' gizmo shows under the body, and its rotate button switches to the rotate tool.
     <Fact> Public Sub GizmoShowsUnderTheSelectedBodyAndSwitchesTool()

@@ -91,8 +91,10 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             If warning Then ShowWarning(text) Else ShowStatus(text)
         End Sub
 
-        Public Sub GPEKKEAKFKNKHMJCFAKHDHKCDAOJNECLPKDO(ByVal text As String, ByVal display As Boolean, ByVal warning As Boolean)
-            If warning Then ShowWarning(text) Else ShowStatus(text, display)
+        ' A page opened in the web-page panel (OpenPage: the page, close it when it is already shown, reset the console);
+        ' its callers pass page names and addresses (the button bar's Open, "world.png"; a page prefix joined to a reply).
+        Public Sub GPEKKEAKFKNKHMJCFAKHDHKCDAOJNECLPKDO(ByVal page As String, ByVal closeIfSame As Boolean, ByVal resetConsole As Boolean)
+            OpenPage(page, closeIfSame, resetConsole)
         End Sub
 
         Public Function BJNDJPHKCCNMHACNGHOMFOAALILLONGMFAAM(ByVal location As Squid.Point, ByVal size As Squid.Point) As Boolean
