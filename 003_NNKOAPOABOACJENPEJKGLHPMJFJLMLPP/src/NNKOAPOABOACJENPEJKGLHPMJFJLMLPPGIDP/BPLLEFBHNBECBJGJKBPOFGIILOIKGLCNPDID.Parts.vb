@@ -6,14 +6,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             sldStiff = New MAHFHIPMIOJGEOIEMGEJPGACAFGPJJLDDNCH : sldStiffMult = New MAHFHIPMIOJGEOIEMGEJPGACAFGPJJLDDNCH
             sldSegments = New MAHFHIPMIOJGEOIEMGEJPGACAFGPJJLDDNCH
             cmdMake = New DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL : cmdResetDefaults = New DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL
-            Dim y = 5
-            For Each c As Squid.Control In {sldSegments, sldMass, sldInterFriction, sldStiff, sldStiffMult, cmdMake, cmdResetDefaults}
-                c.Position = New Squid.Point(5, y)
-                c.Size = New Squid.Point(190, 20)
-                Controls.Add(c)
-                y += 25
-            Next
-            Size = New Squid.Point(200, y + 5)
+            Panels.Stack(Me, 200, sldSegments, sldMass, sldInterFriction, sldStiff, sldStiffMult, cmdMake, cmdResetDefaults)
             SetStrings()
         End Sub
     End Class
