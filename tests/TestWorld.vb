@@ -2,7 +2,7 @@ Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
 
 ' The globals the start makes for a world, which the simulation and view tests start from: the log, the scene (each
-' new body gets its mesh there), maths, the main module's frame objects and camera, the interface root for status
+' new body gets its mesh there), maths, the main module's frame objects and the start's camera, the interface root for status
 ' lines, the impact and dust lists, the settings, the world (with its clock step when one is given), no bodies and a
 ' fresh, switched-on simulation.
 Friend Module TestWorld
@@ -21,7 +21,7 @@ Friend Module TestWorld
         G.DHBGGOMJOGBCACANFOBBALKPHAMAANKDGKCI = New MTV3D65.TVMesh(0) {}
         G.LFIMOIPHPNIPKEJCDPLJLPJHJNOFMEIDFDAF = New PNBNJKEJCEOJDFFDIMEAPCGHIPFNBJJBBGNB
         G.HEAJJCCJFMPCLBIHIPICDFGGGCCHEPBOFDMD = New KBDFODBNBHKMOOFDJNCAFGPJADHDECOOLCJI
-        G.ANDFDBIGBELBJGNFAIFBJKCOIGKAKBIHLHCI = New OMCONGOHIPIOMMJMMAKGLBKOMENHMOIBPNJM With {.LPDLMBMPMKJIIBDDBHDLDCCCFECFNFGEJLAP = New MTV3D65.TVCamera}
+        UniverseSandbox.Startup.SetUpCamera()
         G.CFFHFFIOELNALEBNOGEAFGODNOGLPFHOKFBJ = New MTV3D65.TVGlobals
         G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK = New HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD
         G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.UIClsInstance = New FHAOGDHKPMIEHBNLDNKDNELFEJOKELMILPEN

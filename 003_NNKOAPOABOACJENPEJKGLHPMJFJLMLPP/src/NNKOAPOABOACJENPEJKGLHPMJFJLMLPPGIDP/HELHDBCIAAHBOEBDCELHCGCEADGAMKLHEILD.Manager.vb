@@ -119,8 +119,12 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             UpdateTutorials()
             UIClsInstance.LMLLJFFHEPIBGAFPHKDPPDDNBCEIPEHHFPKK()
             UIClsInstance.Update()
-            ' The body under the pointer (none while the pointer is on the GUI) is the active slot: it gets its marker.
+            ' The body under the pointer (none while the pointer is on the GUI) is the active slot: it gets its marker; a
+            ' click (the left button let go) with the pointer tool selects it, and the properties tab shows it.
             ActiveSlot = If(UIClsInstance.AILBAACADPLPJFDGJKCFCBPBBCMILJAKPOKI(), -99, HoveredBody())
+            If toolMode = AJNBEDJEFIIJCAPEPEINCKBBPOLIBKFODIGA.Selector AndAlso ActiveSlot > 0 AndAlso DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.DDCIBICOAKGGABNJMCMJGPJDHJHIIPIMLFNK.ABKIBLPCLBFHMDMLNDAMHFJGKLNCGMIPHHMC.IPJLENIGOJEKPFJDBMNKCGKPCJNPPNNCOHBL(1).AGMMICOALJMGBEDNNKHCLKKMPKCEOPJEPFBH Then
+                PCBADGKMGDMAGAIOFPBBBFDOGCGPIFLKKDBF.AFKADEHOMOCBLAKLMNNJLILLCPGPNPDLKGKM(ActiveSlot)
+            End If
             DPBBODAJAGMFOOJFCKBFDKJKIGNKHDNOOEEM.Initialize()
             DPBBODAJAGMFOOJFCKBFDKJKIGNKHDNOOEEM.Update()
             DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.PCHHOCMFKNKCHCIENCLHINAEAGFEMBMJIJPL.BGLGGKOOOHDCIAOLGHMPGAELCLHLGPGGPBFE()

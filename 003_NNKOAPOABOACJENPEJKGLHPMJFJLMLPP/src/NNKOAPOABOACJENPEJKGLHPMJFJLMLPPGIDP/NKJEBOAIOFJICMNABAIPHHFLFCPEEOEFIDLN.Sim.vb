@@ -419,12 +419,14 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
         Next
     End Sub
 
-    ' Draws a ring around body i on screen; highlighted rings are drawn brighter and wider.
+    ' Draws a ring around body i on screen; highlighted rings are drawn brighter and wider. A body with no finite
+    ' screen size (one on the camera's eye) gets none.
     Public Sub BEMDJGJIJOGLLKIFFPGBCDBIAELGBOMCLEFB(ByVal i As Integer, ByVal alpha As Single, ByVal highlighted As Boolean)
         If Not Active(i) OrElse DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.LFIDKFOOLAPEHFMKBEICMILPCFIAOAIOLPAH Is Nothing Then Return
         Dim x, y As Single
         DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.CKGKBBDAMPLJOFLOJAJDCHBIJIDKKKIKAFEG.Project3DPointTo2D(Bodies()(i).NCBCMDEBJOADAIMFIKLDMOAHOBMCHEOCPPLN(), x, y)
         Dim r As Single = Bodies()(i).CIHEFPAFIAIMNIFGMGLCKOOBGGGIGHNOCMJO() / 2 + If(highlighted, 8, 5)
+        If Single.IsNaN(r) OrElse Single.IsInfinity(r) Then Return
         Dim c As Integer = EAADJLDHNMNKFPPHHOPFFGFKDBJNLNGHOECA.NFJINKFHMBGMAGNCAPBEEDEBPNLOEDOCKEGK(Bodies()(i).ColorVivid, If(highlighted, alpha, alpha * 0.5F))
         DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.LFIDKFOOLAPEHFMKBEICMILPCFIAOAIOLPAH.Draw_Circle(x, y, r, CInt(r + 4), c)
     End Sub
@@ -433,9 +435,9 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
         BEMDJGJIJOGLLKIFFPGBCDBIAELGBOMCLEFB(i, alpha, True)
     End Sub
 
-    ' Label text size grows with the body's mass.
+    ' Label text size grows with the body's mass, within the sizes the text drawer loads (8 to 15).
     Public Function AJCPPPLJEBHBPNFENPKDFJLMCFLBHEFMIFDM(ByVal mass As Double) As Integer
-        Return CInt(Math.Min(18, Math.Max(8, 8 + 1.5 * Math.Log10(Math.Max(mass, 0) + 1))))
+        Return CInt(Math.Min(15, Math.Max(8, 8 + 1.5 * Math.Log10(Math.Max(mass, 0) + 1))))
     End Function
 
     ' Rigid bodies in the engine, for the watch list.

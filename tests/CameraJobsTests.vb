@@ -1,0 +1,78 @@
+Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
+Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
+Imports V = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+Imports Tool = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD.AJNBEDJEFIIJCAPEPEINCKBBPOLIBKFODIGA
+
+' The camera's view of a loaded star and planet, a click on a body with the pointer tool, and the marker draw of the
+' star, on the interface as the start builds and shows it (ViewJobs7Tests).
+<Collection("Program globals")>
+Public Class CameraJobsTests
+    Implements IDisposable
+    Private ReadOnly Ui As HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD
+
+    Public Sub New()
+        ViewJobs7Tests.StartInterface()
+        Ui = G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Squid.GUI.Renderer = Nothing
+    End Sub
+
+    ' A star and a planet saved and read back by the load step, then the view reset the load is followed by; the
+    ' star's render point.
+    Private Shared Function LoadedStar() As MTV3D65.TV_3DVECTOR
+        AddBody(333000, 696000, New V(0, 0, 0))
+        AddBody(1, 6371, New V(1.496E+8, 0, 0))
+        Assert.True(SaveAndLoad())
+        BJKEAMIJEHBJPPMCAHKKIIHPDGHPKEGCIJDA.HCFFNCFHJAHJNNEDOKOKEKKNLCCFLEGEBIIC()
+        Return G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.OKHCELLKBGOLBEHBMCAABGEIOGGKKGKGFPFM(G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(1).Position)
+    End Function
+
+    ' Job 1: after a load the camera follows the heaviest body from the distance fitted to its neighbour: its eye is
+    ' off the star and the star is in view.
+    <Fact> Public Sub LoadedSimulationComesIntoView()
+        Dim star = LoadedStar()
+        Dim camera = G.ANDFDBIGBELBJGNFAIFBJKCOIGKAKBIHLHCI
+        Assert.Equal(1, camera.LEIEHCJBCBLONILJNLHDFFLNEIPAFLCBLAAG())
+        Dim eye = camera.LPDLMBMPMKJIIBDDBHDLDCCCFECFNFGEJLAP.GetPosition()
+        Assert.NotEqual(star.z, eye.z)
+        Assert.True(camera.JIAFLFFGHDKPJHEBANEKLPDCMNPDMFBFKBNN(star))
+    End Sub
+
+    ' Job 2: with the tool bar's pointer tool, a click (the left button let go) on the star selects it, and the
+    ' properties tab takes it on the next frame.
+    <Fact> Public Sub ClickOnABodyWithThePointerToolSelectsIt()
+        Dim star = LoadedStar()
+        Call New MTV3D65.TVEngine().SetCamera(G.ANDFDBIGBELBJGNFAIFBJKCOIGKAKBIHLHCI.LPDLMBMPMKJIIBDDBHDLDCCCFECFNFGEJLAP)
+        ViewJobs7Tests.Click(Ui.UIClsInstance.KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM.cmdNormal)
+        Assert.Equal(Tool.Selector, Ui.EMNGODHEBLEMOMAALMIMILHKMPGCMLMLCNFM())
+        Dim x, y As Single
+        G.CKGKBBDAMPLJOFLOJAJDCHBIJIDKKKIKAFEG.Project3DPointTo2D(star, x, y)
+        Dim mouse = G.DDCIBICOAKGGABNJMCMJGPJDHJHIIPIMLFNK.ABKIBLPCLBFHMDMLNDAMHFJGKLNCGMIPHHMC
+        mouse.HDHLLGEMDMDKPOHBAHACMCMDEEJNPGPMKGLM = New MTV3D65.TV_3DVECTOR(x, y, 0)
+        mouse.IPJLENIGOJEKPFJDBMNKCGKPCJNPPNNCOHBL(1).AGMMICOALJMGBEDNNKHCLKKMPKCEOPJEPFBH = True
+        ViewJobs7Tests.Frame(CInt(x), CInt(y))
+        mouse.IPJLENIGOJEKPFJDBMNKCGKPCJNPPNNCOHBL(1).AGMMICOALJMGBEDNNKHCLKKMPKCEOPJEPFBH = False
+        Assert.Equal(1, Ui.PCBADGKMGDMAGAIOFPBBBFDOGCGPIFLKKDBF.IDJPLBGEDOIFJEMFAKDHDPACFCEIACLPDJBB())
+        ViewJobs7Tests.Frame(CInt(x), CInt(y))
+        Assert.Equal(1, Ui.UIClsInstance.PropertiesTab.BodyIndex)
+    End Sub
+
+    ' Job 3: the marker draw of the hovered star keeps it, both seen from afar (its label, of the largest size the
+    ' text drawer loads) and with the camera's eye on it (no finite screen size: no ring).
+    <Fact> Public Sub HoveredStarKeepsItsMarkerFromAfarAndOnTheEye()
+        Dim star = LoadedStar()
+        Dim camera = G.ANDFDBIGBELBJGNFAIFBJKCOIGKAKBIHLHCI.LPDLMBMPMKJIIBDDBHDLDCCCFECFNFGEJLAP
+        G.LFIDKFOOLAPEHFMKBEICMILPCFIAOAIOLPAH = New MTV3D65.TVScreen2DImmediate
+        ' Shown as a body the add-body window has placed (only such a body's label and ring are drawn).
+        G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(1).MKFPKPFLFAPILCNOBGBFEFCDLFIJALOMHFBH = True
+        Ui.ActiveSlot = 1
+        For Each eye In {camera.GetPosition(), star}
+            camera.SetPosition(eye.x, eye.y, eye.z)
+            G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(1).UpdateRender()
+            G.GHBFMIIMPKECLMBGEPEPJHDJGHGELACOHDAA.LMDCDIKLHMFMFFBOOMAKAPGBEKLIAFMHPLPG()
+            Assert.True(G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.HBOODJEEFLMCJLCNPDFDJGDFANOOBCMCABEM(1))
+        Next
+    End Sub
+End Class
