@@ -43,16 +43,15 @@ Namespace MTV3D65
             Return True
         End Function
 
-        ' Extended keys (right Ctrl/Alt, keypad Enter) get the DirectInput code with bit 7 set.
+        ' A key goes by its virtual-key code alone, the same on its press and its release: under Mono a key message's LParam holds
+        ' no Windows extended flag (bit 24 is set on some presses, never on releases) and no scan code (bits 16-23 are X key codes).
         Private Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
             Select Case m.Msg
                 Case WM_MOUSEWHEEL
-                    mWheel += CShort((m.WParam.ToInt64() >> 16) And &HFFFF)
+                    mWheel += CInt(m.WParam.ToInt64() << 32 >> 48) ' the signed high word of WParam's low 32 bits
                 Case WM_KEYDOWN, WM_KEYUP, WM_SYSKEYDOWN, WM_SYSKEYUP
                     Dim code As Integer
                     If Not ScanCodes.TryGetValue(CType(m.WParam.ToInt64() And &HFFFF, Keys), code) Then Exit Select
-                    If (m.LParam.ToInt64() >> 24 And 1) = 1 AndAlso (code = 28 OrElse code = 29 OrElse code = 56) Then code += 128
-                    If ((m.LParam.ToInt64() >> 16) And &HFF) = 54 Then code = 54
                     Dim down As Boolean = (m.Msg = WM_KEYDOWN OrElse m.Msg = WM_SYSKEYDOWN)
                     If down = mDown(code) Then Exit Select
                     mDown(code) = down
