@@ -166,6 +166,11 @@ Namespace MTV3D65
         Private mFovDegrees As Boolean = M3.Degrees
         Private mCustom As Boolean, mProj As TV_3DMATRIX
 
+        ' A camera made with New is the scene's main camera, the one the engine renders and projects with.
+        Public Sub New()
+            Scene3D.ActiveCamera = Me
+        End Sub
+
         Public Sub SetPosition(ByVal x As Single, ByVal y As Single, ByVal z As Single)
             mPos = New TV_3DVECTOR(x, y, z)
         End Sub
