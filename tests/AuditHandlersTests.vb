@@ -17,7 +17,8 @@ Public Class AuditHandlersTests
 
     ' The placement panel's velocity box in the add-body window, once the panel's setup has filled it (the window's
     ' text step runs that; nothing in the program runs the interface's text step yet): a click in the box opens its
-    ' pop-up list of speeds, and a click on an entry puts that entry's value in the box.
+    ' pop-up list of speeds, and a click on an entry puts that entry's value in the box (read and shown in the box's
+    ' number format, as a box whose events are on does).
     <Fact> Public Sub PopupChoicePutsTheSpeedInTheVelocityBox()
         ViewJobs7Tests.StartInterface()
         Dim root = G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.UIClsInstance
@@ -32,6 +33,6 @@ Public Class AuditHandlersTests
         Dim entry = number.AGGMMNHEBBEALPCKGPELFKLEALCGDFKPIAMF().Controls(1)
         Assert.NotEqual(CStr(entry.Tag), box.Text)
         ViewJobs7Tests.Click(entry)
-        Assert.Equal(CStr(entry.Tag), box.Text)
+        Assert.Equal(number.MCIPDKHMNJFOPDJMKACCJFNJFLHGGFDDMCDC(G.PLOOPLJPAILOLCHGCCBIKACFKFFCJFKKKAKI(CStr(entry.Tag))), box.Text)
     End Sub
 End Class

@@ -1,7 +1,7 @@
 Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
 
-' Issue 15: the desktop's bars and pop-up toggles, and the number box's drag, on the interface the start shows
+' Issue 15: the desktop's bars and pop-up toggles, and the time bar's number box drag, on the interface the start shows
 ' (ViewJobs7Tests.StartInterface), driven by the pointer the input step reads.
 <Collection("Program globals")>
 Public Class BarsTests
@@ -17,19 +17,16 @@ Public Class BarsTests
         Squid.GUI.Renderer = Nothing
     End Sub
 
-    ' Job 5: pressing in the placement panel's velocity box (in the add-body window the tool bar opens) and dragging the
-    ' pointer up raises the box's value step, upward (the panel's own handler picks the box by a name the stand-in
-    ' lookup gives it differently, so the step is read where the box hands it on).
-    <Fact> Public Sub DraggingUpInANumberBoxStepsItsValueUp()
-        Dim panel = Root.GNIHCJNGHLDKCKKOAFIOKKDMIPAKFNGFFIPB.FCIPPKHMMMEJMEJOLEACEEGBPNDAAEGNHDEI()
-        panel.FCCCOKJJPAIPAPAGNGNBMOKPADCGKHNIGMME()
-        ViewJobs7Tests.Click(Root.KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM.cmdNew)
-        ViewJobs7Tests.Frame(900, 900)
-        Dim box = panel.Velocity.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM, steps As New List(Of Double)
-        AddHandler panel.Velocity.IMCANCNJNKHDDAMGGKIGMAKACPLEBJIMJGPE, Sub(sender, amount, isAdd) steps.Add(amount)
+    ' Job 5: pressing in the time bar's time-step box and dragging the pointer up steps the box's value up (its events
+    ' are on from its set-up); Return then gives the simulation that time step.
+    <Fact> Public Sub DraggingUpInTheTimeStepBoxRaisesItsValue()
+        Dim bar = Root.TimeBar, clock = G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG
+        clock.EGBMHMINDLINNJHFOLJKOCEBHNELKCGPHEMF(1)
+        ViewJobs7Tests.Frame(1, 1)
+        Dim box = bar.txtTimeStep.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM
         Dim x = box.Location.x + 2, y = box.Location.y + 2
         ViewJobs7Tests.Frame(x, y) : ViewJobs7Tests.Frame(x, y, True)
-        Assert.Empty(steps)
+        Dim before = bar.txtTimeStep.GNIOHOMHBCPHEGPGCLDOLFGOAONEAGHIGJCM
         ' The input update's reading of the drag: the left button held since the press, the pointer 40 px higher.
         Dim mouse = G.DDCIBICOAKGGABNJMCMJGPJDHJHIIPIMLFNK.ABKIBLPCLBFHMDMLNDAMHFJGKLNCGMIPHHMC
         mouse.IPJLENIGOJEKPFJDBMNKCGKPCJNPPNNCOHBL(1).CCJMHHGDLFGGPHPMBIINMOIODNDFJIAFOFGJ = True
@@ -37,7 +34,13 @@ Public Class BarsTests
         mouse.HDHLLGEMDMDKPOHBAHACMCMDEEJNPGPMKGLM = New MTV3D65.TV_3DVECTOR(x, y - 40, 0)
         ViewJobs7Tests.Frame(x, y - 40, True)
         mouse.IPJLENIGOJEKPFJDBMNKCGKPCJNPPNNCOHBL(1).CCJMHHGDLFGGPHPMBIINMOIODNDFJIAFOFGJ = False
-        Assert.True(steps.Count > 0 AndAlso steps(0) > 0)
+        Dim after = bar.txtTimeStep.GNIOHOMHBCPHEGPGCLDOLFGOAONEAGHIGJCM
+        Assert.True(after > before, before & " -> " & after)
+        box.Focus()
+        Squid.GUI.SetKeyboard({New Squid.KeyData With {.Scancode = Squid.Keys.RETURN, .Pressed = True}})
+        Root.Update()
+        Squid.GUI.SetKeyboard({})
+        Assert.Equal(after, clock.OJCGMKCHBKEDDMGPAOOGNCEGKBIMNPIACMMH(), 5)
     End Sub
 
     Private Function Bar(Of T As Squid.Control)() As T

@@ -2,7 +2,7 @@
 ' (AMPKML…: its text box, filling the box so a click lands in it, whose keys it handles), which nothing else makes: made when the control is, as the panels expect.
 ' A choice from the number box's pop-up list goes to its own handler, which puts the choice in the box. The box's
 ' drag (pointer held and moved up or down) and press, its step on its arrows' click (jog) and wheel
-' (nudge), and its own change (which moves its value once events are on) are attached; the box drags from its set-up on.
+' (nudge), and its own change (which moves its value) are attached; the box drags and its events are on from its set-up on.
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     Partial Public Class IGMOBLMPOBAIAOPGECMPPDGPPEGCONOJPNMO
         Protected Overrides Sub Initialize()
@@ -26,6 +26,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             AddHandler ZoomValueChanged, AddressOf NudgeValue
             AddHandler IMCANCNJNKHDDAMGGKIGMAKACPLEBJIMJGPE, AddressOf Jog_Changed
             _Loading = True
+            OFAMFCKCBKINIKADHDBBMBPPFBBODNMAHKCC()
             Controls.Add(_TextBOX)
         End Sub
     End Class
