@@ -58,6 +58,10 @@ Public Module HPHDGAKNCKJNHLIBKDOBPOPHCFIGONADIDDK
             FromXml(Of OMNAGPCINDKEKNHBLHFMHACAHBNLMIMOBLNO)(path, 23950)
             Dim trails As KPADIEILOJBJMGCILCPINGJPELIIHLGCOAKA = FromXml(Of KPADIEILOJBJMGCILCPINGJPELIIHLGCOAKA)(path, 23970)
             If trails IsNot Nothing Then world.INPBOFKDDFOCPCOMONIPMPPPONEKGDPEENPE.GIGPLMDHDBEILFKDNLCLJBEHBCOKPEHOKPJI = trails.GIGPLMDHDBEILFKDNLCLJBEHBCOKPEHOKPJI
+            ' The time bar shows the count of the clock's date, which only the clock's step moves: the clock starts over, as
+            ' the time bar's reset does, and one step of the saved length takes its seconds and its date's count there.
+            world.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG.PLOCEDLHGFMLCDOLLHOMECCEMGGNHADJODDP()
+            world.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG.EGBMHMINDLINNJHFOLJKOCEBHNELKCGPHEMF(Xml.XmlConvert.ToDouble(doc.Element("time").Value)) : world.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG.Update(False)
             world.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG.SetSimTime(doc.Element("time").Value)
             world.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG.EGBMHMINDLINNJHFOLJKOCEBHNELKCGPHEMF(Xml.XmlConvert.ToDouble(doc.Element("timestep").Value))
         Catch ex As Exception
