@@ -63,12 +63,13 @@ Public Class PropertiesTabTests
         Assert.True(body.JIJJEDGDJDFIPIHKDOOIGEKIOIEEPMKOCMMN.KOGOLJMLPBKCCNFNHCGFELODLILFOLAKOEAO(DCEANKILNBIKHMEHFPCFCJDMNJPCNMHPOGAA.LHLHLLJEDPBOHHPPFIFJAMFHEPEMMEONCNPB.Axis))
     End Sub
     ' A semi-major axis typed in the orbit section and ended with Return puts the body on an orbit of that axis
-    ' around its parent (as the simulation reads the body's orbit back).
+    ' around its parent (the heavier body the simulation's step finds pulling it; read back as the simulation reads it).
     <Fact> Public Sub TypedOrbitAxisPlacesTheBody()
         ViewJobs7Tests.StartInterface()
         Dim sun = TestWorld.AddBody(1000, 1, New V(0, 0, 0))
         Dim body = TestWorld.AddBody(1, 0.1, New V(5, 0, 0), New V(0, 0, 14))
-        body.MEMHIBBJPBHDFPDFEDLFDMGIEPFEAKIBHDAP = Array.IndexOf(G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO, sun)
+        G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.MHLNIEPOCIGEEHHCFENHMCBIJFODMGFLBDJB(Array.IndexOf(G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO, body))
+        Assert.Equal(Array.IndexOf(G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO, sun), body.MEMHIBBJPBHDFPDFEDLFDMGIEPFEAKIBHDAP)
         Dim box = CType(Selected(body).Section4.oeAxis.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM, Squid.TextBox)
         ViewJobs7Tests.Frame(900, 900)
         box.Focus()
@@ -78,5 +79,26 @@ Public Class PropertiesTabTests
         Squid.GUI.SetKeyboard({New Squid.KeyData With {.Scancode = Squid.Keys.RETURN, .Released = True}})
         Dim orbit = G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.CDNCGHMJMACELFBLHBHFAKCDMMKAMOCOLJAJ(Array.IndexOf(G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO, body), body.MEMHIBBJPBHDFPDFEDLFDMGIEPFEAKIBHDAP)
         Assert.Equal(G.CLCCKLILGLGJECHONBBIEHIIAOCJHPDBJLAB("8", 0), orbit.PKOCAMMEPIKMKEBKOOPGNBCDMFPCHBKPMKOA, 3)
+    End Sub
+
+    ' A body with no parent (none found yet, as in a world loaded paused) has its orbit boxes disabled: a click
+    ' does not reach the axis box's text, so no orbit is entered around a missing parent.
+    <Fact> Public Sub OrbitBoxesTakeNoClickWithoutParent()
+        ViewJobs7Tests.StartInterface()
+        Dim tab = Selected(TestWorld.AddBody(1, 1, New V(0, 0, 0)))
+        ViewJobs7Tests.Frame(900, 900)
+        Dim box = tab.Section4.oeAxis.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM
+        ViewJobs7Tests.Click(box)
+        Assert.False(box.IsFocused)
+    End Sub
+
+    ' Going from two selected bodies back to the first alone shows the one-body page again.
+    <Fact> Public Sub OneBodyLessShowsTheOneBodyPage()
+        ViewJobs7Tests.StartInterface()
+        Dim a = TestWorld.AddBody(1, 1, New V(0, 0, 0))
+        Dim tab = Selected(a, TestWorld.AddBody(1, 1, New V(10, 0, 0)))
+        Assert.Null(tab.Section1.Parent)
+        Selected(a)
+        Assert.NotNull(tab.Section1.Parent)
     End Sub
 End Class

@@ -54,6 +54,8 @@ Namespace MTV3D65
                     If (m.LParam.ToInt64() >> 24 And 1) = 1 AndAlso (code = 28 OrElse code = 29 OrElse code = 56) Then code += 128
                     If ((m.LParam.ToInt64() >> 16) And &HFF) = 54 Then code = 54
                     Dim down As Boolean = (m.Msg = WM_KEYDOWN OrElse m.Msg = WM_SYSKEYDOWN)
+                    ' Mono marks only Return's key-down as extended: its key-up releases the extended code that is down.
+                    If Not down AndAlso code < 128 AndAlso Not mDown(code) AndAlso mDown(code + 128) Then code += 128
                     If down = mDown(code) Then Exit Select
                     mDown(code) = down
                     SyncLock mEvents

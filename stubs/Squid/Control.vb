@@ -246,9 +246,10 @@ Namespace Squid
             Next
         End Sub
 
-        ' Deepest visible control under the point that takes events; later children lie on top.
+        ' Deepest visible control under the point that takes events; later children lie on top. A disabled control's
+        ' parts take none either.
         Friend Function FindHot(x As Integer, y As Integer) As Control
-            If Not Visible Then Return Nothing
+            If Not Visible OrElse Not Enabled Then Return Nothing
             Dim inside = Hit(x, y)
             If Scissor AndAlso Not inside Then Return Nothing
             If _controls IsNot Nothing Then

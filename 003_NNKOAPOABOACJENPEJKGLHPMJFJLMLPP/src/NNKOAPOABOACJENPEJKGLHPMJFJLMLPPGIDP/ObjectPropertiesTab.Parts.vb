@@ -44,21 +44,22 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         End Sub
 
         ' The interface root's step: on the first, the tab's texts, default page and layout; the selected body is handed to
-        ' the tab when the selection changes, then the tab steps.
-        Private handedBody As Integer = -99, textsSet As Boolean
+        ' the tab when the selection (any of its bodies, so also one body less or more) changes, then the tab steps.
+        Private handed As String, textsSet As Boolean
         Public Sub StepWithSelection()
             If Not textsSet Then textsSet = True : ApplyLanguage() : Setup() : LayoutControls()
             Dim selected = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.PCBADGKMGDMAGAIOFPBBBFDOGCGPIFLKKDBF.IDJPLBGEDOIFJEMFAKDHDPACFCEIACLPDJBB()
+            Dim selection = String.Join(",", DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.PCBADGKMGDMAGAIOFPBBBFDOGCGPIFLKKDBF.OOKONHCBBLLHBJHPLPKBFGAABMGMOJDDCGGB())
             ' A body still being placed by the add-body window is handed once placed (showing a page ends the placing).
-            If selected <> handedBody AndAlso Not DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.ABJFAGDIAGNAPPHBHOPLEEDFBLGIJPMAODNK.GNIHCJNGHLDKCKKOAFIOKKDMIPAKFNGFFIPB.ALNLMIMGIBBFACNMKCHENBHDJNNJNDFKCNBE Then
-                handedBody = selected : BodyIndex = selected
+            If selection <> handed AndAlso Not DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.ABJFAGDIAGNAPPHBHOPLEEDFBLGIJPMAODNK.GNIHCJNGHLDKCKKOAFIOKKDMIPAKFNGFFIPB.ALNLMIMGIBBFACNMKCHENBHDJNNJNDFKCNBE Then
+                handed = selection : BodyIndex = selected
             End If
             UpdateTab()
         End Sub
 
         ' The sections' designer parts are missing: each control a section declares and has not made is made
         ' here (with its constructor's defaults, or its field's name as the key), and stacked under the others, as is
-        ' one it has made and not placed.
+        ' one it has made and not placed; a section's part without a size gets a row's (a box's or a labelled toggle's).
         Private Shared Sub MakeParts(ByVal section As Squid.Control)
             Const Flags = Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.DeclaredOnly
             Dim y = 0
@@ -77,6 +78,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                     ElseIf c.Parent IsNot Nothing Then
                         Continue For
                     End If
+                    If c.Size.y = 0 AndAlso TypeOf section Is BOPDHNKLHBKDFODMOLGPAHNJPLICANGOAPAI Then c.Size = New Squid.Point(200, 20)
                     c.Position = New Squid.Point(0, y)
                     y += c.Size.y + 5
                     section.Controls.Add(c)
