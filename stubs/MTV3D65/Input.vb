@@ -53,8 +53,6 @@ Namespace MTV3D65
                     Dim code As Integer
                     If Not ScanCodes.TryGetValue(CType(m.WParam.ToInt64() And &HFFFF, Keys), code) Then Exit Select
                     Dim down As Boolean = (m.Msg = WM_KEYDOWN OrElse m.Msg = WM_SYSKEYDOWN)
-                    ' Mono marks only Return's key-down as extended: its key-up releases the extended code that is down.
-                    If Not down AndAlso code < 128 AndAlso Not mDown(code) AndAlso mDown(code + 128) Then code += 128
                     If down = mDown(code) Then Exit Select
                     mDown(code) = down
                     SyncLock mEvents
