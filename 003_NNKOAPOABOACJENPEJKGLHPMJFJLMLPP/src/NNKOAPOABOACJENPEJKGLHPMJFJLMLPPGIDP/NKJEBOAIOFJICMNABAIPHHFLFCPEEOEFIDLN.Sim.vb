@@ -419,8 +419,8 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
         Next
     End Sub
 
-    ' Draws a ring around body i on screen; highlighted rings are drawn brighter and wider. A body with no finite
-    ' screen size (one on the camera's eye) gets none.
+    ' Draws a ring around body i on screen (a segment a pixel of radius, at most 360); highlighted rings are drawn
+    ' brighter and wider. A body with no finite screen size (one on the camera's eye) gets none.
     Public Sub BEMDJGJIJOGLLKIFFPGBCDBIAELGBOMCLEFB(ByVal i As Integer, ByVal alpha As Single, ByVal highlighted As Boolean)
         If Not Active(i) OrElse DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.LFIDKFOOLAPEHFMKBEICMILPCFIAOAIOLPAH Is Nothing Then Return
         Dim x, y As Single
@@ -428,7 +428,7 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
         Dim r As Single = Bodies()(i).CIHEFPAFIAIMNIFGMGLCKOOBGGGIGHNOCMJO() / 2 + If(highlighted, 8, 5)
         If Single.IsNaN(r) OrElse Single.IsInfinity(r) Then Return
         Dim c As Integer = EAADJLDHNMNKFPPHHOPFFGFKDBJNLNGHOECA.NFJINKFHMBGMAGNCAPBEEDEBPNLOEDOCKEGK(Bodies()(i).ColorVivid, If(highlighted, alpha, alpha * 0.5F))
-        DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.LFIDKFOOLAPEHFMKBEICMILPCFIAOAIOLPAH.Draw_Circle(x, y, r, CInt(r + 4), c)
+        DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.LFIDKFOOLAPEHFMKBEICMILPCFIAOAIOLPAH.Draw_Circle(x, y, r, CInt(Math.Min(r + 4, 360)), c)
     End Sub
 
     Public Sub NBEPGKLIGAGMENDMILAKLLIBPLBFOEECHIPM(ByVal i As Integer, ByVal alpha As Single)
