@@ -97,4 +97,20 @@ Public Class TimeAndSaveTests
         ViewJobs7Tests.Click(Bar.ResetTime)
         Assert.Equal(0.0, clock.MGJCDEDJFBLKINKAMLICMOBBGCALAGGJMCEN())
     End Sub
+
+    ' A world run to 2510 s and saved, the clock then taken back by the time bar's reset (as a fresh start has it), and
+    ' the save opened again: the bar shows the world's 2510 s, not the time since the opening.
+    <Fact> Public Sub OpenedWorldShowsItsSavedTimeOnTheTimeBar()
+        Dim clock = G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG
+        AddBody(1, 1, New V(0, 0, 0))
+        clock.EGBMHMINDLINNJHFOLJKOCEBHNELKCGPHEMF(1255)
+        G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.JJDDKKFAPNKOJMAALIEJGHMEIKFKLPFCDFOG = False
+        G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.EJBEBJAJJDPKCMBKJJBADCLCFOFBGNONHHJO() : G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.EJBEBJAJJDPKCMBKJJBADCLCFOFBGNONHHJO()
+        G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.JJDDKKFAPNKOJMAALIEJGHMEIKFKLPFCDFOG = True
+        Assert.True(SaveAndLoad(Sub() ViewJobs7Tests.Click(Bar.ResetTime)))
+        ViewJobs7Tests.Frame(1, 1)
+        Dim shown = CType(GetType(JLHEMOFEKLCGOKFCKBKOJFLBJIEHDKKOHKPF).GetProperty("labDate", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Bar), Squid.Label)
+        Assert.Equal(2510.0, clock.MGJCDEDJFBLKINKAMLICMOBBGCALAGGJMCEN())
+        Assert.Equal("2510", shown.Text)
+    End Sub
 End Class
