@@ -59,6 +59,26 @@ Public Class CameraJobsTests
         Assert.Equal(1, Ui.UIClsInstance.PropertiesTab.BodyIndex)
     End Sub
 
+    ' Issue 21, item 2: with the multi-select tool, clicks (as in job 2) on the star and then on the planet select
+    ' both (the eye set back so that both are in view).
+    <Fact> Public Sub MultiSelectToolClicksSelectTwoBodies()
+        LoadedStar()
+        Dim camera = G.ANDFDBIGBELBJGNFAIFBJKCOIGKAKBIHLHCI.LPDLMBMPMKJIIBDDBHDLDCCCFECFNFGEJLAP
+        Call New MTV3D65.TVEngine().SetCamera(camera)
+        camera.SetPosition(0.8, 0, 8)
+        ViewJobs7Tests.Click(Ui.UIClsInstance.KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM.cmdMultiSelect)
+        Dim mouse = G.DDCIBICOAKGGABNJMCMJGPJDHJHIIPIMLFNK.ABKIBLPCLBFHMDMLNDAMHFJGKLNCGMIPHHMC
+        For Each i In {1, 2}
+            Dim x, y As Single
+            G.CKGKBBDAMPLJOFLOJAJDCHBIJIDKKKIKAFEG.Project3DPointTo2D(G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.OKHCELLKBGOLBEHBMCAABGEIOGGKKGKGFPFM(G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(i).Position), x, y)
+            mouse.HDHLLGEMDMDKPOHBAHACMCMDEEJNPGPMKGLM = New MTV3D65.TV_3DVECTOR(x, y, 0)
+            mouse.IPJLENIGOJEKPFJDBMNKCGKPCJNPPNNCOHBL(1).AGMMICOALJMGBEDNNKHCLKKMPKCEOPJEPFBH = True
+            ViewJobs7Tests.Frame(CInt(x), CInt(y))
+            mouse.IPJLENIGOJEKPFJDBMNKCGKPCJNPPNNCOHBL(1).AGMMICOALJMGBEDNNKHCLKKMPKCEOPJEPFBH = False
+        Next
+        Assert.Equal({1, 2}, Ui.PCBADGKMGDMAGAIOFPBBBFDOGCGPIFLKKDBF.OOKONHCBBLLHBJHPLPKBFGAABMGMOJDDCGGB())
+    End Sub
+
     ' Job 3: the marker draw of the hovered star keeps it, both seen from afar (its label, of the largest size the
     ' text drawer loads) and with the camera's eye on it (no finite screen size: no ring).
     <Fact> Public Sub HoveredStarKeepsItsMarkerFromAfarAndOnTheEye()
