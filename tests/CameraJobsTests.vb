@@ -19,11 +19,11 @@ Public Class CameraJobsTests
         Squid.GUI.Renderer = Nothing
     End Sub
 
-    ' A star and a planet saved and read back by the load step, then the view reset the load is followed by; the
-    ' star's render point.
-    Private Shared Function LoadedStar() As MTV3D65.TV_3DVECTOR
+    ' A star and a planet (at au astronomical units) saved and read back by the load step, then the view reset the
+    ' load is followed by; the star's render point.
+    Private Shared Function LoadedStar(Optional au As Double = 1) As MTV3D65.TV_3DVECTOR
         AddBody(333000, 696000, New V(0, 0, 0))
-        AddBody(1, 6371, New V(1.496E+8, 0, 0))
+        AddBody(1, 6371, New V(1.496E+8 * au, 0, 0))
         Assert.True(SaveAndLoad())
         BJKEAMIJEHBJPPMCAHKKIIHPDGHPKEGCIJDA.HCFFNCFHJAHJNNEDOKOKEKKNLCCFLEGEBIIC()
         Return G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.OKHCELLKBGOLBEHBMCAABGEIOGGKKGKGFPFM(G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(1).Position)
@@ -41,9 +41,10 @@ Public Class CameraJobsTests
     End Sub
 
     ' Job 2: with the tool bar's pointer tool, a click (the left button let go) on the star selects it, and the
-    ' properties tab takes it on the next frame.
+    ' properties tab takes it on the next frame; also in a world wide enough that the start view's eye is thousands
+    ' of units from the star (issue 21, item 1).
     <Fact> Public Sub ClickOnABodyWithThePointerToolSelectsIt()
-        Dim star = LoadedStar()
+        Dim star = LoadedStar(1000)
         Call New MTV3D65.TVEngine().SetCamera(G.ANDFDBIGBELBJGNFAIFBJKCOIGKAKBIHLHCI.LPDLMBMPMKJIIBDDBHDLDCCCFECFNFGEJLAP)
         ViewJobs7Tests.Click(Ui.UIClsInstance.KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM.cmdNormal)
         Assert.Equal(Tool.Selector, Ui.EMNGODHEBLEMOMAALMIMILHKMPGCMLMLCNFM())

@@ -43,11 +43,11 @@ Partial Public Class OMCONGOHIPIOMMJMMAKGLBKOMENHMOIBPNJM
     End Sub
 
     ' The constructor's reset: every smoothed value of the camera (field of view, angles, distances, positions,
-    ' offsets) and its fader get fresh instances; the near and far clip depths are the engine camera's default
-    ' frustum (1 and 1000; nothing else sets them, and the mouse ray divides by their difference); other plain
-    ' numbers and flags keep their values.
+    ' offsets) and its fader get fresh instances; the near clip depth is the engine camera's default 1, the far one
+    ' the zoom's upper limit (.3.vb), so whatever the camera looks at is in view (nothing else sets them, and the
+    ' mouse ray divides by their difference); other plain numbers and flags keep their values.
     Public Sub PMKLEHIPMKMJIKEPGFNCEKGDIPNELKPHLJLA()
-        HDPBLFPGGKJHCLCFIHDGCFCMAHMCACGBNPNN = 1 : DBBPFGIGOHHENLIHMFOOIMBIMAKHKCHNMFCB = 1000
+        HDPBLFPGGKJHCLCFIHDGCFCMAHMCACGBNPNN = 1 : DBBPFGIGOHHENLIHMFOOIMBIMAKHKCHNMFCB = 9.46073047258E+28
         PDKHNHAENHKHGDDAJLKBJCPLADHAKMPMEMON = New NFBGKEPJEOOLGPKCKIMFJLPNNJLGKPADMHFM : NPPLMBMEDJENLPGCJMLDMNJLHKJAMDJEFELB = New NFBGKEPJEOOLGPKCKIMFJLPNNJLGKPADMHFM
         PJLIPAAHNPMNOAJGDKHBBDEMMHAEMLPLCIJB = New NFBGKEPJEOOLGPKCKIMFJLPNNJLGKPADMHFM : BGHHLIBLHHINAPHBGENHIDJEGPODOIBKOEJK = New NFBGKEPJEOOLGPKCKIMFJLPNNJLGKPADMHFM
         GLBCMKAIKFGCFENCJDHPPIIDFIAICKIAKEPE = New NFBGKEPJEOOLGPKCKIMFJLPNNJLGKPADMHFM : HNMIBCBCDGNIHICFKHEEJHFLGNOIBMNDDKEI = New NFBGKEPJEOOLGPKCKIMFJLPNNJLGKPADMHFM
