@@ -81,4 +81,24 @@ Public Class OptionsAndToolsTests
         Pointer(CInt(x) + 100, CInt(y))
         Assert.False(markers.IsOpen(1))
     End Sub
+
+    ' Issue 22, job 3: the overlay lines box, which lay under the light group's phantom-sun box, switches the lines only.
+    <Fact> Public Sub OverlayLinesBoxTakesItsOwnClick()
+        Dim lines = AppState.Overlay.ShowLines, phantom = G.KNLJEGMFNJPGDMMOGLECIABCKFGOOFCLOLNN.PEBHGGKLEPGKCBJLLDGLELILOPEADFNLHMLK
+        ViewJobs7Tests.Click(Options.ScreenOptions.grpConstellations.chkLines)
+        Assert.NotEqual(lines, AppState.Overlay.ShowLines)
+        Assert.Equal(phantom, G.KNLJEGMFNJPGDMMOGLECIABCKFGOOFCLOLNN.PEBHGGKLEPGKCBJLLDGLELILOPEADFNLHMLK)
+    End Sub
+
+    ' Issue 22, job 4: the stereo group's pop-up toggle opens the 3D pop-up, whose mode list sets the stereo mode.
+    <Fact> Public Sub StereoPopupListsItsModesAndSetsTheChosenOne()
+        ViewJobs7Tests.Click(Options.Display.grp3D.cmd3DPopup)
+        Dim popup = Ui.UIClsInstance.Controls.OfType(Of JDMPJOCLHBGMDDLBJOIABOFEBNDOBAGCHDFF)().Single()
+        ViewJobs7Tests.Click(popup.cmb3DOptions)
+        Dim list = popup.cmb3DOptions.AGGMMNHEBBEALPCKGPELFKLEALCGDFKPIAMF()
+        Assert.Equal(5, list.Controls.Count)
+        ViewJobs7Tests.Click(list.Controls.Single(Function(c) c.Name = "SideBySide"))
+        Assert.Equal(DEGBJBPPOJEIAOGNPACDNJJHPDIHPLGJDMAI.PFPNLMKBPDPNHLGPLGPCEAMEFEMCAPIPGNGM.SideBySide, G.CCAINOCEEMBBIDBLMPJDLKNIGKJNDACBDEGE.EDKNLGEFDNOFJJFBJODAPPKPMMLLHANDLJMB)
+        G.CCAINOCEEMBBIDBLMPJDLKNIGKJNDACBDEGE = New StereoSettings
+    End Sub
 End Class

@@ -6,7 +6,7 @@ Partial Public Class BDIFOLHPLCBGAOHNENMDCOINBEMGEHMCJPLL
     Public Display As Game.GraphicsOptionsFrame, ScreenOptions As Panels.ScreenPrefs
 
     ' Its boxes, slider, list and buttons, which nothing else makes, in a column (UpdateLabels gives them their
-    ' texts); hidden until it fades in.
+    ' texts), the display options under them and the screen options beside; hidden until it fades in.
     Public Sub New()
         chkAutoCamera = New IGMOBLMPOBAIAOPGECMPPDGPPEGCONOJPNMO
         chkHeadLamp = New IGMOBLMPOBAIAOPGECMPPDGPPEGCONOJPNMO
@@ -22,8 +22,8 @@ Partial Public Class BDIFOLHPLCBGAOHNENMDCOINBEMGEHMCJPLL
             Controls.Add(c)
             y += 25
         Next
-        Display = New Game.GraphicsOptionsFrame With {.Position = New Squid.Point(10, y), .Size = New Squid.Point(200, 150)}
-        ScreenOptions = New Panels.ScreenPrefs With {.Position = New Squid.Point(10, y + 150), .Visible = True}
+        Display = New Game.GraphicsOptionsFrame With {.Position = New Squid.Point(10, y)}
+        ScreenOptions = New Panels.ScreenPrefs With {.Position = New Squid.Point(220, 0), .Visible = True}
         Controls.Add(Display) : Controls.Add(ScreenOptions)
         Visible = False
     End Sub

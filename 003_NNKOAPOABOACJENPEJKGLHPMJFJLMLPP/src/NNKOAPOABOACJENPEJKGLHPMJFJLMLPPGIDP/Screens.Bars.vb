@@ -106,4 +106,21 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             LPFJFEDCKDHIMNFONECANNIELFGKDNMFGCJO()
         End Sub
     End Class
+
+    ' The 3D pop-up (JDMPJO…) likewise; then it shows the stored stereo settings.
+    Partial Public Class JDMPJOCLHBGMDDLBJOIABOFEBNDOBAGCHDFF
+        Public Sub New()
+            chkOnOff = New IGMOBLMPOBAIAOPGECMPPDGPPEGCONOJPNMO : chkSwap = New IGMOBLMPOBAIAOPGECMPPDGPPEGCONOJPNMO
+            chkUIonSide = New IGMOBLMPOBAIAOPGECMPPDGPPEGCONOJPNMO
+            cmb3DOptions = New MCOAIOHAAKCNKCBDCDBHIJFCMDHGDGMAKKIM : cmbInterOptions = New MCOAIOHAAKCNKCBDCDBHIJFCMDHGDGMAKKIM
+            cmbSidebySideOptions = New MCOAIOHAAKCNKCBDCDBHIJFCMDHGDGMAKKIM
+            cmdRed = New HMAOEPHCFBFDMANJELFLGAEBBBKAACPKDHBI : cmdCyan = New HMAOEPHCFBFDMANJELFLGAEBBBKAACPKDHBI
+            sld3DAngle = New MAHFHIPMIOJGEOIEMGEJPGACAFGPJJLDDNCH : sldConverge = New MAHFHIPMIOJGEOIEMGEJPGACAFGPJJLDDNCH
+            cmdFullScreen = New DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL : cmdReset = New DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL
+            labInfo = New PDFEFGOILKAODJPLLIBDJBLNIDNADKKEGKAE
+            Panels.Stack(Me, 150, chkOnOff, cmb3DOptions, cmdRed, cmdCyan, cmbInterOptions, cmbSidebySideOptions, chkUIonSide, sld3DAngle, sldConverge, chkSwap, cmdFullScreen, labInfo, cmdReset)
+            UpdateTexts()
+            RefreshControls()
+        End Sub
+    End Class
 End Namespace

@@ -22,7 +22,9 @@ Namespace Game
             chk3D = New NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.IGMOBLMPOBAIAOPGECMPPDGPPEGCONOJPNMO
             cmd3DPopup = New NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.PKIPCELODLBODPGEFMEBBDCBADNJJLMOBGKM(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(136902))
             labOptions = New NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.PDFEFGOILKAODJPLLIBDJBLNIDNADKKEGKAE
-            Panels.Stack(Me, chk3D, cmd3DPopup, labOptions)
+            Panels.Stack(Me, 200, chk3D, cmd3DPopup, labOptions)
+            ' The toggle's side part (which opens the pop-up) takes the whole row; its main part has no handler here.
+            cmd3DPopup._Sub.Size = cmd3DPopup.Size
         End Sub
         Public Sub ApplyLanguage()
             UpdateText()

@@ -41,8 +41,12 @@ Namespace Panels
 
     ' A group of the panel's boxes; the panel keeps the boxes it puts in it in step itself.
     Partial Public Class ScreenPrefs
+        ' The designer puts the groups, and the boxes it adds to two of them, at one spot: one under another.
         Public Sub New()
             InitializeControls()
+            Stack(grpConstellations, grpConstellations.Controls.ToArray())
+            Stack(grpBodies, grpBodies.Controls.ToArray())
+            Stack(Me, Controls.ToArray())
         End Sub
     End Class
 
@@ -59,12 +63,16 @@ Namespace Panels
     End Class
 
     Public Module PrefsLayout
-        ' Puts the controls one under another, 25 apart.
+        ' Puts the controls one under another (adding those it does not hold yet), each as high as it is (at least 20)
+        ' and 5 apart; the owner is as big as the column.
         Public Sub Stack(ByVal owner As Squid.Control, ByVal ParamArray items() As Squid.Control)
-            For i = 0 To items.Length - 1
-                items(i).Position = New Squid.Point(0, i * 25)
-                owner.Controls.Add(items(i))
+            Dim y = 0, w = 0
+            For Each c In items
+                c.Position = New Squid.Point(0, y)
+                If c.Parent IsNot owner Then owner.Controls.Add(c)
+                y += Math.Max(c.Size.y, 20) + 5 : w = Math.Max(w, c.Size.x)
             Next
+            owner.Size = New Squid.Point(w, y - 5)
         End Sub
         ' The same in a column of the given width, each control 20 high, the owner as high as the column.
         Public Sub Stack(ByVal owner As Squid.Control, ByVal width As Integer, ByVal ParamArray items() As Squid.Control)
