@@ -23,9 +23,11 @@ Public Class TimeAndSaveTests
         End Get
     End Property
 
-    ' One program frame: the simulation step while time runs, the world's clock, then the interface.
+    ' One program frame: the simulation step while time runs, the single-step request cleared (as the frame loop
+    ' BJKEAM….3 does, before the world's work), the world's clock, then the interface.
     Private Shared Sub RunFrame()
         If Not G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.NFGIAEICIHGJHCMPIPHPLDKJDGGADEKLIIJL() Then G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.ELBCLPJCIOHPOMLNLHJEMNBINHNGEHOGHNEH() : G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.CAIPKFPPDFDMNLNKGIKPCADKHFBIPJBDOFKG()
+        G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.JHEBBEPIPEKABFJCKBHHIBBDGNLHLFOPCACN = False
         G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.EJBEBJAJJDPKCMBKJJBADCLCFOFBGNONHHJO()
         ViewJobs7Tests.Frame(1, 1)
     End Sub
@@ -112,5 +114,16 @@ Public Class TimeAndSaveTests
         Dim shown = CType(GetType(JLHEMOFEKLCGOKFCKBKOJFLBJIEHDKKOHKPF).GetProperty("labDate", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Bar), Squid.Label)
         Assert.Equal(2510.0, clock.MGJCDEDJFBLKINKAMLICMOBBGCALAGGJMCEN())
         Assert.Equal("2510", shown.Text)
+    End Sub
+
+    ' Issue 22, job 1: with time paused, the time bar's step button moves the world's clock on by one time step, once.
+    <Fact> Public Sub StepWhilePausedMovesTheClockOneStep()
+        Dim clock = G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG
+        clock.EGBMHMINDLINNJHFOLJKOCEBHNELKCGPHEMF(60)
+        G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.JJDDKKFAPNKOJMAALIEJGHMEIKFKLPFCDFOG = True
+        Dim before = clock.MGJCDEDJFBLKINKAMLICMOBBGCALAGGJMCEN()
+        ViewJobs7Tests.Click(Bar.cmdStep)
+        RunFrame() : RunFrame()
+        Assert.Equal(before + 60.0, clock.MGJCDEDJFBLKINKAMLICMOBBGCALAGGJMCEN())
     End Sub
 End Class

@@ -85,6 +85,7 @@ Public Class EDJLKJAKJCPLECINMLCDMHGJFGMAIELMFOFC
     ' True while the simulation stands still this frame: paused with no single step asked for.
     Public Function NFGIAEICIHGJHCMPIPHPLDKJDGGADEKLIIJL() As Boolean
         Dim g As EJELFGOOGJJEOEOJJNDPNJFKNNAJHDBLANEH = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH
+        If g IsNot Nothing AndAlso g.JHEBBEPIPEKABFJCKBHHIBBDGNLHLFOPCACN Then stepAsked = True
         Return g IsNot Nothing AndAlso g.JJDDKKFAPNKOJMAALIEJGHMEIKFKLPFCDFOG AndAlso Not g.JHEBBEPIPEKABFJCKBHHIBBDGNLHLFOPCACN
     End Function
 
@@ -92,11 +93,14 @@ Public Class EDJLKJAKJCPLECINMLCDMHGJFGMAIELMFOFC
         Return BLBAJEJCOGAFCHAHCHNDJEONGBPEEECPFIEO
     End Function
 
-    ' Per-frame world work after the physics: trails are recorded and the clock moves on.
+    ' Per-frame world work after the physics: trails are recorded and the clock moves on, also by a single step
+    ' taken while paused (the frame loop has cleared its request by now, so it is remembered from the checks above).
     Public Sub EJBEBJAJJDPKCMBKJJBADCLCFOFBGNONHHJO()
         INPBOFKDDFOCPCOMONIPMPPPONEKGDPEENPE.HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL()
-        POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG.Update(NFGIAEICIHGJHCMPIPHPLDKJDGGADEKLIIJL())
+        POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG.Update(NFGIAEICIHGJHCMPIPHPLDKJDGGADEKLIIJL() AndAlso Not stepAsked)
+        stepAsked = False
     End Sub
+    Private stepAsked As Boolean
 
     Public Sub HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL()
         PFBCOFHJPJDBLMDMMAAOLAIAPKKDPEHGCKND.OIHJFEIKCKILCHMONHBLGLHFNGMAPPCFNJNC()
