@@ -125,4 +125,22 @@ Public Class BarsTests
         ViewJobs7Tests.Click(gizmo.cmdRotate)
         Assert.Equal(HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD.AJNBEDJEFIIJCAPEPEINCKBBPOLIBKFODIGA.Rotate, ui.EMNGODHEBLEMOMAALMIMILHKMPGCMLMLCNFM())
     End Sub
+
+    ' Issue 22, job 2: the time bar's quality slider, opened out with the bar's expand button, takes clicks at 20 % and
+    ' 80 % of its bar, and the simulation's quality follows it.
+    <Fact> Public Sub TimeBarQualitySliderTakesClicks()
+        Dim bar = Root.TimeBar
+        ClickMiddle(bar._ExpandButton)
+        For i = 1 To 100
+            ViewJobs7Tests.Frame(1, 1) : Threading.Thread.Sleep(10)
+            If bar.Size.y = 150 Then Exit For
+        Next
+        Dim slider = bar.Controls.OfType(Of MAHFHIPMIOJGEOIEMGEJPGACAFGPJJLDDNCH)().Single()._Hscrollbar
+        Dim y = slider.Location.y + slider.Size.y \ 2
+        For Each share In {0.2, 0.8}
+            Dim x = slider.Location.x + CInt(slider.Size.x * share)
+            ViewJobs7Tests.Frame(x, y) : ViewJobs7Tests.Frame(x, y, True) : ViewJobs7Tests.Frame(x, y)
+            Assert.InRange(G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.MKGIIMOCAEHHLNBCIDHPGPNNKIPKMIMGDMFJ, share - 0.1, share + 0.1)
+        Next
+    End Sub
 End Class

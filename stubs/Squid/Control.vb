@@ -9,6 +9,7 @@ Namespace Squid
         End Sub
         Protected Overrides Sub InsertItem(index As Integer, item As Control)
             If item.Parent IsNot Nothing Then item.Parent.Controls.Remove(item)
+            index = Math.Min(index, Count) ' added again to its own parent: it moves to the end
             item._parent = _owner
             MyBase.InsertItem(index, item)
         End Sub

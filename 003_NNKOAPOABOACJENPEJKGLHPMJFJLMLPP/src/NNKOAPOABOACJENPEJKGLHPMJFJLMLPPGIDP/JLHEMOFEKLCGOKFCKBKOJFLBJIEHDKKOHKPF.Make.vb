@@ -19,6 +19,8 @@ Partial Public Class JLHEMOFEKLCGOKFCKBKOJFLBJIEHDKKOHKPF
         Place(_Skin, 0, 0, 420, 150) : Place(PlayPause, 10, 10, 40, 40) : Place(cmdStep, 55, 10, 40, 40) : Place(ResetTime, 100, 10, 40, 40)
         Place(labDate, 150, 8, 240, 20) : Place(labFPS, 150, 30, 100, 20) : Place(labStopLight, 260, 30, 20, 20) : Place(_ExpandButton, 395, 8, 20, 20)
         Place(txtTimeStep, 10, 58, 125, 24) : Place(txtRealTime, 145, 58, 125, 24) : Place(txtGravity, 280, 58, 125, 24) : Place(sldQuality, 10, 100, 395, 24)
+        ' The slider's own set-up (its bar, 100 by 20) and its range: the quality runs 0 to 1 (1 minus the step's share).
+        sldQuality.NNMGCJLGFCKNIAMBCGFNEBAGPENMOIHFCIMG() : sldQuality.BMCFBBMCAGNOBJOMALHIHFOEOAIDFGAIGNBM(0, 1)
     End Sub
 
     Private Sub Place(ByVal c As Squid.Control, ByVal x As Integer, ByVal y As Integer, ByVal w As Integer, ByVal h As Integer)
