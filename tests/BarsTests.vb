@@ -143,4 +143,15 @@ Public Class BarsTests
             Assert.InRange(G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.MKGIIMOCAEHHLNBCIDHPGPNNKIPKMIMGDMFJ, share - 0.1, share + 0.1)
         Next
     End Sub
+
+    ' Issue 22, job 6: after the quick bar's edit button, its sun button and (edit again) its chart button each leave
+    ' edit mode without failing (leaving hides the target area entering made).
+    <Fact> Public Sub QuickBarSunOrChartAfterEditKeepsRunning()
+        Dim quick = Bar(Of AHANGJAKKCKOFLOIOPLGEIEGAGBMDPNPPDFC)()
+        For Each other In {quick.cmdSun, quick.cmdChart}
+            ViewJobs7Tests.Click(quick.cmdEdit)
+            Assert.True(G.DBHIBOLICFMDDAMBCDFNFFJIDINHCDPPNLAB.DKCLAFKAJDPHFHIKAEEAEMINHBDPLMEJDIBJ())
+            ViewJobs7Tests.Click(other)
+        Next
+    End Sub
 End Class
