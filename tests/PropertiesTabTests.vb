@@ -101,4 +101,40 @@ Public Class PropertiesTabTests
         Selected(a)
         Assert.NotNull(tab.Section1.Parent)
     End Sub
+
+    ' Issue 21: the tab's fourth page tab takes a click and shows its page (the type section is only on it).
+    <Fact> Public Sub FourthPageOpensByAClick()
+        ViewJobs7Tests.StartInterface()
+        Dim tab = Selected(TestWorld.AddBody(1, 1, New V(0, 0, 0)))
+        ViewJobs7Tests.Click(tab.tabList.EFNPECDHCAFGOKGCHIAEFECFHGCPNGDFMEGC(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(168430)))
+        Assert.NotNull(tab.Section19.Parent)
+    End Sub
+
+    ' A name typed in the name row's box (clicked) and ended with Return becomes the body's name.
+    <Fact> Public Sub TypedNameReachesTheBody()
+        ViewJobs7Tests.StartInterface()
+        Dim body = TestWorld.AddBody(1, 1, New V(0, 0, 0))
+        Dim box = CType(Selected(body).SummaryPanel.txtName.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM, Squid.TextBox)
+        ViewJobs7Tests.Click(box)
+        box.Text = "Nova"
+        Squid.GUI.SetKeyboard({New Squid.KeyData With {.Scancode = Squid.Keys.RETURN, .Pressed = True}})
+        G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.UIClsInstance.Update()
+        Squid.GUI.SetKeyboard({New Squid.KeyData With {.Scancode = Squid.Keys.RETURN, .Released = True}})
+        Assert.Equal("Nova", body.Name)
+    End Sub
+
+    ' A value typed in the star section's first box (clicked) and ended with Return reaches the star (the box
+    ' shows and takes its temperature).
+    <Fact> Public Sub TypedStarValueReachesTheStar()
+        ViewJobs7Tests.StartInterface()
+        Dim star = TestWorld.AddBody(333000, 1, New V(0, 0, 0))
+        star.Type = FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM.JIHPHLFHEJHHIPBADOFJKBIJKPMOGFCCDDEK.STAR
+        Dim box = CType(Selected(star).Section11.Mass.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM, Squid.TextBox)
+        ViewJobs7Tests.Click(box)
+        box.Text = "6000"
+        Squid.GUI.SetKeyboard({New Squid.KeyData With {.Scancode = Squid.Keys.RETURN, .Pressed = True}})
+        G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.UIClsInstance.Update()
+        Squid.GUI.SetKeyboard({New Squid.KeyData With {.Scancode = Squid.Keys.RETURN, .Released = True}})
+        Assert.Equal(G.KBJIIPMHHPNKJDJMLABHCLJGCKOAECMGFIHO("6000"), star.Temperature)
+    End Sub
 End Class

@@ -29,17 +29,22 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                 Controls.Add(c)
             Next
             ' The tab list, above the box (LayoutControls puts the box at 10, 70), and its four pages, under the names
-            ' ShowPage compares; a click on one shows its page, and the first is chosen to begin with.
+            ' ShowPage compares; a click on one shows its page, and the first is chosen to begin with. The tabs are
+            ' 60 wide, so the four fit in one row of the list (at 70 the fourth wraps below it).
             tabList.Position = New Squid.Point(10, 10) : tabList.Size = New Squid.Point(280, 55)
             For Each page In {168236, 168266, 168352, 168430}
                 Dim name = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(page)
                 tabList.AddTabSegment(name, name)
+                tabList.EFNPECDHCAFGOKGCHIAEFECFHGCPNGDFMEGC(name).Size = New Squid.Point(60, 50)
                 AddHandler tabList.EFNPECDHCAFGOKGCHIAEFECFHGCPNGDFMEGC(name).OnMouseClick, Sub(c) ShowPage(c.Name)
             Next
             tabList.JKGPEFDANHDICFGKMOOIIKHPKBNNBPBJGIBG(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(168236))
             For Each s As Squid.Control In {SummaryPanel, Section1, Section2, Section3, Section4, Section5, Section6, Section7, Section8, Section9, Section10, Section11, Section12, Section13, Section14, Section15, Section16, Section17, Section18, Section19}
                 MakeParts(s)
             Next
+            ' The name row sits above the tab list, where the message label that replaces it in the one-section
+            ' mode sits (LayoutControls puts that label at 10, -50).
+            SummaryPanel.Position = New Squid.Point(10, -50)
             Visible = False
         End Sub
 
@@ -78,7 +83,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                     ElseIf c.Parent IsNot Nothing Then
                         Continue For
                     End If
-                    If c.Size.y = 0 AndAlso TypeOf section Is BOPDHNKLHBKDFODMOLGPAHNJPLICANGOAPAI Then c.Size = New Squid.Point(200, 20)
+                    If c.Size.y = 0 Then c.Size = New Squid.Point(200, 20)
                     c.Position = New Squid.Point(0, y)
                     y += c.Size.y + 5
                     section.Controls.Add(c)
@@ -136,9 +141,11 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         End Sub
     End Class
 
+    ' The star section's redraw steps the add-body window's body settings panel, which is handed the same body.
     Partial Public Class PGEFNNPELHAAKOIEEBBBCDHGNMDLBKCOBCLK
         Public Sub AFKADEHOMOCBLAKLMNNJLILLCPGPNPDLKGKM(ByVal index As Integer)
             ObjectIndex = index
+            DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.ABJFAGDIAGNAPPHBHOPLEEDFBLGIJPMAODNK.GNIHCJNGHLDKCKKOAFIOKKDMIPAKFNGFFIPB.PNPACEEFDKPPMJMNCIHKDCPAGFEDDDEMOOIM.BodyIndex = index
         End Sub
     End Class
 

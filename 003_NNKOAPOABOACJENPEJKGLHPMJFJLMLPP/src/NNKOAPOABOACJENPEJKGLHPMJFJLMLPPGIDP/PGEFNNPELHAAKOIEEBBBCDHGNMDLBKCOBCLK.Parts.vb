@@ -1,0 +1,19 @@
+' The star section of the properties tab: its three boxes carry the names its entry handler compares (each as
+' UpdateValues fills it: the first the temperature, the second the diameter, the third the luminosity), a typed
+' value ended with Return goes to the entry handler and a step of a box to the change handler.
+Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
+    Partial Public Class PGEFNNPELHAAKOIEEBBBCDHGNMDLBKCOBCLK
+        Public Sub New()
+            Mass = New AMPKMLPGGAGIIPLDNCMHDBNKNGNHDNONLLPL
+            Radius = New AMPKMLPGGAGIIPLDNCMHDBNKNGNHDNONLLPL
+            Density = New AMPKMLPGGAGIIPLDNCMHDBNKNGNHDNONLLPL
+            Mass.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM.Name = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(200342)
+            Radius.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM.Name = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(200326)
+            Density.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM.Name = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(200354)
+            For Each box In {Mass, Radius, Density}
+                AddHandler box.LDKCJDLIEJKIKCEJCDINNIPAIHKBKPIEKNNF, AddressOf ValueEntered
+                AddHandler box.IMCANCNJNKHDDAMGGKIGMAKACPLEBJIMJGPE, AddressOf ValueAdjusted
+            Next
+        End Sub
+    End Class
+End Namespace
