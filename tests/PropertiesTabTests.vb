@@ -101,4 +101,16 @@ Public Class PropertiesTabTests
         Selected(a)
         Assert.NotNull(tab.Section1.Parent)
     End Sub
+
+    ' Issue 21 item 7: a click on the light section's on/off toggle (its middle, on its label) turns it on and gives the body its light layer.
+    <Fact> Public Sub LightToggleAddsTheLightLayer()
+        ViewJobs7Tests.StartInterface()
+        Dim body = TestWorld.AddBody(1, 1, New V(0, 0, 0))
+        Dim tab = Selected(body)
+        ViewJobs7Tests.Click(tab.tabList.EFNPECDHCAFGOKGCHIAEFECFHGCPNGDFMEGC(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(168266)))
+        Dim toggle = tab.Section9.LightOnOff, x = toggle.Location.x + toggle.Size.x \ 2, y = toggle.Location.y + toggle.Size.y \ 2
+        ViewJobs7Tests.Frame(x, y) : ViewJobs7Tests.Frame(x, y, True) : ViewJobs7Tests.Frame(x, y)
+        Assert.True(tab.Section9.LightOnOff.AIBACHBKONGGJNJGLLLMCAGFDPDIDMPIMDBP())
+        Assert.True(body.JIJJEDGDJDFIPIHKDOOIGEKIOIEEPMKOCMMN.KOGOLJMLPBKCCNFNHCGFELODLILFOLAKOEAO(DCEANKILNBIKHMEHFPCFCJDMNJPCNMHPOGAA.LHLHLLJEDPBOHHPPFIFJAMFHEPEMMEONCNPB.Light))
+    End Sub
 End Class

@@ -66,7 +66,9 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     End Class
 
     Partial Public Class DCEANKILNBIKHMEHFPCFCJDMNJPCNMHPOGAA
-        ' The kinds of layer a body can carry. The body code adds and reads the clouds layer as kind 4.
+        ' The kinds of layer a body can carry. The body code adds and reads the clouds layer as kind 4; the light
+        ' layer (CIBCGK…, which the layer list makes and finds under Clouds) is the same kind, named LIGHT (Moon
+        ' and the kinds after it keep their numbers).
         ' The object panel's overlay toggles name three kinds by what they draw: the habitable zone is
         ' the Water layer (EDKOAH…), the Hill sphere the Ground layer (FFGJIC…) and the Roche limit the
         ' Atmosphere layer (JPLBMI…, whose density the panel reads back through the Atmosphere finder).
@@ -77,14 +79,14 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             Sun
             Clouds
             Sunlit
-            LIGHT
-            Moon
+            Moon = Sunlit + 2
             Axis
             Grid
             Temperature
             HabitableZone = Water
             HillSphere = Ground
             RocheLimit = Atmosphere
+            LIGHT = Clouds
             Lagrange = Temperature + 1
         End Enum
     End Class

@@ -203,8 +203,9 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         Public Sub AFKADEHOMOCBLAKLMNNJLILLCPGPNPDLKGKM(ByVal index As Integer)
             BodyIndex = index
         End Sub
+        ' Its toggles are laid out (label beside the box) as the appearance section lays out its Auto toggle.
         Public Sub JCNLHECKPJDEEKGOHOIEPLHNHDIDGEHBKLAC()
-            InitializeTexts()
+            InitializeTexts() : Auto.KAFMGAJEALKHONGCHANBBJAPKDNGHMNJCELH() : LightOnOff.KAFMGAJEALKHONGCHANBBJAPKDNGHMNJCELH()
         End Sub
     End Class
 
