@@ -125,4 +125,19 @@ Public Class BarsTests
         ViewJobs7Tests.Click(gizmo.cmdRotate)
         Assert.Equal(HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD.AJNBEDJEFIIJCAPEPEINCKBBPOLIBKFODIGA.Rotate, ui.EMNGODHEBLEMOMAALMIMILHKMPGCMLMLCNFM())
     End Sub
+
+    ' Issue 22 item 5: in the camera bar's orbit pop-up, "30" typed in the H box and ended with Return becomes the
+    ' orbit's horizontal setting (read as the handler reads it), which the orbit turns the camera by.
+    <Fact> Public Sub TypedOrbitAngleSetsTheOrbit()
+        ViewJobs7Tests.Click(Bar(Of IFPJBDKFPLCMNMIBFJMOKBOKFPEHONIDNBNB)().cmdRotate._Sub)
+        Dim box = CType(Bar(Of HGDJLNIEKPMOCLDFMPDANPOCKKHCNONIGNGF)().Controls.OfType(Of AMPKMLPGGAGIIPLDNCMHDBNKNGNHDNONLLPL)().First().GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM, Squid.TextBox)
+        G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.EIFMJCKAJHDLKJLCLMPMKIICBPPHEOOIDDJP = 0
+        ViewJobs7Tests.Click(box)
+        box.Text = "30"
+        Squid.GUI.SetKeyboard({New Squid.KeyData With {.Scancode = Squid.Keys.RETURN, .Pressed = True}})
+        Root.Update()
+        Squid.GUI.SetKeyboard({})
+        Assert.NotEqual(0.0F, G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.EIFMJCKAJHDLKJLCLMPMKIICBPPHEOOIDDJP)
+        Assert.Equal(CSng(G.GOCCNJJCLBDBFHEHFLBCEEPMJIILJKIODCDI("30")), G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.EIFMJCKAJHDLKJLCLMPMKIICBPPHEOOIDDJP)
+    End Sub
 End Class
