@@ -101,4 +101,14 @@ Public Class OptionsAndToolsTests
         Assert.Equal(DEGBJBPPOJEIAOGNPACDNJJHPDIHPLGJDMAI.PFPNLMKBPDPNHLGPLGPCEAMEFEMCAPIPGNGM.SideBySide, G.CCAINOCEEMBBIDBLMPJDLKNIGKJNDACBDEGE.EDKNLGEFDNOFJJFBJODAPPKPMMLLHANDLJMB)
         G.CCAINOCEEMBBIDBLMPJDLKNIGKJNDACBDEGE = New StereoSettings
     End Sub
+
+    ' Issue 22, jobs 2-3: the background brightness slider's bar (sized by the slider's set-up) takes a click at a fifth
+    ' of its length, and the brightness follows.
+    <Fact> Public Sub BrightnessSliderTakesAClick()
+        Dim bar = Options.Display.grpBackground.sldBrightness._Hscrollbar
+        Dim x = bar.Location.x + bar.Size.x \ 5, y = bar.Location.y + bar.Size.y \ 2
+        ViewJobs7Tests.Frame(x, y) : ViewJobs7Tests.Frame(x, y, True) : ViewJobs7Tests.Frame(x, y)
+        Assert.InRange(Simulation.BodyInfo.Background.Brightness, 0.1F, 0.3F)
+        Simulation.BodyInfo.Background.Brightness = 1
+    End Sub
 End Class

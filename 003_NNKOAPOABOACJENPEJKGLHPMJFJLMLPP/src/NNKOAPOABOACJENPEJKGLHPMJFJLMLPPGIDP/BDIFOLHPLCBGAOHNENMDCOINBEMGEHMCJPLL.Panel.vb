@@ -22,6 +22,7 @@ Partial Public Class BDIFOLHPLCBGAOHNENMDCOINBEMGEHMCJPLL
             Controls.Add(c)
             y += 25
         Next
+        sldScale.NNMGCJLGFCKNIAMBCGFNEBAGPENMOIHFCIMG() ' the slider's own set-up: its bar, 100 by 20
         Display = New Game.GraphicsOptionsFrame With {.Position = New Squid.Point(10, y)}
         ScreenOptions = New Panels.ScreenPrefs With {.Position = New Squid.Point(220, 0), .Visible = True}
         Controls.Add(Display) : Controls.Add(ScreenOptions)

@@ -7,6 +7,9 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             sldSegments = New MAHFHIPMIOJGEOIEMGEJPGACAFGPJJLDDNCH
             cmdMake = New DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL : cmdResetDefaults = New DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL
             Panels.Stack(Me, 200, sldSegments, sldMass, sldInterFriction, sldStiff, sldStiffMult, cmdMake, cmdResetDefaults)
+            For Each s In {sldSegments, sldMass, sldInterFriction, sldStiff, sldStiffMult}
+                s.NNMGCJLGFCKNIAMBCGFNEBAGPENMOIHFCIMG() ' the slider's own set-up: its bar, 100 by 20
+            Next
             SetStrings()
         End Sub
     End Class

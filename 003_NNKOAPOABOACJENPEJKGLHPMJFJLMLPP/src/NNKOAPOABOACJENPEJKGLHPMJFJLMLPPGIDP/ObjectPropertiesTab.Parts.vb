@@ -87,6 +87,8 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                     c.Position = New Squid.Point(0, y)
                     y += c.Size.y + 5
                     section.Controls.Add(c)
+                    ' A slider gets its own set-up (its bar, 100 by 20) once placed.
+                    If TypeOf c Is MAHFHIPMIOJGEOIEMGEJPGACAFGPJJLDDNCH Then CType(c, MAHFHIPMIOJGEOIEMGEJPGACAFGPJJLDDNCH).NNMGCJLGFCKNIAMBCGFNEBAGPENMOIHFCIMG()
                 Next
                 t = t.BaseType
             Loop

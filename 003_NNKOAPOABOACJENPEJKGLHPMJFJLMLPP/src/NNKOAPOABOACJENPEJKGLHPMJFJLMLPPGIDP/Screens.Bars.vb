@@ -119,8 +119,19 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             cmdFullScreen = New DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL : cmdReset = New DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL
             labInfo = New PDFEFGOILKAODJPLLIBDJBLNIDNADKKEGKAE
             Panels.Stack(Me, 150, chkOnOff, cmb3DOptions, cmdRed, cmdCyan, cmbInterOptions, cmbSidebySideOptions, chkUIonSide, sld3DAngle, sldConverge, chkSwap, cmdFullScreen, labInfo, cmdReset)
+            sld3DAngle.NNMGCJLGFCKNIAMBCGFNEBAGPENMOIHFCIMG() : sldConverge.NNMGCJLGFCKNIAMBCGFNEBAGPENMOIHFCIMG() ' the sliders' own set-up: their bars, 100 by 20
             UpdateTexts()
             RefreshControls()
+        End Sub
+    End Class
+
+    ' The field-of-view pop-up (KPLPEI…) likewise, its slider with its own set-up.
+    Partial Public Class KPLPEIILHHJLFEBMBNBIFIEEPEEIIAFPPHMP
+        Public Sub New()
+            sldFOV = New MAHFHIPMIOJGEOIEMGEJPGACAFGPJJLDDNCH : cmdReset = New DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL
+            Panels.Stack(Me, 150, sldFOV, cmdReset)
+            sldFOV.NNMGCJLGFCKNIAMBCGFNEBAGPENMOIHFCIMG()
+            LPFJFEDCKDHIMNFONECANNIELFGKDNMFGCJO()
         End Sub
     End Class
 End Namespace

@@ -98,6 +98,7 @@ Namespace Gui
             chkMode = New OptionCheckBox
             sldBrightness = New UiSlider
             Panels.Stack(Me, chkBackground, cmbBackground, chkMode, sldBrightness)
+            sldBrightness.NNMGCJLGFCKNIAMBCGFNEBAGPENMOIHFCIMG() ' the slider's own set-up: its bar, 100 by 20
         End Sub
     End Class
 

@@ -30,6 +30,8 @@ Namespace Panels
             sldAmbient = New NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.MAHFHIPMIOJGEOIEMGEJPGACAFGPJJLDDNCH
             SizeSlider = New NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.MAHFHIPMIOJGEOIEMGEJPGACAFGPJJLDDNCH
             Stack(Me, chkNewLightSystem, sldAmbient, chkDustShadows, chkPhantomSun, chkCreateCollisionLights, SizeSlider)
+            ' The sliders' own set-up (their bars, 100 by 20); the ambient level is a colour channel, which the lit colour caps at 1.
+            sldAmbient.NNMGCJLGFCKNIAMBCGFNEBAGPENMOIHFCIMG() : SizeSlider.NNMGCJLGFCKNIAMBCGFNEBAGPENMOIHFCIMG() : sldAmbient.BMCFBBMCAGNOBJOMALHIHFOEOAIDFGAIGNBM(0, 1)
         End Sub
         Public Sub LoadStrings()
             AcquireGraphics()
