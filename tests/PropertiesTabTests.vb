@@ -149,4 +149,15 @@ Public Class PropertiesTabTests
         Assert.True(tab.Section9.LightOnOff.AIBACHBKONGGJNJGLLLMCAGFDPDIDMPIMDBP())
         Assert.True(body.JIJJEDGDJDFIPIHKDOOIGEKIOIEEPMKOCMMN.KOGOLJMLPBKCCNFNHCGFELODLILFOLAKOEAO(DCEANKILNBIKHMEHFPCFCJDMNJPCNMHPOGAA.LHLHLLJEDPBOHHPPFIFJAMFHEPEMMEONCNPB.Light))
     End Sub
+
+    ' Another body selected while a box of the star section (which the new body's page has not) is being edited: the
+    ' frame step goes on (the box's leaving changes the root's windows while the root steps them).
+    <Fact> Public Sub SelectingAnotherBodyWhileEditingAStarBoxKeepsStepping()
+        ViewJobs7Tests.StartInterface()
+        Dim star = TestWorld.AddBody(333000, 1, New V(0, 0, 0))
+        star.Type = FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM.JIHPHLFHEJHHIPBADOFJKBIJKPMOGFCCDDEK.STAR
+        ViewJobs7Tests.Click(Selected(star).Section11.Mass.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM)
+        Selected(TestWorld.AddBody(1, 1, New V(10, 0, 0)))
+        ViewJobs7Tests.Frame(900, 900)
+    End Sub
 End Class

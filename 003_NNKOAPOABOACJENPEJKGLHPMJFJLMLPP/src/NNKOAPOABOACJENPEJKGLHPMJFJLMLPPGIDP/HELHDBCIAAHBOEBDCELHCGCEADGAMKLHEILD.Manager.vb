@@ -379,9 +379,10 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         End Sub
 
         ' Brings the open windows' values up to date (the tool bar with its own update, which marks the current tool, and
-        ' the side window with its own, which steps its three panels).
+        ' the side window with its own, which steps its three panels), over a copy of the list: a number box that loses
+        ' its focus on a page change takes its arrows off the desktop.
         Public Sub LMLLJFFHEPIBGAFPHKDPPDDNBCEIPEHHFPKK()
-            For Each c In Controls
+            For Each c In Controls.ToArray()
                 If c Is KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM Then
                     KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM.UpdateButtons()
                 ElseIf c Is PEKCPCMOEPNHAIHKPKDFAGFAKMCMDFGKNJHE Then
