@@ -19,6 +19,14 @@ Public Class PropertiesTabTests
         Return G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.UIClsInstance.PropertiesTab
     End Function
 
+    ' The text put in the box being edited and ended with Return (pressed, a frame of the root, let go).
+    Private Shared Sub Typed(box As Squid.TextBox, text As String)
+        box.Text = text
+        Squid.GUI.SetKeyboard({New Squid.KeyData With {.Scancode = Squid.Keys.RETURN, .Pressed = True}})
+        G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.UIClsInstance.Update()
+        Squid.GUI.SetKeyboard({New Squid.KeyData With {.Scancode = Squid.Keys.RETURN, .Released = True}})
+    End Sub
+
     ' Selecting a body shows the tab with its mass in the mass box.
     <Fact> Public Sub SelectingABodyShowsItsValues()
         ViewJobs7Tests.StartInterface()
@@ -35,10 +43,7 @@ Public Class PropertiesTabTests
         Dim body = TestWorld.AddBody(1, 1, New V(0, 0, 0))
         Dim box = CType(Selected(body).Section1.Mass.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM, Squid.TextBox)
         box.Focus()
-        box.Text = "5"
-        Squid.GUI.SetKeyboard({New Squid.KeyData With {.Scancode = Squid.Keys.RETURN, .Pressed = True}})
-        G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.UIClsInstance.Update()
-        Squid.GUI.SetKeyboard({New Squid.KeyData With {.Scancode = Squid.Keys.RETURN, .Released = True}})
+        Typed(box, "5")
         Assert.Equal(G.PLOOPLJPAILOLCHGCCBIKACFKFFCJFKKKAKI("5"), body.Mass)
     End Sub
 
@@ -73,10 +78,7 @@ Public Class PropertiesTabTests
         Dim box = CType(Selected(body).Section4.oeAxis.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM, Squid.TextBox)
         ViewJobs7Tests.Frame(900, 900)
         box.Focus()
-        box.Text = "8"
-        Squid.GUI.SetKeyboard({New Squid.KeyData With {.Scancode = Squid.Keys.RETURN, .Pressed = True}})
-        G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.UIClsInstance.Update()
-        Squid.GUI.SetKeyboard({New Squid.KeyData With {.Scancode = Squid.Keys.RETURN, .Released = True}})
+        Typed(box, "8")
         Dim orbit = G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.CDNCGHMJMACELFBLHBHFAKCDMMKAMOCOLJAJ(Array.IndexOf(G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO, body), body.MEMHIBBJPBHDFPDFEDLFDMGIEPFEAKIBHDAP)
         Assert.Equal(G.CLCCKLILGLGJECHONBBIEHIIAOCJHPDBJLAB("8", 0), orbit.PKOCAMMEPIKMKEBKOOPGNBCDMFPCHBKPMKOA, 3)
     End Sub
@@ -116,10 +118,7 @@ Public Class PropertiesTabTests
         Dim body = TestWorld.AddBody(1, 1, New V(0, 0, 0))
         Dim box = CType(Selected(body).SummaryPanel.txtName.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM, Squid.TextBox)
         ViewJobs7Tests.Click(box)
-        box.Text = "Nova"
-        Squid.GUI.SetKeyboard({New Squid.KeyData With {.Scancode = Squid.Keys.RETURN, .Pressed = True}})
-        G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.UIClsInstance.Update()
-        Squid.GUI.SetKeyboard({New Squid.KeyData With {.Scancode = Squid.Keys.RETURN, .Released = True}})
+        Typed(box, "Nova")
         Assert.Equal("Nova", body.Name)
     End Sub
 
@@ -131,10 +130,7 @@ Public Class PropertiesTabTests
         star.Type = FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM.JIHPHLFHEJHHIPBADOFJKBIJKPMOGFCCDDEK.STAR
         Dim box = CType(Selected(star).Section11.Mass.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM, Squid.TextBox)
         ViewJobs7Tests.Click(box)
-        box.Text = "6000"
-        Squid.GUI.SetKeyboard({New Squid.KeyData With {.Scancode = Squid.Keys.RETURN, .Pressed = True}})
-        G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.UIClsInstance.Update()
-        Squid.GUI.SetKeyboard({New Squid.KeyData With {.Scancode = Squid.Keys.RETURN, .Released = True}})
+        Typed(box, "6000")
         Assert.Equal(G.KBJIIPMHHPNKJDJMLABHCLJGCKOAECMGFIHO("6000"), star.Temperature)
     End Sub
 
