@@ -65,13 +65,13 @@ Namespace Panels
     End Class
 
     Public Module PrefsLayout
-        ' Puts the controls one under another (adding those it does not hold yet), each as high as it is (at least 20)
-        ' and 5 apart; the owner is as big as the column.
+        ' Puts the controls one under another, each as high as it is (at least 20) and 5 apart; the owner is as big as
+        ' the column.
         Public Sub Stack(ByVal owner As Squid.Control, ByVal ParamArray items() As Squid.Control)
             Dim y = 0, w = 0
             For Each c In items
                 c.Position = New Squid.Point(0, y)
-                If c.Parent IsNot owner Then owner.Controls.Add(c)
+                owner.Controls.Add(c)
                 y += Math.Max(c.Size.y, 20) + 5 : w = Math.Max(w, c.Size.x)
             Next
             owner.Size = New Squid.Point(w, y - 5)
