@@ -169,4 +169,19 @@ Public Class BarsTests
         Assert.NotEqual(0.0F, G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.EIFMJCKAJHDLKJLCLMPMKIICBPPHEOOIDDJP)
         Assert.Equal(CSng(G.GOCCNJJCLBDBFHEHFLBCEEPMJIILJKIODCDI("30")), G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.EIFMJCKAJHDLKJLCLMPMKIICBPPHEOOIDDJP)
     End Sub
+
+    ' Issue 25, item 3: edit, then sun on the quick bar gives the sun view back once the program's frame step runs: the
+    ' edit camera, a second camera object the start makes, leaves edit mode in that step.
+    <Fact> Public Sub QuickBarSunAfterEditGivesTheSunViewBack()
+        Dim quick = Bar(Of AHANGJAKKCKOFLOIOPLGEIEGAGBMDPNPPDFC)()
+        G.KKADOLAACAHBKEHDPICHCFDDAPKGBEIIPFPF = New OMOJKODOEHLHKOPGIABGPEJDEEIKMEOEKBFL ' the main window, as the start makes it
+        G.NLOOEDJCFAPOECCJGJFOOCLKFIOLAFLHBGDP = New DHNHNOCLHMMDNDHAGFPFBHMEBMGCENEIHPFI ' the video capture, as CreateFrameObjects
+        TestWorld.AddBody(1, 1, New ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(0, 0, 0))
+        ViewJobs7Tests.Click(quick.cmdEdit)
+        ViewJobs7Tests.Click(quick.cmdSun)
+        BJKEAMIJEHBJPPMCAHKKIIHPDGHPKEGCIJDA.HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL()
+        ViewJobs7Tests.Frame(1, 1)
+        Assert.False(G.DBHIBOLICFMDDAMBCDFNFFJIDINHCDPPNLAB.DKCLAFKAJDPHFHIKAEEAEMINHBDPLMEJDIBJ())
+        Assert.Equal({True, False}, {quick.cmdSun.Checked, quick.cmdEdit.Checked})
+    End Sub
 End Class

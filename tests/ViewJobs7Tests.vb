@@ -21,8 +21,9 @@ Public Class ViewJobs7Tests
         StartGlobals()
         StartTests.ShownInterface()
         G.BKMNBCKKAEIILNHMCKJFEANLEDPDKAPGBDPN = New MTV3D65.TVScreen2DText
+        ' The chart camera as the start's CreateFrameObjects makes it, beside the edit camera SetUpCamera made.
+        G.LFIMOIPHPNIPKEJCDPLJLPJHJNOFMEIDFDAF = New PNBNJKEJCEOJDFFDIMEAPCGHIPFNBJJBBGNB
         ' An empty world as SimJobs2Tests makes it, which the side window's add-body step reads.
-        G.LFIMOIPHPNIPKEJCDPLJLPJHJNOFMEIDFDAF = G.DBHIBOLICFMDDAMBCDFNFFJIDINHCDPPNLAB
         AppState.MaterialFactory = New UniverseSandbox.MaterialManager
         G.DFHJEAFHPNMAPGFAFHFHENIGNEJFFLAPPJOA = New MTV3D65.TVScene
         G.CKGKBBDAMPLJOFLOJAJDCHBIJIDKKKIKAFEG = New MTV3D65.TVMathLibrary
