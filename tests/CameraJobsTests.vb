@@ -96,4 +96,21 @@ Public Class CameraJobsTests
             Assert.True(G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.HBOODJEEFLMCJLCNPDFDJGDFANOOBCMCABEM(1))
         Next
     End Sub
+
+    ' Issue 25, item 1: right after the start the pointer tool is chosen: a click (as in job 2) on the star selects it
+    ' and the tool bar marks its pointer button.
+    <Fact> Public Sub PointerToolIsChosenAtStart()
+        Dim star = LoadedStar()
+        Call New MTV3D65.TVEngine().SetCamera(G.ANDFDBIGBELBJGNFAIFBJKCOIGKAKBIHLHCI.LPDLMBMPMKJIIBDDBHDLDCCCFECFNFGEJLAP)
+        Dim x, y As Single
+        G.CKGKBBDAMPLJOFLOJAJDCHBIJIDKKKIKAFEG.Project3DPointTo2D(star, x, y)
+        ViewJobs7Tests.Frame(CInt(x), CInt(y))
+        Dim mouse = G.DDCIBICOAKGGABNJMCMJGPJDHJHIIPIMLFNK.ABKIBLPCLBFHMDMLNDAMHFJGKLNCGMIPHHMC
+        mouse.HDHLLGEMDMDKPOHBAHACMCMDEEJNPGPMKGLM = New MTV3D65.TV_3DVECTOR(x, y, 0)
+        mouse.IPJLENIGOJEKPFJDBMNKCGKPCJNPPNNCOHBL(1).AGMMICOALJMGBEDNNKHCLKKMPKCEOPJEPFBH = True
+        ViewJobs7Tests.Frame(CInt(x), CInt(y))
+        mouse.IPJLENIGOJEKPFJDBMNKCGKPCJNPPNNCOHBL(1).AGMMICOALJMGBEDNNKHCLKKMPKCEOPJEPFBH = False
+        Assert.Equal(1, Ui.PCBADGKMGDMAGAIOFPBBBFDOGCGPIFLKKDBF.IDJPLBGEDOIFJEMFAKDHDPACFCEIACLPDJBB())
+        Assert.True(Ui.UIClsInstance.KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM.cmdNormal.Checked)
+    End Sub
 End Class

@@ -9,8 +9,11 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             CloseDocumentation()
         End Sub
 
+        ' After the start's scene load (whose first page-mode change passes the tool setter None, the Normal tool, which
+        ' no click handles), the tool bar's pointer tool is chosen.
         Public Sub BEMKEKLOLELOCAEINCHDDJMKPIKLGKNMLOEA()
             ResetToNormal()
+            UIClsInstance.KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM.SelectNormal()
         End Sub
 
         Public Sub JPDAIOEAGILEFOEMCHNNOOKEBOIOLNICMAPA()

@@ -528,10 +528,12 @@ Partial Public Class GuiManager
         logger.Log("Open: " & name, True)
         firstPage = name
     End Sub
-    ' The interface is shown (its frame update and draw run from now on) with the first page open.
+    ' The interface is shown (its frame update and draw run from now on) with the first page open and the tool bar's
+    ' pointer tool chosen (again after the start's scene load).
     Public Sub Show()
         N.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.KLAHABONAMPIFOHDOPNKLDIJBPLOKDFIEIMB = True
         If firstPage IsNot Nothing Then N.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.OpenPage(firstPage, False)
+        N.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.UIClsInstance.KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM.SelectNormal()
     End Sub
 End Class
 
