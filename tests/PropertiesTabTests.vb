@@ -156,4 +156,18 @@ Public Class PropertiesTabTests
         Selected(TestWorld.AddBody(1, 1, New V(10, 0, 0)))
         ViewJobs7Tests.Frame(900, 900)
     End Sub
+
+    ' Issue 25, item 2: right after the start (its rope settings hold zeros until then), the rope button's rope has the
+    ' rope pop-up's 10 segments and pulls a body that has moved away back toward the other.
+    <Fact> Public Sub RopeAtStartHasTenSegmentsAndPulls()
+        G.GJLKNNEEJDHJBPILIAIOEAMOMFDJGOHMGAEF.HFPMHEPJBOLLPBLNMBELICBEBJJIOPJKMHMK = 0
+        ViewJobs7Tests.StartInterface()
+        Dim moved = TestWorld.AddBody(1, 1, New V(10000, 0, 0))
+        Dim tab = Selected(TestWorld.AddBody(1, 1, New V(0, 0, 0)), moved)
+        ViewJobs7Tests.Click(tab.Section3.Controls.OfType(Of PKIPCELODLBODPGEFMEBBDCBADNJJLMOBGKM)().Single().Controls(1))
+        Assert.Equal(10, G.GJLKNNEEJDHJBPILIAIOEAMOMFDJGOHMGAEF.HFPMHEPJBOLLPBLNMBELICBEBJJIOPJKMHMK)
+        moved.Position = New V(10010, 0, 0)
+        G.GIFMKLCMDNOHGICGFGMKHFJCAAJGGCLKENFJ.HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL()
+        Assert.True(moved.Velocity.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM < 0)
+    End Sub
 End Class

@@ -528,12 +528,14 @@ Partial Public Class GuiManager
         logger.Log("Open: " & name, True)
         firstPage = name
     End Sub
-    ' The interface is shown (its frame update and draw run from now on) with the first page open and the tool bar's
-    ' pointer tool chosen (again after the start's scene load).
+    ' The interface is shown (its frame update and draw run from now on) with the first page open, the tool bar's
+    ' pointer tool chosen (again after the start's scene load) and the rope settings at the defaults the rope pop-up's
+    ' reset gives.
     Public Sub Show()
         N.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.KLAHABONAMPIFOHDOPNKLDIJBPLOKDFIEIMB = True
         If firstPage IsNot Nothing Then N.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.OpenPage(firstPage, False)
         N.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.UIClsInstance.KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM.SelectNormal()
+        N.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.UIClsInstance.GNIHCJNGHLDKCKKOAFIOKKDMIPAKFNGFFIPB.AFDFEKBJJHJKGMJEJBBNJKPKOOPFHMEAJOBJ.APKNBLBPJEOHOMGMDHJPBGOCFJAPINMMHJOF()
     End Sub
 End Class
 
