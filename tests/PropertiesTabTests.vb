@@ -20,7 +20,7 @@ Public Class PropertiesTabTests
     End Function
 
     ' The text put in the box being edited and ended with Return (pressed, a frame of the root, let go).
-    Private Shared Sub Typed(box As Squid.TextBox, text As String)
+    Friend Shared Sub Typed(box As Squid.TextBox, text As String)
         box.Text = text
         Squid.GUI.SetKeyboard({New Squid.KeyData With {.Scancode = Squid.Keys.RETURN, .Pressed = True}})
         G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.UIClsInstance.Update()

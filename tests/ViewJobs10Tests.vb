@@ -68,15 +68,14 @@ Public Class ViewJobs10Tests
         Assert.Equal(G.ECLMPPEECPPKMKCOBGMFLJGOAKHHAHLBHCEF("5"), G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.AABLPPMPEGMPECMDCMJGJKNJDBBNOIAMEGOE.GLKMFJNEJEBPGNFFINKFMPHDMDKFMHNILFFI)
     End Sub
 
-    ' The side window's view options: a click on the auto-camera box sets the camera setting, and the camera's
-    ' reset (which the make-live command and the end of tracking run) sets the box back to the setting's default.
+    ' The side window's view options: a click on the auto-camera box (shown on, as the setting is) switches the camera
+    ' setting off, and the camera's reset (which the make-live command and the end of tracking run) sets the box back
+    ' to the setting's default.
     <Fact> Public Sub ViewOptionsBoxSetsTheCameraSetting()
         Dim side = Ui.UIClsInstance.PEKCPCMOEPNHAIHKPKDFAGFAKMCMDFGKNJHE, box = side.HGLLOLEDGPMNOHDFFIFOPEOLDOHGDOKBBNMH.chkAutoCamera
         Dim camera = G.LFIMOIPHPNIPKEJCDPLJLPJHJNOFMEIDFDAF
         side.DHKJGONBCBAODHCMIGOFDGGIBOONAPGMBJOK()
         ViewJobs7Tests.Frame(900, 900) : ViewJobs7Tests.Frame(900, 900)
-        ViewJobs7Tests.Click(box)
-        Assert.True(camera.JFCFIKKIJODOCAOCKHBNMPCKNKEAFEJNPIGK)
         ViewJobs7Tests.Click(box)
         Assert.False(camera.JFCFIKKIJODOCAOCKHBNMPCKNKEAFEJNPIGK)
         camera.CMJAMPIAHKGJIGFJHOFPAAMNMAJAGIFPEPLG()

@@ -33,10 +33,11 @@ Partial Public Class BDIFOLHPLCBGAOHNENMDCOINBEMGEHMCJPLL
         UpdateLabels()
         Display.ApplyLanguage() : ScreenOptions.LoadStrings()
     End Sub
-    ' The per-frame step of the panel; the option frames show the settings while it is shown.
+    ' The per-frame step of the panel; while it is shown SyncWithSettings takes the step (its fade) and puts each setting
+    ' on its box, from the frame it shows on, and the option frames show the settings.
     Public Sub LMLLJFFHEPIBGAFPHKDPPDDNBCEIPEHHFPKK()
-        MyBase.BaseUpdate()
-        If Visible Then Display.RefreshValues() : ScreenOptions.UpdateState()
+        If Not Visible Then MyBase.BaseUpdate()
+        If Visible Then SyncWithSettings() : Display.RefreshValues() : ScreenOptions.UpdateState()
     End Sub
     ' After the camera's defaults are set again the controls show the settings.
     Public Sub CMJAMPIAHKGJIGFJHOFPAAMNMAJAGIFPEPLG()

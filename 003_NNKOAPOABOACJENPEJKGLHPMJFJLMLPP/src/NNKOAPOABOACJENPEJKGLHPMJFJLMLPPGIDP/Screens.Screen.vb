@@ -7,7 +7,7 @@ Namespace Panels
         Public Sub New()
             chkTrails = New NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.PanelCheckBox
             chkAuto = New NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.PanelCheckBox
-            txtMinSegments = New NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.PanelTextBox
+            txtMinSegments = New NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.PanelTextBox With {.Size = New Squid.Point(100, 20)} ' 100 by 20 as the other number boxes; its text field fills it
             labCurrent = New NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.PanelLabel
             cmdDel = New NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.PanelButton
             Stack(Me, chkTrails, chkAuto, txtMinSegments, labCurrent, cmdDel)
