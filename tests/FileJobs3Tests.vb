@@ -55,4 +55,15 @@ Public Class FileJobs3Tests
         Dim shown = list.Content.Controls.OfType(Of BDABGEJOGCPLCEHJLIJKKCHIEBOJAKEFHPBA)().Select(Function(i) i.MHHPMHJNDIMHIALAKGOHPLGHNDFDFPMFHPBK()).ToList()
         Assert.Equal({b & ".ubox", a & ".ubox"}, shown.Where(Function(t) t.StartsWith(Folder)).ToArray())
     End Sub
+
+    ' Issue 25, item 4: a body's texture set by an image file's full path still resolves after the save and a load.
+    <Fact> Public Sub TextureByFullPathSurvivesSaveAndLoad()
+        ViewJobs7Tests.StartInterface()
+        Dim file = IO.Path.Combine(Folder, "red.png")
+        Using bmp As New Drawing.Bitmap(8, 8) : bmp.Save(file, Drawing.Imaging.ImageFormat.Png) : End Using
+        AddBody(1, 6371, New ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(0, 0, 0)).Texture = file
+        Assert.True(SaveAndLoad())
+        Dim t = GL.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(1).Texture
+        Assert.True(t <> "" AndAlso GL.FDGOLEHIEGDKFCELEEJLJJBKJGKMFPGLANBO.GetTextureByName(t) > 0, t)
+    End Sub
 End Class

@@ -17,12 +17,12 @@ Public Class ViewJobs5Tests
     End Sub
 
     ' The appearance panel's Random button: the generated texture is saved to the temp folder and its full path set as the
-    ' body's texture; the lookup takes that path, loads the file and the body keeps its file name (it was "" before).
+    ' body's texture; the lookup takes that path, loads the file and the body keeps that path (it was "" before).
     <Fact> Public Sub GeneratedTextureBecomesTheBodysTexture()
         Dim b As New Body
         Dim file = IENJIHCKHAEMFFMGOIOBBCHEDEOKGHJGALKE.HGHPHCKMKDEENNALPEHFLOJPAOFCABJFJHPJ()
         b.Texture = file
-        Assert.Equal(IO.Path.GetFileName(file), b.Texture)
+        Assert.Equal(file, b.Texture)
         Assert.True(G.FDGOLEHIEGDKFCELEEJLJJBKJGKMFPGLANBO.GetTextureByName(b.Texture) >= 0)
     End Sub
 
@@ -35,7 +35,7 @@ Public Class ViewJobs5Tests
         End Using
         Global.Simulation.BodyInfo.Background.Load(file)
         G.DNJEAGPADOBAHLJEKKONFCMIOBLBLEBMOHFA.NNMHEGIPNJKJDOKJABLBIIJIOEKLNJGLNGMG()
-        Assert.True(G.FDGOLEHIEGDKFCELEEJLJJBKJGKMFPGLANBO.GetTextureByName("s3view5sky.png") >= 0)
+        Assert.True(G.FDGOLEHIEGDKFCELEEJLJJBKJGKMFPGLANBO.GetTextureByName(file) >= 0)
         Dim shown = G.DNJEAGPADOBAHLJEKKONFCMIOBLBLEBMOHFA.MDMCMDCPPFAEDPJDJKILEDMAENFDMMHBLBJK()
         Global.Gui.Commands.ToggleBackground()
         Assert.NotEqual(shown, G.DNJEAGPADOBAHLJEKKONFCMIOBLBLEBMOHFA.MDMCMDCPPFAEDPJDJKILEDMAENFDMMHBLBJK())

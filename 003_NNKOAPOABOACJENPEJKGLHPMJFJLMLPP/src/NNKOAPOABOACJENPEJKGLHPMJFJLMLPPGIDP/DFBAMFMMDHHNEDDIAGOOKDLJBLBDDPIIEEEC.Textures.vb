@@ -44,15 +44,17 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
             Return Util.FindFile(name, {Util.GetContentPath(), Util.GetUserDataPath()}, exts, showError)
         End Function
 
-        ' Loads the texture file of that name under its bare file name and returns that name; ""
+        ' Loads the texture file of that name and returns the name it is loaded under: its bare file name, or a
+        ' full path as given (a file outside those folders is found again only by it, as a saved body is); ""
         ' when the name is empty or no file is found.
         Public Function IBFPFKAIHAHCPDKHGCDLFBBGCOAKPCJMDIMO(ByVal name As String, ByVal showError As Boolean) As String
             If name Is Nothing OrElse name = "" Then Return ""
             Dim path As String = HLAKEEGEHHCIBGEOONIGACBEABPNNPEIKDLK(name, showError)
             If path = "" Then Return ""
             Dim file As New FileInfo(path)
-            If Not JPBLDHKAKCGJFIHOBOFAFDPJOHGGFGMNFFGP(file.Name) Then Factory().LoadTexture(file.FullName, file.Name)
-            Return file.Name
+            Dim key As String = If(path = name, path, file.Name)
+            If Not JPBLDHKAKCGJFIHOBOFAFDPJOHGGFGMNFFGP(key) Then Factory().LoadTexture(file.FullName, key)
+            Return key
         End Function
 
     End Class
