@@ -82,4 +82,17 @@ Public Class ViewJobs10Tests
         camera.CMJAMPIAHKGJIGFJHOFPAAMNMAJAGIFPEPLG()
         Assert.True(box.AIBACHBKONGGJNJGLLLMCAGFDPDIDMPIMDBP())
     End Sub
+
+    ' Issue 26, item 1: a field of view given to the camera reaches the engine camera's frustum through the per-frame
+    ' placement (read back from its projection), where before only the smoothed value's target moved.
+    <Fact> Public Sub CameraFieldOfViewReachesTheFrustum()
+        Dim camera = G.ANDFDBIGBELBJGNFAIFBJKCOIGKAKBIHLHCI, fov As Double
+        camera.DOPKNPIPKCFBMMNDIHLMPACDCLFOHACBMEMA = 30.0F
+        For i = 1 To 300
+            camera.CNBNJNEDCJGILLEIPCHMIGJGBDONBCFCPBPE(True) : Threading.Thread.Sleep(10)
+            fov = 2 * Math.Atan(1 / camera.LPDLMBMPMKJIIBDDBHDLDCCCFECFNFGEJLAP.GetProjectionMatrix().m22) * 180 / Math.PI
+            If Math.Abs(fov - 30) < 0.01 Then Exit For
+        Next
+        Assert.Equal(30.0, fov, 1)
+    End Sub
 End Class
