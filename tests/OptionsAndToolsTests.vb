@@ -111,4 +111,35 @@ Public Class OptionsAndToolsTests
         Assert.InRange(Simulation.BodyInfo.Background.Brightness, 0.1F, 0.3F)
         Simulation.BodyInfo.Background.Brightness = 1
     End Sub
+
+    ' Issue 26, item 2: sliders that had no range (a click set 0) give values inside theirs, clicked at a fifth of their
+    ' bars: the view options' scale, the field-of-view pop-up's (its reset puts 60 back), and the rope pop-up's five
+    ' (its reset puts their reset values on them; a click then writes a whole segment count).
+    <Fact> Public Sub SlidersClickInsideTheirRanges()
+        Dim root = Ui.UIClsInstance
+        Dim clickAt = Function(s As MAHFHIPMIOJGEOIEMGEJPGACAFGPJJLDDNCH) As Single
+                          Dim b = s._Hscrollbar, x = b.Location.x + b.Size.x \ 4, y = b.Location.y + b.Size.y \ 2
+                          ViewJobs7Tests.Frame(x, y) : ViewJobs7Tests.Frame(x, y, True) : ViewJobs7Tests.Frame(x, y)
+                          Return s.GNIOHOMHBCPHEGPGCLDOLFGOAONEAGHIGJCM()
+                      End Function
+        Assert.InRange(clickAt(Options.sldScale), 0.15F, 0.35F)
+        ViewJobs7Tests.Click(root.Controls.OfType(Of IFPJBDKFPLCMNMIBFJMOKBOKFPEHONIDNBNB)().Single().cmdFOV._Main)
+        Dim fov = root.Controls.OfType(Of KPLPEIILHHJLFEBMBNBIFIEEPEEIIAFPPHMP)().Single(), fovSlider = fov.Controls.OfType(Of MAHFHIPMIOJGEOIEMGEJPGACAFGPJJLDDNCH)().Single()
+        Assert.InRange(clickAt(fovSlider), 30.0F, 60.0F)
+        ViewJobs7Tests.Click(fov.Controls.OfType(Of DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL)().Single())
+        Assert.Equal(60.0F, fovSlider.GNIOHOMHBCPHEGPGCLDOLFGOAONEAGHIGJCM(), 3)
+        Dim pair = {TestWorld.AddBody(1, 1, New V(0, 0, 0)), TestWorld.AddBody(1, 1, New V(10, 0, 0))}
+        Ui.PCBADGKMGDMAGAIOFPBBBFDOGCGPIFLKKDBF.ALJLEJOILDNOGAKBABKPDLMKLEIDBHBDFHBP(pair.Select(Function(b) Array.IndexOf(G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO, b)).ToArray())
+        ViewJobs7Tests.Frame(900, 900) : ViewJobs7Tests.Frame(900, 900)
+        ViewJobs7Tests.Click(root.PropertiesTab.Section3.Controls.OfType(Of PKIPCELODLBODPGEFMEBBDCBADNJJLMOBGKM)().Single()._Sub)
+        Dim rope = root.Controls.OfType(Of BPLLEFBHNBECBJGJKBPOFGIILOIKGLCNPDID)().Single()
+        Dim sliders = {rope.sldSegments, rope.sldMass, rope.sldInterFriction, rope.sldStiff, rope.sldStiffMult}
+        ViewJobs7Tests.Click(rope.Controls.OfType(Of DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL)().Last())
+        Dim resets = {10, 0.1, 10, 1, 3}
+        Assert.Equal(resets, sliders.Select(Function(s) Math.Round(CDbl(s.GetNumber()), 3)))
+        For i = 0 To 4
+            Assert.InRange(clickAt(sliders(i)), 0.2 * resets(i), resets(i))
+        Next
+        Assert.Equal(5, G.GJLKNNEEJDHJBPILIAIOEAMOMFDJGOHMGAEF.HFPMHEPJBOLLPBLNMBELICBEBJJIOPJKMHMK)
+    End Sub
 End Class

@@ -22,7 +22,9 @@ Partial Public Class BDIFOLHPLCBGAOHNENMDCOINBEMGEHMCJPLL
             Controls.Add(c)
             y += 25
         Next
-        sldScale.NNMGCJLGFCKNIAMBCGFNEBAGPENMOIHFCIMG() ' the slider's own set-up: its bar, 100 by 20
+        ' The slider's own set-up (its bar, 100 by 20) and its range: the focus scale starts at 0.5 (PNBNJK…) and has no
+        ' stated limit, so 0 to 1.
+        sldScale.NNMGCJLGFCKNIAMBCGFNEBAGPENMOIHFCIMG() : sldScale.BMCFBBMCAGNOBJOMALHIHFOEOAIDFGAIGNBM(0, 1)
         Display = New Game.GraphicsOptionsFrame With {.Position = New Squid.Point(10, y)}
         ScreenOptions = New Panels.ScreenPrefs With {.Position = New Squid.Point(220, 0), .Visible = True}
         Controls.Add(Display) : Controls.Add(ScreenOptions)

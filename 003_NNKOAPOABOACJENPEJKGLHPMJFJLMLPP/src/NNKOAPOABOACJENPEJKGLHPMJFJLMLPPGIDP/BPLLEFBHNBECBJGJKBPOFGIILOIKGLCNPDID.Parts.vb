@@ -10,6 +10,11 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             For Each s In {sldSegments, sldMass, sldInterFriction, sldStiff, sldStiffMult}
                 s.NNMGCJLGFCKNIAMBCGFNEBAGPENMOIHFCIMG() ' the slider's own set-up: its bar, 100 by 20
             Next
+            ' Their ranges: up to twice each reset value (BMBMHLFO…: segments 10, mass 0.1, friction 10, stiffness 1 and
+            ' its multiplier 3), from the least the rope takes: 1 whole segment (IMNBCKJ…), 0 for the others.
+            sldSegments.BMCFBBMCAGNOBJOMALHIHFOEOAIDFGAIGNBM(1, 20) : sldMass.BMCFBBMCAGNOBJOMALHIHFOEOAIDFGAIGNBM(0, 0.2)
+            sldInterFriction.BMCFBBMCAGNOBJOMALHIHFOEOAIDFGAIGNBM(0, 20) : sldStiff.BMCFBBMCAGNOBJOMALHIHFOEOAIDFGAIGNBM(0, 2)
+            sldStiffMult.BMCFBBMCAGNOBJOMALHIHFOEOAIDFGAIGNBM(0, 6)
             SetStrings()
         End Sub
     End Class

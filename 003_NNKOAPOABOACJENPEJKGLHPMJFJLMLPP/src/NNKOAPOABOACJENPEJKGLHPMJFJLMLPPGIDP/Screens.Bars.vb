@@ -133,7 +133,8 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         Public Sub New()
             sldFOV = New MAHFHIPMIOJGEOIEMGEJPGACAFGPJJLDDNCH : cmdReset = New DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL
             Panels.Stack(Me, 150, sldFOV, cmdReset)
-            sldFOV.NNMGCJLGFCKNIAMBCGFNEBAGPENMOIHFCIMG()
+            ' Its range: the field of view in degrees (the frustum's), above 0 and under 180, around the reset's 60.
+            sldFOV.NNMGCJLGFCKNIAMBCGFNEBAGPENMOIHFCIMG() : sldFOV.BMCFBBMCAGNOBJOMALHIHFOEOAIDFGAIGNBM(1, 179)
             LPFJFEDCKDHIMNFONECANNIELFGKDNMFGCJO()
         End Sub
     End Class
