@@ -122,6 +122,8 @@ Public Class OptionsAndToolsTests
                           ViewJobs7Tests.Frame(x, y) : ViewJobs7Tests.Frame(x, y, True) : ViewJobs7Tests.Frame(x, y)
                           Return s.GNIOHOMHBCPHEGPGCLDOLFGOAONEAGHIGJCM()
                       End Function
+        ViewJobs7Tests.Click(Options.chkLineUpOrProportional.Controls(3)) ' the layout strip's second item (flag off) makes the scale usable
+        ViewJobs7Tests.Frame(900, 900)
         Assert.InRange(clickAt(Options.sldScale), 0.15F, 0.35F)
         ViewJobs7Tests.Click(root.Controls.OfType(Of IFPJBDKFPLCMNMIBFJMOKBOKFPEHONIDNBNB)().Single().cmdFOV._Main)
         Dim fov = root.Controls.OfType(Of KPLPEIILHHJLFEBMBNBIFIEEPEEIIAFPPHMP)().Single(), fovSlider = fov.Controls.OfType(Of MAHFHIPMIOJGEOIEMGEJPGACAFGPJJLDDNCH)().Single()

@@ -22,6 +22,10 @@ Partial Public Class BDIFOLHPLCBGAOHNENMDCOINBEMGEHMCJPLL
             Controls.Add(c)
             y += 25
         Next
+        ' The layout strip's two items (blank 32 by 20 regions) under the names its change handler compares (layout flag on, off).
+        For Each name In {171346, 171358}
+            chkLineUpOrProportional.PFKKAEHCIMAFNGPHPLGMNKPNICMHCKLNAGAF(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(name), New DBCAGHEIPCGHEJHBDBPNNFNEEHOKPDDEDBKB.MMFCIJHLCFMPEHLLMJKJOBCOCKPJOADBCKFE("", 0, 0, 32, 20))
+        Next
         ' The slider's own set-up (its bar, 100 by 20) and its range: the focus scale starts at 0.5 (PNBNJK…) and has no
         ' stated limit, so 0 to 1.
         sldScale.NNMGCJLGFCKNIAMBCGFNEBAGPENMOIHFCIMG() : sldScale.BMCFBBMCAGNOBJOMALHIHFOEOAIDFGAIGNBM(0, 1)
