@@ -40,16 +40,16 @@ Public Class CameraJobsTests
         Assert.True(camera.JIAFLFFGHDKPJHEBANEKLPDCMNPDMFBFKBNN(star))
     End Sub
 
-    ' Job 2: with the tool bar's pointer tool, a click (the left button let go) on the star selects it, and the
-    ' properties tab takes it on the next frame; also in a world wide enough that the start view's eye is thousands
-    ' of units from the star (issue 21, item 1).
+    ' Job 2: with the tool bar's pointer tool, which the start chooses and marks (issue 25, item 1), a click (the left
+    ' button let go) on the star selects it, and the properties tab takes it on the next frame; also in a world wide
+    ' enough that the start view's eye is thousands of units from the star (issue 21, item 1).
     <Fact> Public Sub ClickOnABodyWithThePointerToolSelectsIt()
         Dim star = LoadedStar(1000)
         Call New MTV3D65.TVEngine().SetCamera(G.ANDFDBIGBELBJGNFAIFBJKCOIGKAKBIHLHCI.LPDLMBMPMKJIIBDDBHDLDCCCFECFNFGEJLAP)
-        ViewJobs7Tests.Click(Ui.UIClsInstance.KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM.cmdNormal)
         Assert.Equal(Tool.Selector, Ui.EMNGODHEBLEMOMAALMIMILHKMPGCMLMLCNFM())
         Dim x, y As Single
         G.CKGKBBDAMPLJOFLOJAJDCHBIJIDKKKIKAFEG.Project3DPointTo2D(star, x, y)
+        ViewJobs7Tests.Frame(CInt(x), CInt(y))
         Dim mouse = G.DDCIBICOAKGGABNJMCMJGPJDHJHIIPIMLFNK.ABKIBLPCLBFHMDMLNDAMHFJGKLNCGMIPHHMC
         mouse.HDHLLGEMDMDKPOHBAHACMCMDEEJNPGPMKGLM = New MTV3D65.TV_3DVECTOR(x, y, 0)
         mouse.IPJLENIGOJEKPFJDBMNKCGKPCJNPPNNCOHBL(1).AGMMICOALJMGBEDNNKHCLKKMPKCEOPJEPFBH = True
@@ -58,6 +58,7 @@ Public Class CameraJobsTests
         Assert.Equal(1, Ui.PCBADGKMGDMAGAIOFPBBBFDOGCGPIFLKKDBF.IDJPLBGEDOIFJEMFAKDHDPACFCEIACLPDJBB())
         ViewJobs7Tests.Frame(CInt(x), CInt(y))
         Assert.Equal(1, Ui.UIClsInstance.PropertiesTab.BodyIndex)
+        Assert.True(Ui.UIClsInstance.KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM.cmdNormal.Checked)
     End Sub
 
     ' Issue 21, item 2: with the multi-select tool, clicks (as in job 2) on the star and then on the planet select
@@ -95,22 +96,5 @@ Public Class CameraJobsTests
             G.GHBFMIIMPKECLMBGEPEPJHDJGHGELACOHDAA.LMDCDIKLHMFMFFBOOMAKAPGBEKLIAFMHPLPG()
             Assert.True(G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.HBOODJEEFLMCJLCNPDFDJGDFANOOBCMCABEM(1))
         Next
-    End Sub
-
-    ' Issue 25, item 1: right after the start the pointer tool is chosen: a click (as in job 2) on the star selects it
-    ' and the tool bar marks its pointer button.
-    <Fact> Public Sub PointerToolIsChosenAtStart()
-        Dim star = LoadedStar()
-        Call New MTV3D65.TVEngine().SetCamera(G.ANDFDBIGBELBJGNFAIFBJKCOIGKAKBIHLHCI.LPDLMBMPMKJIIBDDBHDLDCCCFECFNFGEJLAP)
-        Dim x, y As Single
-        G.CKGKBBDAMPLJOFLOJAJDCHBIJIDKKKIKAFEG.Project3DPointTo2D(star, x, y)
-        ViewJobs7Tests.Frame(CInt(x), CInt(y))
-        Dim mouse = G.DDCIBICOAKGGABNJMCMJGPJDHJHIIPIMLFNK.ABKIBLPCLBFHMDMLNDAMHFJGKLNCGMIPHHMC
-        mouse.HDHLLGEMDMDKPOHBAHACMCMDEEJNPGPMKGLM = New MTV3D65.TV_3DVECTOR(x, y, 0)
-        mouse.IPJLENIGOJEKPFJDBMNKCGKPCJNPPNNCOHBL(1).AGMMICOALJMGBEDNNKHCLKKMPKCEOPJEPFBH = True
-        ViewJobs7Tests.Frame(CInt(x), CInt(y))
-        mouse.IPJLENIGOJEKPFJDBMNKCGKPCJNPPNNCOHBL(1).AGMMICOALJMGBEDNNKHCLKKMPKCEOPJEPFBH = False
-        Assert.Equal(1, Ui.PCBADGKMGDMAGAIOFPBBBFDOGCGPIFLKKDBF.IDJPLBGEDOIFJEMFAKDHDPACFCEIACLPDJBB())
-        Assert.True(Ui.UIClsInstance.KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM.cmdNormal.Checked)
     End Sub
 End Class
