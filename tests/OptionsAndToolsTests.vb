@@ -144,4 +144,15 @@ Public Class OptionsAndToolsTests
         Next
         Assert.Equal(5, G.GJLKNNEEJDHJBPILIAIOEAMOMFDJGOHMGAEF.HFPMHEPJBOLLPBLNMBELICBEBJJIOPJKMHMK)
     End Sub
+
+    ' Issue 26, item 4: a click on the trails panel's segments box focuses its text field; a number typed and ended
+    ' with Return becomes the trails' segment count, and "abc" with Return is taken without an error.
+    <Fact> Public Sub TrailsSegmentsBoxTakesATypedNumber()
+        Dim box = CType(Options.ScreenOptions.grpTrails.txtMinSegments.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM, Squid.TextBox)
+        ViewJobs7Tests.Click(box)
+        Assert.True(box.IsFocused)
+        PropertiesTabTests.Typed(box, "50")
+        Assert.Equal(50, G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.INPBOFKDDFOCPCOMONIPMPPPONEKGDPEENPE.NLJGOADKHNMMPJJHGLBAEDMHGIKLDLGCJKDD)
+        box.Focus() : PropertiesTabTests.Typed(box, "abc")
+    End Sub
 End Class

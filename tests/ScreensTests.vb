@@ -148,36 +148,4 @@ Public Class ScreensTests
         Assert.Equal(picked.Value, AppState.Renderer.OverlayType)
         Assert.True(f.chkConst.Checked)
     End Sub
-
-    ' The view options panel as the side window of the started interface shows it (two frames of its fade).
-    Private Shared Function ShownOptions() As BDIFOLHPLCBGAOHNENMDCOINBEMGEHMCJPLL
-        Dim side = G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.UIClsInstance.PEKCPCMOEPNHAIHKPKDFAGFAKMCMDFGKNJHE
-        side.DHKJGONBCBAODHCMIGOFDGGIBOONAPGMBJOK()
-        ViewJobs7Tests.Frame(900, 900) : ViewJobs7Tests.Frame(900, 900)
-        Return side.HGLLOLEDGPMNOHDFFIFOPEOLDOHGDOKBBNMH
-    End Function
-
-    ' Issue 26, item 3: the auto camera and head lamp boxes show their settings (on) once the panel is shown, so one
-    ' click on each switches its setting off.
-    <Fact> Public Sub OptionsPanelBoxesShowTheirSettingsWhenShown()
-        ViewJobs7Tests.StartInterface()
-        Dim view = G.LFIMOIPHPNIPKEJCDPLJLPJHJNOFMEIDFDAF
-        view.JFCFIKKIJODOCAOCKHBNMPCKNKEAFEJNPIGK = True : view.POHPCNDHADCBNJJLEPOAICFHEEOGEOPIOEGM = True
-        Dim p = ShownOptions()
-        Assert.True(p.chkAutoCamera.Checked And p.chkHeadLamp.Checked)
-        ViewJobs7Tests.Click(p.chkAutoCamera) : ViewJobs7Tests.Click(p.chkHeadLamp)
-        Assert.False(view.JFCFIKKIJODOCAOCKHBNMPCKNKEAFEJNPIGK Or view.POHPCNDHADCBNJJLEPOAICFHEEOGEOPIOEGM)
-    End Sub
-
-    ' Issue 26, item 4: a click on the trails panel's segments box focuses its text field; a number typed and ended
-    ' with Return becomes the trails' segment count, and "abc" with Return is taken without an error.
-    <Fact> Public Sub TrailsSegmentsBoxTakesATypedNumber()
-        ViewJobs7Tests.StartInterface()
-        Dim box = CType(ShownOptions().ScreenOptions.grpTrails.txtMinSegments.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM, Squid.TextBox)
-        ViewJobs7Tests.Click(box)
-        Assert.True(box.IsFocused)
-        PropertiesTabTests.Typed(box, "50")
-        Assert.Equal(50, G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.INPBOFKDDFOCPCOMONIPMPPPONEKGDPEENPE.NLJGOADKHNMMPJJHGLBAEDMHGIKLDLGCJKDD)
-        box.Focus() : PropertiesTabTests.Typed(box, "abc")
-    End Sub
 End Class

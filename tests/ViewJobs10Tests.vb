@@ -68,18 +68,19 @@ Public Class ViewJobs10Tests
         Assert.Equal(G.ECLMPPEECPPKMKCOBGMFLJGOAKHHAHLBHCEF("5"), G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.AABLPPMPEGMPECMDCMJGJKNJDBBNOIAMEGOE.GLKMFJNEJEBPGNFFINKFMPHDMDKFMHNILFFI)
     End Sub
 
-    ' The side window's view options: a click on the auto-camera box (shown on, as the setting is) switches the camera
-    ' setting off, and the camera's reset (which the make-live command and the end of tracking run) sets the box back
-    ' to the setting's default.
+    ' The side window's view options: the auto-camera and head-lamp boxes show their settings (on) once the panel is
+    ' shown (issue 26, item 3), so one click on each switches its setting off, and the camera's reset (which the
+    ' make-live command and the end of tracking run) sets the auto-camera box back to the setting's default.
     <Fact> Public Sub ViewOptionsBoxSetsTheCameraSetting()
-        Dim side = Ui.UIClsInstance.PEKCPCMOEPNHAIHKPKDFAGFAKMCMDFGKNJHE, box = side.HGLLOLEDGPMNOHDFFIFOPEOLDOHGDOKBBNMH.chkAutoCamera
+        Dim side = Ui.UIClsInstance.PEKCPCMOEPNHAIHKPKDFAGFAKMCMDFGKNJHE, panel = side.HGLLOLEDGPMNOHDFFIFOPEOLDOHGDOKBBNMH
         Dim camera = G.LFIMOIPHPNIPKEJCDPLJLPJHJNOFMEIDFDAF
         side.DHKJGONBCBAODHCMIGOFDGGIBOONAPGMBJOK()
         ViewJobs7Tests.Frame(900, 900) : ViewJobs7Tests.Frame(900, 900)
-        ViewJobs7Tests.Click(box)
-        Assert.False(camera.JFCFIKKIJODOCAOCKHBNMPCKNKEAFEJNPIGK)
+        Assert.True(panel.chkAutoCamera.Checked And panel.chkHeadLamp.Checked)
+        ViewJobs7Tests.Click(panel.chkAutoCamera) : ViewJobs7Tests.Click(panel.chkHeadLamp)
+        Assert.False(camera.JFCFIKKIJODOCAOCKHBNMPCKNKEAFEJNPIGK Or camera.POHPCNDHADCBNJJLEPOAICFHEEOGEOPIOEGM)
         camera.CMJAMPIAHKGJIGFJHOFPAAMNMAJAGIFPEPLG()
-        Assert.True(box.AIBACHBKONGGJNJGLLLMCAGFDPDIDMPIMDBP())
+        Assert.True(panel.chkAutoCamera.AIBACHBKONGGJNJGLLLMCAGFDPDIDMPIMDBP())
     End Sub
 
     ' Issue 26, item 1: a field of view given to the camera reaches the engine camera's frustum through the per-frame
