@@ -54,8 +54,10 @@ Public Class Form1
             If _ShowMessages = True Then
                 MsgBox("Update system fixed." & vbNewLine & "Run Universe Sandbox and try again.")
             End If
-            ' The application only exits when both folders were handled; after any failure it
-            ' stays open.
+            ' The application exits when both folders were handled; after any failure it
+            ' stays open, unless running silently.
+            Application.Exit()
+        ElseIf _ShowMessages = False Then
             Application.Exit()
         End If
 
