@@ -123,8 +123,8 @@ Public Class AddFileAssociationTests
     Public Sub MissingExeOrIconWritesNothing()
         For Each appDir In {MakeLayout(False, True), MakeLayout(True, False)}
             Forget()
-            ' The tool stops at its message box naming the missing file; it is closed here.
-            RunTool(Path.Combine(appDir, "tools", "AddFileAssociation.exe"), "silent", New Dictionary(Of String, String), 8)
+            ' A silent run shows no message box naming the missing file: the tool ends by itself.
+            Assert.True(RunTool(Path.Combine(appDir, "tools", "AddFileAssociation.exe"), "silent", New Dictionary(Of String, String), 8))
             Assert.Null(Registry.ClassesRoot.OpenSubKey(".ubox"))
         Next
     End Sub

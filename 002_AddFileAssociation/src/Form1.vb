@@ -35,13 +35,13 @@ Public Class Form1
 
 
             If path.Exists = False Then
-                MsgBox("Can't find 'Universe Sandbox.exe':" & vbCrLf & path.FullName)
+                If silent = False Then MsgBox("Can't find 'Universe Sandbox.exe':" & vbCrLf & path.FullName)
                 Application.Exit()
                 Exit Sub
             End If
 
             If docFileInfo.Exists = False Then
-                MsgBox("Can't find 'icon-document.ico':" & vbCrLf & docFileInfo.FullName)
+                If silent = False Then MsgBox("Can't find 'icon-document.ico':" & vbCrLf & docFileInfo.FullName)
                 Application.Exit()
                 Exit Sub
             End If
