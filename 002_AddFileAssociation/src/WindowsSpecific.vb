@@ -65,7 +65,11 @@ Public Shared Function RegValue(ByVal Hive As Microsoft.Win32.RegistryHive, ByVa
             Dim SubKey As String = Key
             regkey = rk.OpenSubKey(SubKey)
             If Not regkey Is Nothing Then
-                RegReturn = CStr(regkey.GetValue(ValueName))
+                Try
+                    RegReturn = CStr(regkey.GetValue(ValueName))
+                Finally
+                    regkey.Close()
+                End Try
             End If
 
         Catch ex As Exception
