@@ -39,7 +39,7 @@ Public Class BodyImporter
         End If
 
         Dim reader() As String = IO.File.ReadAllLines(a)
-        reader(0).ToString.Trim()
+        If reader.Length > 0 Then reader(0).ToString.Trim()
 
         Dim depth As Integer = 0
         Dim strsplit() As String
@@ -80,7 +80,7 @@ Public Class BodyImporter
             End If
 
             Dim H As Integer = reader(i).ToString.IndexOf(Protection.Runtime.GetString(26260))
-            If H > -1 AndAlso reader(i - 1).ToString.Contains(Protection.Runtime.GetString(26278)) Then
+            If H > -1 AndAlso i > 0 AndAlso reader(i - 1).ToString.Contains(Protection.Runtime.GetString(26278)) Then
                 ' Only the last 9 characters of the line are examined, so a longer value there is
                 ' cut to its tail.
                 start1 = Right(reader(i), 9)
@@ -336,7 +336,7 @@ Public Class BodyImporter
         Dim xmlnode As XmlElement
         xmlnode = xmldoc.CreateElement(Protection.Runtime.GetString(27310))
         Dim i As Integer
-        For i = 1 To bodies.GetUpperBound(0)
+        For i = 1 To If(bodies Is Nothing, 0, bodies.GetUpperBound(0))
             xmlnode.AppendChild(CreateBodyElement(xmldoc, i))
         Next
         xmldoc.AppendChild(xmlnode)
