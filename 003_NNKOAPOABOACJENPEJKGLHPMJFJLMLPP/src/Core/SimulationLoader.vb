@@ -1,3 +1,5 @@
+Imports System.Collections.Generic
+
 Namespace Core
 Partial Public Class SimulationLoader
 
@@ -101,14 +103,37 @@ Partial Public Class SimulationLoader
         End If
     End Sub
 
+    Private Function OrbitPlacementOrder() As List(Of Integer)
+        Dim order As New List(Of Integer)
+        Dim visited As New HashSet(Of Integer)
+        Dim bodyIndex As Integer
+        For bodyIndex = 1 To Simulation.BodyCount()
+            AddWithOrbitParents(bodyIndex, order, visited)
+        Next
+        Return order
+    End Function
+
+    Private Sub AddWithOrbitParents(ByVal bodyIndex As Integer, ByVal order As List(Of Integer), ByVal visited As HashSet(Of Integer))
+        If visited.Contains(bodyIndex) Then Return
+        visited.Add(bodyIndex)
+        Dim recordIndex As Integer = FindRecordIndex(bodyIndex)
+        If bodyRecords(recordIndex).OrbitSpec <> "" Then
+            Dim parentIndex As Integer = ParseOrbit(bodyRecords(recordIndex).OrbitSpec).ParentIndex
+            If Simulation.Mechanics.IsValidBody(parentIndex) Then
+                AddWithOrbitParents(parentIndex, order, visited)
+            End If
+        End If
+        order.Add(bodyIndex)
+    End Sub
+
     Public Sub PlaceOrbitingBodies()
         If StringVault.Instance.Flag(396) Then
             Dim bodyIndex, recordIndex As Integer
             Dim elements As Simulation.OrbitalElements
             Dim state As Simulation.StateVector
-            For bodyIndex = 1 To Simulation.BodyCount()
-                ' Bodies are placed in index order, so a parent with a higher index is moved only
-                ' after its children have been offset from it.
+            For Each bodyIndex In OrbitPlacementOrder()
+                ' Bodies are placed with each orbit parent before its children, so a child is
+                ' offset from its parent's final position.
                 recordIndex = FindRecordIndex(bodyIndex)
                 If bodyRecords(recordIndex).OrbitSpec <> "" Then
                     elements = ParseOrbit(bodyRecords(recordIndex).OrbitSpec)
