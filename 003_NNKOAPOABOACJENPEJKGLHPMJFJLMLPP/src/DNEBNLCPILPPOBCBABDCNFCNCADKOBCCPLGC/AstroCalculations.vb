@@ -55,9 +55,9 @@ Namespace DNEBNLCPILPPOBCBABDCNFCNCADKOBCCPLGC
 
             Dim m As Double = Nothing
 
-            ' D is replaced by the constant divided by D. A D equal to the constant becomes 1, and
-            ' the result is then mapparent + 5. A zero or negative D gives -Infinity or NaN.
-            D = 3.0856802499999996E+16 / D
+            ' D is divided by the constant. A D equal to the constant becomes 1, and
+            ' the result is then mapparent + 5. A zero or negative D gives +Infinity or NaN.
+            D = D / 3.0856802499999996E+16
 
             m = mapparent - 5 * (Log10(D) - 1)
 
@@ -86,9 +86,9 @@ Namespace DNEBNLCPILPPOBCBABDCNFCNCADKOBCCPLGC
         ''' <param name="secondaryMass">Mass of the secondary.</param>
         Public Shared Function HillSphereRadius(ByVal primaryMass As Double, ByVal distance As Double, ByVal secondaryMass As Double) As Double
 
-            ' A secondary four times the primary mass gives 8^(1/3) = 2 times the distance. A zero
+            ' A secondary 24 times the primary mass gives 8^(1/3) = 2 times the distance. A zero
             ' primaryMass returns Infinity.
-            Return distance * Pow(2 * secondaryMass / primaryMass, 1 / 3)
+            Return distance * Pow(secondaryMass / (3 * primaryMass), 1 / 3)
 
         End Function
         ''' <summary>
