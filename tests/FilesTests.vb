@@ -14,8 +14,8 @@ Public Class FilesTests
         Assert.Equal(v, ObjectSerializer.FromBinary(Of ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN)(ObjectSerializer.ToBinary(v)))
     End Sub
 
-    <Fact> Public Sub BrokenXmlGivesNothingAndMissingFileGivesNothing()
-        Assert.Null(ObjectSerializer.FromXml(Of Scenario.OffsetVector)(Text.Encoding.UTF8.GetBytes("<OffsetVector><X>1")))
+    <Fact> Public Sub BrokenXmlThrowsAndMissingFileGivesNothing()
+        Assert.Throws(Of System.Xml.XmlException)(Function() ObjectSerializer.FromXml(Of Scenario.OffsetVector)(Text.Encoding.UTF8.GetBytes("<OffsetVector><X>1")))
         Assert.Null(ObjectSerializer.FromXml(Of Scenario.OffsetVector)(IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString() & ".xml")))
     End Sub
 

@@ -119,7 +119,7 @@ Public Class ObjectSerializer
             Return serializer.Deserialize(xmlData)
         Catch ex As System.Exception
 
-            Return Nothing
+            Throw ex
         End Try
     End Function
 
@@ -166,9 +166,10 @@ Public Class ObjectSerializer
     Public Shared Sub SaveBinary(ByVal obj As Object, ByVal fileName As [String], ByVal folder As [String], ByVal extension As [String])
         Try
             Dim formatter As System.Runtime.Serialization.Formatters.Binary.BinaryFormatter = New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter()
-            Dim stream As System.IO.FileStream = New FileStream(folder & fileName & ".non" & extension, FileMode.Create)
-            formatter.Serialize(stream, obj)
-            stream.Close()
+            Using stream As System.IO.FileStream = New FileStream(Path.Combine(folder, fileName & ".non" & extension), FileMode.Create)
+                formatter.Serialize(stream, obj)
+                stream.Close()
+            End Using
         Catch ex As System.Exception
             Throw ex
         End Try
