@@ -52,7 +52,7 @@ Public Class AutoTextureLoader
         End If
 
         ' While a run is active, busy makes Start return early, and the running loop picks up the
-        ' new entry on a later pass.
+        ' new entry on a later pass, or the run restarts once it completes.
         Start()
 
     End Sub
@@ -63,6 +63,7 @@ Public Class AutoTextureLoader
         worker = New BackgroundWorker
         worker.WorkerSupportsCancellation = True
         AddHandler worker.DoWork, AddressOf Worker_DoWork
+        AddHandler worker.RunWorkerCompleted, AddressOf Worker_RunWorkerCompleted
 
     End Sub
 
@@ -140,6 +141,7 @@ Public Class AutoTextureLoader
                             End If
 
                             If AppState.TextureFactory Is Nothing Then
+                                busy = False
                                 Exit Sub
                             End If
                             textureId = AppState.TextureFactory.LoadTexture(textures(i).FilePath, textures(i).TextureName)
@@ -167,6 +169,7 @@ Public Class AutoTextureLoader
                     If loadedAny = False Then Exit While
 
                 End While
+                e.Result = True
             Catch ex As Exception
                 AppState.Log.AddError("Error Loading Auto-Textures", ex)
             End Try
@@ -174,6 +177,15 @@ Public Class AutoTextureLoader
             busy = False
         End If
 
+    End Sub
+    Private Sub Worker_RunWorkerCompleted(ByVal sender As Object, ByVal e As RunWorkerCompletedEventArgs)
+        If cancelRequested OrElse e.Error IsNot Nothing OrElse e.Result Is Nothing Then Exit Sub
+        For i As Integer = 1 To textures.GetUpperBound(0)
+            If textures(i).Loaded = False Then
+                Start()
+                Exit Sub
+            End If
+        Next
     End Sub
 End Class
 End Namespace
