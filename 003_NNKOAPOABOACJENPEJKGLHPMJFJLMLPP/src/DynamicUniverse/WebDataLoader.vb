@@ -24,7 +24,7 @@ Public Class WebDataLoader
     Public Sub Start()
         If initialized = False Then Initialize()
 
-        ' busy is set once and never reset here, so only the first Start launches the worker.
+        ' busy is cleared when the worker finishes, so Start launches no second run while one is active.
         If busy Then Exit Sub
 
 
@@ -66,8 +66,8 @@ Public Class WebDataLoader
         End Set
     End Property
     ''' <summary>
-    ''' Runs on the worker thread. Both the normal path and any exception reach End, which
-    ''' terminates the whole application, so this handler never returns and busy is never cleared.
+    ''' Runs on the worker thread. Both the normal path and any exception clear busy
+    ''' when the work ends, so the loader can be started again.
     ''' </summary>
     Private Sub Worker_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
         Try
@@ -81,10 +81,10 @@ Public Class WebDataLoader
 
             AppState.WaitSeconds(1.0F)
 
-            End
+            busy = False
 
         Catch ex As Exception
-            End
+            busy = False
         End Try
 
     End Sub
