@@ -17,6 +17,7 @@ Public Class GFX
         ' can save as PNG is accepted.
         bmp.Save(ms, System.Drawing.Imaging.ImageFormat.Png)
         Dim b() As Byte = ms.ToArray()
+        Dim pin As GCHandle = GCHandle.Alloc(b, GCHandleType.Pinned)
         Dim pbbyte As IntPtr = Marshal.UnsafeAddrOfPinnedArrayElement(b, 0)
         datasrc = Engine.Globals.GetDataSourceFromMemory(pbbyte.ToInt32, b.Length)
         Engine.TexManager.SetMode(Common.TextureMode.Imported)
@@ -33,7 +34,7 @@ Public Class GFX
             End If
         End If
 
-
+        pin.Free()
         Return ret
     End Function
 
@@ -96,9 +97,9 @@ Public Class GFX
         ' here.
         Dim dst As New Bitmap(bm.Width, bm.Height, PxFormat)
         Using g As Graphics = Graphics.FromImage(dst)
-            ' DrawImage at a point draws at physical size, so a source whose DPI differs from
-            ' dst's is scaled.
-            g.DrawImage(bm, 0, 0)
+            ' DrawImage is given the pixel size, so a source whose DPI differs from dst's is not
+            ' scaled.
+            g.DrawImage(bm, 0, 0, bm.Width, bm.Height)
         End Using
 
         Return dst
@@ -166,6 +167,7 @@ Public Class GFX
         archivo = Paths.Normalize(Paths.TempFolder() & Protection.StringTable.GetString(92132))
 
         Engine.TexFactory.SaveTexture(noise, archivo, CType(3, MTV3D65.CONST_TV_IMAGEFORMAT))
+        Engine.TexFactory.DeleteTexture(noise)
         Return Paths.ToEnginePath(archivo)
     End Function
     Public Shared Function GenerateRandomTexture() As String
@@ -194,9 +196,13 @@ Public Class GFX
             Dim bm As New Bitmap(1024, 512, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
             Dim texture As Single(,) = tg.Generate(1024, 512)
             Dim bmpp As Bitmap = AForge.Imaging.Textures.TextureTools.ToBitmap(texture)
+            Dim src As Bitmap = bmpp
             MakeSeamless(bmpp)
+            src.Dispose()
             Dim s As String = Paths.Normalize(Paths.TempFolder() & Protection.StringTable.GetString(92158))
             bmpp.Save(s, ImageFormat.Png)
+            bmpp.Dispose()
+            bm.Dispose()
 
             Return Paths.ToEnginePath(s)
         Catch ex As Exception
@@ -210,8 +216,9 @@ Public Class GFX
             tmp.Save(Protection.StringTable.GetString(92238), ImageFormat.Png)
             ' The bitmap is reloaded from the saved file, then redrawn as 24bpp RGB before
             ' filtering.
-            tmp = CType(System.Drawing.Image.FromFile(Protection.StringTable.GetString(92272)), Bitmap)
-            tmp = ConvertPixelFormat(tmp, PixelFormat.Format24bppRgb)
+            Dim loaded As Bitmap = CType(System.Drawing.Image.FromFile(Protection.StringTable.GetString(92272)), Bitmap)
+            tmp = ConvertPixelFormat(loaded, PixelFormat.Format24bppRgb)
+            loaded.Dispose()
             Image.FormatImage(tmp)
 
             Dim fty As PixelFormat = tmp.PixelFormat
@@ -268,11 +275,13 @@ Public Class GFX
                 ep.Param(0) = New EncoderParameter(enc, CType(EncoderValue.FrameDimensionPage, Long))
                 img = AForge.Imaging.Image.FromFile(inputFile)
                 SavingImage.SaveAdd(img, ep)
+                img.Dispose()
             End If
 
             If j = Files.Length - 1 Then
                 ep.Param(0) = New EncoderParameter(enc, CType(EncoderValue.Flush, Long))
                 SavingImage.SaveAdd(ep)
+                SavingImage.Dispose()
             End If
             j += 1
         Next

@@ -63,11 +63,14 @@ Public Class IENJIHCKHAEMFFMGOIOBBCHEDEOKGHJGALKE
                 first.Save(outputFilename, info, ep)
             Else
                 ep.Param(0) = New EncoderParameter(Encoder.SaveFlag, CLng(EncoderValue.FrameDimensionPage))
-                first.SaveAdd(AForge.Imaging.Image.FromFile(inputFilenames(j)), ep)
+                Using page As Bitmap = AForge.Imaging.Image.FromFile(inputFilenames(j))
+                    first.SaveAdd(page, ep)
+                End Using
             End If
             If j = inputFilenames.Length - 1 Then
                 ep.Param(0) = New EncoderParameter(Encoder.SaveFlag, CLng(EncoderValue.Flush))
                 first.SaveAdd(ep)
+                first.Dispose()
             End If
         Next
     End Sub
@@ -107,11 +110,14 @@ Public Class IENJIHCKHAEMFFMGOIOBBCHEDEOKGHJGALKE
                 For i As Integer = 1 To 2
                     fs.Add(New TransformToPolar()) : fs.Add(New TransformFromPolar()) : fs.Add(New RotateBilinear(180))
                 Next
-                bmp = fs.Apply(bmp)
+                Dim source As Bitmap = bmp
+                bmp = fs.Apply(source)
+                source.Dispose()
                 file = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(92158)
             End If
             file = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetFileName(file))
             bmp.Save(file, ImageFormat.Png)
+            bmp.Dispose()
             Return file
         Catch ex As Exception
             DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.JKCMOBBIGCHNGJNKKPODGOIJPIENIOHOJENC.LHCFDOMEKBLGPKNLPFFGNHKNFMDDPDMCJKCA(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(92184), ex)
