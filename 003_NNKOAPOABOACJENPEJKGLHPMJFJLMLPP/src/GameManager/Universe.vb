@@ -23,7 +23,7 @@ Namespace GameManager
             With Component
 
                 Body(k).Mass = .Mass
-                Body(k).Density = .Mass
+                Body(k).Density = .Density
                 Body(k).Radius = .Radius
                 Body(k).ObjectClass = .ObjectClass
                 Body(k).DefaultClass = .ObjectClass
