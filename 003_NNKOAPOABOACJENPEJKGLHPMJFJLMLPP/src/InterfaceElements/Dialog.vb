@@ -21,8 +21,8 @@ Public Class DialogPanel
 
         Dim contentSize As Squid.Point = PointFactory.Create(0, 0)
 
-        ' Width and height are the largest of any child, taken separately; child positions are
-        ' ignored.
+        ' Width is the largest of any child; height reaches the lowest child bottom edge, so
+        ' stacked children all fit.
         For Each element As Squid.Frame In Me.Content.Controls
 
             ' Conditional elements count only while their condition evaluates true.
@@ -38,8 +38,8 @@ Public Class DialogPanel
                         contentSize.x = conditional.Size.x
                     End If
 
-                    If (contentSize.y < conditional.Size.y) Then
-                        contentSize.y = conditional.Size.y
+                    If (contentSize.y < element.Position.y + conditional.Size.y) Then
+                        contentSize.y = element.Position.y + conditional.Size.y
                     End If
                 End If
             Else
@@ -47,8 +47,8 @@ Public Class DialogPanel
                     contentSize.x = element.Size.x
                 End If
 
-                If (contentSize.y < element.Size.y) Then
-                    contentSize.y = element.Size.y
+                If (contentSize.y < element.Position.y + element.Size.y) Then
+                    contentSize.y = element.Position.y + element.Size.y
                 End If
             End If
 
@@ -161,6 +161,7 @@ Public Class ScrollPanel
         If (immediate) Then
             ScrollLerp.SetValue(target)
             Me.VScroll.Value = target
+            lastScrollValue = target
         Else
             ScrollLerp.SetTarget(target)
         End If
