@@ -44,7 +44,7 @@ Public Class FortyTwoSequence
 					Rendering.EasterEggEffects.Play(EffectTypes.EasterEggKind.FortyTwo, EffectTypes.PlayMode.Normal)
 					Stage = 0
 				Else
-					Stage = 0
+					Restart(key)
 				End If
 		End Select
 
