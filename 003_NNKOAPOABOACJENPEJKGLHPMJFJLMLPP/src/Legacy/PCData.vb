@@ -182,7 +182,7 @@ Public Class PCData
                     fields(0) = Str(fields(0))
 
                     entry.Reference = TextTools.CleanName(header)
-                    entry.Name = String.Concat(fields(0), "_")
+                    entry.Name = String.Concat(fields(0), "_rionlog")
 
                     entry.X = String.Concat(fields(1), "e0")
                     entry.Y = fields(2)
@@ -202,6 +202,7 @@ Public Class PCData
                     ' PCEntry is a structure, so each Add stores a copy and later changes to entry
                     ' do not alter it.
                     entries.Add(entry)
+                    entry = New PCEntry
                 End If
             End If
         Next
