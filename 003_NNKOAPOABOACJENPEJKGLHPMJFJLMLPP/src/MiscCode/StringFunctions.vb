@@ -148,8 +148,8 @@ Public Class StringFunctions
     Public Shared Function getLineOffset(ByVal verb_value As String) As String
         Dim iPos As Integer = verb_value.IndexOf("fx=""")
 
-        Dim sFromX As String = verb_value.Substring(iPos + 1, 2)
-        Dim chr As String = verb_value.Substring(iPos + 4, 2)
+        Dim sFromX As String = verb_value.Substring(iPos + 4, 2)
+        Dim chr As String = verb_value.Substring(iPos + 3, 2)
 
 
         If chr = "'1" Or chr = """1" Then
@@ -170,7 +170,7 @@ Public Class StringFunctions
             If verb_value.IndexOf("<r>") > -1 And verb_value.IndexOf("<r>") < iPos Then
                 Return ""
             Else
-                Return verb_value.Substring(iPos + 1, 2)
+                Return verb_value.Substring(iPos + 4, 2)
             End If
         End If
 
@@ -223,7 +223,7 @@ Public Class StringFunctions
         Dim count As Integer = 0
         For i As Integer = 0 To text.Length - 1
             Dim pos As Integer = text.IndexOf(Environment.NewLine, i)
-            If pos > 0 Then
+            If pos > -1 Then
                 ' Next then moves i to pos + 1, so the search resumes past this match.
                 i = pos
                 count += 1
