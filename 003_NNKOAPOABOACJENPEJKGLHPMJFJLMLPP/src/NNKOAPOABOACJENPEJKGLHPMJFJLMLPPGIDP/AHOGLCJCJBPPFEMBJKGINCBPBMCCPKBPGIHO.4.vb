@@ -82,7 +82,11 @@ Partial Public Class AHOGLCJCJBPPFEMBJKGINCBPBMCCPKBPGIHO
         Dim pixel As Integer
         ' Maps value linearly onto the texture width along the top row; minimum 0, maximum 100,
         ' value 25 and width 256 give column 64. CInt rounds halves to even.
-        pixel = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.FDGOLEHIEGDKFCELEEJLJJBKJGKMFPGLANBO.GetPixel(textureIndex, CInt((value - minimum) / (maximum - minimum) * textureInfo.Width), 0)
+        Dim column As Integer = 0
+        If maximum <> minimum Then
+            column = System.Math.Min(CInt((value - minimum) / (maximum - minimum) * textureInfo.Width), textureInfo.Width - 1)
+        End If
+        pixel = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.FDGOLEHIEGDKFCELEEJLJJBKJGKMFPGLANBO.GetPixel(textureIndex, column, 0)
         Return DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.CFFHFFIOELNALEBNOGEAFGODNOGLPFHOKFBJ.DecodeRGBA(pixel)
 
 
