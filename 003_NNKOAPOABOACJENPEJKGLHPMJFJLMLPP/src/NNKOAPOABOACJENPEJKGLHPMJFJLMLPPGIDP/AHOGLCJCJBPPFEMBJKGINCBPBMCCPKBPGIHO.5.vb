@@ -105,8 +105,8 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                         heightScale = 0.06
                         useLocalOffset = False
                         ' Here px and py are not yet centred, so this distance is measured from
-                        ' pixel (0, 0).
-                        distance = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.CKGKBBDAMPLJOFLOJAJDCHBIJIDKKKIKAFEG.GetDistance2D(0, 0, px, py)
+                        ' the texture centre.
+                        distance = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.CKGKBBDAMPLJOFLOJAJDCHBIJIDKKKIKAFEG.GetDistance2D(halfWidth, CSng(texture.Height / 2), px, py)
                         heightScale = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.AJDHMLBPDKEOKDOGINLFKGNBPLPIBFFPDAAL(distance, 0, texture.Width / 2, 0.12, 0.03)
                     Else
                         heightScale = 0.1
@@ -212,6 +212,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                 ' Called only after every field of this particle has been filled.
                 JFIHAPADOAGFACKHNKIIICEKJMBFNDIAGGLB(index)
             Next
+            texture.Dispose()
 
             ' "lift_bubbles" has no case of its own above, so this type uses the default texture
             ' before the bubbles are added.
