@@ -10,7 +10,7 @@ Partial Public Class AHOGLCJCJBPPFEMBJKGINCBPBMCCPKBPGIHO
         ' Everything below runs only when this check returns False; otherwise the call changes
         ' nothing.
         If Not IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2136) Then
-            Dim the As Integer
+            Dim the As Single
 
             Dim tempStats As KIHFDCDLPFCFJOFBPLBHIKDHPKPOHHJIAKMB
             tempStats = New KIHFDCDLPFCFJOFBPLBHIKDHPKPOHHJIAKMB()
@@ -29,9 +29,8 @@ Partial Public Class AHOGLCJCJBPPFEMBJKGINCBPBMCCPKBPGIHO
 
             tempStats.JOIDFOCIJINPFBPJFBDOLBAOCBPCGDCCJDKH = 1.0F
 
-            ' CInt rounds to a whole number, halves to even, so a scale of 2.5 becomes 2 and 3.5
-            ' becomes 4.
-            the = CInt(AADFJGLPHDNOFPCEPEAICBPNGPIJADGHKBEN(GMLFLBLJGHIMOHHIOHANLAOOPFEEPCGGKNDI(settings, KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(128884), 0)))
+            ' CSng keeps fractional values, so a scale of 2.5 stays 2.5.
+            the = CSng(AADFJGLPHDNOFPCEPEAICBPNGPIJADGHKBEN(GMLFLBLJGHIMOHHIOHANLAOOPFEEPCGGKNDI(settings, KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(128884), 0)))
             ' The scale override needs both a non-empty setting and a non-negative value;
             ' otherwise it stays 1.
             If Not GMLFLBLJGHIMOHHIOHANLAOOPFEEPCGGKNDI(settings, KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(128906), 0) = "" Then
