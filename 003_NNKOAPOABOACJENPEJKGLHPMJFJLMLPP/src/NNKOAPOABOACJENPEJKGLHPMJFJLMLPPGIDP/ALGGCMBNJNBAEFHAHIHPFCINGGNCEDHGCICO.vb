@@ -25,7 +25,7 @@ Public Class ALGGCMBNJNBAEFHAHIHPFCINGGNCEDHGCICO
         Dim PeakDelay As Single
 
         Public Sub ResetSamples()
-            Dim samples(100) As Single
+            ReDim Samples(100)
         End Sub
     End Structure
 
@@ -158,7 +158,7 @@ Public Class ALGGCMBNJNBAEFHAHIHPFCINGGNCEDHGCICO
 
     Public Sub BHFNIEPGIGOLEBCNLCIJABLOKLALNKMMLJNA()
         ' After this, writes go into pendingLog until the file is opened again.
-        logWriter.Close()
+        If logWriter IsNot Nothing Then logWriter.Close()
         logFileOpen = False
     End Sub
 
