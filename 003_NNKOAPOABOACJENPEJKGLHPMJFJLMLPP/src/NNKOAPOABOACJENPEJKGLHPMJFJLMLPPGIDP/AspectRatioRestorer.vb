@@ -49,10 +49,8 @@ Public Class AspectRatioRestorer
     ''' </summary>
     Public WriteOnly Property RenderersEnabled As Boolean
         Set(ByVal value As Boolean)
-            ' This shares the isEnabled field, so OmniDimmerEnabled returns whichever value was
-            ' last set through either property.
-            isEnabled = value
-            If isEnabled Then
+            ' This leaves the isEnabled field alone, so OmniDimmerEnabled reports only the dimmer state.
+            If value Then
                 OmniDimmer.ENHNGBCDIIADPOIFICMCBIIBLBPHACPNLJDG()
             Else
                 OmniDimmer.PPBIPFEPBFHIDFKAKPKJJOFLFOJAJFLBIOLN()
