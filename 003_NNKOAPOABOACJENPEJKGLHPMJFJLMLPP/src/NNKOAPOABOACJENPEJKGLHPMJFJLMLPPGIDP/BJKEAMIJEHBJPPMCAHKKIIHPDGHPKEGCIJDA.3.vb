@@ -138,6 +138,7 @@ Partial Public Module BJKEAMIJEHBJPPMCAHKKIIHPDGHPKEGCIJDA
                 Else
                     If Tx.GetWidth() = Width Then Exit Sub
                 End If
+                Tx.Destroy()
             Catch ex As Exception
             End Try
 
