@@ -114,7 +114,7 @@ Partial Public Module BJKEAMIJEHBJPPMCAHKKIIHPDGHPKEGCIJDA
 
             Core.Online.OpenPage(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(7774), False)
 
-            Dim Frm As New WelcomeForm
+            Dim Frm As WelcomeForm
 
             Frm = New WelcomeForm
 
@@ -131,6 +131,7 @@ Partial Public Module BJKEAMIJEHBJPPMCAHKKIIHPDGHPKEGCIJDA
             End If
 
             Frm.ShowDialog()
+            Frm.Dispose()
             ' This is set only after the modal dialog closes.
             Core.Session.WelcomeShown = True
 
