@@ -170,4 +170,14 @@ Public Class PropertiesTabTests
         G.GIFMKLCMDNOHGICGFGMKHFJCAAJGGCLKENFJ.HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL()
         Assert.True(moved.Velocity.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM < 0)
     End Sub
+
+    ' Two bodies selected (masses 2 and 3, 4 apart): the system section's potential energy is -G * 2 * 3 / 4, the pair
+    ' counted once.
+    <Fact> Public Sub SystemSectionShowsThePairsPotentialEnergy()
+        ViewJobs7Tests.StartInterface()
+        Dim tab = Selected(TestWorld.AddBody(2, 1, New V(0, 0, 0)), TestWorld.AddBody(3, 1, New V(4, 0, 0)))
+        ViewJobs7Tests.Frame(900, 900)
+        Dim expected = G.MKJBNJCAFJFAFBFLMEAAIACNIAEMDOMKPKCD(-G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.BOPCDJEKEFALLFOCIAONAMOGANJBPPBIHJBG * 2 * 3 / 4)
+        Assert.Equal(expected, CType(tab.Section3.pEnergy.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM, Squid.TextBox).Text)
+    End Sub
 End Class

@@ -89,11 +89,11 @@ Partial Public Class BMBMHLFOEMLCMJDBJJALMEKNPNAOJHECGPNA
                             ' Two bodies at the same position are skipped, which keeps a division
                             ' by zero out of the sum.
                             If (distance <> 0) Then
-                                ' Each ordered pair adds -BOPCDJEKEFALLFOCIAONAMOGANJBPPBIHJBG *
-                                ' mass(i) / distance, so a pair counts once in each direction and
-                                ' each time only the mass of i enters. Example: masses 2 and 3 at
-                                ' distance 4, with the factor at 1, give -2/4 + -3/4 = -1.25.
-                                forcePPP += ((-DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.BOPCDJEKEFALLFOCIAONAMOGANJBPPBIHJBG * DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(i).Mass) / distance)
+                                ' Each ordered pair adds half of -BOPCDJEKEFALLFOCIAONAMOGANJBPPBIHJBG *
+                                ' mass(i) * mass(ii) / distance, so the two directions together
+                                ' count a pair once. Example: masses 2 and 3 at distance 4, with
+                                ' the factor at 1, give -6/4 = -1.5.
+                                forcePPP += ((-DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.BOPCDJEKEFALLFOCIAONAMOGANJBPPBIHJBG * DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(i).Mass * DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(ii).Mass) / distance) / 2.0
                             End If
                         End If
                     Next
