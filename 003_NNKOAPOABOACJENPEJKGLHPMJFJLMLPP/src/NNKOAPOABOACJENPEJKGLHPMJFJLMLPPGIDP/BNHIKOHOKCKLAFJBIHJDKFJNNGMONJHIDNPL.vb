@@ -117,11 +117,11 @@ Public Class VideoRecorder
         Const AVI_FILTER As Integer = 1520
         If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(AVI_FILTER) Then Return
         ' A new writer and file are created on the first frame after each Stop_Capture. The file
-        ' is always opened at 30 fps, whatever FPS holds.
+        ' is opened at the current FPS, rounded to a whole number.
         If Not AviEnabled Then
             AviWriter = New AviFileWriter
             AviStart = Now
-            AviWriter.Open(DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.JBEJGBIKNHNENLFJLPIJGNJEOGHMIBKMHHEE & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(114808) & DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.KECBEECODLKKHHMMDMIDEKNAOMFGCGKKOABF(AviStart, False) & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(114814), 30)
+            AviWriter.Open(DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.JBEJGBIKNHNENLFJLPIJGNJEOGHMIBKMHHEE & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(114808) & DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.KECBEECODLKKHHMMDMIDEKNAOMFGCGKKOABF(AviStart, False) & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(114814), CInt(fps_Renamed))
             AviEnabled = True
         End If
 
@@ -188,6 +188,7 @@ Public Class AviFileWriter
         ' flipped afterward.
         bmp.RotateFlip(RotateFlipType.RotateNoneFlipY)
         Dim data As BitmapData = bmp.LockBits(New Rectangle(0, 0, bmp.Width, bmp.Height), ImageLockMode.[ReadOnly], PixelFormat.Format24bppRgb)
+        Try
         ' The first frame fixes the stride, width and height, and the stream is created only once.
         ' Later frames are written with these stored sizes.
         If Frames = 0 Then
@@ -201,7 +202,9 @@ Public Class AviFileWriter
         ' stride of 304, so 50 rows give 15200 bytes.
         Dim nRet As Integer = CNLDCEEEMACLENEBDMDKAIPBIJEINEPDPOPF.EBAILMDHLIHGOILGKKJJDOHHGLPNECMJNAKC(pStream, Frames, 1, data.Scan0, CInt(CLng(CULng(frameSize)) * CLng(frameHeight)), 0, 0, 0)
         If nRet <> 0 Then Throw New Exception(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(114986) & nRet.ToString())
-        bmp.UnlockBits(data)
+        Finally
+            bmp.UnlockBits(data)
+        End Try
         Frames += 1
     End Sub
     Public Sub Close()
