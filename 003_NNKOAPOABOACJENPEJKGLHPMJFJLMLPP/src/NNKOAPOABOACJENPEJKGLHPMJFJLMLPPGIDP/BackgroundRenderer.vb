@@ -28,9 +28,9 @@ Public Class BackgroundRenderer
 
     Public Sub Render(ByVal file As String)
 
-        filename = file
-        working = True
         If worker.IsBusy = False Then
+            filename = file
+            working = True
             worker.RunWorkerAsync()
         Else
             Globals.DebugConsole.AddLine("BackGroundRenderer Busy", False)
@@ -56,11 +56,14 @@ Public Class BackgroundRenderer
     Private Sub RenderWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
 
 
-        Globals.TextureFactory.SaveTexture(Globals.RenderSurface.GetTexture(), filename, MTV3D65.CONST_TV_IMAGEFORMAT.TV_IMAGE_PNG)
-        Dim bmp As Bitmap = New Bitmap(filename)
-        Globals.Background.SetImage(bmp)
-        ' IsBusy stays True until the new background is set, and only this line clears it.
-        working = False
+        Try
+            Globals.TextureFactory.SaveTexture(Globals.RenderSurface.GetTexture(), filename, MTV3D65.CONST_TV_IMAGEFORMAT.TV_IMAGE_PNG)
+            Dim bmp As Bitmap = New Bitmap(filename)
+            Globals.Background.SetImage(bmp)
+        Finally
+            ' IsBusy stays True until the new background is set or the work fails, and only this line clears it.
+            working = False
+        End Try
         Globals.Gui.ShowMessage("Finished saving output.")
 
 
