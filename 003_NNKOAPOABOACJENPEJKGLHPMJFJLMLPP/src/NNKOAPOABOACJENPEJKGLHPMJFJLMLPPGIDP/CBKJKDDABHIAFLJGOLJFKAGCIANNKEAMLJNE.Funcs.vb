@@ -27,9 +27,9 @@ Partial Class CBKJKDDABHIAFLJGOLJFKAGCIANNKEAMLJNE
         ' of every row below it comes from that control's existing size.
         Me.optDesktopIcon.Position = DBCAGHEIPCGHEJHBDBPNNFNEEHOKPDDEDBKB.AOGJJNDDGLNDDOOBEPIKIOKOHBIGAGGBGGDF(Me.optWindowedMode.Position.x, Me.chkHideHUD.Position.y + Me.chkHideHUD.Size.y + 30)
         Me.optDesktopIcon.Size = Me.optWindowedMode.Size
-        ' The x offset uses optDesktopIcon.Size.x, not its Position.x: 170 + 30 = 200, whatever x
-        ' is.
-        Me.chkDisableMouseWheel.Position = DBCAGHEIPCGHEJHBDBPNNFNEEHOKPDDEDBKB.AOGJJNDDGLNDDOOBEPIKIOKOHBIGAGGBGGDF(Me.optDesktopIcon.Size.x + 30, Me.optDesktopIcon.Position.y)
+        ' The x offset adds optDesktopIcon.Size.x to its Position.x: 20 + 170 + 30 = 220 with x =
+        ' 20.
+        Me.chkDisableMouseWheel.Position = DBCAGHEIPCGHEJHBDBPNNFNEEHOKPDDEDBKB.AOGJJNDDGLNDDOOBEPIKIOKOHBIGAGGBGGDF(Me.optDesktopIcon.Position.x + Me.optDesktopIcon.Size.x + 30, Me.optDesktopIcon.Position.y)
         Me.chkDisableMouseWheel.Size = DBCAGHEIPCGHEJHBDBPNNFNEEHOKPDDEDBKB.AOGJJNDDGLNDDOOBEPIKIOKOHBIGAGGBGGDF(130, 40)
         Me.chkDisableMouseWheel.MKNFOGGCCFGANMJMJPDMELNHAGDNCLJKAIKE(DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.KCAIHOECKIKLDBEMMPLNFPGEEDMJPPHLPOLI.CGIHAMGFHKFHFPGLNKBHBGIDEGIFKCGDMPBJ.GNIOHOMHBCPHEGPGCLDOLFGOAONEAGHIGJCM())
         ' The label sits 20 px right of and 10 px above its checkbox. Its height reuses
