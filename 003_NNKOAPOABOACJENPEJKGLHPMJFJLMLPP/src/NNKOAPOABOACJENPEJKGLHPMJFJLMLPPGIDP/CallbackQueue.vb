@@ -57,11 +57,15 @@ Public Class CallbackQueue
     Public Sub ProcessNext()
         Dim Entry As CallbackEntry
 
-        ' Entries are stepped past, not removed. With IDs 1 to 3, calls handle 3, 2, 1; then
-        ' CurrentID is 0, lookup fails and it stops there.
+        ' Entries are removed once taken, and IDs with no entry are stepped past. With IDs 1 to 3,
+        ' calls handle 3, 2, 1; then CurrentID is 0, lookup fails and it stops there.
+        Do While CurrentID > 0 AndAlso Not Entries.ContainsKey(CurrentID)
+            CurrentID -= 1
+        Loop
         If Entries.TryGetValue(CurrentID, Entry) Then
             ' Stepped back before dispatch, so an entry counts as handled even if its callback
             ' throws.
+            Entries.Remove(CurrentID)
             CurrentID -= 1
             Select Case Entry.CallbackType
 
