@@ -18,6 +18,7 @@ Public Class CollisionEffectsPanel
 
         Me.Size = DBCAGHEIPCGHEJHBDBPNNFNEEHOKPDDEDBKB.AOGJJNDDGLNDDOOBEPIKIOKOHBIGAGGBGGDF(250, 150)
 
+        Me.Controls.Add(usePara)
         Me.Controls.Add(grpCreateDust)
         Me.Controls.Add(grpCreateImpacts)
 
