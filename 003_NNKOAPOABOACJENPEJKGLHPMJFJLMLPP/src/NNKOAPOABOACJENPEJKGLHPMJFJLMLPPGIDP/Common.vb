@@ -80,9 +80,13 @@ Partial Public Module Common
         Dim re_a, re_b As String
         ' Only the last occurrence is replaced; text after it is kept.
         pos = re.LastIndexOf(Protection.StringTable.Text(46594))
-        re_a = re.Substring(0, pos) & Protection.StringTable.Text(46600)
-        If re.Length - 1 > pos Then
-            re_a += re.Substring(pos + 1, re.Length - pos - 1)
+        If pos < 0 Then
+            re_a = re
+        Else
+            re_a = re.Substring(0, pos) & Protection.StringTable.Text(46600)
+            If re.Length - 1 > pos Then
+                re_a += re.Substring(pos + 1, re.Length - pos - 1)
+            End If
         End If
         re_b = re_a & Protection.StringTable.Text(46606) & s_b
         Return re_b

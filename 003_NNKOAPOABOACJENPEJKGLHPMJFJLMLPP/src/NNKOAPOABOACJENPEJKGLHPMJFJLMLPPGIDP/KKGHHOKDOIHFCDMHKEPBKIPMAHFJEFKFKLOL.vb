@@ -172,7 +172,7 @@ Public Class SimulationDate
                 ' A step is split into whole Julian years and a remainder. The whole years go into
                 ' yearOffset and only the remainder is added to the Date, so one large step cannot
                 ' push the Date out of range.
-                isec = Floor(seconds / 31557600)
+                isec = Truncate(seconds / 31557600)
                 rsec = seconds Mod 31557600
 
                 ' A step shorter than one Julian year goes onto the date in full.
