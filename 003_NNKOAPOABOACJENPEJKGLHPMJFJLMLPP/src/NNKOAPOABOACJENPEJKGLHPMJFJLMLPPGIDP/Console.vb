@@ -102,7 +102,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             KNLMAAHELCAMELEIBIHGMCLCPDOHMBJHCOPF.PPBIPFEPBFHIDFKAKPKJJOFLFOJAJFLBIOLN()
             ' Passing 0 leaves both tabs transparent right after the reset.
             HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL(0)
-            CurrState = 1
+            CurrState = 0
             currTab = primaryTab
             currSystem = DNPFDKJBBKKIDLLFPFFKEBHIMGIBMNHPGBDK
         End Sub
