@@ -58,6 +58,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 
             _originalStyle = Style
             Style = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.GPIOONJLKBMHJKDDEPBFBBNPIJALEMMEKBBM.KJDDAOKPANMFHBCEPMEFFNMJEMKJLJKGBNIP(_originalStyle)
+            _tintStyleCreated = True
 
             Dim con As Squid.ControlStyle = Squid.GUI.GetStyle(Style)
             ' Shifts the text 23 to the right so it starts past the overlay placed at the button's
