@@ -250,8 +250,10 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
         Dim mat As New MTV3D65.TV_3DMATRIX
         Dim axis As MTV3D65.TV_3DVECTOR
         TVVec3Cross(axis, v2First, v2Second)
+        If TVVec3Dot(axis, axis) = 0 Then TVVec3Cross(axis, v2First, KOADGFIFJBAIPEEMBJOODKFPPLFFLBPFEAPE(1, 0, 0))
+        If TVVec3Dot(axis, axis) = 0 Then TVVec3Cross(axis, v2First, KOADGFIFJBAIPEEMBJOODKFPPLFFLBPFEAPE(0, 1, 0))
         TVMatrixRotationAxis(mat, axis, CINDJIAECDGCLLKANBKDOKGKJCCAOONIDBML(angle))
-        ' Parallel vectors give a zero axis and angle 0, and NaN comes from the Acos above. Both
+        ' Parallel vectors give angle 0, and NaN comes from the Acos above. Both
         ' fall back to identity.
         If angle = 0 Or Single.IsNaN(angle) Then
             TVMatrixIdentity(mat)
