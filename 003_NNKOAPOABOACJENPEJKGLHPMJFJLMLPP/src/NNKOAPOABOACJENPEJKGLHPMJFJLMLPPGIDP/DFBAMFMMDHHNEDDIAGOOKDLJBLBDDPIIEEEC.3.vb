@@ -116,10 +116,9 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             ' Converts view-space depth into the depth value Project2DPointTo3D expects, using the
             ' current far and near planes. A depth of zero divides by zero, and equal planes make
             ' both fractions divide by zero.
-            Dim z As Single = farPlane / (farPlane - nearPlane) + nearPlane * farPlane / (farPlane - nearPlane) * (1.0F / depth)
-            ' The projected point comes from the stored x and y read here, while screenX and
-            ' screenY are passed in.
-            CKGKBBDAMPLJOFLOJAJDCHBIJIDKKKIKAFEG.Project2DPointTo3D(DDCIBICOAKGGABNJMCMJGPJDHJHIIPIMLFNK.ABKIBLPCLBFHMDMLNDAMHFJGKLNCGMIPHHMC.HDHLLGEMDMDKPOHBAHACMCMDEEJNPGPMKGLM.x, DDCIBICOAKGGABNJMCMJGPJDHJHIIPIMLFNK.ABKIBLPCLBFHMDMLNDAMHFJGKLNCGMIPHHMC.HDHLLGEMDMDKPOHBAHACMCMDEEJNPGPMKGLM.y, z, result)
+            Dim z As Single = farPlane / (farPlane - nearPlane) - nearPlane * farPlane / (farPlane - nearPlane) * (1.0F / depth)
+            ' The projected point comes from the screenX and screenY passed in.
+            CKGKBBDAMPLJOFLOJAJDCHBIJIDKKKIKAFEG.Project2DPointTo3D(screenX, screenY, z, result)
             Return result
         End Function
 
