@@ -245,7 +245,7 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
     Public Function ABKMCMIIMNPFPFNCHOBLJFFJAJOJKMCCKPPC(ByVal index As Integer, ByVal jump As Integer, ByVal min As Integer, ByVal max As Integer) As Integer
         Dim result As Integer
 
-        Dim scaled As Single = index * max
+        Dim scaled As Single = index * If(max = 0, 1, max)
 
         Select Case jump
             Case 1
@@ -256,7 +256,7 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
 
         ' CInt rounds half to even. With a factor of 1.02, index 10 becomes 10.2 and rounds back
         ' to 10, so the forced step below makes it 11.
-        result = CInt(scaled / max)
+        result = CInt(scaled / If(max = 0, 1, max))
 
         ''cuando el salto se hace muy pequeño, se estanca, pues pierde la decimalización de "Jump"
         If result = index Then
