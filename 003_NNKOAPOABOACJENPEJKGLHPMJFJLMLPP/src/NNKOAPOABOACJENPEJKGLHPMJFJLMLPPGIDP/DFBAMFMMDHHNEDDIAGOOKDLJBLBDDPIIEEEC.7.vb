@@ -105,9 +105,9 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
                 Case 6
                     Select Case minor
                         Case 0
-                            Return "Windows 8"
+                            Return "Windows Vista"
                         Case 1
-                            Return "Windows 8.5"
+                            Return "Windows 7"
                         Case Else
                             Return "Windows Vista"
                     End Select
@@ -196,8 +196,8 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
         Return KPIOGMABIHDKFPOGODMOHHLNNJOFCNIDELNH(d / LGJIOEAPAPJKCHKJKPJOPBMJBGFFEIKGCMPK, 3) & "e24kg"
     End Function
     Public Function Trunc(ByVal d As Double) As String
-        ' Int rounds toward negative infinity, so -2.5 gives "-3", not "-2".
-        Return CStr(Int(d))
+        ' Fix rounds toward zero, so -2.5 gives "-2", not "-3".
+        Return CStr(Fix(d))
     End Function
     Public Function SigFig(ByVal d As Double, ByVal si As Integer) As String
         Return KPIOGMABIHDKFPOGODMOHHLNNJOFCNIDELNH(d, si)
