@@ -114,7 +114,7 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
 
 #Region " Force Strings "
     Public Function FDLBNMPMELPGGBLELDCDMAEIIJGOODAMLIMC(ByVal info As EBEKPIOPFCBPKOGAECDMDODLFFCJDLMOEGNE) As String
-        Dim parts As String() = Nothing
+        Dim parts As String() = New String(11) {}
 
         If Not NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(772) Then
             ' Twelve slots, 0 to 11. Even slots hold fixed text and odd slots hold values, all
