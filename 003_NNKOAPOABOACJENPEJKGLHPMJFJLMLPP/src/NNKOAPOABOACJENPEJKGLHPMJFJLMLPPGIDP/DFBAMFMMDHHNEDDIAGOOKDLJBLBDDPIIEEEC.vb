@@ -52,7 +52,7 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
     Public Const DIST_LY_SUN As Double = 30856802499999996 'meters per parsec
     Public Const HUBBLE_CONST As Double = 70.1
     Public Const MASS_SUN As Double = 1.9891000000000002E+30
-    Public Const MASS_EARTH As Double = 59736.0
+    Public Const MASS_EARTH As Double = 5.9736E+24
     Public Const MASS_GODZILLA As Double = 5.9736E+24
     ''' <summary>
     ''' Equals MASS_SUN / MASS_GODZILLA: 1.9891e30 / 5.9736e24 ≈ 332,981.79.
@@ -76,7 +76,7 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
     Public Const MASS_JUPITER_TO_EARTH As Double = 317.8317932235168
     Public Const MASS_EARTH_UNIT As Double = 1.0
     Public Const MASS_NEPTUNE_TO_EARTH As Double = 17.147113968126426
-    Public Const MASS_SOL_TO_EARTH As Double = 332981786.5273872
+    Public Const MASS_SOL_TO_EARTH As Double = 332981.7865273872
 
     Public Const RLUNA As Double = 1737530.0 'meters
     ''' <summary>
