@@ -26,17 +26,18 @@ Public Class RenderState
     End Function
 End Class
 Public Class RotatingIDCounter
-    Private currentID, upperBoundID, lastID As Integer
+    Private currentID, upperBoundID, lastID, lowerBoundID As Integer
     Public Sub SetUpperLowerBound(ByVal LowerBound As Integer, ByVal UpperBound As Integer)
         upperBoundID = UpperBound
+        lowerBoundID = LowerBound
         currentID = LowerBound
         lastID = currentID
     End Sub
     Public Sub IncreaseRotatingID()
         lastID = currentID
-        ' Past upperBoundID the counter restarts at 0, not at the LowerBound given earlier.
+        ' Past upperBoundID the counter restarts at the LowerBound given earlier.
         If currentID + 1 > upperBoundID Then
-            currentID = 0
+            currentID = lowerBoundID
         Else
             currentID = currentID + 1
         End If
