@@ -153,6 +153,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(904) Then Exit Sub
 
             Dim panel = JNEGPEKPBDLEEOMCEJOOCJNIDGKLEOOFHAMF(panelIndex)
+            If panel Is Nothing Then Exit Sub
             ' Caps the requested end at the panel's last stored value, read at count minus one.
             ' For example, if the last value is 200, a request for 0 to 500 becomes 0 to 200. The
             ' start and step are not adjusted.
