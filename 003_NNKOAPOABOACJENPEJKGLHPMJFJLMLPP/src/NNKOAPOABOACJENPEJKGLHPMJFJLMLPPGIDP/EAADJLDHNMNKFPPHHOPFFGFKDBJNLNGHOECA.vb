@@ -82,10 +82,10 @@ Public Class EAADJLDHNMNKFPPHHOPFFGFKDBJNLNGHOECA
 		b = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.NNBOAINAHEIKIKGLAABCDJMDJKJIMBGIDIJG(b, 0, 1)
 		e = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.NNBOAINAHEIKIKGLAABCDJMDJKJIMBGIDIJG(e, 0, 1)
 
-		Dim red As Int32 = CInt(a * 256)
+		Dim red As Int32 = Math.Min(CInt(a * 256), 255)
 
-		Dim green As Int32 = CInt(b * 256)
-		Dim blue As Int32 = CInt(e * 256)
+		Dim green As Int32 = Math.Min(CInt(b * 256), 255)
+		Dim blue As Int32 = Math.Min(CInt(e * 256), 255)
 
 		Return blue * 256 * 256 + green * 256 + red
 	End Function
@@ -277,9 +277,9 @@ Public Class EAADJLDHNMNKFPPHHOPFFGFKDBJNLNGHOECA
 		lvl = CSng((Rnd() * b * 2)) - b
 		var.LKCILHGFIIPNFJANIKIFDAIHOMPHKGMAIMJP = var.LKCILHGFIIPNFJANIKIFDAIHOMPHKGMAIMJP + (lvl)
 		lvl = CSng(Rnd() * b * 2) - b
-		' The offset is lvl + b, which ranges over 0 to 2b. The value is only ever raised, never
+		' The offset is lvl, which ranges over -b to b. The value can be raised or
 		' lowered.
-		var.MDCDGMLKKHJPCLKODKBFOGDHJKAFPGCFPALP = var.MDCDGMLKKHJPCLKODKBFOGDHJKAFPGCFPALP + (lvl + b)
+		var.MDCDGMLKKHJPCLKODKBFOGDHJKAFPGCFPALP = var.MDCDGMLKKHJPCLKODKBFOGDHJKAFPGCFPALP + (lvl)
 		If (var.LKCILHGFIIPNFJANIKIFDAIHOMPHKGMAIMJP) > 1 Then var.LKCILHGFIIPNFJANIKIFDAIHOMPHKGMAIMJP = 1
 		' A hue at or below 0 is set to 1/360, not wrapped.
 		If var.LKCILHGFIIPNFJANIKIFDAIHOMPHKGMAIMJP <= 0 Then
@@ -407,7 +407,7 @@ Public Class EAADJLDHNMNKFPPHHOPFFGFKDBJNLNGHOECA
 		one = a.MDCDGMLKKHJPCLKODKBFOGDHJKAFPGCFPALP * (1 - (a.LMHEDEKCLHJEJIKJJCLGPNCFPBBDJBHNAFEA * ((h6) - (i))))
 		two = a.MDCDGMLKKHJPCLKODKBFOGDHJKAFPGCFPALP * (1 - ((a.LMHEDEKCLHJEJIKJJCLGPNCFPBBDJBHNAFEA) * (1 - ((h6) - (i)))))
 		Select Case i
-			Case 0
+			Case 0, 6
 				var.r = a.MDCDGMLKKHJPCLKODKBFOGDHJKAFPGCFPALP
 				var.g = two
 				var.b = low
@@ -427,8 +427,8 @@ Public Class EAADJLDHNMNKFPPHHOPFFGFKDBJNLNGHOECA
 				var.r = two
 				var.g = low
 				var.b = a.MDCDGMLKKHJPCLKODKBFOGDHJKAFPGCFPALP
-			' Any sector outside 0-4 lands here, not only sector 5. That includes hue 1.0 (sector
-			' 6) and negative hues.
+			' Any sector outside 0-4 lands here, not only sector 5. That includes
+			' negative hues.
 			Case Else
 				var.r = a.MDCDGMLKKHJPCLKODKBFOGDHJKAFPGCFPALP
 				var.g = low
