@@ -11,6 +11,7 @@ Public Class EIJFNJOBGLOPEJIEEIHMNJKDBAMCDLAFNAKF
     Private initialized As Boolean
     Private speechWorker As BackgroundWorker
     Private cancelRequested As Boolean
+    Private ReadOnly sentenceLock As New Object
     Private isSpeaking As Boolean
     Private sentenceCount As Integer
     Private currentText As String
@@ -49,6 +50,7 @@ Public Class EIJFNJOBGLOPEJIEEIHMNJKDBAMCDLAFNAKF
             If Not found Then
                 ' Grows by one slot per new sentence, and ReDim Preserve copies the whole array
                 ' each time.
+                SyncLock sentenceLock
                 Dim i As Integer = TTSSentences.GetUpperBound(0) + 1
                 ReDim Preserve TTSSentences(i)
 
@@ -56,6 +58,7 @@ Public Class EIJFNJOBGLOPEJIEEIHMNJKDBAMCDLAFNAKF
                 TTSSentences(i).spoken = False
                 TTSSentences(i).displayText = text
                 TTSSentences(i).voice = voice
+                End SyncLock
             End If
             EKKOHMNKJBKFLBFIDMJLBEAHLJBODNFACDHI()
         End If
@@ -79,6 +82,7 @@ Public Class EIJFNJOBGLOPEJIEEIHMNJKDBAMCDLAFNAKF
         If isSpeaking Then Exit Sub
         If Not speechWorker.IsBusy Then
             isSpeaking = True
+            cancelRequested = False
             speechWorker.RunWorkerAsync()
         Else : DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.JKCMOBBIGCHNGJNKKPODGOIJPIENIOHOJENC.ILPCNFHBAFDDIADLGCACOBADOHDDPHOCJEKC(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(115790), False)
         End If
@@ -142,7 +146,9 @@ Public Class EIJFNJOBGLOPEJIEEIHMNJKDBAMCDLAFNAKF
                         If TTSSentences(i).spoken = False Then
                             BDHFPNNHJOCELEOEGJPOKNLLMLCJFJFEGPEI.ABGJEEMBAJGJNFFAMLDOCDFGFPCAFPGCMKNM(TTSSentences(i).sentence, TTSSentences(i).voice)
                             DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.JKCMOBBIGCHNGJNKKPODGOIJPIENIOHOJENC.ILPCNFHBAFDDIADLGCACOBADOHDDPHOCJEKC("Speaking: " & TTSSentences(i).displayText, False)
-                            TTSSentences(i).spoken = True
+                            SyncLock sentenceLock
+                                TTSSentences(i).spoken = True
+                            End SyncLock
                             spokeAny = True
                         End If
 
@@ -154,6 +160,14 @@ Public Class EIJFNJOBGLOPEJIEEIHMNJKDBAMCDLAFNAKF
                         End If
                     Next
 
+                    If Not spokeAny Then
+                        SyncLock sentenceLock
+                            For i As Integer = 1 To TTSSentences.GetUpperBound(0)
+                                If TTSSentences(i).spoken = False Then spokeAny = True
+                            Next
+                            If Not spokeAny Then isSpeaking = False
+                        End SyncLock
+                    End If
                 Loop Until spokeAny = False
 
 
@@ -163,8 +177,8 @@ Public Class EIJFNJOBGLOPEJIEEIHMNJKDBAMCDLAFNAKF
                 DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.JKCMOBBIGCHNGJNKKPODGOIJPIENIOHOJENC.LHCFDOMEKBLGPKNLPFFGNHKNFMDDPDMCJKCA("TTS: A thread crashed in the TTS thread!", ex)
             End Try
 
-            isSpeaking = False
         End If
+        isSpeaking = False
     End Sub
 
 
