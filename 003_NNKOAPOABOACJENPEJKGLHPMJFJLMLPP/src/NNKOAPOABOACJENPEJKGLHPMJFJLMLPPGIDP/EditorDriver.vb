@@ -64,6 +64,7 @@ Partial Public Class EditorDriver
 
 
                         Dim ChanceToDraw As Single = Common.ToDoubleValue(arrObjects(j).fChance, 0)
+                        If Rnd() >= ChanceToDraw Then Continue For
 
                         ' Component 2 of the range drives X and component 1 drives Z.
                         Dim XStepTrue As Double = Common.ParseVector(arrObjects(j).vPosSpacingRange, 2) * 0.001
@@ -105,7 +106,7 @@ Partial Public Class EditorDriver
 
                         ObjTempData.Layer = arrObjects(j).Layer
 
-                        ObjTempData.UserTag = arrObjects(j).UserTag
+                        If arrObjects(j).UserTag <> Protection.Guard.GetString(32182) Then ObjTempData.UserTag = arrObjects(j).UserTag
 
 
                         ' Copies are marked as already expanded, so later passes do not expand
@@ -136,8 +137,8 @@ Partial Public Class EditorDriver
             Dim PropertyTxt As String
 
             Dim arrAllText As Array = File.ReadAllLines(Protection.Guard.GetString(32226))
-            ' Only the first line is used, so the file must contain at least one line.
-            PropertyTxt = arrAllText(0).ToString.Trim
+            ' Only the first line is used; an empty file is skipped.
+            If arrAllText.Length > 0 Then PropertyTxt = arrAllText(0).ToString.Trim
 
 
         End If
