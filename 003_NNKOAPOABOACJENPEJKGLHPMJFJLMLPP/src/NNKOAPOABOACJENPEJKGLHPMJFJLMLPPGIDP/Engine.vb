@@ -52,6 +52,8 @@ Partial Public Class Engine
 
     End Sub
 
+    Private skyboxSpinDirection As Integer = 1
+
     Public Sub ReverseVelocities()
 
         For i As Integer = 1 To numOBJECTS()
@@ -63,7 +65,8 @@ Partial Public Class Engine
         Next
 
         ' The skybox spin flips too, so the backdrop turns the same way as the reversed motion.
-        Backdrop.SkyBox.SetSpinDirection(-1)
+        skyboxSpinDirection = -skyboxSpinDirection
+        Backdrop.SkyBox.SetSpinDirection(skyboxSpinDirection)
 
     End Sub
 
