@@ -42,6 +42,7 @@ Partial Public Class DCEANKILNBIKHMEHFPCFCJDMNJPCNMHPOGAA
         End Get
     End Property
     Public Function IBEOAPBDIJOGLPFDOHONKMMAHPCNDLIJCHOC() As JPLBMIJKKJDNOEJNKOELPDOFOANEJDBCKBKN
+        If Items Is Nothing Then Return Nothing
         For Each item In Items
             If item.CFOBDGGIAMGNPGNDHIHMIEKNGCIOBAMALGLK = LHLHLLJEDPBOHHPPFIFJAMFHEPEMMEONCNPB.Atmosphere Then : Return item : End If
         Next
@@ -55,6 +56,7 @@ Partial Public Class DCEANKILNBIKHMEHFPCFCJDMNJPCNMHPOGAA
         Return Nothing
     End Function
     Public Function HDGGKLHPNDKHBJMJHFMHGEKBGKKIMAJOENIF() As OHEOPOOANCEENKINAAPIGABKNPNCEJJABBOM
+        If Items Is Nothing Then Return Nothing
         For Each item In Items
             If item.CFOBDGGIAMGNPGNDHIHMIEKNGCIOBAMALGLK = LHLHLLJEDPBOHHPPFIFJAMFHEPEMMEONCNPB.Sun Then Return item
         Next
@@ -65,6 +67,7 @@ Partial Public Class DCEANKILNBIKHMEHFPCFCJDMNJPCNMHPOGAA
     ''' Nothing.
     ''' </summary>
     Public Function DHFMKGPOKAEMGLPNHFPFNFFHOPNALBDKLHHI(ByVal aObject As LHLHLLJEDPBOHHPPFIFJAMFHEPEMMEONCNPB) As KMIFKDCMNAIIMIKAKEDMHGMIDAIAGKAGDBCM
+        If Items Is Nothing Then Return Nothing
         For Each item In Items
             If item.CFOBDGGIAMGNPGNDHIHMIEKNGCIOBAMALGLK = aObject Then
                 Select Case aObject
