@@ -174,6 +174,8 @@ Public Class FOPNOIMNNALGIGELDMGBOIOLGLNIGPGODCBK
         ' Only a change to either folder's write time discards the model cache. A forced reload
         ' rebuilds the list but reuses the cache, so a model file edited in place is not read
         ' again until a folder's write time changes.
+        Me.ddParts.Refresh()
+        Me.ddModels.Refresh()
         If fPartsChange = Me.ddParts.LastWriteTime And fModelsChange = Me.ddModels.LastWriteTime Then
             If Not LOCAL_INTERNAL_force_reload Then Exit Sub
         Else
