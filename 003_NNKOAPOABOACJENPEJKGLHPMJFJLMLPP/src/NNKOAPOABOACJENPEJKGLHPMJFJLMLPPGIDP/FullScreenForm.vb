@@ -76,7 +76,7 @@ Public Class FullScreenForm
         Me.TopMost = True
         Me.FormBorderStyle = Windows.Forms.FormBorderStyle.None
         Me.Location = screenOrigin
-        SetClientSize(screenWidth, screenHeight)
+        Me.Size = New Size(screenWidth, screenHeight)
         Me.ResumeLayout()
         DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.JKCMOBBIGCHNGJNKKPODGOIJPIENIOHOJENC.ILPCNFHBAFDDIADLGCACOBADOHDDPHOCJEKC("Width: " & screenWidth & ", Height: " & screenHeight & ", BitsPerPixel " & bitsPerPixel, False)
     End Sub
