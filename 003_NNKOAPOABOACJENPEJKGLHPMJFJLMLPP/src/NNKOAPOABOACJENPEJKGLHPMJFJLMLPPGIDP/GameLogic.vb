@@ -13,9 +13,9 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 
                 If (Globals.Game.Input.KeyStates(1).WasPressed Or Globals.Game.Gui.ResumeButton.WasPressed) AndAlso Globals.Game.LastActionFrame() <> Globals.Engine.FrameCount AndAlso Not Globals.Game.IsMenuOpen() Then
                     If Globals.Simulation.GetState() = SimulationTypes.RunState.Paused Or Globals.Simulation.GetState() = SimulationTypes.RunState.Stopped Then
-                        Globals.Ui.ShowMenu()
-                    Else
                         SimulationActions.ContinueSimulation()
+                    Else
+                        Globals.Ui.ShowMenu()
                     End If
                 End If
 
