@@ -285,6 +285,7 @@ Public Class IJDEKDDGGBDCEEGELNAECPNKIFDEIIFPGCPA
         ShowSideButton(BaseControlList)
         _hotControlVis.NoEvents = False
 
+        RemoveHandler _hotControlVis.OnMouseClick, AddressOf OnSideButtonClicked
         AddHandler _hotControlVis.OnMouseClick, AddressOf OnSideButtonClicked
 
 
@@ -300,6 +301,7 @@ Public Class IJDEKDDGGBDCEEGELNAECPNKIFDEIIFPGCPA
     ''' </summary>
     Public Sub SetNameLabelRight(ByVal value As String)
         SetNameLabel(value)
+        If Me._nameLabel Is Nothing Then Return
         Me._nameLabel.Style = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.GPIOONJLKBMHJKDDEPBFBBNPIJALEMMEKBBM.KPCDKJKILCPKLANBIDKNGJPNJNBAEDMMOMIH
         Me._nameLabel.Size = DBCAGHEIPCGHEJHBDBPNNFNEEHOKPDDEDBKB.AOGJJNDDGLNDDOOBEPIKIOKOHBIGAGGBGGDF(100, 20)
         Me._nameLabel.Position = DBCAGHEIPCGHEJHBDBPNNFNEEHOKPDDEDBKB.AOGJJNDDGLNDDOOBEPIKIOKOHBIGAGGBGGDF(Me.Position.x + Me.Size.x + 5, Me.Position.y + 5)
@@ -339,6 +341,7 @@ Public Class IJDEKDDGGBDCEEGELNAECPNKIFDEIIFPGCPA
         End If
         _debuggerControl.NNMGCJLGFCKNIAMBCGFNEBAGPENMOIHFCIMG(DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.GPIOONJLKBMHJKDDEPBFBBNPIJALEMMEKBBM.GIHNCEEIJMNMOOEEFNMLMPBOCMLKMEJGBJEN)
         _debuggerControl.Position = DBCAGHEIPCGHEJHBDBPNNFNEEHOKPDDEDBKB.AOGJJNDDGLNDDOOBEPIKIOKOHBIGAGGBGGDF(Me.Position.x + Me.Size.x + 5, Me.Position.y)
+        RemoveHandler _debuggerControl.OnMouseClick, AddressOf DebuggerControl_MouseClick
         AddHandler _debuggerControl.OnMouseClick, AddressOf DebuggerControl_MouseClick
     End Sub
 
