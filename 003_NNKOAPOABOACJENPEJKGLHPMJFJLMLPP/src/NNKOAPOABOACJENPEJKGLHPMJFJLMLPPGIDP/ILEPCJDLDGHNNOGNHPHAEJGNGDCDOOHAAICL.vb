@@ -102,21 +102,19 @@ Public Class ILEPCJDLDGHNNOGNHPHAEJGNGDCDOOHAAICL
                 list.Add(generator.Next(5000))
             Next
             Dim arr As Integer() = list.ToArray()
-            Dim check As Integer = 0
+            Dim check As Long = 0
             Dim watch As Stopwatch = Stopwatch.StartNew()
             ' Each timing covers 10 passes over 6,000,000 items, so 60,000,000 iterations,
-            ' including one Random.Next call per iteration.
+            ' each adding one item to the check sum.
             For rpt As Integer = 0 To 9
                 ' The count is read once per pass, while the array loop reads Length in its bound.
                 Dim len As Integer = list.Count
                 For i As Integer = 0 To len - 1
                     check += list(i)
-                    check = 0
-                    check = generator.Next(5000)
                 Next
             Next
             watch.Stop()
-            ' The printed check is the last random draw, not a sum of the items.
+            ' The printed check is the sum of the items over all passes.
             Console.WriteLine(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(213882), watch.ElapsedMilliseconds, check)
 
             check = 0
@@ -124,8 +122,6 @@ Public Class ILEPCJDLDGHNNOGNHPHAEJGNGDCDOOHAAICL
             For rpt As Integer = 0 To 9
                 For i As Integer = 0 To arr.Length - 1
                     check += arr(i)
-                    check = 0
-                    check = generator.Next(5000)
                 Next
             Next
             watch.Stop()
@@ -136,8 +132,6 @@ Public Class ILEPCJDLDGHNNOGNHPHAEJGNGDCDOOHAAICL
             For rpt As Integer = 0 To 9
                 For Each item As Integer In list
                     check += item
-                    check = 0
-                    check = generator.Next(5000)
                 Next
             Next
             watch.Stop()
@@ -148,8 +142,6 @@ Public Class ILEPCJDLDGHNNOGNHPHAEJGNGDCDOOHAAICL
             For rpt As Integer = 0 To 9
                 For Each item As Integer In arr
                     check += item
-                    check = 0
-                    check = generator.Next(5000)
                 Next
             Next
             watch.Stop()
