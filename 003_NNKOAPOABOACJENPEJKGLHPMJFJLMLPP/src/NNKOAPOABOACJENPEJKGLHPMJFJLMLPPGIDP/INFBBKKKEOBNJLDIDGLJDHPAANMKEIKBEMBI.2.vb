@@ -240,8 +240,8 @@ Partial Public Class INFBBKKKEOBNJLDIDGLJDHPAANMKEIKBEMBI
 
         Dim fov As Single = CSng(fieldOfView.GNIOHOMHBCPHEGPGCLDOLFGOAONEAGHIGJCM())
 
-        Dim column As Integer = tileIndex Mod tilesY
-        Dim row As Integer = CInt(Int(tileIndex / tilesY))
+        Dim column As Integer = tileIndex Mod tilesX
+        Dim row As Integer = CInt(Int(tileIndex / tilesX))
 
         halfFov = CSng(DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HBLJFFDMJNFPPHLJHIMNEPHFNIILAEEPHNNI(fov) * 0.5)
 
@@ -479,12 +479,13 @@ Partial Public Class INFBBKKKEOBNJLDIDGLJDHPAANMKEIKBEMBI
             neighbour = GLLNPPCDLGAOOIDBJEGDLBMCFFCCHPPLBAPF(planet, count)
             planetPosition = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(planet).OJOBEKOHCKMNMIJLDGIKFNKIBNCGBJCLCDDA()
             neighbourPosition = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(neighbour).OJOBEKOHCKMNMIJLDGIKFNKIBNCGBJCLCDDA()
-            midpoint = (planetPosition - neighbourPosition) / 2.0 + planetPosition
+            midpoint = (neighbourPosition - planetPosition) / 2.0 + planetPosition
             startTime = Now
             done = False
             stepSize = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(planet).KCECOHMLANJAABGBNPOIANIIHKDBECFEMAPK() * 10.0
             If stepSize = 0 Then stepSize = 1
             Do
+                probe = midpoint
                 probe.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP = midpoint.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP + stepSize
                 closeness = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.DDHKIOFMAALGMCMBOFFMICDHPMNKLJMKKJJK(probe, planetPosition, neighbourPosition)
 

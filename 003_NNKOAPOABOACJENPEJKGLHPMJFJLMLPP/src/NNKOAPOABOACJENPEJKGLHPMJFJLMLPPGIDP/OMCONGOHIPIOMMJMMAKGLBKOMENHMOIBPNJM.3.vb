@@ -82,10 +82,9 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                     nearest = GLLNPPCDLGAOOIDBJEGDLBMCFFCCHPPLBAPF(bodyIndex, nth)
                     here = HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(bodyIndex).Position
                     there = HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(nearest).Position
-                    ' This point lies beyond this body on the side away from the neighbour, half
-                    ' their separation out. With here at 10 and there at 4 on one axis, start is
-                    ' 13.
-                    start = (((here - there) / 2.0) + here)
+                    ' This point lies halfway between this body and the neighbour. With here at 10
+                    ' and there at 4 on one axis, start is 7.
+                    start = (((there - here) / 2.0) + here)
                     Dim found As Boolean = False
                     distance = HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(bodyIndex).JMAPJLBHMDENJDGLEPNONMEMOFMEICHLEEHK * 10
                     ' Zero times 1.08 stays zero, so without this the probe would never move.
