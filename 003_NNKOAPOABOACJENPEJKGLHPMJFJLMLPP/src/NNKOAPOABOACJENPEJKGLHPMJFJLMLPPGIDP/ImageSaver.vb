@@ -27,9 +27,9 @@ Public Class ImageSaver
 
     Public Sub Save(ByVal file As String)
 
-        filename = file
         working = True
         If worker.IsBusy = False Then
+            filename = file
             worker.RunWorkerAsync()
         Else
             Globals.DebugConsole.AddLine("image saver Busy", False)
