@@ -124,10 +124,10 @@ Public Class InspectorPanel
             VelX.Text = DoubleFormatScientific(Stuff(bfocusedEntity).Velocity.X)
         End If
         If Not VelY.HasBeenFocused Or bUpdating Then
-            VelY.Text = DoubleFormatScientific(Stuff(bfocusedEntity).Velocity.Z)
+            VelY.Text = DoubleFormatScientific(Stuff(bfocusedEntity).Velocity.Y)
         End If
         If Not VelZ.HasBeenFocused Or bUpdating Then
-            VelZ.Text = DoubleFormatScientific(Stuff(bfocusedEntity).Velocity.Y)
+            VelZ.Text = DoubleFormatScientific(Stuff(bfocusedEntity).Velocity.Z)
         End If
 
         ' Cleared after one pass so a forced refresh applies only once.
