@@ -115,6 +115,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                 Dim result As New List(Of ANAGDNPLBGEODBKOHAPKNDAKEFIKBECPFBIB)
                 Dim index As Integer
                 index = state.Head
+                If index = -1 Then Return result.ToArray
                 ' The walk is capped at MaxPoints + 1 entries. The point whose link is -99 is
                 ' still included before the loop stops.
                 For x As Integer = 0 To MaxPoints
