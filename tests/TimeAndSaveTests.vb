@@ -101,7 +101,7 @@ Public Class TimeAndSaveTests
     End Sub
 
     ' A world run to 2510 s and saved, the clock then taken back by the time bar's reset (as a fresh start has it), and
-    ' the save opened again: the bar shows the world's 2510 s, not the time since the opening.
+    ' the save opened again: the bar shows the date 2510 s on from the clock's start, not the time since the opening.
     <Fact> Public Sub OpenedWorldShowsItsSavedTimeOnTheTimeBar()
         Dim clock = G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG
         AddBody(1, 1, New V(0, 0, 0))
@@ -113,7 +113,24 @@ Public Class TimeAndSaveTests
         ViewJobs7Tests.Frame(1, 1)
         Dim shown = CType(GetType(JLHEMOFEKLCGOKFCKBKOJFLBJIEHDKKOHKPF).GetProperty("labDate", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Bar), Squid.Label)
         Assert.Equal(2510.0, clock.MGJCDEDJFBLKINKAMLICMOBBGCALAGGJMCEN())
-        Assert.Equal("2510", shown.Text)
+        Dim atSavedTime As New SimulationDate(New Date(2000, 1, 1).ToString())
+        atSavedTime.Increment(2510)
+        Assert.Equal(atSavedTime.TimeAsString, shown.Text)
+    End Sub
+
+    ' The world's clock run on past the year 6000 in steps of just under a year (its date is then taken back 4000 years,
+    ' which it keeps aside as years): the year of its date keeps counting on from the start.
+    <Fact> Public Sub ClockYearKeepsCountingPastTheYear6000()
+        Dim clock = G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG
+        clock.PLOCEDLHGFMLCDOLLHOMECCEMGGNHADJODDP()
+        clock.EGBMHMINDLINNJHFOLJKOCEBHNELKCGPHEMF(31000000)
+        G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.JJDDKKFAPNKOJMAALIEJGHMEIKFKLPFCDFOG = False
+        For i = 1 To 4100
+            G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.EJBEBJAJJDPKCMBKJJBADCLCFOFBGNONHHJO()
+        Next
+        G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.JJDDKKFAPNKOJMAALIEJGHMEIKFKLPFCDFOG = True
+        Dim [date] = CType(GetType(SimulationClock).GetField("time", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(clock), SimulationDate)
+        Assert.Equal(6027.0, [date].Date2000())
     End Sub
 
     ' Issue 22, job 1: with time paused, the time bar's step button moves the world's clock on by one time step, once.

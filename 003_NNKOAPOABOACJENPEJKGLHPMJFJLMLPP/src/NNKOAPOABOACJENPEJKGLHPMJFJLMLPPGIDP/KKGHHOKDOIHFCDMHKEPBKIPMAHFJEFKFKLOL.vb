@@ -152,6 +152,7 @@ Public Class SimulationDate
         ' Date.Parse uses the current culture and throws FormatException if the string is not a
         ' valid date.
         currentDate = Date.Parse(DateTimeString)
+        usesDate = True
     End Sub
     ''' <summary>
     ''' Increase time by a specified time in seconds
@@ -184,7 +185,7 @@ Public Class SimulationDate
                     ' stay below Date's limit of year 9999. For example, a date in year 6001
                     ' becomes a date in year 2001.
                     currentDate = currentDate.AddSeconds(-126230400000)
-                    yearOffset -= 4000
+                    yearOffset += 4000
                 End If
 
                 yearOffset += isec
