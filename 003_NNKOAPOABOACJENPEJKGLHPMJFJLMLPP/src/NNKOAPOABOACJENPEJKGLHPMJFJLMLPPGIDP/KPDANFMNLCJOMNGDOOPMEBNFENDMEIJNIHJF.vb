@@ -57,6 +57,8 @@ Public Class KPDANFMNLCJOMNGDOOPMEBNFENDMEIJNIHJF
 
         Me.Controls.Add(cList)
         Me.Controls.Add(lstFileGroups)
+        Me.Controls.Add(cmdOpenSim)
+        Me.Controls.Add(PauseOnLoad)
 
         keep = ListPage.All
 
