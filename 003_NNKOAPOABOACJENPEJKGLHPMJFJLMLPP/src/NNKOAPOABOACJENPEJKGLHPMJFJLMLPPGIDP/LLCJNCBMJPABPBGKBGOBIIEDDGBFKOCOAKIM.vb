@@ -107,6 +107,7 @@ Partial Public Class LLCJNCBMJPABPBGKBGOBIIEDDGBFKOCOAKIM
         ' Starting at 1/100 s makes the rate function return 100 before the first frame instead of
         ' dividing by zero.
         Me.mElapsed = 1 / 100
+        Me.mSimulationElapsed = 1 / 100
         Me.mLastElapsed = 100
         Me.mSimulationTime = 0
 
@@ -203,6 +204,8 @@ Partial Public Class LLCJNCBMJPABPBGKBGOBIIEDDGBFKOCOAKIM
         sCounters(b).SumTime = 0
         ' This clears the samples and the sum only; the start and stop counts stay as they were.
         ReDim sCounters(b).Samples(100)
+        sCounters(b).SampleIndex = 0
+        sCounters(b).SampleCount = 0
     End Sub
     Public Sub BMIPJBDBGLMMOMNEBHFNNINMKIBINGODOPCB(ByVal a As String)
 
@@ -288,6 +291,7 @@ Partial Public Class LLCJNCBMJPABPBGKBGOBIIEDDGBFKOCOAKIM
     Public Function BPDDMHCMMKHCIKOEPCNBLJBPMILLMKOFMEAF(ByVal a As String) As Single
 
         Dim b As Integer = FindCounterIndex(a)
+        Call EnsureCounter(b)
         ' This is the last sample as a share of the current frame. For example, 0.004 s in a 0.016
         ' s frame gives 25.
         Return CSng(sCounters(b).Samples(sCounters(b).SampleIndex) / DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG.Elapsed) * 100
@@ -319,6 +323,8 @@ Partial Public Class LLCJNCBMJPABPBGKBGOBIIEDDGBFKOCOAKIM
                     Call EnsureCounter(b)
                     sCounters(b).SumTime = 0
                     ReDim sCounters(b).Samples(100)
+                    sCounters(b).SampleIndex = 0
+                    sCounters(b).SampleCount = 0
                     Return 0.0
 
                 Case LLCJNCBMJPABPBGKBGOBIIEDDGBFKOCOAKIM.FKMKIPLFAPFLBPFFMCLMCLCLJDFFPBBKOOHA.[RDTSCCNTR_GET_SUM_TIME_RESET]
