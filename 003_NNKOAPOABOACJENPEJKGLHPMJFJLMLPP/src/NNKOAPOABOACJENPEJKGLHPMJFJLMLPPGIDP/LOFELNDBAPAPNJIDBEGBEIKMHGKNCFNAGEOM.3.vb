@@ -161,7 +161,7 @@ Partial Public Class LOFELNDBAPAPNJIDBEGBEIKMHGKNCFNAGEOM
 
             Dim xlst As Xml.XmlNodeList
 
-            xlst = xmldoc.SelectNodes("SDBObject")
+            xlst = xmldoc.DocumentElement.SelectNodes("SDBObject")
 
             Dim node As Xml.XmlNode
             Dim n As Integer
