@@ -25,7 +25,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                     ' "a=b=c" still matches its key but with an empty value.
                     If CHAR_PODO.GetUpperBound(0) = 1 Then
                         CODI = CHAR_PODO(1).ToString.Trim(" ")
-                        If CODI.StartsWith("""") And CODI.EndsWith("""") Then CODI = CODI.Trim("'").Trim(" ")
+                        If CODI.StartsWith("'") And CODI.EndsWith("'") Then CODI = CODI.Trim("'").Trim(" ")
                         If CODI.StartsWith("""") And CODI.EndsWith("""") Then CODI = CODI.Trim(Chr(34)).Trim(" ")
                         ''↑ REMOVE OPTIONAL QUOTE MARKS
                     Else : CODI = ""
