@@ -73,6 +73,11 @@ Partial Class AHOGLCJCJBPPFEMBJKGINCBPBMCCPKBPGIHO
                     rndVal = EAOFLJHONJHPBIDMCMDKGHJBNAJCLFANLKCP(num, z, p.NOLCAAIGCMMHFCODKHIGODJHHDBIKCHDJCAA)
                     ' The reset keeps a pitch from an earlier particle out of this one.
                     pitchv = 0
+                    If bUsingParent Then
+                        miniori = parentVel
+                        miniori.PKOCAMMEPIKMKEBKOOPGNBCDMFPCHBKPMKOA = rndVal
+                        miniori.AMDJBAPEEKHINNJKNFDAJIPIKGONGNABFIDI = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.OMOCJNGOMNKMIODCHGJPLLKKJPHLMMINEHJN(0, 360)
+                    End If
                 Else
                     'Use random color and alpha
                     GBOOFFLPOPLGCPAELNMGHEILJLKFIHKCGCIL(z).HPMFAPGHKFJBLDHLKKOBNEDJALIGJDDMGCAK = EAADJLDHNMNKFPPHHOPFFGFKDBJNLNGHOECA.BDIPCLJBMFPOCLHIMHNMJNLIJMOPNENMGDOC()
