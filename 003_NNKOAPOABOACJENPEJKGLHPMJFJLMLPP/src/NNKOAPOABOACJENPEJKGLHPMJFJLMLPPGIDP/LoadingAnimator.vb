@@ -24,6 +24,8 @@ Public Class LoadingAnimator
 
     Private cancelRequested As Boolean
 
+    Private stopRan As Boolean
+
     Public Sub New()
         ProtectionLoader.Instance.Initialize()
         workerCreated = False
@@ -47,6 +49,7 @@ Public Class LoadingAnimator
         loadingText = text
 		descriptionText = ""
         cancelRequested = False
+        stopRan = False
 
         If workerCreated = False Then
 			InitializeWorker()
@@ -67,6 +70,7 @@ Public Class LoadingAnimator
 			Else
                 MO.Log.Write(Protection.Runtime.GetString(152086), False)
                 workerFinished = True
+                updating = False
             End If
         End If
     End Sub
@@ -76,9 +80,11 @@ Public Class LoadingAnimator
 	End Sub
 
 	Public Sub [Stop]()
-		' Runs once per run; after RequestStop this is skipped, leaving the progress bar and
+		' Runs once per run; later calls in the same run are skipped, leaving the progress bar and
 		' console as they are.
-		If cancelRequested = False Then
+		If stopRan = False Then
+
+			stopRan = True
 
 
 			cancelRequested = True
@@ -89,7 +95,7 @@ Public Class LoadingAnimator
 			' what ends it.
 			worker.CancelAsync()
 
-			MO.Hud.Console.SetState(ConsolePanel.DisplayMode.Idle)
+			If MO.Hud.Console IsNot Nothing Then MO.Hud.Console.SetState(ConsolePanel.DisplayMode.Idle)
 		End If
 	End Sub
 
