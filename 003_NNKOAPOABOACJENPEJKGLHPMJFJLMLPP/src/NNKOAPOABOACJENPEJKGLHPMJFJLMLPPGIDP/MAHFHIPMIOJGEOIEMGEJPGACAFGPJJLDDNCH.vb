@@ -273,9 +273,9 @@ Partial Public Class MAHFHIPMIOJGEOIEMGEJPGACAFGPJJLDDNCH
     End Sub
 
     Private Sub Text_TempValueEntered(ByVal tb As LGPKJPFLGDKBLFAKNIJLBBFDJLBPCMKIEKHA) Handles Text.GILFMKGFFDPHNCMMHEAMAIOHAEMGHEKCGGKK
-        NFDANLLNCOMBNMFMBGKCBFPBCEMHCEFMDBCO(Text.GNIOHOMHBCPHEGPGCLDOLFGOAONEAGHIGJCM())
-        ' The handler is called directly so that listeners and the tint follow a typed value even
-        ' though the set went through without the suppress flag.
+        FCOOCFLHIHIOPIIPCCNBPCAODICFDIAFGNML(Text.GNIOHOMHBCPHEGPGCLDOLFGOAONEAGHIGJCM())
+        ' The handler is called directly so that listeners and the tint follow a typed value once,
+        ' since the set above goes through the suppressing setter.
         Hscrollbar_ValueChanged(_Hscrollbar)
     End Sub
 
