@@ -12,7 +12,7 @@ Public Class MJFMLGPGEMFFIGLEDPPFOCEMGOJGHOIPJKEK
     Dim labelColor As Integer
     Dim categoryNames() As String
     Private Function GetCategoryIndex(ByVal name As String) As Integer
-        Dim index As Integer = 0
+        Dim index As Integer = -1
         If Not FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1456) Then
             name = name.ToLower().Trim(" ")
             For i As Integer = 0 To categoryNames.GetUpperBound(0)
@@ -22,7 +22,7 @@ Public Class MJFMLGPGEMFFIGLEDPPFOCEMGOJGHOIPJKEK
             Next
         End If
         ' A name that is not found gets appended as a new category, and its new index is returned.
-        If index = Nothing Then
+        If index = -1 Then
             index = categoryNames.GetUpperBound(0) + 1
             ReDim Preserve categoryNames(index)
             categoryNames(index) = name
@@ -67,7 +67,7 @@ Public Class MJFMLGPGEMFFIGLEDPPFOCEMGOJGHOIPJKEK
                 If (bodyIds.GetUpperBound(0) + 1) Mod 2 <> 0 Then
                     DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.JKCMOBBIGCHNGJNKKPODGOIJPIENIOHOJENC.LHCFDOMEKBLGPKNLPFFGNHKNFMDDPDMCJKCA(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(108560) & name, Nothing)
                 End If
-                For i As Integer = 0 To bodyIds.GetUpperBound(0) Step 2
+                For i As Integer = 0 To bodyIds.GetUpperBound(0) - 1 Step 2
                     Dim firstBody As Integer = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.EKAADNICDEAEFMEAAIAIPGJMDIHCHEJLLJOH(bodyIds(i))
                     Dim secondBody As Integer = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.EKAADNICDEAEFMEAAIAIPGJMDIHCHEJLLJOH(bodyIds(i + 1))
                     ' A pair is kept only when both ids pass this check. Otherwise it is logged
@@ -120,7 +120,9 @@ Public Class MJFMLGPGEMFFIGLEDPPFOCEMGOJGHOIPJKEK
         DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.ELOKMKFNKIDFMCDLODGBACLBILDNOJOPFAOM.EKKOHMNKJBKFLBFIDMJLBEAHLJBODNFACDHI(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(108834), 0.0F, False)
         If Not IsLoaded Then
             ' Clears earlier groups before loading, so a reload never appends to old data.
+            Dim savedCategory As String = currentCategory
             Reset()
+            SetCategory(savedCategory)
             Dim loader As New LOFELNDBAPAPNJIDBEGBEIKMHGKNCFNAGEOM
             loader.DMDNOANMKHAFBDIBNLHKJNKNLLJGNEBNCJNO(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(108890))
             ' Set only after loading, so later calls skip the reload.
