@@ -309,8 +309,10 @@ Public Class MainMenu
             MultiMessageMenu.Tabs.PriorityList().SetEnabled(False)
             MultiMessageMenu.Footer.SendButton().Enabled = False
             MultiMessageMenu.Footer.CancelButton().Enabled = False
+            MultiMessageMenu.Tabs.RemoveButton().Enabled = False
             MultiMessageMenu.OrdersPanel.ClearButton().Enabled = False
             MultiMessageMenu.Tabs.AddButton().Enabled = False
+            MultiMessageMenu.Tabs.EditButton().Enabled = False
 
             TopMenu.NewButton.Enabled = False
             TopMenu.OpenButton.Enabled = False
@@ -326,6 +328,7 @@ Public Class MainMenu
             TopMenu.OrbitsButton.Enabled = False
             TopMenu.CameraButton.Enabled = False
             TopMenu.FocusButton.Enabled = False
+            TopMenu.TimeButton.Enabled = False
             TopMenu.ScreenshotButton.Enabled = False
             TopMenu.SettingsButton.Enabled = False
             TopMenu.HelpButton.Enabled = False
