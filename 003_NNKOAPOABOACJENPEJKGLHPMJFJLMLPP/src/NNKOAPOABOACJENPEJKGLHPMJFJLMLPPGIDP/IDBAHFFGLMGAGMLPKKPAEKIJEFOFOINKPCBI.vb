@@ -394,7 +394,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 			Dim info As TV_TEXTURE = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.FDGOLEHIEGDKFCELEEJLJJBKJGKMFPGLANBO.GetTextureInfo(texture)
 			' The texture's width is used as a one-dimensional ramp, and only row 0 is read. For
 			' example, value 5 in the range 0 to 10 on a 256-wide texture reads x = 128.
-			pixel = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.FDGOLEHIEGDKFCELEEJLJJBKJGKMFPGLANBO.GetPixel(texture, CInt((value - minimum) / (maximum - minimum) * info.Width), 0)
+			pixel = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.FDGOLEHIEGDKFCELEEJLJJBKJGKMFPGLANBO.GetPixel(texture, Math.Min(CInt((value - minimum) / (maximum - minimum) * info.Width), info.Width - 1), 0)
 			Return DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.CFFHFFIOELNALEBNOGEAFGODNOGLPFHOKFBJ.DecodeRGBA(pixel)
 		End Function
 

@@ -91,10 +91,10 @@ Public Sub MCAFAAPFNHNOAIJHANOGBLHEJBOPPJKICJEC(ByVal bodyIndex As Integer, ByVa
 
         Dim tex As Integer = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.CFFHFFIOELNALEBNOGEAFGODNOGLPFHOKFBJ.GetTex(texName)
         Dim dims As TV_TEXTURE = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.FDGOLEHIEGDKFCELEEJLJJBKJGKMFPGLANBO.GetTextureInfo(tex)
-        ' The column is (value - minValue) / (maxValue - minValue) * Width, always on row 0. For
+        ' The column is (value - minValue) / (maxValue - minValue) * Width, capped at Width - 1, always on row 0. For
         ' example, value 5 in 0..10 on a 256-wide texture gives column 128. If minValue equals
         ' maxValue, the division yields infinity or NaN and CInt throws OverflowException.
-        Dim px As Integer = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.FDGOLEHIEGDKFCELEEJLJJBKJGKMFPGLANBO.GetPixel(tex, CInt(CSng((value - minValue) / (maxValue - minValue) * dims.Width)), 0)
+        Dim px As Integer = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.FDGOLEHIEGDKFCELEEJLJJBKJGKMFPGLANBO.GetPixel(tex, Math.Min(CInt(CSng((value - minValue) / (maxValue - minValue) * dims.Width)), dims.Width - 1), 0)
 
         Return DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.CFFHFFIOELNALEBNOGEAFGODNOGLPFHOKFBJ.DecodeRGBA(px)
     End Function
