@@ -133,9 +133,10 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
             position = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.PLKMJGNNGJCDJCENIIPNAIHBKDJNNAHPKIAK(New ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(0, 0, 0), 0, direction, 1.0F)
 
             Dim dist As Double
-            ' Zero also means no body has qualified yet. If every body is skipped, the distance
+            ' The flag records whether any body has qualified yet. If every body is skipped, the distance
             ' returned is 0.
             Dim mindist As Double = 0
+            Dim found As Boolean = False
             Dim i As Integer
             For i = 1 To DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.IKCDKINFNPIMLDPKKINICMOCIJBPDNBCKHNM()
                 ' The loop starts at 1, so the default Ignore of 0 skips no body.
@@ -143,8 +144,9 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
                     ' This subtracts the body's JMAPJLBHMDENJDGLEPNONMEMOFMEICHLEEHK value from
                     ' the centre distance, so a point inside a body gives a negative result.
                     dist = ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.PAGGCIDGCIKKCGPEPHAPPLDICPKJOHNMOOHO(position + orgin, DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(i).Position) - DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(i).JMAPJLBHMDENJDGLEPNONMEMOFMEICHLEEHK
-                    If mindist = 0 Then
+                    If Not found Then
                         mindist = dist
+                        found = True
                     Else
                         If dist < mindist Then
                             mindist = dist
