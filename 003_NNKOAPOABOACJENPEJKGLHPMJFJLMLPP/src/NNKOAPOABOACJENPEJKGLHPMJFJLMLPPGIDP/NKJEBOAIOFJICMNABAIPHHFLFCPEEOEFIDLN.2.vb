@@ -232,8 +232,8 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
             d_vz = velocityA.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP - velocityB.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP
             d_vy = velocityA.NEJOKPGKIBPBFBAKKGOENGPLLHHFFKDHJNPK - velocityB.NEJOKPGKIBPBFBAKKGOENGPLLHHFFKDHJNPK
 
-            ' Only Ma enters μ here. Mb is used only by the period at the end.
-            mab = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.BOPCDJEKEFALLFOCIAONAMOGANJBPPBIHJBG * Ma
+            ' Both masses enter μ here, as they do in the period at the end.
+            mab = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.BOPCDJEKEFALLFOCIAONAMOGANJBPPBIHJBG * (Ma + Mb)
             pa = 1 / mab
 
             pb = (d_vx * d_vx + d_vy * d_vy + d_vz * d_vz)
@@ -280,24 +280,24 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
         inclination = Math.Acos(w3 / ef)
 
         node = Math.Acos(-v / w2)
-        If u <= 0 Then node = Math.PI - node
+        If u <= 0 Then node = (Math.PI * 2) - node
 
 
         periapsis = (-ex * v + ey * u) / (w2 * Uy_)
         periapsis = Math.Acos(periapsis)
-        If ez <= 0 Then periapsis = Math.PI - periapsis
+        If ez <= 0 Then periapsis = (Math.PI * 2) - periapsis
 
         trueAnomaly = (ex * d_x + ey * d_y + ez * d_z) / (Uy_ * Rp)
 
         trueAnomaly = Math.Acos(trueAnomaly)
 
-        If c_ <= 0 Then trueAnomaly = Math.PI - trueAnomaly
+        If c_ <= 0 Then trueAnomaly = (Math.PI * 2) - trueAnomaly
 
         ' Converts the true anomaly to the eccentric anomaly through cos E = (e + cos ν)/(1 +
         ' e·cos ν).
         eccentricAnomaly = Math.Acos((Uy_ + Math.Cos(trueAnomaly)) / (1 + Uy_ * Math.Cos(trueAnomaly)))
 
-        If trueAnomaly >= Math.PI / 2 Then eccentricAnomaly = Math.PI - eccentricAnomaly
+        If trueAnomaly > Math.PI Then eccentricAnomaly = (Math.PI * 2) - eccentricAnomaly
 
 
         meanAnomaly = eccentricAnomaly - Uy_ * Math.Sin(eccentricAnomaly)
