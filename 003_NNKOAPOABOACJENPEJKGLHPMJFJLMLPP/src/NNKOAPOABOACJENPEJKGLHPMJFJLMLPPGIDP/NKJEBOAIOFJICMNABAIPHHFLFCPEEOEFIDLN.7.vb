@@ -97,6 +97,7 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
         ' The slot is computed from id1 and id2 but written to target, which need not be either of
         ' them. Both position and velocity are replaced.
         sat = HKNIBGHFONHDINCIBKCBAMJBALDDBOLPGINI(slot, id1, id2, failed)
+        If failed Then Exit Sub
         DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(target).Position = sat.BKLEJBELHJKEEGCDMCNEPMAMDOJFNDAFLCKO
         DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(target).Velocity = sat.GLKMFJNEJEBPGNFFINKFMPHDMDKFMHNILFFI
     End Sub
