@@ -172,10 +172,11 @@ Public Class KEMLDNGMOALPJNMBKDIMLCCFDNJOIGMMJGEF : Inherits Squid.Frame
                 viewHeight = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.GHAPDCJIGEOJLEKLOCGEAKEKFBCFHAAEOGMM.JHHGAHLHBKMIJALNIPNJLGMHAPEHGBGOAICI
             End If
             If textureWidth <> viewWidth Or textureHeight <> viewHeight Then
-                ' One Integer per pixel, so there are viewWidth * viewHeight elements. For
-                ' example, 800 x 600 gives 480000 elements, upper bound 479999. This must match
-                ' the 4-byte depth and the row pitch passed to Render.
-                ReDim pixels(viewWidth * viewHeight - 1)
+                ' One Integer per pixel, sized for the larger of the new size and the size the
+                ' WebView still renders at until its resize is applied. For example, 800 x 600
+                ' gives 480000 elements, upper bound 479999. This must match the 4-byte depth and
+                ' the row pitch passed to Render.
+                ReDim pixels(Math.Max(viewWidth, viewWidthApplied) * Math.Max(viewHeight, viewHeightApplied) - 1)
                 textureWidth = viewWidth
                 textureHeight = viewHeight
                 DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.NJHDAJOIKMFGCPBGCPDNKOGNMJAGDFAIBBBG.NAPALIINFLPCIEJFHMIDCNLFBPNDODCCCOKM(textureNameA)
@@ -573,6 +574,7 @@ Public Class KEMLDNGMOALPJNMBKDIMLCCFDNJOIGMMJGEF : Inherits Squid.Frame
         End If
         Dim reader As StreamReader = File.OpenText(JGNIBCLLDFAPFNEHIGFOOHNLIIMMAHCOBNAI.MJBONMFJFCCHFFCCNIABIHFPOFAIKFHONFGG() & ILOHNPFHNBJLOCEOEIPACOCDDGILGLFKLIBK.AMFDPHOLPLEIDECAIPOHHOMPBMPHGMCDPJNE(page))
         Dim text As String = reader.ReadToEnd()
+        reader.Close()
         If text.Contains(NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(133042)) Then
             Return True
         End If
@@ -595,6 +597,7 @@ Public Class KEMLDNGMOALPJNMBKDIMLCCFDNJOIGMMJGEF : Inherits Squid.Frame
             End If
             reader = File.OpenText(JGNIBCLLDFAPFNEHIGFOOHNLIIMMAHCOBNAI.MJBONMFJFCCHFFCCNIABIHFPOFAIKFHONFGG() & ILOHNPFHNBJLOCEOEIPACOCDDGILGLFKLIBK.AMFDPHOLPLEIDECAIPOHHOMPBMPHGMCDPJNE(page))
             html = reader.ReadToEnd()
+            reader.Close()
             changed = False
             ' This section is removed only when a licence is owned. The section checked further
             ' below is removed only when no licence is owned.
@@ -765,10 +768,10 @@ Public Class KEMLDNGMOALPJNMBKDIMLCCFDNJOIGMMJGEF : Inherits Squid.Frame
     ''' <summary>
     ''' Returns the URL segments that follow the last segment equal to the marker, joined and
     ''' trimmed of "/". The search runs from the end, so the last marker wins, and index 0 is never
-    ''' checked. If there is no marker, result is never assigned and Nothing is returned.
+    ''' checked. If there is no marker, the empty string is returned.
     ''' </summary>
     Private Function GetPagePath(url As String) As String
-        Dim result As String
+        Dim result As String = ""
         Dim parts() As String
         Dim path As String
         If Not NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2300) Then
@@ -792,7 +795,7 @@ Public Class KEMLDNGMOALPJNMBKDIMLCCFDNJOIGMMJGEF : Inherits Squid.Frame
     ''' other navigation marks the view as navigating and records the URL.
     ''' </summary>
     Private Sub WebView_BeginNavigation(sender As Object, e As BeginNavigationEventArgs)
-        Dim url As String
+        Dim url As String = ""
         If NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2304) Then
             HJEFJPIDFLCHBHHNNIPKBMCPOFMFEOOGGDAE()
             If e.Url = NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(134594) Or e.Url = NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(134614) Then
@@ -825,7 +828,7 @@ Public Class KEMLDNGMOALPJNMBKDIMLCCFDNJOIGMMJGEF : Inherits Squid.Frame
                 End If
                 If KHJLGGINPLBGDBMDFIANDPHDBNHMCCHENMDM Then
                     ' When KHJLGGINPLBGDBMDFIANDPHDBNHMCCHENMDM is False, url is never assigned on
-                    ' this path, so the current URL below becomes Nothing.
+                    ' this path, so the current URL below becomes empty.
                     url = GetPagePath(e.Url.ToString())
                     If OPKACBOLAEJOEFIEOJAGDICMJLJDOEKIMANA(url) Then
                         DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.ABJFAGDIAGNAPPHBHOPLEEDFBLGIJPMAODNK.AEIFACIAEIOJDKNJFJAEBBFDNFPEFHGMBEPK.BKAFOOOBHBPOEHCPKFLPAFOMKNABGDLJPOLK(url & NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(134814))
