@@ -286,8 +286,8 @@ Public Module DBLGOBOBBMPJEBNMAIEONLKELPLNFECPJBMH
 				' The normal is radial with Y 0, so every side normal is horizontal. Only side
 				' vertices are added, so no end caps are built.
 				DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.CKGKBBDAMPLJOFLOJAJDCHBIJIDKKKIKAFEG.TVVec3Normalize(normal, DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.KOADGFIFJBAIPEEMBJOODKFPPLFFLBPFEAPE(X, 0.0F, Z))
-				mesh.AddVertex(X, 0.0F, Z, 0.0F, texV, 1.0F, normal.x, normal.y, normal.z)
-				mesh.AddVertex(X, Y, Z, 0.0F, texV, 0.0F, normal.x, normal.y, normal.z)
+				mesh.AddVertex(X, 0.0F, Z, normal.x, normal.y, normal.z, texV, 1.0F)
+				mesh.AddVertex(X, Y, Z, normal.x, normal.y, normal.z, texV, 0.0F)
 				angle = angle + angleStep
 				texV = texV + texVStep
 			Next
