@@ -110,7 +110,7 @@ End Class
 Public Class DJAAHPMMILIGJNCJNNIIEHKMFPABAMLNIMNH
 
     Private Declare Function InternetGetConnectedState Lib "wininet.dll" Alias _
-          "InternetGetConnectedState" (ByVal p0 As Long, ByVal p1 As Long) As Long
+          "InternetGetConnectedState" (ByRef p0 As Integer, ByVal p1 As Integer) As Integer
 
     Private connectionWorker As BackgroundWorker
 
@@ -160,10 +160,10 @@ Public Class DJAAHPMMILIGJNCJNNIIEHKMFPABAMLNIMNH
     End Sub
 
     Public Shared Function HPAICOOKEBBALKDNKFBPPJBMPAKAFDLMEFJK() As Boolean
-        Dim Description As Long
+        Dim Description As Integer
         ' A nonzero return means the system reports some connection. It does not prove that a
         ' remote host can be reached.
-        Return InternetGetConnectedState(Description, 0L) <> 0L
+        Return InternetGetConnectedState(Description, 0) <> 0
     End Function
 
     ''' <summary>
@@ -190,6 +190,11 @@ Public Class DJAAHPMMILIGJNCJNNIIEHKMFPABAMLNIMNH
         ' The DNS lookup is only tried when the system reports a connection, which avoids a
         ' blocking lookup while offline.
         If (HPAICOOKEBBALKDNKFBPPJBMPAKAFDLMEFJK()) Then
+            If worker.CancellationPending Then
+                e.Cancel = True
+                GDMAKBDJHLNMFMIIDPGDDHCPFGLPBGCOOEBA = False
+                Return
+            End If
             KOBDFFNOKBNACJHNEDGILGFIBCNJNMCGPHDH = EICECHEFIFFIOKBINEFDHHMBDOMCKKDEOGNJ()
         End If
         MEKDLNPFMIPNPEMAHIPABLJIFFFBMKBMNOIJ = True
