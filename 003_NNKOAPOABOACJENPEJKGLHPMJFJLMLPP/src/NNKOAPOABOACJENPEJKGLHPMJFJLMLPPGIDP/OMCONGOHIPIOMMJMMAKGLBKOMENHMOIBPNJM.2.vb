@@ -77,10 +77,10 @@ Partial Public Class OMCONGOHIPIOMMJMMAKGLBKOMENHMOIBPNJM
         If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1088) Then
             Dim bottom, halfFov As Single
             Dim fovValue As Single = CSng(Me.PDKHNHAENHKHGDDAJLKBJCPLADHAKMPMEMON.GNIOHOMHBCPHEGPGCLDOLFGOAONEAGHIGJCM())
-            ' Both column and row come from tilesHigh. With tilesHigh 3, tileIndex 7 gives column
-            ' 1 and row 2. A tilesHigh of 0 throws on Mod.
-            Dim column As Integer = tileIndex Mod tilesHigh
-            Dim row As Integer = CInt(Int(tileIndex / tilesHigh))
+            ' Both column and row come from tilesWide. With tilesWide 3, tileIndex 7 gives column
+            ' 1 and row 2. A tilesWide of 0 throws on Mod.
+            Dim column As Integer = tileIndex Mod tilesWide
+            Dim row As Integer = CInt(Int(tileIndex / tilesWide))
             ' The result feeds Math.Cos and Math.Sin, which take radians.
             halfFov = CSng(DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HBLJFFDMJNFPPHLJHIMNEPHFNIILAEEPHNNI(fovValue) * 0.5)
             Dim height, left, tileBottom, tileLeft, tileRight, tileTop, right As Single
