@@ -19,11 +19,11 @@ Public Class CameraJobsTests
         Squid.GUI.Renderer = Nothing
     End Sub
 
-    ' A star and a planet (at au astronomical units) saved and read back by the load step, then the view reset the
-    ' load is followed by; the star's render point.
-    Private Shared Function LoadedStar(Optional au As Double = 1) As MTV3D65.TV_3DVECTOR
-        AddBody(333000, 696000, New V(0, 0, 0))
-        AddBody(1, 6371, New V(1.496E+8 * au, 0, 0))
+    ' A star (at at astronomical units from the origin) and a planet (au astronomical units beyond it) saved and read
+    ' back by the load step, then the view reset the load is followed by; the star's render point.
+    Private Shared Function LoadedStar(Optional au As Double = 1, Optional at As Double = 0) As MTV3D65.TV_3DVECTOR
+        AddBody(333000, 696000, New V(1.496E+8 * at, 0, 0))
+        AddBody(1, 6371, New V(1.496E+8 * (at + au), 0, 0))
         Assert.True(SaveAndLoad())
         BJKEAMIJEHBJPPMCAHKKIIHPDGHPKEGCIJDA.HCFFNCFHJAHJNNEDOKOKEKKNLCCFLEGEBIIC()
         Return G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.OKHCELLKBGOLBEHBMCAABGEIOGGKKGKGFPFM(G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(1).Position)
@@ -38,6 +38,12 @@ Public Class CameraJobsTests
         Dim eye = camera.LPDLMBMPMKJIIBDDBHDLDCCCFECFNFGEJLAP.GetPosition()
         Assert.NotEqual(star.z, eye.z)
         Assert.True(camera.JIAFLFFGHDKPJHEBANEKLPDCMNPDMFBFKBNN(star))
+    End Sub
+
+    ' Job 1 with the star away from the origin: the distance is fitted as for a star at the origin, so it is in view.
+    <Fact> Public Sub LoadedSimulationAwayFromTheOriginComesIntoView()
+        Dim star = LoadedStar(1, 5)
+        Assert.True(G.ANDFDBIGBELBJGNFAIFBJKCOIGKAKBIHLHCI.JIAFLFFGHDKPJHEBANEKLPDCMNPDMFBFKBNN(star))
     End Sub
 
     ' Job 2: with the tool bar's pointer tool, which the start chooses and marks (issue 25, item 1), a click (the left

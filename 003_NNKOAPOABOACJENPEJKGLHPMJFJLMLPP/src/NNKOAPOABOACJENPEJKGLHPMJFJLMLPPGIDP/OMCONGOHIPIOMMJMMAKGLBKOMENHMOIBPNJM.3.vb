@@ -90,7 +90,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                     ' Zero times 1.08 stays zero, so without this the probe would never move.
                     If distance = 0 Then distance = 1
                     Do
-                        Dim probe As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+                        Dim probe As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = start
                         probe.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP = (start.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP + distance)
                         Dim ratio As Single
                         ratio = DDHKIOFMAALGMCMBOFFMICDHPMNKLJMKKJJK(probe, here, there)
