@@ -231,26 +231,26 @@ System.Diagnostics.Process.GetCurrentProcess.ProcessName).GetUpperBound(0) > 0 T
             ' The target client size is 1280 x 720, shrunk to fit the working area of the screen
             ' under the form. For example, an area of 1366 x 728 with border 8 and title 23 gives
             ' borders of 16 and 39, so the client becomes 1280 x 689.
-            If workingArea.Right > 1280 + horizontalBorder Then
+            If workingArea.Width > 1280 + horizontalBorder Then
 
-                If workingArea.Bottom > 720 + verticalBorder Then
+                If workingArea.Height > 720 + verticalBorder Then
                     GNAIOOBPAIKDDMNMENOINEMOGBLJILMECJIN(1280, 720)
                 Else
-                    GNAIOOBPAIKDDMNMENOINEMOGBLJILMECJIN(1280, workingArea.Bottom - verticalBorder)
+                    GNAIOOBPAIKDDMNMENOINEMOGBLJILMECJIN(1280, workingArea.Height - verticalBorder)
                 End If
 
             Else
 
-                If workingArea.Bottom > 720 + verticalBorder Then
-                    GNAIOOBPAIKDDMNMENOINEMOGBLJILMECJIN(workingArea.Right - horizontalBorder, 720)
+                If workingArea.Height > 720 + verticalBorder Then
+                    GNAIOOBPAIKDDMNMENOINEMOGBLJILMECJIN(workingArea.Width - horizontalBorder, 720)
                 Else
-                    GNAIOOBPAIKDDMNMENOINEMOGBLJILMECJIN(workingArea.Right - horizontalBorder, workingArea.Bottom - verticalBorder)
+                    GNAIOOBPAIKDDMNMENOINEMOGBLJILMECJIN(workingArea.Width - horizontalBorder, workingArea.Height - verticalBorder)
                 End If
             End If
 
             ' Integer assignment rounds the halved difference.
-            Top = (workingArea.Bottom - Height) / 2
-            Left = (workingArea.Right - Width) / 2
+            Top = workingArea.Top + (workingArea.Height - Height) / 2
+            Left = workingArea.Left + (workingArea.Width - Width) / 2
 
             ' Setting TopMost and then clearing it brings the window to the front without leaving
             ' it topmost.
