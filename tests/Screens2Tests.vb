@@ -56,6 +56,18 @@ Public Class Screens2Tests
         Assert.False(paths.EHIALEIDBNDLBFLANNKPCDJGNFFKDLNCJODL.BFBBBKIHLCOLPMGGKJDNIODJDCKOLNCLMLKN.ContainsKey(2.0F))
     End Sub
 
+    ' Job 6, keyframe editor with cascade: a keyframe moved earlier by more than the gap to the one before takes
+    ' every later keyframe along by the same step, each once.
+    <Fact> Public Sub CascadedMoveEarlierShiftsEachLaterKeyframeOnce()
+        Dim curve = paths.CLGCAABEGHFMJGAFEKPIHOOLFIPPMFNHFJFF
+        Fill(curve)
+        Dim keys = curve.BFBBBKIHLCOLPMGGKJDNIODJDCKOLNCLMLKN.Keys.ToList()
+        Dim rank = keys.IndexOf(8.0F)
+        curve.NEOLOHACEGEFBJJNKMBANAEMOLOAMCEOJAOL(rank, 2.0F, True)
+        Dim expected = keys.Select(Function(k, i) If(i >= rank, k - 6.0F, k)).OrderBy(Function(k) k)
+        Assert.Equal(expected, curve.BFBBBKIHLCOLPMGGKJDNIODJDCKOLNCLMLKN.Keys)
+    End Sub
+
     ' The dialog's check boxes flip the path manager's flags once per click, and the refresh shows a
     ' flag changed elsewhere without flipping it back.
     <Fact> Public Sub CheckBoxesFlipTheirFlagAndTheRefreshFollowsTheFlag()

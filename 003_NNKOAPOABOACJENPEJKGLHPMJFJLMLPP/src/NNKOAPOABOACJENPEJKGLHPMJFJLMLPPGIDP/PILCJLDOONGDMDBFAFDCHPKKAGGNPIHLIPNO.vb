@@ -211,8 +211,9 @@ Public Class PILCJLDOONGDMDBFAFDCHPKKAGGNPIHLIPNO
     End Sub
 
     ''' <summary>
-    ''' With applifrel, every point from rank T to the last shifts by X - key(T). It works from the
-    ''' last rank down, so with a positive offset each moved key lands beyond the keys not yet
+    ''' With applifrel, every point from rank T to the last shifts by X - key(T). A positive offset
+    ''' works from the last rank down, so each moved key lands beyond the keys not yet moved; a
+    ''' negative offset works up from rank T, so each moved key lands below the keys not yet
     ''' moved. Example: keys 0,1,2,3 with T 1 and X 1.5 give an offset of 0.5, moving 3 to 3.5, then
     ''' 2 to 2.5, then 1 to 1.5.
     ''' </summary>
@@ -225,11 +226,19 @@ Public Class PILCJLDOONGDMDBFAFDCHPKKAGGNPIHLIPNO
             Dim last As Integer = AJNCMMCJDCBCEIKDBOBHLDFLGCHEHNLAJBJG(EJBKMNKOFNNPLGMJNHPPOJGFPMFECMPFABMB())
 
 
-            For I As Integer = last To T Step -1
+            If IFRELVAL < 0 Then
+                For I As Integer = T To last
 
-                MovePointKey(I, GKPNCDPGCAMGGLPJDBICJFGIAKGMKIKIMEDM(I) + IFRELVAL)
+                    MovePointKey(I, GKPNCDPGCAMGGLPJDBICJFGIAKGMKIKIMEDM(I) + IFRELVAL)
 
-            Next
+                Next
+            Else
+                For I As Integer = last To T Step -1
+
+                    MovePointKey(I, GKPNCDPGCAMGGLPJDBICJFGIAKGMKIKIMEDM(I) + IFRELVAL)
+
+                Next
+            End If
 
 
         Else
@@ -1073,6 +1082,7 @@ Public Class PILCJLDOONGDMDBFAFDCHPKKAGGNPIHLIPNO
         Dim AP As Single = 0
         Dim LIMIT As Single = 0
         Dim STP As Single = 0
+        Dim stepCount As Integer = 0
 
         Dim PCC1 As ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
         Dim PCC2 As ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
@@ -1133,7 +1143,8 @@ Public Class PILCJLDOONGDMDBFAFDCHPKKAGGNPIHLIPNO
 
             RLAST = LENRQ - R
 
-            AP += STP
+            stepCount += 1
+            AP = X1 + stepCount * STP
 
         Loop
 
