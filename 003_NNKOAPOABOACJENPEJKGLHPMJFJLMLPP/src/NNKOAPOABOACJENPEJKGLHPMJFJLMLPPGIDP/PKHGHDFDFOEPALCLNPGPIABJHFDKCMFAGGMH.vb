@@ -55,7 +55,7 @@ Public Class PKHGHDFDFOEPALCLNPGPIABJHFDKCMFAGGMH
             miniMesh.SetClamping(False)
             miniMesh.SetColorMode(True)
             ' Every slot starts hidden and shows only after an enable call.
-            For i As Integer = 0 To maxIndex + 1
+            For i As Integer = 0 To maxIndex
                 miniMesh.EnableMiniMesh(i, False)
             Next
         End If
