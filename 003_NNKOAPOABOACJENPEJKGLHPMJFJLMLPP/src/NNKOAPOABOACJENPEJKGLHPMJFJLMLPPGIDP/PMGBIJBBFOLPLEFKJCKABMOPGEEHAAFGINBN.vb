@@ -121,7 +121,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 		<System.Xml.Serialization.XmlIgnore()>
 		Public ReadOnly Property MPGHLIIEPAILDHILACGHIDJANMHJFDDFJBFL() As Double
 			Get
-				Return Convert.ToDouble(obliquityText)
+				Return DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.AADFJGLPHDNOFPCEPEAICBPNGPIJADGHKBEN(obliquityText)
 			End Get
 		End Property
 		<System.Xml.Serialization.XmlIgnore()>
