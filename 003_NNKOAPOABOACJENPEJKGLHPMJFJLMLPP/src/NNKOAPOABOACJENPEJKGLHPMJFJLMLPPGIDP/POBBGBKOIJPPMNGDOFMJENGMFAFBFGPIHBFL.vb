@@ -73,10 +73,9 @@ Partial Public Class POBBGBKOIJPPMNGDOFMJENGMFAFBFGPIHBFL
         If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(3272) Then
             BaseUpdate()
 
-            ' Static locals start at the current width and margin, so the first pass sees no
-            ' change and keeps the existing width. After that, the width is set again only when
-            ' either value changes.
-            Static lastWidth As Integer = CInt(DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.NBCFAKOILCIPDEBPDCFCJEAKGDFOOIJEJAHP())
+            ' The stored width starts at -1, so the first pass always sets the width. After
+            ' that, the width is set again only when either value changes.
+            Static lastWidth As Integer = -1
             Static lastMargin As Integer = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.GOKCMBLNJAOFPFJPMMMDABKOPDAAMGEMJJFN()
 
             ' Or evaluates both sides, so both getters run on every pass even when the first
