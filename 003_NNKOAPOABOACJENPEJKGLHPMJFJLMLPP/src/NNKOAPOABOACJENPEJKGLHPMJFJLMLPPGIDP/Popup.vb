@@ -203,7 +203,7 @@ Public Class JLCGCGOEIEKCDLAFCFHDLOKPIIBJNJINEHLK
     Public Sub JMIMCLFHEOGDCIFEHFLNFIKPJPFAELHKDAIA(ByVal sender As Squid.Control)
         If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2572) Then
             Dim lButton As Squid.Button = DirectCast(sender, Squid.Button)
-            If TypeOf sender Is Squid.Button Then
+            If TypeOf sender Is Squid.Button AndAlso Not Keys Is Nothing Then
                 For Each k As LGPKJPFLGDKBLFAKNIJLBBFDJLBPCMKIEKHA In Keys
                     ' Add keeps keys unique, so the event fires at most once per click.
                     If k.OOAKPOLIKEDPNAPLHFBFICFMDEHHKPPLPEPA = lButton.Name Then
