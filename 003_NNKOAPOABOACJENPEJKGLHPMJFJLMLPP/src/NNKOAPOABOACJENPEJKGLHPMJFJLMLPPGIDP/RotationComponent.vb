@@ -111,7 +111,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         End Sub
 
         Private Sub RotX_ButtonClicked(ByVal e As ValueEditorButtonEventArgs) Handles RotX.ButtonClicked
-            If e.ButtonName = AllLanguages.Current.GetString(197222) Then
+            If Me.m_loadingControls AndAlso e.ButtonName = AllLanguages.Current.GetString(197222) Then
                 ' Only the direction sign flips; RotationSpeed itself is not touched.
                 AllSystems.Systems(m_planetIndex).RotationDirection *= -1
             End If
