@@ -148,8 +148,8 @@ Public Class ScriptDialog
             End If
 
             ' The text is parsed again on every update, so typed values apply here as well as on
-            ' lost focus.
-            If Core.Script.DrawResolution <> CSng(Core.ParseNumber(txtDrawRes.GetText())) Then
+            ' lost focus. A value that parses to 0 is skipped, so the lost-focus fallback stays.
+            If CSng(Core.ParseNumber(txtDrawRes.GetText())) <> 0 AndAlso Core.Script.DrawResolution <> CSng(Core.ParseNumber(txtDrawRes.GetText())) Then
                 Core.Script.DrawResolution = CSng(Core.ParseNumber(txtDrawRes.GetText()))
             End If
 
