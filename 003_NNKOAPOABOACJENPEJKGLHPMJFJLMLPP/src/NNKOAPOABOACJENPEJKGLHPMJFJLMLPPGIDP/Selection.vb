@@ -19,6 +19,7 @@ Public Class Selection
     Public Sub New()
         MyBase.New()
        
+        primaryId = -99
         idList = New Integer() {}
         changed = True
     End Sub
