@@ -38,8 +38,8 @@ Partial Public Class Simulator
         Get
             Dim AAA, BBB, CCC As TV_3DVECTOR
             Cam.GetBasisVectors(AAA, BBB, CCC)
-            MathLib.TVVec3Normalize(BBB, BBB)
-            Dim RET As New VectorMath.Vector(BBB)
+            MathLib.TVVec3Normalize(AAA, AAA)
+            Dim RET As New VectorMath.Vector(AAA)
             Return RET
         End Get
     End Property
