@@ -56,8 +56,8 @@ Public Class TabHolder
     ''' <param name="Name">The name of the tab</param>
     Public Sub AddTabSegment(ByVal Text As String, ByVal Name As String)
         Dim tmp As New DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL
-        ' Text tabs are 70x50 and icon tabs are 50x50. The wrap test in ArrangeSegments steps by
-        ' the current tab's width, so mixing both kinds gives uneven columns.
+        ' Text tabs are 70x50 and icon tabs are 50x50. ArrangeSegments places each tab after the
+        ' previous one's width, so mixing both kinds gives uneven columns.
         tmp.Size = AOGJJNDDGLNDDOOBEPIKIOKOHBIGAGGBGGDF(70, 50)
         tmp.Text = Text
         tmp.Name = Name
@@ -200,6 +200,7 @@ Public Class TabHolder
         Dim ctrl As Squid.Control
         Dim CurLeft As Integer = 0
         Dim CurTop As Integer = 0
+        Dim CurX As Integer = 0
         Dim ExtraPadding As Integer = 0
         Dim MinTop As Integer = 0
         For Each ctrl In _segments
@@ -207,13 +208,15 @@ Public Class TabHolder
             If CurTop > -1 Then ExtraPadding = 20
             ' For a 300-wide holder with 70-wide tabs, column 3 would end at 75*3+70=295, which is
             ' more than 280. So it wraps, leaving three tabs per row.
-            If ((ctrl.Size.x + 5) * CurLeft) + ctrl.Size.x > (Me.Size.x - ExtraPadding) Then
+            If CurX + ctrl.Size.x > (Me.Size.x - ExtraPadding) Then
                 CurLeft = 0
+                CurX = 0
                 CurTop += 1
             End If
-            ctrl.Position = AOGJJNDDGLNDDOOBEPIKIOKOHBIGAGGBGGDF((ctrl.Size.x + 5) * CurLeft, ((ctrl.Size.y + 5) * CurTop))
+            ctrl.Position = AOGJJNDDGLNDDOOBEPIKIOKOHBIGAGGBGGDF(CurX, ((ctrl.Size.y + 5) * CurTop))
             MinTop = ctrl.Position.y + ctrl.Size.y
             CurLeft += 1
+            CurX += ctrl.Size.x + 5
             ' Tabs pick up the holder's Enabled state only when a layout runs.
             ctrl.Enabled = Me.Enabled
         Next
