@@ -109,7 +109,7 @@ Partial Public Class TextureFont
         If Not (m_localLastText2 = text2) Then
             m_localLastText2 = text2
             If SquidTextures Then
-                Dim sz As Squid.Point = Squid.GUI.Renderer.GetTextSize(m_localLastText2, m_fontSize)
+                Dim sz As Squid.Point = Squid.GUI.Renderer.GetTextSize(m_localLastText2, m_fontSize2)
                 m_textWidth2 = sz.x
                 m_textHeight2 = sz.y
             Else
