@@ -70,6 +70,17 @@ Public Class HelpersTests
         Assert.Equal({"a", "b", "c"}, list.GetDueEntries(4))
     End Sub
 
+    ' Two texts at the same late time (past 2048 s a step of 0.0001 is lost in a Single): both are kept, in order.
+    <Fact> Public Sub TimedEntriesAtALateSharedTimeAreBothKept()
+        Dim list As New TimedEntryList
+        Dim adding = Threading.Tasks.Task.Run(Sub()
+                                                  list.AddEntry(3000, "a")
+                                                  list.AddEntry(3000, "b")
+                                              End Sub)
+        Assert.True(adding.Wait(5000))
+        Assert.Equal({"a", "b"}, list.GetDueEntries(3001))
+    End Sub
+
     <Fact> Public Sub FileNamesSortIgnoringCase()
         Dim files = {New FileInfo("b.txt"), New FileInfo("A.txt"), New FileInfo("c.txt")}
         Array.Sort(files, New FileNameComparer(Globalization.CultureInfo.InvariantCulture.CompareInfo))

@@ -13,7 +13,9 @@ Public Class TimedEntryList
 		' A taken time is nudged up until it is free, so texts added at the same time keep the
 		' order they were added in.
 		While Entries.ContainsKey(time)
-			time += 0.0001 'TINY INCREMENT IF ALREADY USED
+			Dim nextTime As Single = CSng(time + 0.0001) 'TINY INCREMENT IF ALREADY USED
+			If nextTime = time Then nextTime = BitConverter.ToSingle(BitConverter.GetBytes(BitConverter.ToInt32(BitConverter.GetBytes(time), 0) + If(time >= 0, 1, -1)), 0)
+			time = nextTime
 		End While
 		Entries.Add(time, text)
 	End Sub
