@@ -91,8 +91,8 @@ Public Class UnitDataTable
 
         Dim LeftValue As String = GetFieldValue(TextStore.Table.GetText(28102), UnitRow)
         Dim RightValue As String = GetFieldValue(TextStore.Table.GetText(28120), UnitRow)
-        ' LeftValue needs at least four characters, so an empty value throws here.
-        data = LeftValue.Remove(0, 4)
+        ' The first four characters of LeftValue are dropped; a shorter value leaves nothing.
+        data = If(LeftValue.Length > 4, LeftValue.Remove(0, 4), "")
         data = data.Replace(TextStore.Table.GetText(28140), "")
         data = data.Replace(TextStore.Table.GetText(28146), "")
         data = data.Replace(TextStore.Table.GetText(28152), "")
