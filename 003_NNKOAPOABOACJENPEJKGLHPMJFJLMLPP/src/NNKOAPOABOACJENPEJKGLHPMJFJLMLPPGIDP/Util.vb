@@ -20,9 +20,9 @@ Partial Public Class Util
             f = GetLocalAppDataFile(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(24154))
             ' StreamWriter overwrites any existing file and writes UTF-8. GetLocalAppDataFile has
             ' already made the folder, unless it fell back to the startup folder.
-            Dim sw As StreamWriter = New StreamWriter(f)
-            sw.Write(tx)
-            sw.Close()
+            Using sw As StreamWriter = New StreamWriter(f)
+                sw.Write(tx)
+            End Using
             Return f
         Catch ex As Exception
             ' This builds a local AppData path again for the message, so its folder creation is
@@ -43,9 +43,10 @@ Partial Public Class Util
         Try
             ' An empty file and a failed read both give "", so callers cannot tell them apart.
             sr = New StreamReader(s)
-            Dim tx As String = sr.ReadToEnd()
-            sr.Close()
-            Return tx
+            Using sr
+                Dim tx As String = sr.ReadToEnd()
+                Return tx
+            End Using
         Catch ex As Exception
             DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.JKCMOBBIGCHNGJNKKPODGOIJPIENIOHOJENC.LHCFDOMEKBLGPKNLPFFGNHKNFMDDPDMCJKCA(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(24248), ex)
             Return ""
@@ -63,9 +64,9 @@ Partial Public Class Util
         Try
             ' StreamWriter does not create missing folders. A missing directory throws, is logged,
             ' and the result is False.
-            Dim sw As StreamWriter = New StreamWriter(s)
-            sw.Write(tx)
-            sw.Close()
+            Using sw As StreamWriter = New StreamWriter(s)
+                sw.Write(tx)
+            End Using
             b = True
         Catch ex As Exception
             DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.JKCMOBBIGCHNGJNKKPODGOIJPIENIOHOJENC.LHCFDOMEKBLGPKNLPFFGNHKNFMDDPDMCJKCA(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(24284), ex)
