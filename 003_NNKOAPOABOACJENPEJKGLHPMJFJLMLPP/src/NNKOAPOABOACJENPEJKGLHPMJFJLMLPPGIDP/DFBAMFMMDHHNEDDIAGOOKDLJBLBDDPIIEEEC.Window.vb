@@ -30,6 +30,7 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
                 device.SetLEDs(True, False, False, True)
                 Connected = True
             Catch ex As Exception
+                device.Disconnect()
                 JKCMOBBIGCHNGJNKKPODGOIJPIENIOHOJENC.ILPCNFHBAFDDIADLGCACOBADOHDDPHOCJEKC(ex.Message, True)
             End Try
         End Sub

@@ -19,6 +19,8 @@ Public Class WiimoteController
         ' The fourth LED is left lit after disconnecting.
         wiimoteDevice.SetLEDs(False, False, False, True)
         wiimoteDevice.Disconnect()
+        isConnected = False
+        Globals.InputManager.WiimoteConnected = False
     End Sub
     Public Sub SetLEDs(ByVal led1 As Boolean, ByVal led2 As Boolean, ByVal led3 As Boolean, ByVal led4 As Boolean)
         If Not isConnected Then Exit Sub
@@ -27,22 +29,30 @@ Public Class WiimoteController
     Public Sub Connect()
         If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.Misc.IsBlocked(1360) Then Exit Sub
         Try
-            ' Handlers are attached before Connect so the first reports are not lost. Calling
-            ' Connect again attaches them a second time.
+            ' Handlers are attached before Connect so the first reports are not lost. Any earlier
+            ' attachment is removed first, so calling Connect again does not attach them twice.
+            RemoveHandler wiimoteDevice.WiimoteChanged, AddressOf Wiimote_Changed
+            RemoveHandler wiimoteDevice.WiimoteExtensionChanged, AddressOf Wiimote_ExtensionChanged
             AddHandler wiimoteDevice.WiimoteChanged, AddressOf Wiimote_Changed
             AddHandler wiimoteDevice.WiimoteExtensionChanged, AddressOf Wiimote_ExtensionChanged
             wiimoteDevice.Connect()
             wiimoteDevice.SetReportType(WiimoteLib.InputReport.IRAccel, True)
             wiimoteDevice.SetLEDs(True, False, False, True)
             wiimoteDevice.GetStatus()
+            If wiimoteDevice.WiimoteState.Extension Then
+                wiimoteDevice.SetReportType(WiimoteLib.InputReport.IRExtensionAccel, True)
+            End If
             Globals.Notifier.ShowMessage(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.Misc.GetString(102742))
             ' Set only after every device call succeeded. If any call throws, the flag stays False
             ' and the event handlers ignore reports.
             isConnected = True
             Globals.InputManager.WiimoteConnected = True
         Catch ex As Exception
+            RemoveHandler wiimoteDevice.WiimoteChanged, AddressOf Wiimote_Changed
+            RemoveHandler wiimoteDevice.WiimoteExtensionChanged, AddressOf Wiimote_ExtensionChanged
+            wiimoteDevice.Disconnect()
             Globals.InputManager.WiimoteConnected = False
-            Globals.DebugText.Log(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.Misc.GetString(102780), False)
+            Globals.DebugText.Log(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.Misc.GetString(102780) & " " & ex.Message, False)
         End Try
     End Sub
     Private Sub Wiimote_ExtensionChanged(ByVal sender As Object, ByVal args As WiimoteLib.WiimoteExtensionChangedEventArgs)
