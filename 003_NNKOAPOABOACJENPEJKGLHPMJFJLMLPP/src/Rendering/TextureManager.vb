@@ -128,7 +128,7 @@ Partial Public Class TextureManager
 
     Public Function CreateSolidTexture(ByVal a As Integer, ByVal b As Integer, ByVal e As String) As Integer
         ' The side length must be positive for the bitmap to be created.
-        Dim myBitmap = New System.Drawing.Bitmap(b, b)
+        Using myBitmap = New System.Drawing.Bitmap(b, b)
 
         ' Loops run 1 to b and subtract 1, so pixels 0 to b-1 are covered. For example, b = 4
         ' gives 16 pixels, all set to colour a.
@@ -140,6 +140,7 @@ Partial Public Class TextureManager
         Next
 
         Return TextureConverter.LoadFromBitmap(myBitmap, e, False)
+        End Using
     End Function
 End Class
 End Namespace
