@@ -230,10 +230,10 @@ Namespace SControls
 						System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Cross
 				End Select
 			End If
-			' ForceToNormal overrides the Visible choice with the wait cursor and shows the system
+			' ForceToNormal overrides the Visible choice with the normal cursor and shows the system
 			' cursor. View modes not listed leave the cursor as it was.
 			If ForceToNormal = True Then
-				System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
+				System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 				Globals.Engine.ShowWinCursor(True)
 			End If
 		End Sub
