@@ -160,7 +160,7 @@ Namespace Simulation
 
     Sub SetSpread(b As Double)
         For i As Integer = 0 To LastIndex()
-            groupList(i).SetSpread(5.0F)
+            groupList(i).SetSpread(b)
         Next
     End Sub
 
