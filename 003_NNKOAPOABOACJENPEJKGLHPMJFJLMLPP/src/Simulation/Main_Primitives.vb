@@ -70,8 +70,8 @@ Public Class IndexedDouble
             Throw New ArgumentException()
         End If
         Dim other_person As IndexedDouble = DirectCast(obj, IndexedDouble)
-        ' Equal values return 1, never 0.
-        If Me.Value < other_person.Value Then Return -1 Else Return 1
+        ' Equal values return 0.
+        Return Me.Value.CompareTo(other_person.Value)
     End Function
 End Class
 End Namespace
