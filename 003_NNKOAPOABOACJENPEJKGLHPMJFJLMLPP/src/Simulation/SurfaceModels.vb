@@ -62,6 +62,7 @@ Partial Public Class SurfaceModels
         End If
         ' A missing bitmap makes this constructor throw, after GenerateVehicleMap has already run.
         Dim map As New Bitmap(Paths.ContentPath() + vehiclebitmapname)
+        Try
         ' After the mirror, pixel column x holds what was column Width-1-x in the file.
         map.RotateFlip(RotateFlipType.RotateNoneFlipX)
 
@@ -114,9 +115,9 @@ Partial Public Class SurfaceModels
                     mapgndpower = 0.06
                     random = False
 
-                    ' Distance is taken from the map corner, because rx and rz are only recentred
+                    ' Distance is taken from the map centre, as rx and rz are only recentred
                     ' once a pixel is accepted.
-                    dist = App.TriDEngine.GetDistance2D(0, 0, rx, rz)
+                    dist = App.TriDEngine.GetDistance2D(radius, CSng(map.Height / 2), rx, rz)
                     'clamp to border, requires outer border map
                     mapgndpower = App.Lerp(dist, 0, map.Width / 2, 0.12, 0.03)
                 Else
@@ -142,7 +143,7 @@ Partial Public Class SurfaceModels
                     rz = CInt(rz - map.Height / 2)
                     offset = New SS_XYZm(((Rnd() - 0.5) * avgm * 2), ((Rnd() - 0.5) * avgm * 2), ((Rnd() - 0.5) * avgm * 2))
 
-                    If vehicleheight = "map_didgeridoo.png" Then
+                    If vehiclebitmapname = "map_didgeridoo.png" Then
                         'Unit tank!
 
                         'test side collision
@@ -206,7 +207,7 @@ Partial Public Class SurfaceModels
                 offset = offset.ScaleFromOrigin(1 + (Rnd() * 0.3))
             End While
 
-            If vehicleheight = "map_didgeridoo.png" Then
+            If vehiclebitmapname = "map_didgeridoo.png" Then
                 'Unit tank!
                 App.TriDEngine.TVMatrixRotationYawPitchRoll(randommatrix, 360 * Rnd(), 360 * Rnd(), 360 * Rnd())
                 objmatrix = randommatrix
@@ -224,6 +225,9 @@ Partial Public Class SurfaceModels
             RenderVehicleMap(i)
 
         Next
+        Finally
+            map.Dispose()
+        End Try
 
         If App.spaceobjects(modelcount).GetKind().ToLower = TextStore.Table.GetText(127728) Then
             Dim landermatrix As TV_3DMATRIX
