@@ -5,6 +5,7 @@ Public Class ToggleButton
     Private pressToggle As Boolean
     Public Event Toggled As ToggledEventHandler
     Private releasedSincePress As Boolean
+    Private pressTurnedOn As Boolean
     Public Sub New()
         MyBase.New
         ' Starts true so the very first press counts.
@@ -69,11 +70,13 @@ Public Class ToggleButton
         releasedSincePress = True
     End Sub
     Private Sub OnPressed(ByVal sender As Squid.Control) Handles MyBase.OnMousePress
+        If releasedSincePress Then pressTurnedOn = False
         If pressToggle Then
             If Not GuiGlobals.Skin.IsCovered(sender.Location, sender.Size) Then
                 ' A held press turns the button on only once; the flag is cleared again on mouse
                 ' up. A press never turns it off.
                 If releasedSincePress Then
+                    pressTurnedOn = Not MyBase.Checked
                     IsToggled = True
                     releasedSincePress = False
                 End If
@@ -81,6 +84,10 @@ Public Class ToggleButton
         End If
     End Sub
     Private Sub OnClicked(ByVal sender As Squid.Control) Handles MyBase.OnMouseClick
+        If pressTurnedOn Then
+            pressTurnedOn = False
+            Return
+        End If
         IsToggled = Not MyBase.Checked
     End Sub
     Public Delegate Sub ToggledEventHandler(ByVal sender As Squid.Control)
@@ -130,6 +137,8 @@ Public Class RotatedIconFrame
         If Features.Current.IsOn(2404) Then
             Return
         End If
+        ' The base style is drawn first, so the icon paints over it.
+        MyBase.DrawStyle(a, b)
         ' TextureId -99 means "not resolved yet". A lookup result of 0 is treated as not found and
         ' reset to -99, so the lookup runs again on every draw until the texture exists.
         If Me.TextureId = -99 Then
@@ -147,8 +156,6 @@ Public Class RotatedIconFrame
             Dim centerY As Double = Me.Location.y + Me.Size.y / 2
             GuiGlobals.Screen2D.Draw_TextureRotated(Me.TextureId, CInt(centerX), CInt(centerY), side, side, Me.Rotation, color, color, color, color, Me.uv.U1, Me.uv.V1, Me.uv.U2, Me.uv.V2)
         End If
-        ' The base style is drawn after the icon, so it paints over it.
-        MyBase.DrawStyle(a, b)
     End Sub
     Private Sub PassFocusToParent(ByVal a As Squid.Control) Handles MyBase.OnGotFocus
         Me.Parent.Focus()
