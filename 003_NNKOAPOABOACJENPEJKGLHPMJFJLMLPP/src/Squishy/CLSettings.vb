@@ -191,10 +191,18 @@ Namespace Squishy
         End Function
 
         Public Function Reload() As Boolean
-            ' Load is called with False here, so an unreadable file throws. With AutoSave on, Load
-            ' first writes the current settings to _file, so Reload reads those same settings
-            ' back.
-            If _file IsNot Nothing Then Load(_file) : Return True
+            ' Load is called with False here, so an unreadable file throws. AutoSave is held off
+            ' during the Load, so the settings in memory are replaced by what is on disk.
+            If _file IsNot Nothing Then
+                Dim wasAutoSave As Boolean = _autoSave
+                _autoSave = False
+                Try
+                    Load(_file)
+                Finally
+                    _autoSave = wasAutoSave
+                End Try
+                Return True
+            End If
             Return False
         End Function
 
