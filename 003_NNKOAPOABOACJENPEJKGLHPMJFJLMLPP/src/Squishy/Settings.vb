@@ -146,6 +146,7 @@ Namespace Squishy
         Public Property StringValue() As String
             Get
                 ' The value lives in one attribute of the node. A missing attribute reads as "".
+                If _node.Attributes Is Nothing Then Return ""
                 Dim f As XmlNode = _node.Attributes.GetNamedItem(x("510267d4ef8d469d80e80fab204b23e05c6fb889591e422fb3fad5caee14d8b6"))
                 If f IsNot Nothing Then Return f.Value
                 Return ""
@@ -235,6 +236,7 @@ Namespace Squishy
                 Dim i As Integer
                 For Each s As String In ss
                     Dim hash As Integer = s.IndexOf("#"c)
+                    If s = "" OrElse hash = 0 Then Return Nothing
 
                     If hash = -1 Then 'no setting qualifier
                         n = s
@@ -247,7 +249,7 @@ Namespace Squishy
                             ' below appends a new element.
                             i = CountSettings(n) + 1
                         Else
-                            i = Integer.Parse(num)
+                            If Not Integer.TryParse(num, i) OrElse i < 1 Then Return Nothing
                         End If
                     End If
 
