@@ -168,11 +168,11 @@ Public Class FolderCommentForm
                             Try
                                 If Me.chkDelete.Checked = True And DirDateCorrect = True Then
                                     If IO.File.Exists(hack) Then
-                                        FileIO.FileSystem.DeleteFile(fic(0).FullName, UIOption.OnlyErrorDialogs, RecycleOption.SendToRecycleBin)
+                                        FileIO.FileSystem.DeleteFile(fileBio.FullName, UIOption.OnlyErrorDialogs, RecycleOption.SendToRecycleBin)
                                     End If
                                 End If
                             Catch ex As Exception
-                                Globals.Log.WriteError("Невозможно удалить файл " & fic(0).FullName, ex)
+                                Globals.Log.WriteError("Невозможно удалить файл " & fileBio.FullName, ex)
                             End Try
 
                         Case ".txt"
