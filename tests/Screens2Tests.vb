@@ -81,20 +81,21 @@ Public Class Screens2Tests
         Assert.False(paths.HOAMJNDGELNLAKGNEBCGJMFFLJPDHIGGMINM)
     End Sub
 
-    ' Job 6, keyframe editor: the fields show where the camera looks at the keyframe (Y and Z in each
-    ' other's box, as the editor writes them); an index past the path shows nothing.
+    ' Job 6, keyframe editor: the fields show where the camera looks at the keyframe, each axis in its
+    ' own box; an index past the path shows nothing.
     <Theory>
     <InlineData(1, True)>
+    <InlineData(2, True)>
     <InlineData(9, False)>
     Public Sub KeyframeEditorShowsTheKeyframesTarget(index As Integer, shown As Boolean)
         Fill(paths.EHIALEIDBNDLBFLANNKPCDJGNFFKDLNCJODL)
         Dim frame As New TriggerComponents.CameraAngleFrame
         frame.Index_ = index
         frame.UpdateValues()
-        Dim p = paths.EHIALEIDBNDLBFLANNKPCDJGNFFKDLNCJODL.GDHDEHGJJKGAPELFFIGJNFCGJHDEMBOCLAMG(1).HDHLLGEMDMDKPOHBAHACMCMDEEJNPGPMKGLM
         Dim texts = {frame.AngX.GetText(), frame.AngY.GetText(), frame.AngZ.GetText()}
         If shown Then
-            Assert.Equal({G.GAGJPACFHMPFNEDDPBOEPDPMIBJGFPHOAFMP(p.X), G.GAGJPACFHMPFNEDDPBOEPDPMIBJGFPHOAFMP(p.Z), G.GAGJPACFHMPFNEDDPBOEPDPMIBJGFPHOAFMP(p.Y)}, texts)
+            Dim p = paths.EHIALEIDBNDLBFLANNKPCDJGNFFKDLNCJODL.GDHDEHGJJKGAPELFFIGJNFCGJHDEMBOCLAMG(index).HDHLLGEMDMDKPOHBAHACMCMDEEJNPGPMKGLM
+            Assert.Equal({G.GAGJPACFHMPFNEDDPBOEPDPMIBJGFPHOAFMP(p.X), G.GAGJPACFHMPFNEDDPBOEPDPMIBJGFPHOAFMP(p.Y), G.GAGJPACFHMPFNEDDPBOEPDPMIBJGFPHOAFMP(p.Z)}, texts)
         Else
             Assert.All(texts, Sub(t) Assert.True(String.IsNullOrEmpty(t)))
         End If

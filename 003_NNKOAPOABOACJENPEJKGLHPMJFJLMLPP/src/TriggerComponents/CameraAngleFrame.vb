@@ -182,10 +182,10 @@ Inherits PropertyFrame
                 AngX.Value = ValueFormat.ToDisplay(currentpos.cameraAngleX)
             End If
             If Not AngY.IsFocused Or IsWritten Then
-                AngY.Value = ValueFormat.ToDisplay(currentpos.cameraAngleZ)
+                AngY.Value = ValueFormat.ToDisplay(currentpos.cameraAngleY)
             End If
             If Not AngZ.IsFocused Or IsWritten Then
-                AngZ.Value = ValueFormat.ToDisplay(currentpos.cameraAngleY)
+                AngZ.Value = ValueFormat.ToDisplay(currentpos.cameraAngleZ)
             End If
 
             IsWritten = False
