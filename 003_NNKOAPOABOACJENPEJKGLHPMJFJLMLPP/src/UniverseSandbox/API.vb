@@ -125,9 +125,9 @@ Namespace UniverseSandbox
                     End If
                 End If
             Next
-            ' A marker at the index returned by the previous call is not reused; a new hidden
-            ' marker is added instead.
-            If index = -99 Or index = lastIndex Then
+            ' An existing marker is reused; a new hidden marker is added only when none is
+            ' found.
+            If index = -99 Then
                 index = World.Api.AddHiddenMarker(ProtectedStrings.Store.Lookup(127962))
             End If
             lastIndex = index
