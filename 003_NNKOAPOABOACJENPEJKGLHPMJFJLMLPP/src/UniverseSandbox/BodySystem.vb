@@ -69,7 +69,7 @@ Partial Public Class BodySystem
                 If thickness >= 0.0F Then
                     settings.Thickness = thickness
                 End If
-            Else
+            ElseIf thicknessText <> "" AndAlso settings.HalfWidth <> 0.0 Then
                 Dim distance As Double = GlobalVariables.ParseDistance(thicknessText, 0)
                 settings.Thickness = distance / settings.HalfWidth
             End If
