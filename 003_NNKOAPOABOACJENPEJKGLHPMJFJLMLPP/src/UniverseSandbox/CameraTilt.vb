@@ -54,7 +54,7 @@ Public Class CameraTilt
 
     Public Sub TiltInDirect()
         TiltCalculated = True
-        Tilt = 0
+        Tilt = MaxTilt
         TiltDir = False
         TiltCalculating = False
         TiltSpeed = 1
