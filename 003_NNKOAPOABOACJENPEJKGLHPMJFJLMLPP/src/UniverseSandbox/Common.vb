@@ -26,7 +26,7 @@ Public Module Common
 			' Whole years go into yearOffset and only the remainder into the DateTime, so large
 			' steps cannot overflow it; a step of 2.5 years gives g = 2 and half a year of
 			' seconds.
-			Dim g As Double = Math.Floor((a / (365.25 * 24 * 60 * 60)))
+			Dim g As Double = Math.Truncate((a / (365.25 * 24 * 60 * 60)))
 			b = a Mod (365.25 * 24 * 60 * 60)
 			If g = 0 Then
 				b = a
@@ -35,7 +35,7 @@ Public Module Common
 				' 126230400000 is 4000 × 365.25 × 86400 seconds; moving the date back by that much
 				' while adding 4000 to yearOffset keeps the DateTime below its year 9999 limit.
 				currentDate = currentDate.AddSeconds(-126230400000.0#)
-				yearOffset -= 4000
+				yearOffset += 4000
 			End If
 			yearOffset += g
 			currentDate = currentDate.AddSeconds(b)
@@ -76,7 +76,7 @@ Public Module Common
 				' year it can hold.
 				If b(0) > 3000 Then
 					yearOffset = b(0) - 2000
-					a = "2000" & Right(a, a.Length - a.IndexOf("-") - 1)
+					a = "2000-" & Right(a, a.Length - a.IndexOf("-") - 1)
 				End If
 				currentDate = Date.Parse(a)
 
