@@ -30,6 +30,7 @@ Public Class Configuration
         Return c
     End Function
     Private Function CleanValue(ByVal a As String) As String
+        If a.Trim = "Missing value" Then Return ""
         Return a.Trim
     End Function
     Private Shared Function NonEmpty(ByVal a As String) As String
@@ -79,7 +80,7 @@ Public Class Configuration
         For Each n As String In e
             If Items(n).Persistent Then
                 ' An empty value is written as "Missing value", and Load reads that text back as
-                ' the value rather than as an empty string.
+                ' an empty string.
                 p.AppendChild(CreateElement(b, n, NonEmpty(Items(n).Value)))
             End If
         Next
