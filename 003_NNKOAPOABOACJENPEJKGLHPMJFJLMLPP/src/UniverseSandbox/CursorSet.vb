@@ -16,6 +16,7 @@ Friend Class CursorSet
     Public Sub New()
         AppStartup.Current.EnsureStarted()
     End Sub
+    Private Declare Function DestroyCursor Lib "user32" (ByVal hCursor As IntPtr) As Boolean
     ''' <summary>
     ''' Creates a Cursor from a fixed file, then uses reflection to overwrite a field with the
     ''' handle loaded from file b. If the native load fails, that handle is IntPtr.Zero and is still
@@ -24,8 +25,10 @@ Friend Class CursorSet
     Private Sub LoadCursor(ByRef a As Cursor, ByVal b As String)
         a = New Cursor(Paths.GetCursorFolder() & AppRuntime.Current.GetString(151470))
         Dim ptr As IntPtr
+        Dim oldPtr As IntPtr = a.Handle
         ptr = NativeMethods.LoadCursorFromFile(Paths.GetCursorFolder() & b)
         a.GetType.InvokeMember(AppRuntime.Current.GetString(151494), Reflection.BindingFlags.SetField Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance, Nothing, a, New Object() {ptr})
+        DestroyCursor(oldPtr)
     End Sub
     Public Sub ReleaseAll()
         ' Release runs only when this check returns true; the two log lines bracket it.
@@ -34,6 +37,7 @@ Friend Class CursorSet
             CursorHelper.Release(Cursor01)
             CursorHelper.Release(Cursor02)
             CursorHelper.Release(Cursor03)
+            CursorHelper.Release(Cursor04)
             CursorHelper.Release(Cursor05)
             CursorHelper.Release(Cursor06)
             CursorHelper.Release(Cursor07)
