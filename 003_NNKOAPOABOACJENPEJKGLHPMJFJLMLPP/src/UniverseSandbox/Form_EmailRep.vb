@@ -365,6 +365,7 @@ Public Class Form_EmailRep
 #Region "controlls"
 
     Private Sub chkRestart_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkRestart.CheckedChanged
+        UpdateControls()
     End Sub
 
     ''' <summary>
