@@ -18,7 +18,7 @@ Namespace UniverseSandbox
             If Not _isPaused Or _forcePause Then
                 _wasRunning = Globals.Simulation.IsRunning()
                 Globals.Simulation.Pause()
-                _savedControls = Globals.Settings.ControlsEnabled
+                _savedControls = Globals.Settings.ControlsLocked
                 Globals.Settings.ControlsLocked = True
                 Globals.Log.Write(TextStore.Table.GetText(41740))
                 _isPaused = True
