@@ -26,6 +26,15 @@ Public Class LensFlares
                     Globals.Log.WriteLine("", False)
                 End If
             Catch ex As Exception
+                If LensFlareShader IsNot Nothing Then
+                    LensFlareShader.Destroy()
+                    LensFlareShader = Nothing
+                End If
+                If LensFlaresSurface IsNot Nothing Then
+                    LensFlaresSurface.Destroy()
+                    LensFlaresSurface = Nothing
+                End If
+                ShaderLoader.CleanUp()
                 Globals.Log.WriteError("", ex)
             End Try
         End If
@@ -47,7 +56,9 @@ Public Class LensFlares
                     Globals.MathLib.Project3DPointTo2D(Globals.Bodies(index).GetPosition(), screenx, screeny, False)
                     ' The shader takes the point as a fraction of the display, e.g. screenx 960 on
                     ' a width of 1920 gives 0.5.
-                    LensFlareShader.SetEffectParamVector2("", New TV_2DVECTOR(screenx / Globals.Display.GetWidth(), screeny / Globals.Display.GetHeight()))
+                    If LensFlareShader IsNot Nothing Then
+                        LensFlareShader.SetEffectParamVector2("", New TV_2DVECTOR(screenx / Globals.Display.GetWidth(), screeny / Globals.Display.GetHeight()))
+                    End If
                     Globals.DebugInfo.Print("" & CStr(screenx / Globals.Display.GetWidth()) & "" & CStr(screeny / Globals.Display.GetHeight()))
                     If Globals.Settings.Graphics.LensFlares Then
                         ' texlf stays 0 until setup has run with lens flares enabled.
