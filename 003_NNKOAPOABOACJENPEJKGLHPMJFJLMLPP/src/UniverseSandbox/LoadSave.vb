@@ -262,6 +262,7 @@ Public Class LoadSave
             data = New IO.MemoryStream
             data.SetLength(fileStream.Length)
             fileStream.Read(data.GetBuffer, 0, CInt(fileStream.Length))
+            fileStream.Close()
             opened = reader.Open(data)
         End If
 
@@ -286,14 +287,14 @@ Public Class LoadSave
 
             reader.EndBodies()
 
-        ElseIf path.EndsWith(".aie") Then
+        ElseIf path.ToLower.EndsWith(".aie") Then
             LoadScene(data)
         End If
 
 
         ' Stats, player and graphics come from separate archive entries and are loaded after the
         ' bodies.
-        If path.EndsWith(".aim") Then
+        If path.ToLower.EndsWith(".aim") Then
             LoadStats(path)
             LoadPlayer(path)
             LoadGraphics(path)
@@ -350,7 +351,7 @@ Public Class LoadSave
             Dim entry As IO.Stream = Archive.OpenEntry(path, "graphics.aim")
             If entry IsNot Nothing Then
                 Dim serializer As New Xml.Serialization.XmlSerializer(GetType(GraphicsData))
-                serializer.Deserialize(entry)
+                Globals.Simulation.Graphics = CType(serializer.Deserialize(entry), GraphicsData)
 
             End If
         Catch ex As Exception
