@@ -42,14 +42,15 @@ Partial Public Module Misc
             ' Matching is case-insensitive here, unlike the branches above.
             Select Case unit.ToLower
 
-                Case "", "meters", "meter", "m", "metres"
-                    result = answer * 1000
-
-                Case "kilometers", "kilometer", "km"
+                Case "meters", "meter", "m", "metres"
                     result = answer
 
+                ' A bare number is read as kilometres.
+                Case "", "kilometers", "kilometer", "km"
+                    result = answer * 1000
+
                 Case "miles", "mile"
-                    result = answer * 3475060
+                    result = answer * 1609.344
 
                 Case "sun", "sol", "solarradii"
                     result = answer * 1392000000
@@ -74,16 +75,16 @@ Partial Public Module Misc
                     result = answer * Parsec
 
                 Case "kpc"
-                    result = answer * Parsec * 1000000
+                    result = answer * Parsec * 1000
 
                 Case "mpc"
-                    result = answer * Parsec * 1000000000
+                    result = answer * Parsec * 1000000
 
                 Case "kly"
-                    result = answer * LightYear * 1000000
+                    result = answer * LightYear * 1000
 
                 Case "mly"
-                    result = answer * LightYear * 1000
+                    result = answer * LightYear * 1000000
 
                 Case "thou", "th", "thousandth"
                     result = answer * 0.001
