@@ -83,12 +83,14 @@ Public Class StartTests
         Assert.Equal(exitingAfter, G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.LBJGHBFGGJAKCOGECHGKPCJOMEOOKPKIGIKL)
     End Sub
 
-    ' The splash's close rule while the game runs: a close the user starts passes; any other close (one the
-    ' program did not start itself) is cancelled and becomes the background-close request, unless exiting.
+    ' The splash's close rule while the game runs: a close the user starts passes, and so does a system shutdown;
+    ' any other close (one the program did not start itself) is cancelled and becomes the background-close
+    ' request, unless exiting.
     <Theory>
     <InlineData(CloseReason.UserClosing, False, False)>
     <InlineData(CloseReason.ApplicationExitCall, False, True)>
     <InlineData(CloseReason.ApplicationExitCall, True, False)>
+    <InlineData(CloseReason.WindowsShutDown, False, False)>
     Public Sub SplashCloseRule(reason As CloseReason, exiting As Boolean, cancelled As Boolean)
         G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.LBJGHBFGGJAKCOGECHGKPCJOMEOOKPKIGIKL = exiting
         Using splash As New UniverseSandbox.Splash

@@ -24,8 +24,9 @@ Partial Public Class Splash
             ' cancelled here.
             If (closing_splash Or closing_heyday Or closing_done) Then Return
 
-            ' Only closes the user did not start reach the check below.
-            If (e.CloseReason = CloseReason.UserClosing) Then Return
+            ' Only closes the user did not start reach the check below; a shutdown or Task Manager
+            ' close is never cancelled.
+            If (e.CloseReason = CloseReason.UserClosing Or e.CloseReason = CloseReason.WindowsShutDown Or e.CloseReason = CloseReason.TaskManagerClosing) Then Return
 
             If Not gameCore Is Nothing And Not myini Is Nothing Then
                 If Not gameCore.IsBusy() Then
@@ -167,7 +168,7 @@ Partial Public Class Splash
         msgWindow.CloseAllMessageWNDs()
         fadeForm.CloseAllMessageWNDs()
 
-        mainWindow.Dispose()
+        If Not mainWindow Is Nothing Then mainWindow.Dispose()
         closing_splash = True
         Dim sleeprate As Double = 0
         ' Polls in 0.25 s steps; sleeprate passes 5 after 21 passes, so the wait is about 5.25 s
@@ -183,7 +184,7 @@ Partial Public Class Splash
 
             sleeprate += 0.25
 
-        Loop Until Not mainWindow.Disposing Or sleeprate > 5
+        Loop Until mainWindow Is Nothing OrElse Not mainWindow.Disposing OrElse sleeprate > 5
         logger.Log("CLEANUP COMPLETE.  BYE.", False)
 
         ' A waiting update is installed first, ahead of the demo page, restart or exit.
