@@ -153,7 +153,9 @@ Partial Public Module Startup
 
         Dim Mode As String
         Try
-            Mode = Display_Modes(0).ToString()
+            If Display_Modes IsNot Nothing AndAlso Display_Modes.Length > 0 Then
+                Mode = Display_Modes(0).ToString()
+            End If
         Catch ex As Exception
             AppState.LastErrorMessage = ex.Message
         End Try
