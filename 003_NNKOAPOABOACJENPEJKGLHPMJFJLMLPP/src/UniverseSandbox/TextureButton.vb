@@ -157,11 +157,11 @@ Public Class TextureButton
     Private Sub HandleMousePress(ByVal sender As Squid.Control) Handles MyBase.OnMousePress
 
         If pressedHere = True Then
-            If Me.Hit(Squid.GUI.MousePosition.x, Squid.GUI.MousePosition.y) = False Then
+            If Me.Hit(Squid.GUI.MousePosition.x, Squid.GUI.MousePosition.y) = True Then
                 RaiseEvent OnClick(Me)
                 Globals.Gui.Sounds.PlayClick()
-                pressedHere = False
             End If
+            pressedHere = False
         End If
     End Sub
 
