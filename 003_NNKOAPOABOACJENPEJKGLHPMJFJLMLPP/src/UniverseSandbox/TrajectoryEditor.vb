@@ -94,7 +94,7 @@ Namespace UniverseSandbox
                     currentPosition = Core.Coords.ToScenePosition(currentState)
                     If Core.Camera.IsInView(currentPosition) Then
                         Core.TVMath.Project3DPointTo2D(currentPosition, pointX, pointY, False)
-                        If index = 1 Then
+                        If index = 0 Then
                             boxColor = Core.Colors.PathStart
                         Else
                             boxColor = Core.Colors.PathPoint
@@ -102,7 +102,7 @@ Namespace UniverseSandbox
                         ' Any positive colorMode replaces the waypoint palette with the alternate
                         ' colours.
                         If colorMode > 0 Then
-                            If index = 1 Then
+                            If index = 0 Then
                                 boxColor = Core.Colors.AltPathStart
                             Else
                                 boxColor = Core.Colors.AltPathPoint
