@@ -163,8 +163,8 @@ Partial Public Class Workspace
                 End If
             Next i
         Else
-            ' This branch reads the list from index 1 onward and does not call GetUniqueBodies.
-            For i As Int32 = 1 To _Bodies.GetUpperBound(0)
+            ' This branch reads the list from index 0 onward and does not call GetUniqueBodies.
+            For i As Int32 = 0 To _Bodies.GetUpperBound(0)
                 If Contains(_Bodies(i)) Then
                     _Count += 1
                     _Sum += Bodies(_Bodies(i)).Position
