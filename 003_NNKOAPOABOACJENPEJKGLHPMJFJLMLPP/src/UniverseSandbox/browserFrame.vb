@@ -286,6 +286,7 @@ Public Class BrowserFrame
             Globals.Errors.Log(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(205706), ex)
             ' The cache is cleared on failure so the next call rereads the file.
             XmlCache = ""
+            Exit Sub
         End Try
 
 
