@@ -43,7 +43,9 @@ Public Class FrameRateCounter
             ' After wrapping, the walk continues from the last index back toward sampleIndex,
             ' which is the oldest data.
             For i = MaxIndex To sampleIndex Step -1
-
+                If samples(i) = 0.0 Then
+                    Return
+                End If
                 recentSamples(recentCount) = samples(i)
                 t += 1.0 / samples(i)
                 recentCount += 1
@@ -69,7 +71,9 @@ Public Class FrameRateCounter
         Return meanRate
     End Function
     Public Function GetCurrent() As Double
-        Return samples(sampleIndex)
+        Dim lastIndex As Integer = sampleIndex - 1
+        If lastIndex < 0 Then lastIndex = MaxIndex
+        Return samples(lastIndex)
     End Function
     Public Sub AddFrameTime(ByVal a As Double)
         ' The value stored is a rate: a frame time of 0.02 s gives 50.
