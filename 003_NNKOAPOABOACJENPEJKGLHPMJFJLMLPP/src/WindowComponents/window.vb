@@ -109,11 +109,9 @@ Public Class FadingCaption
 
     Public Sub Animate()
         fader.Show()
-        If fader.IsFinished() Then
-            Me.Opacity = fader.GetOpacity()
-            ' A label 80 wide gives a 90 by 20 frame.
-            Me.Size = _base.GetPoint2D(TextLabel.Size.x + 10, 20)
-        End If
+        Me.Opacity = fader.GetOpacity()
+        ' A label 80 wide gives a 90 by 20 frame.
+        Me.Size = _base.GetPoint2D(TextLabel.Size.x + 10, 20)
     End Sub
 
     Property Text() As String
