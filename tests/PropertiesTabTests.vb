@@ -13,7 +13,7 @@ Public Class PropertiesTabTests
     End Sub
 
     ' The interface with a body selected and one frame stepped; the tab the root holds.
-    Private Shared Function Selected(ParamArray bodies As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM()) As ObjectPropertiesTab
+    Private Shared Function Selected(ParamArray bodies As Body()) As ObjectPropertiesTab
         G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.PCBADGKMGDMAGAIOFPBBBFDOGCGPIFLKKDBF.ALJLEJOILDNOGAKBABKPDLMKLEIDBHBDFHBP(bodies.Select(Function(b) Array.IndexOf(G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO, b)).ToArray())
         ViewJobs7Tests.Frame(900, 900)
         Return G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.UIClsInstance.PropertiesTab
@@ -127,7 +127,7 @@ Public Class PropertiesTabTests
     <Fact> Public Sub TypedStarValueReachesTheStar()
         ViewJobs7Tests.StartInterface()
         Dim star = TestWorld.AddBody(333000, 1, New V(0, 0, 0))
-        star.Type = FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM.JIHPHLFHEJHHIPBADOFJKBIJKPMOGFCCDDEK.STAR
+        star.Type = Body.JIHPHLFHEJHHIPBADOFJKBIJKPMOGFCCDDEK.STAR
         Dim box = CType(Selected(star).Section11.Mass.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM, Squid.TextBox)
         ViewJobs7Tests.Click(box)
         Typed(box, "6000")
@@ -151,7 +151,7 @@ Public Class PropertiesTabTests
     <Fact> Public Sub SelectingAnotherBodyWhileEditingAStarBoxKeepsStepping()
         ViewJobs7Tests.StartInterface()
         Dim star = TestWorld.AddBody(333000, 1, New V(0, 0, 0))
-        star.Type = FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM.JIHPHLFHEJHHIPBADOFJKBIJKPMOGFCCDDEK.STAR
+        star.Type = Body.JIHPHLFHEJHHIPBADOFJKBIJKPMOGFCCDDEK.STAR
         ViewJobs7Tests.Click(Selected(star).Section11.Mass.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM)
         Selected(TestWorld.AddBody(1, 1, New V(10, 0, 0)))
         ViewJobs7Tests.Frame(900, 900)

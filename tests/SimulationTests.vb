@@ -105,9 +105,9 @@ Public Class SimulationTests
 
     ' Bodies 1 (mass 1, at rest at the origin) and 2 (mass 1/1000 at x = 1 with the given velocity).
     Private Shared Sub Pair(moonVelocity As V)
-        Dim b(2) As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM
-        b(1) = New FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM With {.Mass = 1}
-        b(2) = New FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM With {.Mass = 0.001, .Position = New V(1, 0, 0), .Velocity = moonVelocity}
+        Dim b(2) As Body
+        b(1) = New Body With {.Mass = 1}
+        b(2) = New Body With {.Mass = 0.001, .Position = New V(1, 0, 0), .Velocity = moonVelocity}
         DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO = b
     End Sub
     ' Gravity, whole-system RK4: a massless moon on a circular orbit (G = M = r = 1) is carried
@@ -164,7 +164,7 @@ Public Class SimulationTests
     End Sub
 
     ' The start's globals and a pair of active, attracting bodies, with the clock's step set.
-    Private Shared Function World(timeStep As Double) As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM()
+    Private Shared Function World(timeStep As Double) As Body()
         DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH = New EJELFGOOGJJEOEOJJNDPNJFKNNAJHDBLANEH
         DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH = New EDJLKJAKJCPLECINMLCDMHGJFGMAIELMFOFC
         DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG.EGBMHMINDLINNJHFOLJKOCEBHNELKCGPHEMF(timeStep)

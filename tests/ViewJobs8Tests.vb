@@ -14,7 +14,7 @@ Public Class ViewJobs8Tests
         Next
     End Sub
 
-    Private Shared Function Body(index As Integer) As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM
+    Private Shared Function Body(index As Integer) As Body
         Return G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(index)
     End Function
 

@@ -42,7 +42,7 @@ Namespace DNEBNLCPILPPOBCBABDCNFCNCADKOBCCPLGC
 
         ' Impact size: kinetic energy of the satellite (mass from density in g/cm3 and radius in km)
         ' scaled by the target's surface gravity (in g; body mass in Earth masses) and density.
-        Public Shared Function JNGMCFODMMHAIDMNDELDELHDFJIOOFDAKJPJ(ByVal satellite As NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM, ByVal primary As NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM, ByVal velocity As Double) As Double
+        Public Shared Function JNGMCFODMMHAIDMNDELDELHDFJIOOFDAKJPJ(ByVal satellite As NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.Body, ByVal primary As NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.Body, ByVal velocity As Double) As Double
             Dim r As Double = satellite.JMAPJLBHMDENJDGLEPNONMEMOFMEICHLEEHK * 1000
             Dim m As Double = satellite.Density * 1000 * 4 * Math.PI * r * r * r / 3
             Dim pr As Double = primary.JMAPJLBHMDENJDGLEPNONMEMOFMEICHLEEHK * 1000

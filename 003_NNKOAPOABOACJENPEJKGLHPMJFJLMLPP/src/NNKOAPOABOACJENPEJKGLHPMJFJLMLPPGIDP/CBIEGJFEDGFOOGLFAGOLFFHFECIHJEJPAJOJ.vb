@@ -5,8 +5,8 @@ Partial Public Class CBIEGJFEDGFOOGLFAGOLFFHFECIHJEJPAJOJ
     Public InfoPanel As AMPKMLPGGAGIIPLDNCMHDBNKNGNHDNONLLPL
 
     Public WithEvents cmdAtmos As PKIPCELODLBODPGEFMEBBDCBADNJJLMOBGKM
-    Private firstBody As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM
-    Private secondBody As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM
+    Private firstBody As Body
+    Private secondBody As Body
 
     Private bodyIndex As Integer
 

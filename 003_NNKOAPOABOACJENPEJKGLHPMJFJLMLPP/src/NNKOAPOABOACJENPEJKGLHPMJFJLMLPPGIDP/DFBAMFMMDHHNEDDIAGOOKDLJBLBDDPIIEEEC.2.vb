@@ -19,7 +19,7 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
     ''' The comparison ignores case. Name must not be Nothing. Returns Nothing when no entry
     ''' matches.
     ''' </summary>
-    Public Function KDPGCCAOEMDAHFAJJNMKCOPIBLENHHGLNLJI(ByVal name As String) As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM
+    Public Function KDPGCCAOEMDAHFAJJNMKCOPIBLENHHGLNLJI(ByVal name As String) As Body
         name = name.ToLower
         For i As Integer = 1 To IKCDKINFNPIMLDPKKINICMOCIJBPDNBCKHNM()
             If HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(i).Name.ToLower = name Then

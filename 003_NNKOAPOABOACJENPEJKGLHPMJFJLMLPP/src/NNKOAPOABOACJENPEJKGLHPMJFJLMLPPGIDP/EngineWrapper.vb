@@ -9,13 +9,13 @@ Public Class KMIFKDCMNAIIMIKAKEDMHGMIDAIAGKAGDBCM
     Public Overridable Sub AKNEPOIJGFJJDFCFFMBGKNGCNDGIDBDPJADB()
 
     End Sub
-    Public Overridable Sub AJLGMPFBIOCLBCGECFGBIIGPLCAPDBPGPHLI(ByRef aBody As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM)
+    Public Overridable Sub AJLGMPFBIOCLBCGECFGBIIGPLCAPDBPGPHLI(ByRef aBody As Body)
 
     End Sub
-    Public Overridable Sub HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL(ByRef aBody As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM)
+    Public Overridable Sub HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL(ByRef aBody As Body)
 
     End Sub
-    Public Overridable Sub NNMGCJLGFCKNIAMBCGFNEBAGPENMOIHFCIMG(ByRef aBody As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM)
+    Public Overridable Sub NNMGCJLGFCKNIAMBCGFNEBAGPENMOIHFCIMG(ByRef aBody As Body)
 
     End Sub
 End Class
@@ -33,7 +33,7 @@ Partial Public Class DCEANKILNBIKHMEHFPCFCJDMNJPCNMHPOGAA
     ''' layers.
     ''' </summary>
     Private Items() As KMIFKDCMNAIIMIKAKEDMHGMIDAIAGKAGDBCM
-    Private Performance As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM
+    Private Performance As Body
     Public ReadOnly Property CCGDPGMINMBEOADCFHHDMFPIHIBFCNFPEAIF As Boolean
         Get
             ' True once any slot exists, even if every slot holds only a placeholder.
@@ -164,14 +164,14 @@ Partial Public Class DCEANKILNBIKHMEHFPCFCJDMNJPCNMHPOGAA
             Items(I).CFOBDGGIAMGNPGNDHIHMIEKNGCIOBAMALGLK = aObject
         End If
     End Sub
-    Public Sub HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL(ByRef aBody As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM)
+    Public Sub HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL(ByRef aBody As Body)
         If Items Is Nothing Then Exit Sub
         For Each item In Items
             ' Placeholders run the empty base hook, so they have no effect here.
             item.HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL(aBody)
         Next
     End Sub
-    Public Sub AJLGMPFBIOCLBCGECFGBIIGPLCAPDBPGPHLI(ByRef aBody As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM)
+    Public Sub AJLGMPFBIOCLBCGECFGBIIGPLCAPDBPGPHLI(ByRef aBody As Body)
         If Items Is Nothing Then Exit Sub
         For Each item In Items
             item.AJLGMPFBIOCLBCGECFGBIIGPLCAPDBPGPHLI(aBody)
@@ -180,7 +180,7 @@ Partial Public Class DCEANKILNBIKHMEHFPCFCJDMNJPCNMHPOGAA
     ''' <summary>
     ''' Keeps the body data given here. The add routine passes it to each new layer that needs it.
     ''' </summary>
-    Public Sub New(ByRef aPerformance As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM)
+    Public Sub New(ByRef aPerformance As Body)
         MyBase.New()
         Performance = aPerformance
     End Sub

@@ -25,8 +25,8 @@ Public MustInherit Class BodyHandle
         Return Visible AndAlso Hovered
     End Function
 
-    Protected MustOverride Function Hover(ByVal b As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM) As Boolean
-    Protected MustOverride Sub Draw(ByVal b As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM)
+    Protected MustOverride Function Hover(ByVal b As Body) As Boolean
+    Protected MustOverride Sub Draw(ByVal b As Body)
 
     ' The selected body, or -99.
     Protected Shared Function Body() As Integer
@@ -85,12 +85,12 @@ Public Class GPGOEGEDDDEHJJJCDEHPDDFHKJAHJIAOKAPH
     End Function
 
     ' Ring i (0 = X, 1 = Y, 2 = Z) lies across the body's i-th axis: its spanning vectors are the other two axes.
-    Private Shared Sub Ring(ByVal b As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM, ByVal i As Integer, ByRef u As Vec, ByRef v As Vec)
+    Private Shared Sub Ring(ByVal b As Body, ByVal i As Integer, ByRef u As Vec, ByRef v As Vec)
         Dim axes() As Vec = {b.LAPEJPIHOPMCDFDHBJFCOPHBOCIJPLDKCMFJ().HLCIALELNIOCLLBHBALBIKBNHPNJMOEGJDKN(), b.CAMJEMAIIDBGDEPINJHGAMDCCAAEBDAIGINB().HLCIALELNIOCLLBHBALBIKBNHPNJMOEGJDKN(), b.BBLNONDCNIMNAFOGGDGDJEIGNEMILJFHBEPF().HLCIALELNIOCLLBHBALBIKBNHPNJMOEGJDKN()}
         u = axes((i + 1) Mod 3) : v = axes((i + 2) Mod 3)
     End Sub
 
-    Protected Overrides Function Hover(ByVal b As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM) As Boolean
+    Protected Overrides Function Hover(ByVal b As Body) As Boolean
         Dim best As Single = HitPixels, u, v As Vec
         mAxis = NOMAJDABOHCIDKNKFMBHIPEGBAJNEGMBIAOK.MNCAGNMEIGOMJCBANJDBOJAONLAFJDCKAKIH.None
         For i As Integer = 0 To 2
@@ -103,7 +103,7 @@ Public Class GPGOEGEDDDEHJJJCDEHPDDFHKJAHJIAOKAPH
         Return mAxis <> NOMAJDABOHCIDKNKFMBHIPEGBAJNEGMBIAOK.MNCAGNMEIGOMJCBANJDBOJAONLAFJDCKAKIH.None
     End Function
 
-    Protected Overrides Sub Draw(ByVal b As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM)
+    Protected Overrides Sub Draw(ByVal b As Body)
         Dim colors() As Color = {Color.Red, Color.Lime, Color.DodgerBlue}, u, v As Vec
         For i As Integer = 0 To 2
             Ring(b, i, u, v)
@@ -119,17 +119,17 @@ Public Class PIKDECLHCCNJKOBJDLCIGDLOAMJHDGKAOOIG
     Public HBOLNFPDMPELINMABLEMMOJCPDKDMMHLNGOO As Boolean
 
     ' The arrow is three radii long beyond the surface.
-    Private Shared Function Tip(ByVal b As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM) As Vec
+    Private Shared Function Tip(ByVal b As Body) As Vec
         Dim d As Vec = b.Velocity
         If d.EDIMFAICMKDPLNAEBDMBMKIGOJHDJABOFFEI() = 0 Then d = New Vec(1, 0, 0)
         Return b.Position + d.HLCIALELNIOCLLBHBALBIKBNHPNJMOEGJDKN() * (b.JMAPJLBHMDENJDGLEPNONMEMOFMEICHLEEHK * 4)
     End Function
 
-    Protected Overrides Function Hover(ByVal b As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM) As Boolean
+    Protected Overrides Function Hover(ByVal b As Body) As Boolean
         Return MouseDistance(Tip(b)) < HitPixels * 1.5F
     End Function
 
-    Protected Overrides Sub Draw(ByVal b As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM)
+    Protected Overrides Sub Draw(ByVal b As Body)
         Dim c As Integer = If(Hovered OrElse HBOLNFPDMPELINMABLEMMOJCPDKDMMHLNGOO, Color.White, Color.Yellow).ToArgb()
         DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.CMEKIPNMAJDIABIFJMJKCFOJKBIPKEJKPGIP(b.Position, Tip(b), c)
     End Sub
@@ -151,7 +151,7 @@ Public Class EEJCHIOMIJEBDAFHNAINMBFKPNMFNICDOFPN
     End Sub
 
     ' The circle about the target through the body's position projected into the plane.
-    Public Sub NABFLMNKHPGLJLGIFPODFOFLDJCLBIEPCDGI(ByVal body As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM, ByVal center As Vec, ByVal normal As MTV3D65.TV_3DVECTOR, ByVal alpha As Single)
+    Public Sub NABFLMNKHPGLJLGIFPODFOFLDJCLBIEPCDGI(ByVal body As Body, ByVal center As Vec, ByVal normal As MTV3D65.TV_3DVECTOR, ByVal alpha As Single)
         Dim u, v As Vec, d As Vec = body.Position - center, n As Vec = CType(normal, Vec).HLCIALELNIOCLLBHBALBIKBNHPNJMOEGJDKN()
         BodyHandle.Span(n, u, v)
         BodyHandle.DrawCircle(center, u, v, (d - n * d.FPLNLGFKHGJEIIAKDNGGIEEJDAPFIGHLGIAL(n)).EDIMFAICMKDPLNAEBDMBMKIGOJHDJABOFFEI(), Shade(alpha * 0.6F))

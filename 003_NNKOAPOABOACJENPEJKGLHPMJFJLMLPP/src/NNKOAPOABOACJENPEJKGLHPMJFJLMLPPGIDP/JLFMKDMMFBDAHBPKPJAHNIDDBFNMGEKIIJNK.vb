@@ -9,7 +9,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         ''' and MHKGADLBAFMJACEHMMFIDMCDIJCLPCLLLPJG holds the segment index. In both fields, -99
         ''' means none.
         ''' </summary>
-        Private attachedObject As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM
+        Private attachedObject As Body
         Private displaySettings As GLNFNBPPMCMPCBBAPBMOPMHPALAGHAPPFKAI
         Private lastDirection As ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
         Private detached As Boolean
@@ -67,7 +67,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             Public EJFKDBEABBOHBENKKFFGHFPBFFPFMDBIGEKP As Boolean
         End Structure
 
-        Public Sub KKFMBEFOAMGLJIGMIPGKFHIFOAJGICEBAMEO(ByRef target As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM)
+        Public Sub KKFMBEFOAMGLJIGMIPGKFHIFOAJGICEBAMEO(ByRef target As Body)
             If Not target Is Nothing Then
                 attachedObject = target
                 OJOBAJBBDPHHMCOCOCFFCLEPFMKAPIKBMAKF = False
@@ -96,7 +96,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                 Return Nothing
             End Get
             Set(ByVal value As String)
-                Dim target As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM
+                Dim target As Body
                 target = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.POFEPHJDBHJBHPMKNIIIMHKHINFDAONHBEPC.DHKMIPCOAMMHMAHDCMIDFMGCJFKONELCKNCE(value)
                 If target Is Nothing Then
                     ' A name that matches no object leaves the trail detached instead of failing.

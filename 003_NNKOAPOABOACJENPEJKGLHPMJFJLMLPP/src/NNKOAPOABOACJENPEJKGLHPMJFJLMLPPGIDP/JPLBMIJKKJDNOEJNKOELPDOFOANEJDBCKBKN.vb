@@ -9,7 +9,7 @@ Public Class JPLBMIJKKJDNOEJNKOELPDOFOANEJDBCKBKN
     ''' Passes the current field value, so a change made through the setter affects only later
     ''' attach calls.
     ''' </summary>
-    Public Overrides Sub AJLGMPFBIOCLBCGECFGBIIGPLCAPDBPGPHLI(ByRef body As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM)
+    Public Overrides Sub AJLGMPFBIOCLBCGECFGBIIGPLCAPDBPGPHLI(ByRef body As Body)
         'attractors belonging to asteroids will be handled in asteroids logic.
         DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.EKEIJGEKFBANELPOCIJLFJIBJCEANBBLBBCA(body.ID, FAABHLMIDFKMOFFEJOLCDOKMNKAFLBOGMLKB)
     End Sub
@@ -20,7 +20,7 @@ Public Class JPLBMIJKKJDNOEJNKOELPDOFOANEJDBCKBKN
     ''' </summary>
     Public Const GBFIGBJIPANNNHAAPPIDBHFNKKBDKNCFCHNH As Double = 3
     Public FAABHLMIDFKMOFFEJOLCDOKMNKAFLBOGMLKB As Double = GBFIGBJIPANNNHAAPPIDBHFNKKBDKNCFCHNH
-    Public Overrides Sub NNMGCJLGFCKNIAMBCGFNEBAGPENMOIHFCIMG(ByRef body As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM)
+    Public Overrides Sub NNMGCJLGFCKNIAMBCGFNEBAGPENMOIHFCIMG(ByRef body As Body)
     End Sub
     ''' <summary>
     ''' The value is only read, never written back, despite ByRef.

@@ -198,7 +198,7 @@ Public Class KPADIEILOJBJMGCILCPINGJPELIIHLGCOAKA
         Next
     End Sub
 
-    Public Function COHHACJPFNEDENGDNMHBHFLHDAAAHCBGJMEB(Optional ByRef color As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM = Nothing) As JLFMKDMMFBDAHBPKPJAHNIDDBFNMGEKIIJNK
+    Public Function COHHACJPFNEDENGDNMHBHFLHDAAAHCBGJMEB(Optional ByRef color As Body = Nothing) As JLFMKDMMFBDAHBPKPJAHNIDDBFNMGEKIIJNK
         Dim newTrail As New JLFMKDMMFBDAHBPKPJAHNIDDBFNMGEKIIJNK
 
         ' Invalid trails are pruned before the new trail is added, so the new one is never removed

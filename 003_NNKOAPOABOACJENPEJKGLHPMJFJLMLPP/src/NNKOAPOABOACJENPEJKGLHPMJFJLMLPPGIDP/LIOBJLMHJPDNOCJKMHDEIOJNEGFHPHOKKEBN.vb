@@ -23,10 +23,10 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 #End Region
 
         <System.Xml.Serialization.XmlElement("obj")> _
-        Public Property DOAIADLMNFFOPHJGAEMPBKMANPONKAIABFMO() As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM()
+        Public Property DOAIADLMNFFOPHJGAEMPBKMANPONKAIABFMO() As Body()
             'Загрузка объектов
             Get
-                Dim enviroitems As New List(Of FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM)
+                Dim enviroitems As New List(Of Body)
                 'Заполняем настоящие обЪекты
                 For i As Integer = 1 To IKCDKINFNPIMLDPKKINICMOCIJBPDNBCKHNM()
                     ' Inactive slots are left out of the saved file.
@@ -37,11 +37,11 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                 Return enviroitems.ToArray
             End Get
             'Сохранение объектов
-            Set(ByVal value As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM())
-                Dim NewEnvironment As New List(Of FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM)
+            Set(ByVal value As Body())
+                Dim NewEnvironment As New List(Of Body)
 
                 'Заполняем настоящие обЪекты
-                NewEnvironment = New List(Of FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM)(If(value, New FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM() {}))
+                NewEnvironment = New List(Of Body)(If(value, New Body() {}))
                 'сдвигаем на единицу
                 NewEnvironment.Insert(0, Nothing)
 
@@ -59,11 +59,11 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             End Set
         End Property
 
-        Default Public Property Element(ByVal index As Integer) As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM
+        Default Public Property Element(ByVal index As Integer) As Body
             Get
                 Return HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(index)
             End Get
-            Set(ByVal value As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM)
+            Set(ByVal value As Body)
                 HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(index) = value
             End Set
         End Property
@@ -84,7 +84,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                 TargetID = HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO.GetUpperBound(0) + 1
                 ReDim Preserve HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(TargetID)
             End If
-            HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(TargetID) = New FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM
+            HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(TargetID) = New Body
             HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(TargetID).NPKCFOALHFBJCHFGCONBKFEHNMMDKHGKNGON(TargetID)
             LNNIEHEGJOIGEGNAMINDFJMPLAAAAKDIIOPC.KCBDKNDMLOHEADPMHMCJEKOBFIGEDICGDALA = Nothing
             Return TargetID
@@ -115,13 +115,13 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         End Sub
 
         Public Function GBNDACIEOOLAFLBMHNOPFEPFAFDDMHNONBNN(ByVal Name As String) As Integer
-            Dim item As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM = DHKMIPCOAMMHMAHDCMIDFMGCJFKONELCKNCE(Name)
+            Dim item As Body = DHKMIPCOAMMHMAHDCMIDFMGCJFKONELCKNCE(Name)
             ' No match gives 0, which never names a slot.
             If item IsNot Nothing Then Return item.ID
             Return 0
         End Function
 
-        Public Function DHKMIPCOAMMHMAHDCMIDFMGCJFKONELCKNCE(ByVal Name As String) As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM
+        Public Function DHKMIPCOAMMHMAHDCMIDFMGCJFKONELCKNCE(ByVal Name As String) As Body
             ' Both sides are compared lowercased. The first matching slot wins.
             Name = Name.ToLower
             For i As Integer = 1 To IKCDKINFNPIMLDPKKINICMOCIJBPDNBCKHNM()
@@ -135,7 +135,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         End Function
 
         Public Function MKGHOPEOEOKEIPGECNAJDICMKJOPCJCDIOLL(ByVal id As Integer) As String
-            Dim obj As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM = HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(id)
+            Dim obj As Body = HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(id)
             ' With VB's = operator a Nothing name also counts as empty, so an object with no name
             ' gives its slot number, e.g. "7".
             If obj.Name = "" Then Return id.ToString

@@ -19,8 +19,8 @@ Partial Class AHOGLCJCJBPPFEMBJKGINCBPBMCCPKBPGIHO
         Dim miniori As DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.CAOOAPAKELIKIIBNPFJIBKGICEGDBJBKGNMH
         Dim bUsingParent As Boolean
         Dim pr_anything_rot As MTV3D65.TV_3DMATRIX
-        Dim mo As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM
-        Dim parentPos As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM
+        Dim mo As Body
+        Dim parentPos As Body
         Dim pitchv As Double = 0
         Dim rndVal As Single
         Dim rotMat As MTV3D65.TV_3DMATRIX

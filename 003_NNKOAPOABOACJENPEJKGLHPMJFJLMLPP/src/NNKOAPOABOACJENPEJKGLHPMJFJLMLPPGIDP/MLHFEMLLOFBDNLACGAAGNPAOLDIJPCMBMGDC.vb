@@ -11,7 +11,7 @@ Partial Public Class MLHFEMLLOFBDNLACGAAGNPAOLDIJPCMBMGDC
     ''' Holds the last code assigned through TypeCode, even one that failed the check in the setter.
     ''' </summary>
     Dim _type As Integer
-    Dim CurrentType As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM
+    Dim CurrentType As Body
 
 
     ''' <summary>

@@ -10,7 +10,7 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
             If Math.Abs(Bodies()(a).Mass) < Math.Abs(Bodies()(b).Mass) Then
                 Dim t As Integer = a : a = b : b = t
             End If
-            Dim ba As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM = Bodies()(a), bb As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM = Bodies()(b)
+            Dim ba As Body = Bodies()(a), bb As Body = Bodies()(b)
             Dim between As ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = (bb.Position - ba.Position).HLCIALELNIOCLLBHBALBIKBNHPNJMOEGJDKN()
             ' Impact speed: the relative speed, counted fully head-on (0 or 180 degrees between the
             ' relative motion and the line of centres) and not at all grazing (90 degrees).

@@ -192,7 +192,7 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
     ''' to it. The center body's position and velocity are left unchanged, so it stays the fixed
     ''' point of the rotation.
     ''' </summary>
-    Public Sub JDBHICHNKALNMIKMAMKOBFJHHJDFIOKJHGNN(ByRef centerBody As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM, ByVal otherBody As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM, ByVal rotationMatrix As MTV3D65.TV_3DMATRIX)
+    Public Sub JDBHICHNKALNMIKMAMKOBFJHHJDFIOKJHGNN(ByRef centerBody As Body, ByVal otherBody As Body, ByVal rotationMatrix As MTV3D65.TV_3DMATRIX)
 
         ' The position is shifted into the center body's frame before rotating and shifted back
         ' afterwards. Rotating absolute coordinates would swing the body around the world origin.

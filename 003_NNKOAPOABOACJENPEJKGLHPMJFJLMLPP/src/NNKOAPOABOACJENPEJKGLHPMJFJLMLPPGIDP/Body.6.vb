@@ -1,7 +1,7 @@
 Imports System.Xml.Serialization
 
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
-Partial Public Class FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM
+Partial Public Class Body
 
     ''' <summary>
     ''' -99 is the unset marker for the index, the same value the fill code checks.

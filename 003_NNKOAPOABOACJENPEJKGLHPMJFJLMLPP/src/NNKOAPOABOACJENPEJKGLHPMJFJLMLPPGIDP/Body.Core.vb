@@ -4,7 +4,7 @@ Imports MTV3D65
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 ' The body's own state as the callers use it: position, velocity, mass, size, names, the
 ' integrator's scratch values, and the members only the older copy of this class (ANJNLDMO) had.
-Partial Public Class FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM
+Partial Public Class Body
     ' Runge-Kutta evaluation state and the results of the four stages.
     <XmlIgnore> Public KJKDKHLMJAMNAAJHLOBDAINFNKNFKDCIEJBD As ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
     <XmlIgnore> Public FBFFFLDNGPDOFFFPGBJCDCOHCJPGAJLNEOOF As ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
@@ -265,7 +265,7 @@ Partial Public Class FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM
     End Function
 
     ' Changes take effect in the next frame's update.
-    Public Sub NGEICOLOMAGFGECLGNFABAMJFMKMMJDAPIGA(ByVal source As FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM)
+    Public Sub NGEICOLOMAGFGECLGNFABAMJFMKMMJDAPIGA(ByVal source As Body)
         KLPBPDHGINDJDLLDDHCOBNCDIJPMNKNABDGC = True
     End Sub
 

@@ -7,7 +7,7 @@ Imports System.Xml
 
 
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
-Partial Public Class FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM
+Partial Public Class Body
 
 
 #Region "Contraint Systems"

@@ -1,5 +1,5 @@
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
-Partial Public Class FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM
+Partial Public Class Body
 #Region "class"
 
     ''' <summary>

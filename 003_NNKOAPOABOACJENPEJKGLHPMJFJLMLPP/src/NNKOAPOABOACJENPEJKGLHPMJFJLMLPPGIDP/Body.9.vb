@@ -1,5 +1,5 @@
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
-Partial Public Class FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM
+Partial Public Class Body
     Dim BFPBPOMECPMKMJHIPBMDDBNGPOAIJGFHHFFF As Single
     ''' <summary>
     ''' Excluded from XmlSerializer output, so the override colour is never written to XML or read

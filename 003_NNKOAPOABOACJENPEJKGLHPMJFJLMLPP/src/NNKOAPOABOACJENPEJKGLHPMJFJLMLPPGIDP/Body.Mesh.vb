@@ -1,5 +1,5 @@
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
-Partial Public Class FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM
+Partial Public Class Body
     ' A mesh slot of the body's own in the scene's body meshes, which the drawing and the step
     ' address by FDNOKF…; -99 (none) while there is no scene yet.
     Private Shared Function NewMeshSlot() As Integer

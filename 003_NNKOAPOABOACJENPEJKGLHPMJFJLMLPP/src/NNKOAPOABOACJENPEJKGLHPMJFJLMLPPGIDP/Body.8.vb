@@ -1,5 +1,5 @@
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
-Public Partial Class FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM
+Public Partial Class Body
 
 #Region "Declarations"
 

@@ -1,7 +1,7 @@
 Imports MTV3D65
 
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
-Partial Public Class FKBMGKHIPAELKKKOJEKJHHJJMGCMICOPFIEM
+Partial Public Class Body
     Public Function GKICFGLLPPOBNCPBOGMKEIEPKAOBCKOFKPMG() As TV_4DVECTOR
         ' When the flag is not set, all four components are 1.
         If AALKBNPHMLEBGCHLGLCLFOJIPHGABMDBCMDD Then
