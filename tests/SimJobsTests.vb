@@ -137,7 +137,7 @@ Public Class SimJobsTests
     ' 1000 x the dust setting particles, and the body leaves the simulation.
     <Fact> Public Sub BodyTurnsIntoDust()
         Dim s = Sim(0.001)
-        G.PFBCOFHJPJDBLMDMMAAOLAIAPKKDPEHGCKND = New NDDFPMIOPKNEPMHENJIKJEKMECJBBPDGJBIC(0) {}
+        G.PFBCOFHJPJDBLMDMMAAOLAIAPKKDPEHGCKND = New DustGroup(0) {}
         G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.OEJJJHEBGCFGDBEDNHLPKCAGJDMJLKDNNMHC = 0.25F
         AddBody(1, 0.1, New V(5, 0, 0), New V(0, 1, 0))
         s.MFMCCOPFIEPAEOHLLMBMKBJNJAEDIDBNIPJM(1)

@@ -1,5 +1,5 @@
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
-Partial Public Class NDDFPMIOPKNEPMHENJIKJEKMECJBBPDGJBIC
+Partial Public Class DustGroup
     Inherits Object
 
     ''' <summary>

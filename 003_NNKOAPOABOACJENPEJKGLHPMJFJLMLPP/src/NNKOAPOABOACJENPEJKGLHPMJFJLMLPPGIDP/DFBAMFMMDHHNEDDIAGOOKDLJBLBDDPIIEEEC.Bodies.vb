@@ -173,41 +173,41 @@ End Class
 ' The dust groups of the world: each group belongs to a body (its owner id) and the calls made
 ' for a body reach every group it owns. The groups live in the module array PFBCOF, 1-based.
 Public Class DustGroups
-    Private Shared Function Groups() As NDDFPMIOPKNEPMHENJIKJEKMECJBBPDGJBIC()
+    Private Shared Function Groups() As DustGroup()
         Return DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.PFBCOFHJPJDBLMDMMAAOLAIAPKKDPEHGCKND
     End Function
 
-    Private Shared Function Owned(ByVal id As Integer) As List(Of NDDFPMIOPKNEPMHENJIKJEKMECJBBPDGJBIC)
-        Dim r As New List(Of NDDFPMIOPKNEPMHENJIKJEKMECJBBPDGJBIC)
+    Private Shared Function Owned(ByVal id As Integer) As List(Of DustGroup)
+        Dim r As New List(Of DustGroup)
         For i As Integer = 1 To DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.BHLJIALPPKNKPOEBMIFLAPFMPKKFFCHGDEFF()
-            Dim g As NDDFPMIOPKNEPMHENJIKJEKMECJBBPDGJBIC = Groups()(i)
+            Dim g As DustGroup = Groups()(i)
             If g IsNot Nothing AndAlso g.PEEBBIINFPJGJLPDNDIEELEONKAPJNKMLMJJ AndAlso (id < 0 OrElse g.KKOIKFGJPFHINEMOFJEGIALACDPDPGPLBKIN = id) Then r.Add(g)
         Next
         Return r
     End Function
 
     ' A new group in the first free slot, or at the end.
-    Public Function ANOKOBEFFPGFAMEIODMNPILDMPNOCFEOLHGG() As NDDFPMIOPKNEPMHENJIKJEKMECJBBPDGJBIC
+    Public Function ANOKOBEFFPGFAMEIODMNPILDMPNOCFEOLHGG() As DustGroup
         Dim n As Integer = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.BHLJIALPPKNKPOEBMIFLAPFMPKKFFCHGDEFF()
         Dim slot As Integer = n + 1
         For i As Integer = 1 To n
             If Groups()(i) Is Nothing OrElse Not Groups()(i).PEEBBIINFPJGJLPDNDIEELEONKAPJNKMLMJJ Then slot = i : Exit For
         Next
         If slot > n Then ReDim Preserve DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.PFBCOFHJPJDBLMDMMAAOLAIAPKKDPEHGCKND(slot)
-        Dim g As New NDDFPMIOPKNEPMHENJIKJEKMECJBBPDGJBIC
+        Dim g As New DustGroup
         Groups()(slot) = g
         g.PEEBBIINFPJGJLPDNDIEELEONKAPJNKMLMJJ = True
         Return g
     End Function
 
-    Public Function LGILDNJGMNIMDOGBPBHIOAAGFGDDDLLFKOBK(ByVal index As Integer) As NDDFPMIOPKNEPMHENJIKJEKMECJBBPDGJBIC
+    Public Function LGILDNJGMNIMDOGBPBHIOAAGFGDDDLLFKOBK(ByVal index As Integer) As DustGroup
         Return Groups()(index)
     End Function
 
     ' Slot of the group owned by the body; -99 when it owns none.
     Public Function GPFJFJDBICMPAFPMKBFKHDJNKONNPJPLALCB(ByVal id As Integer) As Integer
         For i As Integer = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.BHLJIALPPKNKPOEBMIFLAPFMPKKFFCHGDEFF() To 1 Step -1
-            Dim g As NDDFPMIOPKNEPMHENJIKJEKMECJBBPDGJBIC = Groups()(i)
+            Dim g As DustGroup = Groups()(i)
             If g IsNot Nothing AndAlso g.PEEBBIINFPJGJLPDNDIEELEONKAPJNKMLMJJ AndAlso g.KKOIKFGJPFHINEMOFJEGIALACDPDPGPLBKIN = id Then Return i
         Next
         Return -99
@@ -226,51 +226,51 @@ Public Class DustGroups
 
     ' Frees the slots of the groups of one body.
     Public Sub CNKLMAMBFLHJDJOGAIBMMBHMNINNPCKNNCOH(ByVal id As Integer)
-        For Each g As NDDFPMIOPKNEPMHENJIKJEKMECJBBPDGJBIC In Owned(id)
+        For Each g As DustGroup In Owned(id)
             g.PEEBBIINFPJGJLPDNDIEELEONKAPJNKMLMJJ = False
         Next
     End Sub
 
     ' Puts the particles of the body's groups on orbits around the bodies that hold them.
     Public Sub GLENLNKEPNHEFICECIBHIBDDOMBECJEFENOB(ByVal id As Integer)
-        For Each g As NDDFPMIOPKNEPMHENJIKJEKMECJBBPDGJBIC In Owned(id)
+        For Each g As DustGroup In Owned(id)
             g.GLENLNKEPNHEFICECIBHIBDDOMBECJEFENOB()
         Next
     End Sub
 
     ' Removes every group.
     Public Sub EHDPOKOBKDOMPEPDLCHKBJFFNJFLJNEPEJMN()
-        DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.PFBCOFHJPJDBLMDMMAAOLAIAPKKDPEHGCKND = New NDDFPMIOPKNEPMHENJIKJEKMECJBBPDGJBIC(0) {}
+        DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.PFBCOFHJPJDBLMDMMAAOLAIAPKKDPEHGCKND = New DustGroup(0) {}
     End Sub
 
     ' Removes the groups whose owner body is gone.
     Public Sub MPDBLHLJNFKGNCKPDGONECCGDFFBBAMDJNIJ()
-        For Each g As NDDFPMIOPKNEPMHENJIKJEKMECJBBPDGJBIC In Owned(-1)
+        For Each g As DustGroup In Owned(-1)
             Dim o As Integer = g.KKOIKFGJPFHINEMOFJEGIALACDPDPGPLBKIN
             If o < 1 OrElse o > DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.IKCDKINFNPIMLDPKKINICMOCIJBPDNBCKHNM() OrElse Not DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(o).PEEBBIINFPJGJLPDNDIEELEONKAPJNKMLMJJ Then g.PEEBBIINFPJGJLPDNDIEELEONKAPJNKMLMJJ = False
         Next
     End Sub
 
     Public Sub HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL()
-        For Each g As NDDFPMIOPKNEPMHENJIKJEKMECJBBPDGJBIC In Owned(-1)
+        For Each g As DustGroup In Owned(-1)
             g.UpdateEmitters() : g.UpdateMiniMeshes()
         Next
     End Sub
 
     Public Sub EDDKBOHMFBFPAFEHHCEMEJECPICCFIEGLLHF()
-        For Each g As NDDFPMIOPKNEPMHENJIKJEKMECJBBPDGJBIC In Owned(-1)
+        For Each g As DustGroup In Owned(-1)
             g.EDDKBOHMFBFPAFEHHCEMEJECPICCFIEGLLHF()
         Next
     End Sub
 
     Public Sub PJPCOIBDFNIMEKBCMEGNEHNPFLJDBLADMKOI()
-        For Each g As NDDFPMIOPKNEPMHENJIKJEKMECJBBPDGJBIC In Owned(-1)
+        For Each g As DustGroup In Owned(-1)
             g.PJPCOIBDFNIMEKBCMEGNEHNPFLJDBLADMKOI()
         Next
     End Sub
 
     Public Sub AEBHANCCCDJJFHDECEENOPILLMENKBGFIFJA(ByVal value As Single)
-        For Each g As NDDFPMIOPKNEPMHENJIKJEKMECJBBPDGJBIC In Owned(-1)
+        For Each g As DustGroup In Owned(-1)
             g.AEBHANCCCDJJFHDECEENOPILLMENKBGFIFJA(value)
         Next
     End Sub
@@ -280,31 +280,31 @@ Public Class DustGroups
     End Sub
 
     Public Sub BBKBHGDLKEMBCFPLEPLLONPKFLKGDLAADDKF(ByVal id As Integer, ByVal value As Double)
-        For Each g As NDDFPMIOPKNEPMHENJIKJEKMECJBBPDGJBIC In Owned(id)
+        For Each g As DustGroup In Owned(id)
             g.BBKBHGDLKEMBCFPLEPLLONPKFLKGDLAADDKF(value)
         Next
     End Sub
 
     Public Sub GMINKEJPAHAMGGCFHJHDEEFODFILIJDJEPPO(ByVal id As Integer, ByVal p As ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal v As ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal m As MTV3D65.TV_3DMATRIX)
-        For Each g As NDDFPMIOPKNEPMHENJIKJEKMECJBBPDGJBIC In Owned(id)
+        For Each g As DustGroup In Owned(id)
             g.GMINKEJPAHAMGGCFHJHDEEFODFILIJDJEPPO(p, v, m)
         Next
     End Sub
 
     Public Sub LJIAGHOLNNPNILJKAOBKIJJDFOPIOHDLKDJF(ByVal id As Integer, ByVal offset As ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN)
-        For Each g As NDDFPMIOPKNEPMHENJIKJEKMECJBBPDGJBIC In Owned(id)
+        For Each g As DustGroup In Owned(id)
             g.LJIAGHOLNNPNILJKAOBKIJJDFOPIOHDLKDJF(offset)
         Next
     End Sub
 
     Public Sub KPLNABKMDDICDLOJOHHGFNFIIDKHINADLDOL(ByVal id As Integer, ByVal offset As ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN)
-        For Each g As NDDFPMIOPKNEPMHENJIKJEKMECJBBPDGJBIC In Owned(id)
+        For Each g As DustGroup In Owned(id)
             g.KPLNABKMDDICDLOJOHHGFNFIIDKHINADLDOL(offset)
         Next
     End Sub
 
     Public Sub GJBNLBIKMJJMOOFLOIELECBNEPLOKDEJPHNJ(ByVal id As Integer, ByVal value As Boolean)
-        For Each g As NDDFPMIOPKNEPMHENJIKJEKMECJBBPDGJBIC In Owned(id)
+        For Each g As DustGroup In Owned(id)
             g.GJBNLBIKMJJMOOFLOIELECBNEPLOKDEJPHNJ(value)
         Next
     End Sub

@@ -3,7 +3,7 @@
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     Partial Public Class DustGroups
         Public Sub OIHJFEIKCKILCHMONHBLGLHFNGMAPPCFNJNC()
-            For Each g As NDDFPMIOPKNEPMHENJIKJEKMECJBBPDGJBIC In Owned(-1)
+            For Each g As DustGroup In Owned(-1)
                 g.OIHJFEIKCKILCHMONHBLGLHFNGMAPPCFNJNC()
             Next
         End Sub

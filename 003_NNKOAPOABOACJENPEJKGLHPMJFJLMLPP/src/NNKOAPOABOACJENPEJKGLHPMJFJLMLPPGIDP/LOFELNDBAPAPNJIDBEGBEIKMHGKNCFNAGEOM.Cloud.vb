@@ -1,4 +1,4 @@
-' The free particle cloud's source (NDDFPMIO….BOMPMAJB… in Awesomium.xs.vb): how many particles (1000 times
+' The free particle cloud's source (DustGroup.BOMPMAJB… in Awesomium.xs.vb): how many particles (1000 times
 ' the particle factor, as the sphere cloud counts them), and a sampler the builder calls until it accepts a
 ' point: a random point of the cube around the origin, accepted when it lies in the ball whose radius is the
 ' camera's distance from the origin (so the cloud fills the view); accepted particles start at rest.

@@ -2,10 +2,10 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 <Xml.Serialization.XmlRoot("dust")> _
 Public Class OMNAGPCINDKEKNHBLHFMHACAHBNLMIMOBLNO
     <Xml.Serialization.XmlElement("group")> _
-    Public Property BCAMLJFCLMHHLNGLJEFLCJHPOANCCLMLPJAK() As NDDFPMIOPKNEPMHENJIKJEKMECJBBPDGJBIC()
+    Public Property BCAMLJFCLMHHLNGLJEFLCJHPOANCCLMLPJAK() As DustGroup()
         Get
             ' Starts empty with upper bound -1, so each match grows the array by exactly one slot.
-            Dim a() As NDDFPMIOPKNEPMHENJIKJEKMECJBBPDGJBIC = {}
+            Dim a() As DustGroup = {}
             Try
                 For i As Integer = 1 To DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.BHLJIALPPKNKPOEBMIFLAPFMPKKFFCHGDEFF()
                     If DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.PFBCOFHJPJDBLMDMMAAOLAIAPKKDPEHGCKND(i).PEEBBIINFPJGJLPDNDIEELEONKAPJNKMLMJJ = True And DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.PFBCOFHJPJDBLMDMMAAOLAIAPKKDPEHGCKND(i).ADIFBCMCAHFDHPLMPPPOAOPGDPKJGCHHJJOC() = True Then
@@ -19,7 +19,7 @@ Public Class OMNAGPCINDKEKNHBLHFMHACAHBNLMIMOBLNO
             ' Returns Nothing rather than an empty array, so no group elements are written.
             If a.Length > 0 Then Return a Else Return Nothing
         End Get
-        Set(ByVal value() As NDDFPMIOPKNEPMHENJIKJEKMECJBBPDGJBIC)
+        Set(ByVal value() As DustGroup)
             ' Replaces the whole collection and leaves slot 0 empty to keep it 1-based. For
             ' example, three groups give upper bound 3, with the items in slots 1 to 3.
             ReDim DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.PFBCOFHJPJDBLMDMMAAOLAIAPKKDPEHGCKND(value.GetUpperBound(0) + 1)

@@ -2,7 +2,7 @@ Imports ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 
 
-    Partial Public Class NDDFPMIOPKNEPMHENJIKJEKMECJBBPDGJBIC
+    Partial Public Class DustGroup
 
         ''' <summary>
         ''' The mesh is skipped during serialization, so after deserialization it is Nothing until

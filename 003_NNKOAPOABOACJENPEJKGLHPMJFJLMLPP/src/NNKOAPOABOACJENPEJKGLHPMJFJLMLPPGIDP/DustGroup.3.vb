@@ -1,5 +1,5 @@
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
-Partial Public Class NDDFPMIOPKNEPMHENJIKJEKMECJBBPDGJBIC
+Partial Public Class DustGroup
 
     ''' <summary>
     ''' Advances particle velocities by one step of length OJCGMKCHBKEDDMGPAOOGNCEGKBIMNPIACMMH().

@@ -1,7 +1,7 @@
 Option Strict Off
 
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
-Partial Public Class NDDFPMIOPKNEPMHENJIKJEKMECJBBPDGJBIC
+Partial Public Class DustGroup
 
     ''' <summary>
     ''' Returns a value for the named preset and, for most presets, also writes the colour of the

@@ -1,7 +1,7 @@
 Imports System.Runtime.CompilerServices
 Imports MTV3D65
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
-Partial Public Class NDDFPMIOPKNEPMHENJIKJEKMECJBBPDGJBIC
+Partial Public Class DustGroup
 
     <MethodImpl(MethodImplOptions.NoInlining)> _
 Public Sub MCAFAAPFNHNOAIJHANOGBLHEJBOPPJKICJEC(ByVal bodyIndex As Integer, ByVal radius As Integer, ByVal geoLevel As Integer)

@@ -1,6 +1,6 @@
 ' The particle/dust group's own slot in the world's group array (DFBAMF….PFBCOFHJ…), which the other group calls take.
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
-Partial Public Class NDDFPMIOPKNEPMHENJIKJEKMECJBBPDGJBIC
+Partial Public Class DustGroup
     ' -99 when the group is in no slot, as the group lookups answer for a body without one.
     Public Function INHNAONBMGCFAJCBHGADCCGEDLJHDOIEEGFE() As Integer
         Dim i As Integer = Array.IndexOf(DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.PFBCOFHJPJDBLMDMMAAOLAIAPKKDPEHGCKND, Me)

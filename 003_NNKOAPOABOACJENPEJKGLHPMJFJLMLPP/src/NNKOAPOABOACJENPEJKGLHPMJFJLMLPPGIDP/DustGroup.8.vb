@@ -1,6 +1,6 @@
 Imports System.Math
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
-Partial Class NDDFPMIOPKNEPMHENJIKJEKMECJBBPDGJBIC
+Partial Class DustGroup
     ''' <summary>
     ''' Charges the cost for the given kind, then places every debris particle on a random orbit
     ''' around the body at bodyIndex.
