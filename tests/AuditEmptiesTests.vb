@@ -7,14 +7,14 @@ Imports T = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKL
 <Collection("Program globals")>
 Public Class AuditEmptiesTests
     ' A world with one body and the scene's lights, and a command handler.
-    Private Shared Function FocusWorld() As DHNHNOCLHMMDNDHAGFPFBHMEBMGCENEIHPFI
+    Private Shared Function FocusWorld() As CameraScript
         G.KNLJEGMFNJPGDMMOGLECIABCKFGOOFCLOLNN = New SceneLights
         AddBody(1, 1, New ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(0, 0, 0))
-        Return New DHNHNOCLHMMDNDHAGFPFBHMEBMGCENEIHPFI
+        Return New CameraScript
     End Function
 
     ' The focus command (key of its text) with the value given; the camera it acts on.
-    Private Shared Function Send(commands As DHNHNOCLHMMDNDHAGFPFBHMEBMGCENEIHPFI, key As Integer, value As Integer) As PNBNJKEJCEOJDFFDIMEAPCGHIPFNBJJBBGNB
+    Private Shared Function Send(commands As CameraScript, key As Integer, value As Integer) As PNBNJKEJCEOJDFFDIMEAPCGHIPFNBJJBBGNB
         commands.INDGFBHCLLGOMKALPMBOLKJIPPKLHKPHIMLN(T.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(key) & "=" & value)
         Return G.LFIMOIPHPNIPKEJCDPLJLPJHJNOFMEIDFDAF
     End Function

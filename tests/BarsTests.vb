@@ -175,7 +175,7 @@ Public Class BarsTests
     <Fact> Public Sub QuickBarSunAfterEditGivesTheSunViewBack()
         Dim quick = Bar(Of AHANGJAKKCKOFLOIOPLGEIEGAGBMDPNPPDFC)()
         G.KKADOLAACAHBKEHDPICHCFDDAPKGBEIIPFPF = New OMOJKODOEHLHKOPGIABGPEJDEEIKMEOEKBFL ' the main window, as the start makes it
-        G.NLOOEDJCFAPOECCJGJFOOCLKFIOLAFLHBGDP = New DHNHNOCLHMMDNDHAGFPFBHMEBMGCENEIHPFI ' the video capture, as CreateFrameObjects
+        G.NLOOEDJCFAPOECCJGJFOOCLKFIOLAFLHBGDP = New CameraScript ' the video capture, as CreateFrameObjects
         TestWorld.AddBody(1, 1, New ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(0, 0, 0))
         ViewJobs7Tests.Click(quick.cmdEdit)
         ViewJobs7Tests.Click(quick.cmdSun)

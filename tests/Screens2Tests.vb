@@ -8,7 +8,7 @@ Imports Body = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.Body
 ' interface manager, the settings, the world, the simulation, the camera controller and the path manager).
 <Collection("Program globals")>
 Public Class Screens2Tests
-    Private ReadOnly paths As New DHNHNOCLHMMDNDHAGFPFBHMEBMGCENEIHPFI
+    Private ReadOnly paths As New CameraScript
 
     Public Sub New()
         NewWorld(0.001)

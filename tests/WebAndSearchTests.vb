@@ -23,7 +23,7 @@ Public Class WebAndSearchTests
         ViewJobs7Tests.StartInterface()
         ' The render pipeline and the camera-path manager, as the start makes and sets them up.
         G.GHBFMIIMPKECLMBGEPEPJHDJGHGELACOHDAA = New GBPKNDNGNADFBNACECFMFKODGKEJJMMHFOEH
-        G.NLOOEDJCFAPOECCJGJFOOCLKFIOLAFLHBGDP = New DHNHNOCLHMMDNDHAGFPFBHMEBMGCENEIHPFI
+        G.NLOOEDJCFAPOECCJGJFOOCLKFIOLAFLHBGDP = New CameraScript
         G.NLOOEDJCFAPOECCJGJFOOCLKFIOLAFLHBGDP.NNMGCJLGFCKNIAMBCGFNEBAGPENMOIHFCIMG()
         Dim file = UniverseSandbox.AppPaths.DataFolder() & "tour-test.xml"
         IO.Directory.CreateDirectory(UniverseSandbox.AppPaths.DataFolder())

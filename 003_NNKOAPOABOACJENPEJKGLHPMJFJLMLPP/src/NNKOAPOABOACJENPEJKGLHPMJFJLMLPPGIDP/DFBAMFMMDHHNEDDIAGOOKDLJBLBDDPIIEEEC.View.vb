@@ -4,7 +4,7 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
     ' Main camera controller ("focus mode"; the unused convert_object has the same type).
     Public LFIMOIPHPNIPKEJCDPLJLPJHJNOFMEIDFDAF As PNBNJKEJCEOJDFFDIMEAPCGHIPFNBJJBBGNB
     ' Camera paths and their playback (the unused Eng3pht_object has the same type).
-    Public NLOOEDJCFAPOECCJGJFOOCLKFIOLAFLHBGDP As DHNHNOCLHMMDNDHAGFPFBHMEBMGCENEIHPFI
+    Public NLOOEDJCFAPOECCJGJFOOCLKFIOLAFLHBGDP As CameraScript
     ' Per-frame renderer (the unused PS_object has the same type).
     Public GHBFMIIMPKECLMBGEPEPJHDJGHGELACOHDAA As GBPKNDNGNADFBNACECFMFKODGKEJJMMHFOEH
     ' Movie recorder: frame divisor, frame count, start time, disk space.

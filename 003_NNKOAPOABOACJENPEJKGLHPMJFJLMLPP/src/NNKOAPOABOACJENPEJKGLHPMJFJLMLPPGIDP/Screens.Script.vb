@@ -1,6 +1,6 @@
 ' The camera-path script dialog's readable names (ScriptDialog), written from its calls: its widgets are the
 ' program's check box, skin button, caption, slider and number box; Core.Script is the camera-path manager
-' DHNHNO… (DFBAMF….NLOOED…) with its position and target curves CLGCAA…/EHIALE… (PILCJL…).
+' CameraScript (DFBAMF….NLOOED…) with its position and target curves CLGCAA…/EHIALE… (PILCJL…).
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     Public Class UCheckBox
         Inherits OptionCheckBox
@@ -56,7 +56,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     End Class
 
     ' The dialog's names on the camera-path manager.
-    Partial Public Class DHNHNOCLHMMDNDHAGFPFBHMEBMGCENEIHPFI
+    Partial Public Class CameraScript
         ' No path method reads these two; the dialog keeps them.
         Public SlowDistance, DrawUsingPosCurve As Boolean
 
@@ -208,7 +208,7 @@ Namespace Core
     Public Module ScriptDialogParts
         Public ReadOnly Gui As New GuiParts, Camera As New CameraParts
 
-        Public ReadOnly Property Script As NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DHNHNOCLHMMDNDHAGFPFBHMEBMGCENEIHPFI
+        Public ReadOnly Property Script As NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.CameraScript
             Get
                 Return NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.NLOOEDJCFAPOECCJGJFOOCLKFIOLAFLHBGDP
             End Get

@@ -1,5 +1,5 @@
 ' The camera keyframe editor's readable names (CameraAngleFrame), written from its calls. A keyframe is a
-' point of the program's camera path (DHNHNO…, DFBAMF….NLOOED…); its Rotation is where the camera looks
+' point of the program's camera path (CameraScript, DFBAMF….NLOOED…); its Rotation is where the camera looks
 ' there: the point of the target path (EHIALE…) at the same rank. The fields are the program's number box.
 Imports V = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
 
@@ -61,7 +61,7 @@ Namespace TriggerComponents
     End Class
 
     Public NotInheritable Class TimeTrack
-        Friend Shared ReadOnly Property Paths As NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DHNHNOCLHMMDNDHAGFPFBHMEBMGCENEIHPFI
+        Friend Shared ReadOnly Property Paths As NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.CameraScript
             Get
                 Return NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.NLOOEDJCFAPOECCJGJFOOCLKFIOLAFLHBGDP
             End Get

@@ -1,5 +1,5 @@
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
-    Partial Public Class DHNHNOCLHMMDNDHAGFPFBHMEBMGCENEIHPFI
+    Partial Public Class CameraScript
 
         Public Sub INDGFBHCLLGOMKALPMBOLKJIPPKLHKPHIMLN(ByVal commandText As String)
             ' When this check is true, the whole command is ignored, so none of the cases below

@@ -3,7 +3,7 @@ Imports MTV3D65
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     ' Path editor parts the callers need: waypoint markers, point state, drawing a path and the
     ' timed guide (written from the callers and the editor's readable copy).
-    Partial Public Class DHNHNOCLHMMDNDHAGFPFBHMEBMGCENEIHPFI
+    Partial Public Class CameraScript
 
         ' The per-frame call of the frame loop: playback of the camera path.
         Public Sub HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL()

@@ -1,7 +1,7 @@
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     ' Point forwarders of the path editor: like the ones in .3, each looks the panel up by index
     ' (already reported when it does not resolve) and passes the call on to that curve.
-    Partial Public Class DHNHNOCLHMMDNDHAGFPFBHMEBMGCENEIHPFI
+    Partial Public Class CameraScript
         Public Function GDHDEHGJJKGAPELFFIGJNFCGJHDEMBOCLAMG(ByVal panelIndex As Integer, ByVal itemIndex As Integer) As IICNGMMOGEPMCEDEHFNLCPIBNCFOJANEMOBM
             Dim panel = JNEGPEKPBDLEEOMCEJOOCJNIDGKLEOOFHAMF(panelIndex)
             If panel Is Nothing Then Return Nothing

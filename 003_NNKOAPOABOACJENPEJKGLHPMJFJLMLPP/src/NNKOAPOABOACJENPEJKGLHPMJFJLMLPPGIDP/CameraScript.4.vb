@@ -1,5 +1,5 @@
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
-Partial Public Class DHNHNOCLHMMDNDHAGFPFBHMEBMGCENEIHPFI
+Partial Public Class CameraScript
 
 	''' <summary>
 	''' Starts a full-HD render of the playback from time zero. A quality value outside 1 to 4
