@@ -54,7 +54,7 @@ Public Class ViewJobsTests
 
     ' A camera bookmark keeps the view angles and distance; a slot never saved (no distance) changes nothing.
     <Fact> Public Sub CameraBookmarkRestoresTheView()
-        Dim cam As New OMCONGOHIPIOMMJMMAKGLBKOMENHMOIBPNJM
+        Dim cam As New ViewCamera
         cam.LBCJPEOPBCMPMLABBHPMMAGHCOCNICNJKIHA(500.0)
         cam.CDBAJFOABHICJABFEFMANDIGDNMMDPMFKLED(30, 10)
         cam.DEDKGHLNKMOMOHALADAGCLMKNJFFOLLJFFDF(3)
@@ -68,7 +68,7 @@ Public Class ViewJobsTests
     ' Orbit camera control: a drag turns the view by its amount from where it is, the wheel zooms in by a quarter
     ' of the distance (a tenth when fine) and out by a half.
     <Fact> Public Sub DragTurnsAndWheelZoomsFromTheCurrentView()
-        Dim cam As New OMCONGOHIPIOMMJMMAKGLBKOMENHMOIBPNJM
+        Dim cam As New ViewCamera
         cam.LBCJPEOPBCMPMLABBHPMMAGHCOCNICNJKIHA(100.0)
         cam.CDBAJFOABHICJABFEFMANDIGDNMMDPMFKLED(30, 10)
         cam.OAAGLFFFHKPHJMEHLHLPJPGLJFAJLKGNCIFN(6, 3)

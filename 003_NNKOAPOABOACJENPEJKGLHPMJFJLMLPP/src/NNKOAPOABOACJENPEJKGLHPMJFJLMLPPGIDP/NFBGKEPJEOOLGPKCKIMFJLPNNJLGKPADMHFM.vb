@@ -262,7 +262,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             OIDFMANNKINLGHBEDMLNOJAICNIGCMMNIGMM(v)
         End Sub
 
-        ' The point a move from the previously followed body starts at (OMCONG….BANFPD…): the value eases on from
+        ' The point a move from the previously followed body starts at (ViewCamera.BANFPD…): the value eases on from
         ' where the view is toward the new target, so the point is taken only while there is no value yet.
         Public Sub NNFMLGPDFKFPMDNINPIIPPKKGHLMCEOICPAI(ByVal v As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN)
             If Not DKCLAFKAJDPHFHIKAEEAEMINHBDPLMEJDIBJ() Then OIDFMANNKINLGHBEDMLNOJAICNIGCMMNIGMM(v)
@@ -292,7 +292,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         End Sub
     End Class
 
-    ' The camera's per-frame step (OMCONG….5) takes 1 = the saved free point, 2 = the followed body, 3 = the pair view
+    ' The camera's per-frame step (ViewCamera.5) takes 1 = the saved free point, 2 = the followed body, 3 = the pair view
     ' (the two-body framing sets DepthRender).
     Public Enum GEHIBJNHFHNMMDHKEHOJGIIFNGIJHHFONBND
         Free = 1

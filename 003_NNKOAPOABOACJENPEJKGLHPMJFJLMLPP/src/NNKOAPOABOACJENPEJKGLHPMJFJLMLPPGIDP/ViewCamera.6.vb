@@ -1,5 +1,5 @@
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
-    Partial Public Class OMCONGOHIPIOMMJMMAKGLBKOMENHMOIBPNJM
+    Partial Public Class ViewCamera
 
         ''' <summary>
         ''' Builds the status line as four label and value pairs, joined in array order. The labels

@@ -1,7 +1,7 @@
 Imports MTV3D65
 
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
-Partial Public Class OMCONGOHIPIOMMJMMAKGLBKOMENHMOIBPNJM
+Partial Public Class ViewCamera
 
 #Region "Fields"
 #End Region

@@ -1,7 +1,7 @@
-' The camera's saved focus (the "focus" element of OMCONGOH….6): the name of the body it follows, in the form the
+' The camera's saved focus (the "focus" element of ViewCamera.6): the name of the body it follows, in the form the
 ' loader looks it up by (LIOBJLMH….DHKMIPCO…), or empty when it follows none.
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
-    Partial Public Class OMCONGOHIPIOMMJMMAKGLBKOMENHMOIBPNJM
+    Partial Public Class ViewCamera
         Public Function KBMFAEOBCNMLBKJABFOGNGNCDAONHHILFGGA() As String
             If Not DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.HBOODJEEFLMCJLCNPDFDJGDFANOOBCMCABEM(PKNJHFGMEFJMNDIAEFFABMBPJEHHNCDFICNN) Then Return ""
             Return DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(PKNJHFGMEFJMNDIAEFFABMBPJEHHNCDFICNN).LHNAAKABJCFPOLLFELEOIPAHDEPIBHCLCOPA

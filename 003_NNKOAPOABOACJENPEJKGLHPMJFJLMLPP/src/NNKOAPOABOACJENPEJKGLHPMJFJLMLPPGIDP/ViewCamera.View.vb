@@ -2,7 +2,7 @@
 ' optionally turned toward the target, with the stereo eye shift of the next placement.
 Imports MTV3D65
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
-Partial Public Class OMCONGOHIPIOMMJMMAKGLBKOMENHMOIBPNJM
+Partial Public Class ViewCamera
     Private mEyeShift, mConvergence As Single
 
     ' Sideways eye shift and the distance at which both eyes' lines of sight meet (0: parallel); used by the next placement.

@@ -2,7 +2,7 @@ Imports System.Xml.Serialization
 Imports MTV3D65
 
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
-Partial Public Class OMCONGOHIPIOMMJMMAKGLBKOMENHMOIBPNJM
+Partial Public Class ViewCamera
 
     '<XmlIgnore>
     'Public LPDLMBMPMKJIIBDDBHDLDCCCFECFNFGEJLAP As MTV3D65.TVCamera

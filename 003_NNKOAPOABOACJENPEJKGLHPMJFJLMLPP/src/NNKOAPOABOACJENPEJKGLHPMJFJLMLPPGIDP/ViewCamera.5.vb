@@ -3,7 +3,7 @@ Imports System.Runtime.CompilerServices
 Imports System.Xml.Serialization
 
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
-    Partial Public Class OMCONGOHIPIOMMJMMAKGLBKOMENHMOIBPNJM
+    Partial Public Class ViewCamera
         '<XmlIgnore()> Public LMIAECCCODMINOPKJJDHHKCDLFKMECNJLMKC As Boolean
         '<XmlIgnore()> Public OBKDPONMHKGAFNJPLIKHJHOLNIFFHGCBLLIJ As Integer
         '<XmlIgnore()> Public PNNKPPADIAJEBDEOALDFEBMHPFGKPIFNFKMG As TV_3DMATRIX
