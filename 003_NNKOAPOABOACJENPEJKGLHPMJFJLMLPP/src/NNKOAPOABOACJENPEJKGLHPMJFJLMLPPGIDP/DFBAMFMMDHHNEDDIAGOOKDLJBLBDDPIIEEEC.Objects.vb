@@ -37,8 +37,8 @@ Partial Public Module BJKEAMIJEHBJPPMCAHKKIIHPDGHPKEGCIJDA
     ' The per-frame input step after the input update: the input module's hot-keys, then Escape and the held
     ' mouse button for the drag tool (both built, with no other caller).
     Public Sub BGOHJGHNIAIOOFHMBGMELLKIIKIFFENAIKAC()
-        MLBDNIAGLAIFKFBJJGDDMPALIDHNKEJLGNKF.PINKHKDPCICHGBICPHLCCBAOFDFEEJCBLNLD()
-        MLBDNIAGLAIFKFBJJGDDMPALIDHNKEJLGNKF.MDCAJOCPDOJCADDMPNABIFOOPCJEKEPGOLCG(False, False, False, False)
+        InputHelpers.PINKHKDPCICHGBICPHLCCBAOFDFEEJCBLNLD()
+        InputHelpers.MDCAJOCPDOJCADDMPNABIFOOPCJEKEPGOLCG(False, False, False, False)
     End Sub
 
     ' Another copy of the program is running: its window (found by the program's title) is brought to the front.

@@ -358,7 +358,7 @@ Public Class HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD
             ' Leaving Adjust runs the call below before the new tool is stored. Setting the same
             ' tool again skips it, but the state object is still notified.
             If _ActiveTool <> a AndAlso _ActiveTool = EditTool.Adjust Then
-                MLBDNIAGLAIFKFBJJGDDMPALIDHNKEJLGNKF.CNOJNGCCPJNFCIMLDMGAMEDFOAIIKIGMODAN(True)
+                InputHelpers.CNOJNGCCPJNFCIMLDMGAMEDFOAIIKIGMODAN(True)
             End If
             _ActiveTool = a
             StateClsInstance.OCDKFHOMBIGNMJKLEHDFGOMIFBCNACOHJIAM()

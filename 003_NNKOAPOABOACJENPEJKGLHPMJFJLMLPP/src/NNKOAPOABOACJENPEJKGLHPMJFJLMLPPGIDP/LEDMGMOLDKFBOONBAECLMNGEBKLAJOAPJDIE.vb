@@ -1,4 +1,4 @@
-' Opens the file or folder the hot-key asks for (MLBDNI…) with the program the system gives it.
+' Opens the file or folder the hot-key asks for (InputHelpers) with the program the system gives it.
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     Public Class LEDMGMOLDKFBOONBAECLMNGEBKLAJOAPJDIE
         Public Sub HOPLFNGEPDEKKFBHIEEMCDAHEMEACGGIMAIH(ByVal path As String)

@@ -7,7 +7,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             Return DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(PKNJHFGMEFJMNDIAEFFABMBPJEHHNCDFICNN).LHNAAKABJCFPOLLFELEOIPAHDEPIBHCLCOPA
         End Function
 
-        ' Frames body first as seen from body second (the frame task of MLBDNIAG….2 passes the body it names and the
+        ' Frames body first as seen from body second (the frame task of InputHelpers.2 passes the body it names and the
         ' followed body): the camera's two-body framing, HCINDCAD….
         Public Sub HDEIEAAHKHNBIEEKOJMNLCOAGMIAJPJOPLOM(ByVal first As Integer, ByVal second As Integer)
             HCINDCADBGNJNANJIIEGELILIFKJCMPNPADC(first, second)

@@ -1,5 +1,5 @@
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
-Partial Module MLBDNIAGLAIFKFBJJGDDMPALIDHNKEJLGNKF
+Partial Module InputHelpers
     ''' <summary>
     ''' Nothing runs unless this option flag is set. Each block below tests its own entries
     ''' independently, so more than one action can run in one call.

@@ -1,5 +1,5 @@
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
-Partial Module MLBDNIAGLAIFKFBJJGDDMPALIDHNKEJLGNKF
+Partial Module InputHelpers
 
 
     ''' <summary>
