@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Xml.Serialization
 Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
-Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA
+Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath
 
 ' Issue 5 foundation: the double vector, through the particle element that saves it as XML.
 Public Class VectorTests

@@ -44,7 +44,7 @@ Public Class CallbackQueue
         Entry.LuaArgs = Args
 
     End Sub
-    Public Sub AddCallback(CallbackID As Integer, Evt As ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN)
+    Public Sub AddCallback(CallbackID As Integer, Evt As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN)
 
         Dim Entry As CallbackEntry = CreateEntry()
         Entry.CallbackType = FCHOALAOIDJHAHLDIAGCHKPONEBNKDOCOGPI.GUIEvent

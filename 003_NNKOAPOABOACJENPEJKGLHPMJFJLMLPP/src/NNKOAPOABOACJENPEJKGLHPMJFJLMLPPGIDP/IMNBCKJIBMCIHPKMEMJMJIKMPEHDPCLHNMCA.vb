@@ -85,9 +85,9 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                     ToIndex = P2
 
                     PEEBBIINFPJGJLPDNDIEELEONKAPJNKMLMJJ = True
-                    Dim FirstPosition As ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-                    Dim LastPosition As ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-                    Dim V As ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+                    Dim FirstPosition As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+                    Dim LastPosition As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+                    Dim V As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
                     ' V points from P1 toward P2, so subtracting multiples of V walks from the P2
                     ' end back toward P1.
                     V = (HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(P2).Position - HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(P1).Position).HLCIALELNIOCLLBHBALBIKBNHPNJMOEGJDKN() 'The unit vector along the line.
@@ -100,7 +100,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                     LastPosition = HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(P2).Position - V.AJDHMLBPDKEOKDOGINLFKGNBPLPIBFFPDAAL(HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(P2).JMAPJLBHMDENJDGLEPNONMEMOFMEICHLEEHK)
                     FirstPosition = HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(P1).Position + V.AJDHMLBPDKEOKDOGINLFKGNBPLPIBFFPDAAL(HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(P1).JMAPJLBHMDENJDGLEPNONMEMOFMEICHLEEHK)
                     'The start and end coordinates of this edge. (We shrink the ends a little to look better.)
-                    StringLength = CSng(ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.PAGGCIDGCIKKCGPEPHAPPLDICPKJOHNMOOHO(LastPosition, FirstPosition))
+                    StringLength = CSng(VectorMath.PAGGCIDGCIKKCGPEPHAPPLDICPKJOHNMOOHO(LastPosition, FirstPosition))
                     ' NoSubs must be at least 1. With zero this division gives a non-finite length
                     ' instead of raising an error.
                     LengthPerSub = StringLength / NoSubs

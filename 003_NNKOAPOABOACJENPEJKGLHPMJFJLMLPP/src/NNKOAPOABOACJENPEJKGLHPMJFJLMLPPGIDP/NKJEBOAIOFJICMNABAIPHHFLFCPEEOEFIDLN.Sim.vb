@@ -1,6 +1,6 @@
 Imports MTV3D65
-Imports DVec = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-Imports DState = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.KHNGENOFMMLKPOMCFDNCOBMGHMFKOMOHPIGP
+Imports DVec = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+Imports DState = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.KHNGENOFMMLKPOMCFDNCOBMGHMFKOMOHPIGP
 
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 ' The simulation's gravity derivatives, unit conversion to the rigid-body engine, body-group
@@ -49,7 +49,7 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
         For j As Integer = 1 To Count()
             If j <> skip AndAlso Active(j) AndAlso Bodies()(j).AKJNLCINJNGEABKIFOAIOEFHFAOHPPGOHNLM Then
                 Dim other As DVec = Bodies()(j).Position + Bodies()(j).KJKDKHLMJAMNAAJHLOBDAINFNKNFKDCIEJBD * dt
-                Dim d As Double = ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.PAGGCIDGCIKKCGPEPHAPPLDICPKJOHNMOOHO(x, other)
+                Dim d As Double = VectorMath.PAGGCIDGCIKKCGPEPHAPPLDICPKJOHNMOOHO(x, other)
                 If d > 0 Then acc += (other - x) * (BOPCDJEKEFALLFOCIAONAMOGANJBPPBIHJBG * Bodies()(j).Mass / (d * d * d))
             End If
         Next
@@ -82,7 +82,7 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
     ' Repulsion mode: touching bodies bounce (elastic, along the line of centres) instead of merging.
     Private Sub PFLANEFNLDBDPCDLJMAHFLNKAFPFMEKCGMDN(ByVal j As Integer, ByVal i As Integer)
         Dim bi As Body = Bodies()(i), bj As Body = Bodies()(j)
-        Dim d As Double = ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.PAGGCIDGCIKKCGPEPHAPPLDICPKJOHNMOOHO(bi.Position, bj.Position)
+        Dim d As Double = VectorMath.PAGGCIDGCIKKCGPEPHAPPLDICPKJOHNMOOHO(bi.Position, bj.Position)
         Dim m As Double = bi.Mass + bj.Mass
         If d <= 0 OrElse m <= 0 Then Return
         Dim n As DVec = (bi.Position - bj.Position) / d
@@ -162,7 +162,7 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
     End Function
 
     Private Function GNAHGPKNKAGGMNMJOMKJPIPCOIFNKDNLBGBG(ByVal a As Integer, ByVal b As Integer) As Double
-        Return ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.PAGGCIDGCIKKCGPEPHAPPLDICPKJOHNMOOHO(Bodies()(a).Position, Bodies()(b).Position)
+        Return VectorMath.PAGGCIDGCIKKCGPEPHAPPLDICPKJOHNMOOHO(Bodies()(a).Position, Bodies()(b).Position)
     End Function
 
     ' A random point between minDistance and maxDistance from center, in a disc whose thickness is

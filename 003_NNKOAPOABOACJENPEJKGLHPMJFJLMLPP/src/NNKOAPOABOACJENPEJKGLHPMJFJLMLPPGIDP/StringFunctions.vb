@@ -117,7 +117,7 @@ Public Class StringFunctions
     ''' <summary>
     ''' Writes three values with the same separator that StringToVector3 splits on.
     ''' </summary>
-    Public Shared Function Vector3ToString(ByVal vector As ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN) As String
+    Public Shared Function Vector3ToString(ByVal vector As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN) As String
         Dim f As String() = New String(4) {}
         f(0) = CStr(vector.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM)
         f(1) = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(36652)
@@ -126,7 +126,7 @@ Public Class StringFunctions
         f(4) = CStr(vector.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP)
         Return (f(0) & f(1) & f(2) & f(3) & f(4))
     End Function
-    Public Shared Function Vector4ToString(ByVal vector As ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.MLINCKMAPADDHEJHFCBCNJKJDLEFAKFAHDGK) As String
+    Public Shared Function Vector4ToString(ByVal vector As VectorMath.MLINCKMAPADDHEJHFCBCNJKJDLEFAKFAHDGK) As String
         Dim f As String() = New String(6) {}
         f(0) = CStr(vector.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM)
         f(1) = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(36664)
@@ -141,8 +141,8 @@ Public Class StringFunctions
     ''' Needs at least four parts. With three, Strings(3) throws and the failure is logged, leaving
     ''' the last component zero.
     ''' </summary>
-    Public Shared Function StringToVector4(ByVal text As String) As ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.MLINCKMAPADDHEJHFCBCNJKJDLEFAKFAHDGK
-        Dim r As ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.MLINCKMAPADDHEJHFCBCNJKJDLEFAKFAHDGK
+    Public Shared Function StringToVector4(ByVal text As String) As VectorMath.MLINCKMAPADDHEJHFCBCNJKJDLEFAKFAHDGK
+        Dim r As VectorMath.MLINCKMAPADDHEJHFCBCNJKJDLEFAKFAHDGK
         Try
             Dim Strings() As String = text.Split(";")
             r.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM = CSng(Strings(0))
@@ -157,8 +157,8 @@ Public Class StringFunctions
     ''' <summary>
     ''' Extra parts beyond the third are ignored. Errors are logged, not thrown.
     ''' </summary>
-    Public Shared Function StringToVector3(ByVal text As String) As ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-        Dim r As ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Public Shared Function StringToVector3(ByVal text As String) As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Dim r As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
         Try
             Dim Strings() As String = text.Split(New String() {";", FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(36652), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(36658)}, StringSplitOptions.None)
             r.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM = CSng(Strings(0))

@@ -1,6 +1,6 @@
 ' Conversions of the double vector to and from the engine's single-precision MTV3D65.TV_3DVECTOR.
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
-    Partial Module ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA
+    Partial Module VectorMath
         Partial Structure JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
             Public Sub New(ByVal v As MTV3D65.TV_3DVECTOR)
                 FHJFAEHADBACPOLCAJKPNCDPMGJJNBHAJEGG(v)

@@ -1,7 +1,7 @@
 ' Double-precision 3D vector of the simulation (positions, velocities, forces), written from its callers.
-' FALOFE…/EGEEOC…/NEJOKP… are x/y/z; the engine conversions are in ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA.2.vb.
+' FALOFE…/EGEEOC…/NEJOKP… are x/y/z; the engine conversions are in VectorMath.2.vb.
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
-    Public Module ICMPGOODLPGGOCPMECDEMFMJNIGPMNIINPFA
+    Public Module VectorMath
 
         ' Distance between two points.
         Public Function PAGGCIDGCIKKCGPEPHAPPLDICPKJOHNMOOHO(ByVal a As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal b As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN) As Double
