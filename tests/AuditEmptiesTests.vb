@@ -9,7 +9,7 @@ Public Class AuditEmptiesTests
     ' A world with one body and the scene's lights, and a command handler.
     Private Shared Function FocusWorld() As CameraScript
         G.KNLJEGMFNJPGDMMOGLECIABCKFGOOFCLOLNN = New SceneLights
-        AddBody(1, 1, New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(0, 0, 0))
+        AddBody(1, 1, New VectorMath.DVector3(0, 0, 0))
         Return New CameraScript
     End Function
 

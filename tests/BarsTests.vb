@@ -176,7 +176,7 @@ Public Class BarsTests
         Dim quick = Bar(Of AHANGJAKKCKOFLOIOPLGEIEGAGBMDPNPPDFC)()
         G.KKADOLAACAHBKEHDPICHCFDDAPKGBEIIPFPF = New OMOJKODOEHLHKOPGIABGPEJDEEIKMEOEKBFL ' the main window, as the start makes it
         G.NLOOEDJCFAPOECCJGJFOOCLKFIOLAFLHBGDP = New CameraScript ' the video capture, as CreateFrameObjects
-        TestWorld.AddBody(1, 1, New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(0, 0, 0))
+        TestWorld.AddBody(1, 1, New VectorMath.DVector3(0, 0, 0))
         ViewJobs7Tests.Click(quick.cmdEdit)
         ViewJobs7Tests.Click(quick.cmdSun)
         BJKEAMIJEHBJPPMCAHKKIIHPDGHPKEGCIJDA.HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL()

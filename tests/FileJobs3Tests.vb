@@ -61,7 +61,7 @@ Public Class FileJobs3Tests
         ViewJobs7Tests.StartInterface()
         Dim file = IO.Path.Combine(Folder, "red.png")
         Using bmp As New Drawing.Bitmap(8, 8) : bmp.Save(file, Drawing.Imaging.ImageFormat.Png) : End Using
-        AddBody(1, 6371, New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(0, 0, 0)).Texture = file
+        AddBody(1, 6371, New VectorMath.DVector3(0, 0, 0)).Texture = file
         Assert.True(SaveAndLoad())
         Dim t = GL.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(1).Texture
         Assert.True(t <> "" AndAlso GL.FDGOLEHIEGDKFCELEEJLJJBKJGKMFPGLANBO.GetTextureByName(t) > 0, t)

@@ -10,8 +10,8 @@ Public Class FilesTests
     End Sub
 
     <Fact> Public Sub VectorRoundTripsThroughBinary()
-        Dim v As New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(1.0E+20, -3, 0.5)
-        Assert.Equal(v, ObjectSerializer.FromBinary(Of VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN)(ObjectSerializer.ToBinary(v)))
+        Dim v As New VectorMath.DVector3(1.0E+20, -3, 0.5)
+        Assert.Equal(v, ObjectSerializer.FromBinary(Of VectorMath.DVector3)(ObjectSerializer.ToBinary(v)))
     End Sub
 
     <Fact> Public Sub BrokenXmlThrowsAndMissingFileGivesNothing()

@@ -1,6 +1,6 @@
 Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
-Imports V = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+Imports V = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.DVector3
 
 ' Issue 14: the selected body's properties tab as the interface root makes it, handed the selection by the
 ' root's frame step (the interface as the start shows it, ViewJobs7Tests.StartInterface).

@@ -39,7 +39,7 @@ Friend Module TestWorld
     End Function
 
     ' A body added to the world as the world's add does.
-    Friend Function AddBody(mass As Double, radius As Double, position As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, Optional velocity As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = Nothing) As Body
+    Friend Function AddBody(mass As Double, radius As Double, position As VectorMath.DVector3, Optional velocity As VectorMath.DVector3 = Nothing) As Body
         Dim i = G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.POFEPHJDBHJBHPMKNIIIMHKHINFDAONHBEPC.GEIDFNFPFGGBKILKFGKEIPFMKAJLCAMOJCKJ()
         Dim b = G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(i)
         b.Mass = mass

@@ -106,7 +106,7 @@ Public Class ViewJobsTests
     Private Shared Function EvenPath() As PILCJLDOONGDMDBFAFDCHPKKAGGNPIHLIPNO
         Dim path As New PILCJLDOONGDMDBFAFDCHPKKAGGNPIHLIPNO("test")
         For k = -1 To 4
-            path.HHBHNHALHPKCHAOGAMGOEMIOMMPJCDGGPOCB(k, New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(10 * k, 0, 0))
+            path.HHBHNHALHPKCHAOGAMGOEMIOMMPJCDGGPOCB(k, New VectorMath.DVector3(10 * k, 0, 0))
         Next
         Return path
     End Function

@@ -64,8 +64,8 @@ Public Class WebAndSearchTests
     <Fact> Public Sub FindShowsTheSearchBoxAndFindsABodyByName()
         ViewJobs7Tests.StartInterface()
         Dim root = G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.UIClsInstance
-        TestWorld.AddBody(1, 1, New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(0, 0, 0)).Name = "Ceres"
-        Dim vesta = TestWorld.AddBody(1, 1, New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(10, 0, 0))
+        TestWorld.AddBody(1, 1, New VectorMath.DVector3(0, 0, 0)).Name = "Ceres"
+        Dim vesta = TestWorld.AddBody(1, 1, New VectorMath.DVector3(10, 0, 0))
         vesta.Name = "Vesta"
         ViewJobs7Tests.Click(root.KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM.cmdFind)
         For i = 1 To 30 : ViewJobs7Tests.Frame(900, 900) : Next

@@ -28,7 +28,7 @@ Namespace DNEBNLCPILPPOBCBABDCNFCNCADKOBCCPLGC
         End Function
 
         ' Hill sphere of a body (position, mass) around its primary (position, mass)
-        Public Shared Function PMPLALKOCKFJPKABFJOFLGEBLDAOGPPEFPGG(ByVal pos As NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal mass As Double, ByVal primaryPos As NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal primaryMass As Double) As Double
+        Public Shared Function PMPLALKOCKFJPKABFJOFLGEBLDAOGPPEFPGG(ByVal pos As NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.DVector3, ByVal mass As Double, ByVal primaryPos As NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.DVector3, ByVal primaryMass As Double) As Double
             Return (pos - primaryPos).EDIMFAICMKDPLNAEBDMBMKIGOJHDJABOFFEI() * Math.Pow(mass / (3 * primaryMass), 1 / 3)
         End Function
 

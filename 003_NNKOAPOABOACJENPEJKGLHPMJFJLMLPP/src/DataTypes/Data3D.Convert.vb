@@ -2,8 +2,8 @@
 Namespace DataTypes
     Partial Public Module Data3D
         Partial Public Structure Point3D
-            Public Shared Widening Operator CType(ByVal p As Point3D) As NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-                Dim v As NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+            Public Shared Widening Operator CType(ByVal p As Point3D) As NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.DVector3
+                Dim v As NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.DVector3
                 v.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM = p.X
                 v.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP = p.Y
                 v.NEJOKPGKIBPBFBAKKGOENGPLLHHFFKDHJNPK = p.Z

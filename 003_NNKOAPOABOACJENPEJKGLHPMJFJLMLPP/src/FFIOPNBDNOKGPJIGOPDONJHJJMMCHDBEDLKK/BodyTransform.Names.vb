@@ -1,6 +1,6 @@
 ' The body-relative point and matrix helpers under the names their callers (camera, body, anchors) use.
 Imports MTV3D65
-Imports Vec = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+Imports Vec = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.DVector3
 Namespace FFIOPNBDNOKGPJIGOPDONJHJJMMCHDBEDLKK
 Partial Public Class ONGLPLEPMIEFFLFLAIAAFIKHOFLJJGJDFMNA
     Public Shared Function HINHIMDIGHDJJPGMJKPCIMHPMNFMLKKGKIBP(ByVal bodyIndex As Integer, ByVal localMatrix As TV_3DMATRIX) As Vec

@@ -13,10 +13,10 @@ Public Class KDJONPPNCOLMMLIDCHDFELFILLHBAEPFOEPD
     ''' Returns the point on the segment nearest to point. A projection below 0 falls before
     ''' lineStart and one above length falls past lineEnd, so the result never leaves the segment.
     ''' </summary>
-    Public Shared Function IHDFABMNKNJBEEMDCLCPFMLCABOFMEDDOFOA(ByVal lineStart As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal lineEnd As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal point As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN) As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-        Dim toPoint As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = (point - lineStart)
+    Public Shared Function IHDFABMNKNJBEEMDCLCPFMLCABOFMEDDOFOA(ByVal lineStart As DVector3, ByVal lineEnd As DVector3, ByVal point As DVector3) As DVector3
+        Dim toPoint As DVector3 = (point - lineStart)
         Dim length, projection As Double
-        Dim direction As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = (lineEnd - lineStart).HLCIALELNIOCLLBHBALBIKBNHPNJMOEGJDKN
+        Dim direction As DVector3 = (lineEnd - lineStart).HLCIALELNIOCLLBHBALBIKBNHPNJMOEGJDKN
         length = (lineEnd - lineStart).EDIMFAICMKDPLNAEBDMBMKIGOJHDJABOFFEI  '直线长度
         projection = direction.FPLNLGFKHGJEIIAKDNGGIEEJDAPFIGHLGIAL(toPoint) '是否小于0
         If projection < 0.0 Then Return lineStart '在直线外
@@ -48,7 +48,7 @@ Public Class JPFMPGBLGHLNOGIHMHCMILNPAOBHDIINCBEP
     ''' Cubic Hermite blend. At t = 0 only h00 is 1, giving startPoint, and at t = 1 only h01 is 1,
     ''' giving endPoint. At t = 0.5 the weights are 0.5, 0.125, 0.5 and -0.125.
     ''' </summary>
-    Public Shared Function IHPLMOKPNMELNPDCCNJAPFOBBIBHHPBHJCMD(ByVal startPoint As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal startTangent As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal endPoint As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal endTangent As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal t As Double) As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Public Shared Function IHPLMOKPNMELNPDCCNJAPFOBBIBHHPBHJCMD(ByVal startPoint As DVector3, ByVal startTangent As DVector3, ByVal endPoint As DVector3, ByVal endTangent As DVector3, ByVal t As Double) As DVector3
         '三次Hermite插值
 
         Dim h00, h10, h01, h11 As Double
@@ -60,7 +60,7 @@ Public Class JPFMPGBLGHLNOGIHMHCMILNPAOBHDIINCBEP
             h11 = (t * t * t - t * t)
 
         End If
-        Dim result As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Dim result As DVector3
         ' Each component is blended independently with the same four weights.
         result.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM = h00 * startPoint.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM + h10 * startTangent.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM + h01 * endPoint.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM + h11 * endTangent.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM
         result.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP = h00 * startPoint.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP + h10 * startTangent.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP + h01 * endPoint.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP + h11 * endTangent.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP
@@ -71,12 +71,12 @@ Public Class JPFMPGBLGHLNOGIHMHCMILNPAOBHDIINCBEP
     ''' <summary>
     ''' The curve passes through p1 at t = 0 and p2 at t = 1. p0 and p3 only shape the tangents.
     ''' </summary>
-    Public Shared Function BLNDNBGPKKFJNJOEGEGHEJLMOMHGLJBOCKFN(ByVal p0 As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal p1 As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal p2 As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal p3 As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal t As Double) As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Public Shared Function BLNDNBGPKKFJNJOEGEGHEJLMOMHGLJBOCKFN(ByVal p0 As DVector3, ByVal p1 As DVector3, ByVal p2 As DVector3, ByVal p3 As DVector3, ByVal t As Double) As DVector3
         'Catmull-Rom样条插值
         Dim bias, continuity, tension As Single
-        Dim startTangent, endTangent, result As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Dim startTangent, endTangent, result As DVector3
         If Not FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1372) Then
-            result = New JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN()
+            result = New DVector3()
             tension = 0
             continuity = 0
             bias = 0
@@ -92,12 +92,12 @@ Public Class JPFMPGBLGHLNOGIHMHCMILNPAOBHDIINCBEP
     ''' The three members of startParams and endParams sit in the same places as tension, continuity
     ''' and bias in the overload above. With all of them 0 both overloads give the same curve.
     ''' </summary>
-    Public Shared Function BLNDNBGPKKFJNJOEGEGHEJLMOMHGLJBOCKFN(ByVal p0 As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal p1 As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal p2 As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal p3 As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal t As Double, ByVal startParams As JGGGEOCLOAIKOIECGNDKNJAHNCOANHGHOPLL, ByVal endParams As JGGGEOCLOAIKOIECGNDKNJAHNCOANHGHOPLL) As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-        Dim startTangent As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, endTangent As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-        Dim result As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Public Shared Function BLNDNBGPKKFJNJOEGEGHEJLMOMHGLJBOCKFN(ByVal p0 As DVector3, ByVal p1 As DVector3, ByVal p2 As DVector3, ByVal p3 As DVector3, ByVal t As Double, ByVal startParams As JGGGEOCLOAIKOIECGNDKNJAHNCOANHGHOPLL, ByVal endParams As JGGGEOCLOAIKOIECGNDKNJAHNCOANHGHOPLL) As DVector3
+        Dim startTangent As DVector3, endTangent As DVector3
+        Dim result As DVector3
         If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1376) Then
         Else
-            result = New JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN()
+            result = New DVector3()
             startTangent = ((1 - startParams.FFLIHEOPPNMIKNFEEELINLHHDBNEMGKBLPLM) * (1 - startParams.IIOAIGEKFLNAKENIKDOAAHOFGLLLKAFNAJIA) * (1 + startParams.FIAHPOFOPGIEHGHKFNDLKGMFEPCLGGAONOCN) / 2.0) * (p1 - p0) + ((1 - startParams.FFLIHEOPPNMIKNFEEELINLHHDBNEMGKBLPLM) * (1 + startParams.IIOAIGEKFLNAKENIKDOAAHOFGLLLKAFNAJIA) * (1 - startParams.FIAHPOFOPGIEHGHKFNDLKGMFEPCLGGAONOCN) / 2.0) * (p2 - p1)
             endTangent = ((1 - endParams.FFLIHEOPPNMIKNFEEELINLHHDBNEMGKBLPLM) * (1 + endParams.IIOAIGEKFLNAKENIKDOAAHOFGLLLKAFNAJIA) * (1 + endParams.FIAHPOFOPGIEHGHKFNDLKGMFEPCLGGAONOCN) / 2.0) * (p2 - p1) + ((1 - endParams.FFLIHEOPPNMIKNFEEELINLHHDBNEMGKBLPLM) * (1 - endParams.IIOAIGEKFLNAKENIKDOAAHOFGLLLKAFNAJIA) * (1 - endParams.FIAHPOFOPGIEHGHKFNDLKGMFEPCLGGAONOCN) / 2.0) * (p3 - p2)
         End If

@@ -81,9 +81,9 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     End Structure
 
     Friend Structure Triangle
-        Public VertexA As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-        Public VertexB As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-        Public VertexC As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Public VertexA As VectorMath.DVector3
+        Public VertexB As VectorMath.DVector3
+        Public VertexC As VectorMath.DVector3
         Public Value As Double
     End Structure
 

@@ -20,10 +20,10 @@ Partial Public Class AHOGLCJCJBPPFEMBJKGINCBPBMCCPKBPGIHO
         If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2104) = True Then Exit Sub
 
         Dim distance As Double
-        Dim deltaPosition As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-        Dim deltaVelocity As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Dim deltaPosition As VectorMath.DVector3
+        Dim deltaVelocity As VectorMath.DVector3
         Dim gravity As Double
-        Dim acceleration As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Dim acceleration As VectorMath.DVector3
         Dim countChanged As Integer
 
         Dim anyActive As Boolean = False
@@ -115,8 +115,8 @@ Partial Public Class AHOGLCJCJBPPFEMBJKGINCBPBMCCPKBPGIHO
 
 
                                 anyActive = True
-                                deltaVelocity = VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN.DPKKPGEEHPPDEPNDCHLGILAHPEPFENEEDGMD()
-                                deltaPosition = VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN.DPKKPGEEHPPDEPNDCHLGILAHPEPFENEEDGMD()
+                                deltaVelocity = VectorMath.DVector3.DPKKPGEEHPPDEPNDCHLGILAHPEPFENEEDGMD()
+                                deltaPosition = VectorMath.DVector3.DPKKPGEEHPPDEPNDCHLGILAHPEPFENEEDGMD()
 
                                 ' This test must stay identical to the one in
                                 ' CNBNJNEDCJGILLEIPCHMIGJGBDONBCFCPBPE. Otherwise positions would
@@ -160,7 +160,7 @@ Partial Public Class AHOGLCJCJBPPFEMBJKGINCBPBMCCPKBPGIHO
 
                                     ' Acceleration starts fresh for each element, so pulls from
                                     ' the previous element never carry over.
-                                    acceleration = VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN.DPKKPGEEHPPDEPNDCHLGILAHPEPFENEEDGMD()
+                                    acceleration = VectorMath.DVector3.DPKKPGEEHPPDEPNDCHLGILAHPEPFENEEDGMD()
 
                                     For bodyIndex As Integer = 1 To DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.IKCDKINFNPIMLDPKKINICMOCIJBPDNBCKHNM()
                                         If DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(bodyIndex).PEEBBIINFPJGJLPDNDIEELEONKAPJNKMLMJJ = True And DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(bodyIndex).AKJNLCINJNGEABKIFOAIOEFHFAOHPPGOHNLM = True Then

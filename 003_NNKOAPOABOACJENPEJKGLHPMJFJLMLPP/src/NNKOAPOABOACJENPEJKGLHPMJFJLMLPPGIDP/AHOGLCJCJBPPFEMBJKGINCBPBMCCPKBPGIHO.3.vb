@@ -100,7 +100,7 @@ Partial Public Class AHOGLCJCJBPPFEMBJKGINCBPBMCCPKBPGIHO
         Next
     End Sub
 
-    Public Function GetParticlePos(ByVal ParticleCount As Integer, ByVal ParticleNumber As Integer, ByVal Init As Boolean) As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Public Function GetParticlePos(ByVal ParticleCount As Integer, ByVal ParticleNumber As Integer, ByVal Init As Boolean) As VectorMath.DVector3
         Dim r As Integer
         Dim fassthis_x As Double
         Dim faspthis_x As Double
@@ -115,13 +115,13 @@ Partial Public Class AHOGLCJCJBPPFEMBJKGINCBPBMCCPKBPGIHO
 
         faspthis_x = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.AJDHMLBPDKEOKDOGINLFKGNBPLPIBFFPDAAL(faspthis_x, 0, r - 1, -1, 1)
 
-        Dim ret As New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(fassthis_x, 0, faspthis_x)
+        Dim ret As New VectorMath.DVector3(fassthis_x, 0, faspthis_x)
 
 
         Return ret
 
     End Function
-    Public Function GetParticlePosition(ByVal ParticleCount As Integer, ByVal Emitter As Integer, ByVal Init As Boolean) As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Public Function GetParticlePosition(ByVal ParticleCount As Integer, ByVal Emitter As Integer, ByVal Init As Boolean) As VectorMath.DVector3
         ' Static locals persist between calls on the same instance. cs starts at -1, so the first
         ' call yields slot 0. It wraps at ParticleCount and then advances rs.
         Static cs As Integer = -1
@@ -140,19 +140,19 @@ Partial Public Class AHOGLCJCJBPPFEMBJKGINCBPBMCCPKBPGIHO
 
         faspthis_x = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.AJDHMLBPDKEOKDOGINLFKGNBPLPIBFFPDAAL(faspthis_x, 0, r - 1, -1, 1)
         Dim fspths As Double = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.AJDHMLBPDKEOKDOGINLFKGNBPLPIBFFPDAAL(faspthis_y, 0, r - 1, -1, 1)
-        Dim ret As New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(fassthis_x, fspths, faspthis_x)
+        Dim ret As New VectorMath.DVector3(fassthis_x, fspths, faspthis_x)
 
 
 
         Return ret
 
     End Function
-    Public Function GetParticleVelocity(ByVal pos As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN) As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-        Dim tmppos As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = Nothing
+    Public Function GetParticleVelocity(ByVal pos As VectorMath.DVector3) As VectorMath.DVector3
+        Dim tmppos As VectorMath.DVector3 = Nothing
         Dim massmani As Integer
         Dim masscount As Integer
         If Not FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2120) Then
-            tmppos = VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN.DPKKPGEEHPPDEPNDCHLGILAHPEPFENEEDGMD()
+            tmppos = VectorMath.DVector3.DPKKPGEEHPPDEPNDCHLGILAHPEPFENEEDGMD()
             massmani = 1
             masscount = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.IKCDKINFNPIMLDPKKINICMOCIJBPDNBCKHNM()
         End If
@@ -166,8 +166,8 @@ Partial Public Class AHOGLCJCJBPPFEMBJKGINCBPBMCCPKBPGIHO
         Loop
         ' Rnd lies in [0, 1), so each component lies in [-1, 1) and the vector is normalised
         ' before it is combined.
-        Dim r3 As New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(Rnd() * 2 - 1, Rnd() * 2 - 1, Rnd() * 2 - 1)
-        Dim r4 As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = (tmppos.Normalise() + r3.Normalise().AJDHMLBPDKEOKDOGINLFKGNBPLPIBFFPDAAL(0.1))
+        Dim r3 As New VectorMath.DVector3(Rnd() * 2 - 1, Rnd() * 2 - 1, Rnd() * 2 - 1)
+        Dim r4 As VectorMath.DVector3 = (tmppos.Normalise() + r3.Normalise().AJDHMLBPDKEOKDOGINLFKGNBPLPIBFFPDAAL(0.1))
 
         Return r4.Normalise()
     End Function

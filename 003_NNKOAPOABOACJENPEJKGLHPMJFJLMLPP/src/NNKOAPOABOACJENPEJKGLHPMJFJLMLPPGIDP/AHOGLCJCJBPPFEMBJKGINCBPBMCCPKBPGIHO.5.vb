@@ -23,9 +23,9 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             Dim radius As Double
             Dim spreadScale As Double
             Dim modeName As String
-            Dim offset As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-            Dim velocityOffset As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-            Dim localOffset As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+            Dim offset As VectorMath.DVector3
+            Dim velocityOffset As VectorMath.DVector3
+            Dim localOffset As VectorMath.DVector3
             Dim rotation As TV_3DMATRIX
             Dim randomRotation As TV_3DMATRIX
             Dim pixelHsb As IDHGDAIPADMFGJOAAMLGDFPEDEKEKEJLFOIL
@@ -111,7 +111,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                     Else
                         heightScale = 0.1
                         useLocalOffset = False
-                        Dim direction As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.JJIFNHNJFCBIMLLGDIEFBKAHFEHBBJEBENGN(New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(0, 0, 0), Rnd(), Rnd() * 360, 0).AJDHMLBPDKEOKDOGINLFKGNBPLPIBFFPDAAL(texture.Width / 10)
+                        Dim direction As VectorMath.DVector3 = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.JJIFNHNJFCBIMLLGDIEFBKAHFEHBBJEBENGN(New VectorMath.DVector3(0, 0, 0), Rnd(), Rnd() * 360, 0).AJDHMLBPDKEOKDOGINLFKGNBPLPIBFFPDAAL(texture.Width / 10)
                         px = CInt(direction.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM + texture.Width / 2)
                         py = CInt(direction.NEJOKPGKIBPBFBAKKGOENGPLLHHFFKDHJNPK + texture.Height / 2)
                     End If
@@ -129,13 +129,13 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                         py = CInt(py - texture.Height / 2)
                         ' Jitter of up to one pixel's size on each axis keeps particles from the
                         ' same pixel from stacking.
-                        offset = New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN((Rnd() - 0.5) * pixelScale * 2, (Rnd() - 0.5) * pixelScale * 2, (Rnd() - 0.5) * pixelScale * 2)
+                        offset = New VectorMath.DVector3((Rnd() - 0.5) * pixelScale * 2, (Rnd() - 0.5) * pixelScale * 2, (Rnd() - 0.5) * pixelScale * 2)
 
                         If modeName = "dkbb_spark" Then
                             distance = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.CKGKBBDAMPLJOFLOJAJDCHBIJIDKKKIKAFEG.GetDistance2D(0, 0, px, py)
                             Dim minDistance As Single = halfWidth / 20
                             If distance < minDistance Then distance = minDistance
-                            localOffset = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.PLKMJGNNGJCDJCENIIPNAIHBKDJNNAHPKIAK(New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(0, 0, 0), minDistance, distance, 1)
+                            localOffset = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.PLKMJGNNGJCDJCENIIPNAIHBKDJNNAHPKIAK(New VectorMath.DVector3(0, 0, 0), minDistance, distance, 1)
                             useLocalOffset = True
                         End If
 
@@ -145,7 +145,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                             depth = (Rnd() - 0.5) * 2 * radius * heightScale * pixelHsb.MDCDGMLKKHJPCLKODKBFOGDHJKAFPGCFPALP
                             ' Texture X maps to world X and texture Y to world Z. Only the random
                             ' depth goes on Y, so the image lies flat before rotation.
-                            offset += New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(px * pixelScale, depth, py * pixelScale)
+                            offset += New VectorMath.DVector3(px * pixelScale, depth, py * pixelScale)
                         End If
 
                         If Rnd() > 0.1 Then
@@ -185,7 +185,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                     ' to the offset length (sin of 40 times length, divided by a scene value).
                     ' Each pass pushes the offset 0 to 30% further out before the velocity is
                     ' recomputed.
-                    velocityOffset = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.PCENJFMGFKEICMFIPJAGOJIBOBOGIHDCJPNL(offset, New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(0, 0, 0), New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(0, 0, 0), DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(objectIndex).Mass)
+                    velocityOffset = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.PCENJFMGFKEICMFIPJAGOJIBOBOGIHDCJPNL(offset, New VectorMath.DVector3(0, 0, 0), New VectorMath.DVector3(0, 0, 0), DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(objectIndex).Mass)
                     velocityOffset = velocityOffset.AJDHMLBPDKEOKDOGINLFKGNBPLPIBFFPDAAL(-1)
                     Dim angle As Single = 40
                     Dim speedLimit As Double = Math.Sin(DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HBLJFFDMJNFPPHLJHIMNEPHFNIILAEEPHNNI(angle)) * offset.EDIMFAICMKDPLNAEBDMBMKIGOJHDJABOFFEI() / DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG.OJCGMKCHBKEDDMGPAOOGNCEGKBIMNPIACMMH()

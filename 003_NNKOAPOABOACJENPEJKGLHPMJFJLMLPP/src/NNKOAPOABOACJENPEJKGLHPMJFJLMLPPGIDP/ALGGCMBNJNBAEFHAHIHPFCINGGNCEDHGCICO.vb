@@ -45,8 +45,8 @@ Public Class ALGGCMBNJNBAEFHAHIHPFCINGGNCEDHGCICO
 
     Private Structure DebugVector
         Dim Name As String
-        Dim Position As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-        Dim Direction As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Dim Position As VectorMath.DVector3
+        Dim Direction As VectorMath.DVector3
         Dim Current As Integer
         Dim Count As Integer
         Dim DrawColor As Integer
@@ -56,7 +56,7 @@ Public Class ALGGCMBNJNBAEFHAHIHPFCINGGNCEDHGCICO
 
     Private Structure DebugTrail
         Dim Name As String
-        Dim Points() As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Dim Points() As VectorMath.DVector3
         Dim Current As Integer
         Dim Count As Integer
         Dim DrawColor As Integer
@@ -362,7 +362,7 @@ Public Class ALGGCMBNJNBAEFHAHIHPFCINGGNCEDHGCICO
         ILPCNFHBAFDDIADLGCACOBADOHDDPHOCJEKC(text & NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(16538) & Format(value, LAAPPKPMHGPGPINFHNAGHCGANKHMKKLFHDII.NAOLKEIHBGLENJNIMOIGIDABJFFHJALJKEKH(digits, decimals)))
     End Sub
 
-    Public Sub ILPCNFHBAFDDIADLGCACOBADOHDDPHOCJEKC(ByRef text$, ByRef value As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, Optional ByRef decimals As Integer = 1, Optional ByRef digits As Integer = 1)
+    Public Sub ILPCNFHBAFDDIADLGCACOBADOHDDPHOCJEKC(ByRef text$, ByRef value As VectorMath.DVector3, Optional ByRef decimals As Integer = 1, Optional ByRef digits As Integer = 1)
         ' Returns when the check at 236 is True.
         If NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(236) = True Then Exit Sub
         Dim formatText As String = LAAPPKPMHGPGPINFHNAGHCGANKHMKKLFHDII.NAOLKEIHBGLENJNIMOIGIDABJFFHJALJKEKH(digits, decimals)
@@ -482,13 +482,13 @@ Public Class ALGGCMBNJNBAEFHAHIHPFCINGGNCEDHGCICO
         performanceMeter.MLILHFPBPFMPBGLHBKBBLBOLHEENEDGJKOAO(DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG.Elapsed)
     End Sub
 
-    Public Sub NODCFHIGPGOPLHKKNAENIILPMLACMHIPCAHL(ByVal name$, ByVal point As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, Optional ByVal color% = -1)
+    Public Sub NODCFHIGPGOPLHKKNAENIILPMLACMHIPCAHL(ByVal name$, ByVal point As VectorMath.DVector3, Optional ByVal color% = -1)
         If color = -1 Then color = EAADJLDHNMNKFPPHHOPFFGFKDBJNLNGHOECA.CPFOCMBNBCBLBDHKDDMJMBPMONBCMGAJHFOK(Drawing.Color.DarkRed)
 
         AddTrailPoint(name, point, color)
     End Sub
 
-    Public Sub GPBOALLJLKCAOFDPKKCGKCGMKGMJPDMNEHAJ(ByVal name$, ByVal position As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal direction As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, Optional ByVal color% = -1)
+    Public Sub GPBOALLJLKCAOFDPKKCGKCGMKGMJPDMNEHAJ(ByVal name$, ByVal position As VectorMath.DVector3, ByVal direction As VectorMath.DVector3, Optional ByVal color% = -1)
         If color = -1 Then color = EAADJLDHNMNKFPPHHOPFFGFKDBJNLNGHOECA.CPFOCMBNBCBLBDHKDDMJMBPMONBCMGAJHFOK(Drawing.Color.DeepSkyBlue)
 
         SetVector(name, position, direction, color)
@@ -502,7 +502,7 @@ Public Class ALGGCMBNJNBAEFHAHIHPFCINGGNCEDHGCICO
         vectorCount = 0
     End Sub
 
-    Private Sub SetVector(ByVal name$, ByVal position As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal direction As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal color%)
+    Private Sub SetVector(ByVal name$, ByVal position As VectorMath.DVector3, ByVal direction As VectorMath.DVector3, ByVal color%)
         If NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(248) = True Then Exit Sub
 
         Dim i As Integer
@@ -524,7 +524,7 @@ Public Class ALGGCMBNJNBAEFHAHIHPFCINGGNCEDHGCICO
         vectors(i).DrawColor = color
     End Sub
 
-    Private Sub AddTrailPoint(ByVal name$, ByVal point As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal color%)
+    Private Sub AddTrailPoint(ByVal name$, ByVal point As VectorMath.DVector3, ByVal color%)
         If NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(252) = True Then Exit Sub
 
         ' Each trail keeps up to 10 points in slots 1 to 10 of an 11-element array. Current is the
@@ -548,7 +548,7 @@ Public Class ALGGCMBNJNBAEFHAHIHPFCINGGNCEDHGCICO
         ' later calls with the same name never change it.
         trailCount += 1
         trails(i).Name = name
-        trails(i).Points = New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(10) {}
+        trails(i).Points = New VectorMath.DVector3(10) {}
         trails(i).Count = 1
         trails(i).Current = 1
         trails(i).Points(1) = point
@@ -625,7 +625,7 @@ Public Class ALGGCMBNJNBAEFHAHIHPFCINGGNCEDHGCICO
         SetWatch(text & NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(16850), Format(value.y, formatText), False)
     End Sub
 
-    Public Sub KJGAGPALNAAFCDLAKOOAOAKNOENMJJCFMNNI(ByVal text$, ByVal value As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, Optional ByRef decimals As Integer = 1, Optional ByRef newLine As Boolean = True, Optional ByRef digits As Integer = 1)
+    Public Sub KJGAGPALNAAFCDLAKOOAOAKNOENMJJCFMNNI(ByVal text$, ByVal value As VectorMath.DVector3, Optional ByRef decimals As Integer = 1, Optional ByRef newLine As Boolean = True, Optional ByRef digits As Integer = 1)
         Dim formatText = LAAPPKPMHGPGPINFHNAGHCGANKHMKKLFHDII.NAOLKEIHBGLENJNIMOIGIDABJFFHJALJKEKH(digits, decimals)
         SetWatch(text & NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(16858), Format(value.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM, formatText), newLine)
         SetWatch(text & NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(16866), Format(value.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP, formatText), False)

@@ -42,8 +42,8 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         Private _LastChange As Double
         Private _Typing As Boolean
         Private _AllowTyping As Boolean
-        Private _CurrentOption As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-        Private _LastOption As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Private _CurrentOption As VectorMath.DVector3
+        Private _LastOption As VectorMath.DVector3
         Private _RaiseEvents As Boolean
         ''' <summary>
         ''' The working value that drag and jog steps are added to. The text is parsed into it again

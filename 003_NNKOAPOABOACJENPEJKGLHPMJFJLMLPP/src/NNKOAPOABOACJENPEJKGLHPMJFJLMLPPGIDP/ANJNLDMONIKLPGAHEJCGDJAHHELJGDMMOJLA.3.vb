@@ -12,7 +12,7 @@ Partial Public Class ANJNLDMONIKLPGAHEJCGDJAHHELJGDMMOJLA
         End Get
     End Property
 
-    Public ReadOnly Property Momentum() As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Public ReadOnly Property Momentum() As VectorMath.DVector3
         Get
             Return (EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.GLKMFJNEJEBPGNFFINKFMPHDMDKFMHNILFFI * ADOEANEBBIBONCCJGNINOMLPGJCPMMIKMIJK.GNHHIDELHFDJIDHKLEIBOJGODAMKIIOIDHJI(EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.IGDACIMLPLIGKMOLMCPILFKECLBOIEBCJBAP))
         End Get
@@ -22,17 +22,17 @@ Partial Public Class ANJNLDMONIKLPGAHEJCGDJAHHELJGDMMOJLA
     ''' Same product as Momentum, but the IGDACIMLPLIGKMOLMCPILFKECLBOIEBCJBAP field is used as
     ''' stored, without passing it through GNHHIDELHFDJIDHKLEIBOJGODAMKIIOIDHJI.
     ''' </summary>
-    Public ReadOnly Property RawMomentum() As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Public ReadOnly Property RawMomentum() As VectorMath.DVector3
         Get
             Return (EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.GLKMFJNEJEBPGNFFINKFMPHDMDKFMHNILFFI * EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.IGDACIMLPLIGKMOLMCPILFKECLBOIEBCJBAP)
         End Get
     End Property
 
-    Public Property AngularVelocity() As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Public Property AngularVelocity() As VectorMath.DVector3
         Get
             Return (EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.BOJKIMMIIBHMKHLIKDJCMEGIKMDLGNDNLBEF)
         End Get
-        Set(ByVal value As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN)
+        Set(ByVal value As VectorMath.DVector3)
             EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.BOJKIMMIIBHMKHLIKDJCMEGIKMDLGNDNLBEF = value
         End Set
     End Property
@@ -49,8 +49,8 @@ Partial Public Class ANJNLDMONIKLPGAHEJCGDJAHHELJGDMMOJLA
     ''' <summary>
     ''' Only the vector's length is kept, so its direction is lost. (0, 3, 4) is stored as 5.
     ''' </summary>
-    Public WriteOnly Property RotationSpeedVector() As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-        Set(ByVal value As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN)
+    Public WriteOnly Property RotationSpeedVector() As VectorMath.DVector3
+        Set(ByVal value As VectorMath.DVector3)
             EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.OEDOCCADDBAJCMFNLCFFNLFFHFGEFAMAIDID = value.EDIMFAICMKDPLNAEBDMBMKIGOJHDJABOFFEI()
         End Set
     End Property
@@ -170,7 +170,7 @@ Partial Public Class ANJNLDMONIKLPGAHEJCGDJAHHELJGDMMOJLA
         If (OPAMBBLLGPCBLJICMCLHDCBANIHKILDNICHB.JDKAKJNJJAKPNAPHMANKMMDEMPDBMIBILMHI.ONDGPEKDOMILIIFBFNFKLBEIBNKCFIPDGLOL(1540) = True) Then
             ' The position is saved before it changes, so attached bodies can be shifted by the
             ' same offset.
-            Dim oldPosition As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.BKLEJBELHJKEEGCDMCNEPMAMDOJFNDAFLCKO
+            Dim oldPosition As VectorMath.DVector3 = EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.BKLEJBELHJKEEGCDMCNEPMAMDOJFNDAFLCKO
             EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.AONBNFJDOJMIEGCNOKFAJINJEGNAPGKBAMOK.HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL()
 
             ' This reverses the offset applied in ShowMoveGizmo, so it must use the same
@@ -212,37 +212,37 @@ Partial Public Class ANJNLDMONIKLPGAHEJCGDJAHHELJGDMMOJLA
         End If
     End Sub
 
-    Public ReadOnly Property UpAxis() As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Public ReadOnly Property UpAxis() As VectorMath.DVector3
         Get
             ' GetBasisVectors fills right, up, look in that order. Each axis property queries the
             ' mesh again and keeps only one of the three.
             Dim rightVector, lookVector, upVector As TV_3DVECTOR
             DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.DHBGGOMJOGBCACANFOBBALKPHAMAANKDGKCI(EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.FDNOKFPPCMNGGFBFKDLDDELMEPALCOGMMELC).GetBasisVectors(rightVector, upVector, lookVector)
-            Dim axis As New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(upVector)
+            Dim axis As New VectorMath.DVector3(upVector)
             Return (axis)
         End Get
 
     End Property
 
-    Public ReadOnly Property RightAxis() As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Public ReadOnly Property RightAxis() As VectorMath.DVector3
         Get
             Dim rightVector, lookVector, upVector As TV_3DVECTOR
             DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.DHBGGOMJOGBCACANFOBBALKPHAMAANKDGKCI(EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.FDNOKFPPCMNGGFBFKDLDDELMEPALCOGMMELC).GetBasisVectors(rightVector, upVector, lookVector)
-            Dim axis As New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(rightVector)
+            Dim axis As New VectorMath.DVector3(rightVector)
             Return (axis)
         End Get
     End Property
 
-    Public ReadOnly Property LookAxis() As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Public ReadOnly Property LookAxis() As VectorMath.DVector3
         Get
             Dim rightVector, lookVector, upVector As TV_3DVECTOR
             DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.DHBGGOMJOGBCACANFOBBALKPHAMAANKDGKCI(EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.FDNOKFPPCMNGGFBFKDLDDELMEPALCOGMMELC).GetBasisVectors(rightVector, upVector, lookVector)
-            Dim axis As New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(lookVector)
+            Dim axis As New VectorMath.DVector3(lookVector)
             Return (axis)
         End Get
     End Property
 
-    Public ReadOnly Property GizmoLocation() As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Public ReadOnly Property GizmoLocation() As VectorMath.DVector3
         Get
             Return (EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.AONBNFJDOJMIEGCNOKFAJINJEGNAPGKBAMOK.NOFAMBMHJHHPELKCOBJIHNPPPNMMBILGLGAL())
         End Get
@@ -262,11 +262,11 @@ Partial Public Class ANJNLDMONIKLPGAHEJCGDJAHHELJGDMMOJLA
         End Set
     End Property
 
-    Public Property GizmoPosition() As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Public Property GizmoPosition() As VectorMath.DVector3
         Get
             Return EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.AONBNFJDOJMIEGCNOKFAJINJEGNAPGKBAMOK.NOFAMBMHJHHPELKCOBJIHNPPPNMMBILGLGAL()
         End Get
-        Set(ByVal value As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN)
+        Set(ByVal value As VectorMath.DVector3)
             ' An inactive gizmo is shown first in relative mode, using the current
             ' ReferenceBodyIndex. The new position is then applied to a gizmo that is shown.
             If (EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.AONBNFJDOJMIEGCNOKFAJINJEGNAPGKBAMOK.DKCLAFKAJDPHFHIKAEEAEMINHBDPLMEJDIBJ() = False) Then

@@ -168,16 +168,16 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         ''' visible is returned as (-1000, -1000), so callers can draw it off screen without a
         ''' separate check.
         ''' </summary>
-        Public Function MDNGAJICLCCLFNBMAKGEJPEPIFOBEFIDGEGD() As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Public Function MDNGAJICLCCLFNBMAKGEJPEPIFOBEFIDGEGD() As VectorMath.DVector3
             Dim x As Single
             Dim y As Single
             DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.CKGKBBDAMPLJOFLOJAJDCHBIJIDKKKIKAFEG.Project3DPointTo2D(NCBCMDEBJOADAIMFIKLDMOAHOBMCHEOCPPLN(), x, y, True)
             ' The projection above runs even for points that are not visible. Its x and y are used
             ' only when the point is visible.
             If DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.ANDFDBIGBELBJGNFAIFBJKCOIGKAKBIHLHCI.LPDLMBMPMKJIIBDDBHDLDCCCFECFNFGEJLAP.IsPointVisible(NCBCMDEBJOADAIMFIKLDMOAHOBMCHEOCPPLN()) Then
-                Return New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(x, y, 0)
+                Return New VectorMath.DVector3(x, y, 0)
             Else
-                Return New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(-1000, -1000, 0)
+                Return New VectorMath.DVector3(-1000, -1000, 0)
             End If
 
         End Function

@@ -1,10 +1,10 @@
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 ' Text forms of vectors and colours in the XML saves, under the names the savers call; the work is StringFunctions.
 Public Module BHHHLOABMBGLGHGJLBDICENGABADJGFAAJKN
-    Public Function EKLEMEFJGKIEACCPCGKAKDANFBPPCKNCNOAD(ByVal v As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN) As String
+    Public Function EKLEMEFJGKIEACCPCGKAKDANFBPPCKNCNOAD(ByVal v As VectorMath.DVector3) As String
         Return StringFunctions.Vector3ToString(v)
     End Function
-    Public Function AEFCNJCFCJLFFJALBODLMHOCJOCOIJJDJONL(ByVal text As String) As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Public Function AEFCNJCFCJLFFJALBODLMHOCJOCOIJJDJONL(ByVal text As String) As VectorMath.DVector3
         Return StringFunctions.StringToVector3(text)
     End Function
     Public Function BKDACJPLDLCDDHLKIHECAADPNMMKBLKGCLJO(ByVal text As String) As VectorMath.MLINCKMAPADDHEJHFCBCNJKJDLEFAKFAHDGK

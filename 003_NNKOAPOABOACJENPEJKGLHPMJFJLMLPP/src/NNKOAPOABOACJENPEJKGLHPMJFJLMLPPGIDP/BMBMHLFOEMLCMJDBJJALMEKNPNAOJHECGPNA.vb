@@ -51,7 +51,7 @@ Partial Public Class BMBMHLFOEMLCMJDBJJALMEKNPNAOJHECGPNA
     ''' </summary>
     Public Sub LMLLJFFHEPIBGAFPHKDPPDDNBCEIPEHHFPKK()
         Dim rF As Double
-        Dim center As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Dim center As VectorMath.DVector3
         Dim forcePPP As Double = 0.0
         ' While the check on 3428 holds, nothing is refreshed and every readout keeps its last
         ' value.

@@ -18,7 +18,7 @@ Partial Public Class Body
 #Region " Properties "
 
         <Xml.Serialization.XmlIgnore()> _
-        Public Property OAAOGPMDPIOKBJIDEFDHDHFFFDMOHJIFONGF() As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Public Property OAAOGPMDPIOKBJIDEFDHDHFFFDMOHJIFONGF() As VectorMath.DVector3
             Get
                 ' A value of 0 means no reference body, so the absolute velocity is returned
                 ' unchanged.
@@ -30,7 +30,7 @@ Partial Public Class Body
                 ' reference (10,0,0) gives (2,0,0).
                 Return Me.EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.GLKMFJNEJEBPGNFFINKFMPHDMDKFMHNILFFI - DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(Me.PJBMDLLBIOMMCJLFPNMBHOPDALOAJMEIBODF).Velocity
             End Get
-            Set(ByVal value As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN)
+            Set(ByVal value As VectorMath.DVector3)
 
                 ' This is the inverse of the getter: the reference velocity is added back. Setting
                 ' (2,0,0) against reference (10,0,0) stores (12,0,0). The round trip only holds
@@ -101,7 +101,7 @@ Partial Public Class Body
             If Not FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1652) Then Return
 
             ' The position is taken before moving so the displacement can be reported at the end.
-            Dim pos As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = Me.BDJNGJEKHNONHEIBCKFAFFELAEKCEPPBPKHJ()
+            Dim pos As VectorMath.DVector3 = Me.BDJNGJEKHNONHEIBCKFAFFELAEKCEPPBPKHJ()
             Me.BLENMHJCAMINCAHCDNEPONNDLJBDEMPJMEID.HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL()
             
             ' GCIPHAAKOIOPACENAPKPJEDNFNHMEAAJABLG selects the frame. 0 uses the value directly,
@@ -137,56 +137,56 @@ Partial Public Class Body
         ''' <summary>
         ''' Returns the second basis vector of the current rotation.
         ''' </summary>
-        Public Function CAMJEMAIIDBGDEPINJHGAMDCCAAEBDAIGINB() As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Public Function CAMJEMAIIDBGDEPINJHGAMDCCAAEBDAIGINB() As VectorMath.DVector3
             Dim axis1, axis2, axis3 As MTV3D65.TV_3DVECTOR
             DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.DHBGGOMJOGBCACANFOBBALKPHAMAANKDGKCI(Me.EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.FDNOKFPPCMNGGFBFKDLDDELMEPALCOGMMELC).GetBasisVectors(axis1, axis2, axis3)
-            Dim vec As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(axis2)
+            Dim vec As VectorMath.DVector3 = New VectorMath.DVector3(axis2)
             Return vec
         End Function
 
         ''' <summary>
         ''' Returns the first basis vector of the current rotation.
         ''' </summary>
-        Public Function BBLNONDCNIMNAFOGGDGDJEIGNEMILJFHBEPF() As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Public Function BBLNONDCNIMNAFOGGDGDJEIGNEMILJFHBEPF() As VectorMath.DVector3
             Dim axis1, axis2, axis3 As MTV3D65.TV_3DVECTOR
             DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.DHBGGOMJOGBCACANFOBBALKPHAMAANKDGKCI(Me.EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.FDNOKFPPCMNGGFBFKDLDDELMEPALCOGMMELC).GetBasisVectors(axis1, axis2, axis3)
-            Dim vec As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(axis1)
+            Dim vec As VectorMath.DVector3 = New VectorMath.DVector3(axis1)
             Return vec
         End Function
 
         ''' <summary>
         ''' Returns the third basis vector of the current rotation.
         ''' </summary>
-        Public Function LAPEJPIHOPMCDFDHBJFCOPHBOCIJPLDKCMFJ() As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Public Function LAPEJPIHOPMCDFDHBJFCOPHBOCIJPLDKCMFJ() As VectorMath.DVector3
             Dim axis1, axis2, axis3 As MTV3D65.TV_3DVECTOR
             DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.DHBGGOMJOGBCACANFOBBALKPHAMAANKDGKCI(Me.EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.FDNOKFPPCMNGGFBFKDLDDELMEPALCOGMMELC).GetBasisVectors(axis1, axis2, axis3)
-            Dim vec As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(axis3)
+            Dim vec As VectorMath.DVector3 = New VectorMath.DVector3(axis3)
             Return vec
         End Function
 
-        Public Function MNIDLEOPABJFNNOBHBNABAOCINAFDDBNKDPO() As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Public Function MNIDLEOPABJFNNOBHBNABAOCINAFDDBNKDPO() As VectorMath.DVector3
             Return Me.BLENMHJCAMINCAHCDNEPONNDLJBDEMPJMEID.NOFAMBMHJHHPELKCOBJIHNPPPNMMBILGLGAL()
         End Function
 
         <Xml.Serialization.XmlIgnore()> _
-        Public Property MBIJEGOJIIMJFFLNBNDJIBMCKOHLPOMLGGFP() As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Public Property MBIJEGOJIIMJFFLNBNDJIBMCKOHLPOMLGGFP() As VectorMath.DVector3
             Get
                 Return Me.EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.ODFOODDFLLLOLKMGMKMABLGDEBGPLDKGEJGK.NOFAMBMHJHHPELKCOBJIHNPPPNMMBILGLGAL()
             End Get
-            Set(ByVal value As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN)
+            Set(ByVal value As VectorMath.DVector3)
 
                 Me.EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.ODFOODDFLLLOLKMGMKMABLGDEBGPLDKGEJGK.NABHGMKGAGLDHOBLEOKGGHBBHAHLAACHGOKI(value)
             End Set
         End Property
 
         <Xml.Serialization.XmlIgnore()> _
-        Public Property Rotation() As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Public Property Rotation() As VectorMath.DVector3
             Get
-                Dim rot As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-                rot = New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.DHBGGOMJOGBCACANFOBBALKPHAMAANKDGKCI(Me.EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.FDNOKFPPCMNGGFBFKDLDDELMEPALCOGMMELC).GetRotation())
+                Dim rot As VectorMath.DVector3
+                rot = New VectorMath.DVector3(DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.DHBGGOMJOGBCACANFOBBALKPHAMAANKDGKCI(Me.EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.FDNOKFPPCMNGGFBFKDLDDELMEPALCOGMMELC).GetRotation())
                 Return rot
             End Get
-            Set(ByVal value As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN)
+            Set(ByVal value As VectorMath.DVector3)
                 DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.DHBGGOMJOGBCACANFOBBALKPHAMAANKDGKCI(Me.EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.FDNOKFPPCMNGGFBFKDLDDELMEPALCOGMMELC).SetRotation(value.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM, value.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP, value.NEJOKPGKIBPBFBAKKGOENGPLLHHFFKDHJNPK)
             End Set
         End Property
@@ -210,10 +210,10 @@ Partial Public Class Body
             DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.PFBCOFHJPJDBLMDMMAAOLAIAPKKDPEHGCKND.KPLNABKMDDICDLOJOHHGFNFIIDKHINADLDOL(Me.EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.KLNPPMDKIBENIKFPJHDJLNEPLNOIHEMGAEPA, Me.EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.GLKMFJNEJEBPGNFFINKFMPHDMDKFMHNILFFI)
         End Sub
 
-        Public Sub HOMGGEJKONAHGHLOMAOAEAFMKCIPALGDKBLO(ByVal pos_ As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN)
+        Public Sub HOMGGEJKONAHGHLOMAOAEAFMKCIPALGDKBLO(ByVal pos_ As VectorMath.DVector3)
             ' The old position must be read before assigning Position, or the reported delta would
             ' be zero.
-            Dim pos_prev As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = Me.BDJNGJEKHNONHEIBCKFAFFELAEKCEPPBPKHJ()
+            Dim pos_prev As VectorMath.DVector3 = Me.BDJNGJEKHNONHEIBCKFAFFELAEKCEPPBPKHJ()
             Me.Position = pos_
 
             DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.PFBCOFHJPJDBLMDMMAAOLAIAPKKDPEHGCKND.LJIAGHOLNNPNILJKAOBKIJJDFOPIOHDLKDJF(Me.EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.KLNPPMDKIBENIKFPJHDJLNEPLNOIHEMGAEPA, pos_ - pos_prev)
@@ -243,7 +243,7 @@ Partial Public Class Body
             Return DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.NAGOFCMPGJEHKNPIEPILHCOKCOILCKNPFIHJ(Me.EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.JMAPJLBHMDENJDGLEPNONMEMOFMEICHLEEHK)
         End Function
 
-        Public Sub NAMODGNCNKPNAALCOILLDNBNMDKJEFCADFBG(ByVal acc As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN)
+        Public Sub NAMODGNCNKPNAALCOILLDNBNMDKJEFCADFBG(ByVal acc As VectorMath.DVector3)
             ' BABPNCGGDJCLNEELDOCKAPLFCFJBCFGLKIKG accumulates across calls, and it is updated
             ' first so this call's increment is included below. With factor 0.1, acc (10,0,0),
             ' previous (0,0,0) and velocity (5,0,0), it becomes (1,0,0) and the next value becomes
@@ -253,21 +253,21 @@ Partial Public Class Body
         End Sub
 
         <Xml.Serialization.XmlIgnore()> _
-        Public Property BABPNCGGDJCLNEELDOCKAPLFCFJBCFGLKIKG() As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Public Property BABPNCGGDJCLNEELDOCKAPLFCFJBCFGLKIKG() As VectorMath.DVector3
             Get
                 Return Me.EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.BABPNCGGDJCLNEELDOCKAPLFCFJBCFGLKIKG
             End Get
-            Set(ByVal value As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN)
+            Set(ByVal value As VectorMath.DVector3)
                 Me.EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.BABPNCGGDJCLNEELDOCKAPLFCFJBCFGLKIKG = value
             End Set
         End Property
 
         <Xml.Serialization.XmlIgnore()> _
-        Public Property PODLBINMNPOFBFPCFMLHEFOJNEDFKAOKKPFA() As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Public Property PODLBINMNPOFBFPCFMLHEFOJNEDFKAOKKPFA() As VectorMath.DVector3
             Get
                 Return Me.EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.PODLBINMNPOFBFPCFMLHEFOJNEDFKAOKKPFA
             End Get
-            Set(ByVal value As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN)
+            Set(ByVal value As VectorMath.DVector3)
                 Me.EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.PODLBINMNPOFBFPCFMLHEFOJNEDFKAOKKPFA = value
             End Set
         End Property
@@ -287,11 +287,11 @@ Partial Public Class Body
         End Property
 
         <Xml.Serialization.XmlIgnore()> _
-        Public Property KLDOPPGCACAPHNEAAEJNLJGALKEGLCLABGEI() As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Public Property KLDOPPGCACAPHNEAAEJNLJGALKEGLCLABGEI() As VectorMath.DVector3
             Get
                 Return Me.BLENMHJCAMINCAHCDNEPONNDLJBDEMPJMEID.NOFAMBMHJHHPELKCOBJIHNPPPNMMBILGLGAL()
             End Get
-            Set(ByVal value As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN)
+            Set(ByVal value As VectorMath.DVector3)
                 ' When the check fails, NEAFCGBLPADJMBBFEHGJNKINDMAOPAKBDGBG(True) is called
                 ' before the value is assigned, never after.
                 If Not Me.BLENMHJCAMINCAHCDNEPONNDLJBDEMPJMEID.DKCLAFKAJDPHFHIKAEEAEMINHBDPLMEJDIBJ() Then

@@ -34,12 +34,12 @@ Partial Public Class Body
     ''' Kept out of the XML so that only the text form of the spin is written.
     ''' </summary>
     <XmlIgnore>
-    Public Property JPOJNOAMCHGFDONDKJDLCBPEJJCNJGMMNGFK As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Public Property JPOJNOAMCHGFDONDKJDLCBPEJJCNJGMMNGFK As VectorMath.DVector3
 
         Get
             Return EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.FNHEMKGCJHDFFGHILFLICCNAACJHPEMFCKDE
         End Get
-        Set(value As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN)
+        Set(value As VectorMath.DVector3)
 
             EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.FNHEMKGCJHDFFGHILFLICCNAACJHPEMFCKDE = value
 
@@ -70,7 +70,7 @@ Partial Public Class Body
 
     End Sub
 
-    Public Sub IFJJGLCIGHPIKJDBMJAJMFGEMAHFGOMLFNAE(offset As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN)
+    Public Sub IFJJGLCIGHPIKJDBMJAJMFGEMAHFGOMLFNAE(offset As VectorMath.DVector3)
 
         ' The offset is added to the value read by BDJNGJEKHNONHEIBCKFAFFELAEKCEPPBPKHJ, and the
         ' sum is written back through HHOGMKHNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL, so repeated calls

@@ -35,7 +35,7 @@ Partial Public Class Body
     End Property
 
     ' SCREEN-COORDINATES (2D)
-    Public Function MDNGAJICLCCLFNBMAKGEJPEPIFOBEFIDGEGD() As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Public Function MDNGAJICLCCLFNBMAKGEJPEPIFOBEFIDGEGD() As VectorMath.DVector3
         ' just because we are "IsPointVisible" doesn't mean it's actually visible on our screen. it could be in the direction we are facing but still not visible.
         ' so first get the screen coordinate (x, y)
 
@@ -46,11 +46,11 @@ Partial Public Class Body
         DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.CKGKBBDAMPLJOFLOJAJDCHBIJIDKKKIKAFEG.Project3DPointTo2D(NCBCMDEBJOADAIMFIKLDMOAHOBMCHEOCPPLN(), x, y, True)
 
         If DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.ANDFDBIGBELBJGNFAIFBJKCOIGKAKBIHLHCI.LPDLMBMPMKJIIBDDBHDLDCCCFECFNFGEJLAP.IsPointVisible(NCBCMDEBJOADAIMFIKLDMOAHOBMCHEOCPPLN()) Then
-            Return New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(x, y, 0.0)
+            Return New VectorMath.DVector3(x, y, 0.0)
         Else
             ' Callers get (-1000, -1000, 0) when the point is not visible, so anything reading
             ' this result must treat that value as off-screen rather than as a real position.
-            Return New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(-1000, -1000, 0)
+            Return New VectorMath.DVector3(-1000, -1000, 0)
         End If
     End Function
 

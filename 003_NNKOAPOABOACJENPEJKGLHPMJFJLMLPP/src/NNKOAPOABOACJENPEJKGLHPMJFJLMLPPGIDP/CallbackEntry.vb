@@ -7,7 +7,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 ''' </summary>
 Public Class CallbackEntry
     Public LuaArgs As Int32()
-    Public Handler As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Public Handler As VectorMath.DVector3
     Public ControlID As Int32
     Public CallbackType As FCHOALAOIDJHAHLDIAGCHKPONEBNKDOCOGPI
 

@@ -44,7 +44,7 @@ Public Class CallbackQueue
         Entry.LuaArgs = Args
 
     End Sub
-    Public Sub AddCallback(CallbackID As Integer, Evt As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN)
+    Public Sub AddCallback(CallbackID As Integer, Evt As VectorMath.DVector3)
 
         Dim Entry As CallbackEntry = CreateEntry()
         Entry.CallbackType = FCHOALAOIDJHAHLDIAGCHKPONEBNKDOCOGPI.GUIEvent

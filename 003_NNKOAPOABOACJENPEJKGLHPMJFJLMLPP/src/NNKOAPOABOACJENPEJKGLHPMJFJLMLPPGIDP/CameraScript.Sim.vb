@@ -40,7 +40,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         End Sub
 
         ' Moves a waypoint to the given position; an unknown path number was already reported.
-        Public Sub BDDPJCOHCJKPFFJDAJEAJFLDKAJGELIEILPC(ByVal panelIndex As Integer, ByVal itemIndex As Integer, ByVal state As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN)
+        Public Sub BDDPJCOHCJKPFFJDAJEAJFLDKAJGELIEILPC(ByVal panelIndex As Integer, ByVal itemIndex As Integer, ByVal state As VectorMath.DVector3)
             Dim panel = JNEGPEKPBDLEEOMCEJOOCJNIDGKLEOOFHAMF(panelIndex)
             If panel Is Nothing Then Exit Sub
             panel.AOJCNGNHDPHMFBCBDAIEGMCIBCNMFAEABPAB(itemIndex, state)
@@ -63,7 +63,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             Dim x, y As Single
             Dim prev, cur As TV_3DVECTOR
             For t As Single = startValue To endValue Step stepValue
-                Dim s As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+                Dim s As VectorMath.DVector3
                 If HKCAMGNLFLFPFMBPJCJGMPMNMFHGFPJALDMB And Not usePathStates Then
                     s = path.EGHJHOAOCICKCLHCGFBJLMLHEOPONNOPIBCE(t)
                 ElseIf IEDJCLKOFOEDKGANDMFHPEHPIKOGNJEOMLAF And Not usePathStates Then

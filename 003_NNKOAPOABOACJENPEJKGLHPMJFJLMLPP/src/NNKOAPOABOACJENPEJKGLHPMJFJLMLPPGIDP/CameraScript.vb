@@ -164,7 +164,7 @@ Partial Public Class CameraScript
                 ' The name, position and property for an item are all read at the same index I, so
                 ' the three accessors must keep their entries in the same order.
                 RESULT &= LOC.GKPNCDPGCAMGGLPJDBICJFGIAKGMKIKIMEDM(I)
-                Dim POS As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = LOC.NPDOACADADNOPKIJEDJCCKDMLDIBMPGBJDLE(I)
+                Dim POS As VectorMath.DVector3 = LOC.NPDOACADADNOPKIJEDJCCKDMLDIBMPGBJDLE(I)
                 Dim MISSIONPROPERTY As IICNGMMOGEPMCEDEHFNLCPIBNCFOJANEMOBM = LOC.GDHDEHGJJKGAPELFFIGJNFCGJHDEMBOCLAMG(I)
                 ' Each coordinate is divided by 1000.0 before printing, so a stored 2500 shows as
                 ' 2.5. ToString uses the current culture, so the decimal separator can be a comma.

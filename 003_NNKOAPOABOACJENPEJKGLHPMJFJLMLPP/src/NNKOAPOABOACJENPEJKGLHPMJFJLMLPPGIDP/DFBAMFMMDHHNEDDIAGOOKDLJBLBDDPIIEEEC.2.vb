@@ -98,7 +98,7 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
     ''' <summary>
     ''' Inclusive test on both axes. The corners may be given in either order.
     ''' </summary>
-    Public Function JHJKCDBPMOEDEJDGCHKLGBDLALPMAJLLKHHH(ByVal x As Single, ByVal y As Single, ByVal obj1vertex As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal obj2vertex As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN) As Boolean
+    Public Function JHJKCDBPMOEDEJDGCHKLGBDLALPMAJLLKHHH(ByVal x As Single, ByVal y As Single, ByVal obj1vertex As VectorMath.DVector3, ByVal obj2vertex As VectorMath.DVector3) As Boolean
         Dim flag1, flag2 As Boolean
         ' When this check is true the X test is skipped and flag1 keeps its default False, so the
         ' result is False.
@@ -296,18 +296,18 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
 
     End Function
 
-    Public Function HIGANEBNAELFBLDHONBIJGGGECHIPLMAAJLG(ByVal objpos As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal mat As MTV3D65.TV_3DMATRIX) As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Public Function HIGANEBNAELFBLDHONBIJGGGECHIPLMAAJLG(ByVal objpos As VectorMath.DVector3, ByVal mat As MTV3D65.TV_3DMATRIX) As VectorMath.DVector3
         ' When this field is zero the position is returned unchanged.
         If objpos.EDIMFAICMKDPLNAEBDMBMKIGOJHDJABOFFEI = 0 Then Return objpos
         Dim newmat As New MTV3D65.TV_3DMATRIX
-        Dim objWc As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = objpos.HLCIALELNIOCLLBHBALBIKBNHPNJMOEGJDKN
-        Dim result As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Dim objWc As VectorMath.DVector3 = objpos.HLCIALELNIOCLLBHBALBIKBNHPNJMOEGJDKN
+        Dim result As VectorMath.DVector3
         Dim translationmat As MTV3D65.TV_3DMATRIX
         TVMatrixTranslation(translationmat, objWc.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM, objWc.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP, objWc.NEJOKPGKIBPBFBAKKGOENGPLLHHFFKDHJNPK)
         'get new post-rotation xyz, taken from planet's center
         TVMatrixMultiply(newmat, translationmat, mat)
         ' After translation * mat, row 4 holds the transformed point.
-        result = New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(newmat.m41, newmat.m42, newmat.m43)
+        result = New VectorMath.DVector3(newmat.m41, newmat.m42, newmat.m43)
         result = result.HLCIALELNIOCLLBHBALBIKBNHPNJMOEGJDKN
         Return result.AJDHMLBPDKEOKDOGINLFKGNBPLPIBFFPDAAL(objpos.EDIMFAICMKDPLNAEBDMBMKIGOJHDJABOFFEI)
     End Function

@@ -276,7 +276,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             Return vec3
         End Function
 
-        Public Function FPLNLGFKHGJEIIAKDNGGIEEJDAPFIGHLGIAL(ByVal pv1 As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal pv2 As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN) As Double
+        Public Function FPLNLGFKHGJEIIAKDNGGIEEJDAPFIGHLGIAL(ByVal pv1 As VectorMath.DVector3, ByVal pv2 As VectorMath.DVector3) As Double
             Return pv1.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM * pv2.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM + pv1.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP * pv2.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP + pv1.NEJOKPGKIBPBFBAKKGOENGPLLHHFFKDHJNPK * pv2.NEJOKPGKIBPBFBAKKGOENGPLLHHFFKDHJNPK
         End Function
 
@@ -293,9 +293,9 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         ''' the origin, v1 = (1,0,0) and v2 = (0,1,0) give 90. Acos returns NaN if the dot product
         ''' falls outside -1 to 1.
         ''' </summary>
-        Public Function DDHKIOFMAALGMCMBOFFMICDHPMNKLJMKKJJK(ByVal v0 As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal v1 As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal v2 As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN) As Single
+        Public Function DDHKIOFMAALGMCMBOFFMICDHPMNKLJMKKJJK(ByVal v0 As VectorMath.DVector3, ByVal v1 As VectorMath.DVector3, ByVal v2 As VectorMath.DVector3) As Single
             Dim f, c As Single
-            Dim a, b As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+            Dim a, b As VectorMath.DVector3
             a = v1 - v0
             b = v2 - v0
             a = a.HLCIALELNIOCLLBHBALBIKBNHPNJMOEGJDKN()
@@ -347,7 +347,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         ''' <summary>
         ''' col is passed unchanged to Draw_Line3D as the line colour.
         ''' </summary>
-        Public Sub CMEKIPNMAJDIABIFJMJKCFOJKBIPKEJKPGIP(v1 As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, v2 As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, col As Int32)
+        Public Sub CMEKIPNMAJDIABIFJMJKCFOJKBIPKEJKPGIP(v1 As VectorMath.DVector3, v2 As VectorMath.DVector3, col As Int32)
             Dim a, b As TV_3DVECTOR
             a = BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.CIDEDAAOLPPFINECJNJBOGCIBKNCCHOLCNIB(v1)
             b = BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.CIDEDAAOLPPFINECJNJBOGCIBKNCCHOLCNIB(v2)
@@ -359,18 +359,18 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         ''' product then carries the transformed direction, which is normalized again before the
         ''' final call on v.
         ''' </summary>
-        Public Function LGAGHDKEDOCNDKDLMJLMHBGEBLJKAAFNLAIF(ByVal v As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal m As TV_3DMATRIX) As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Public Function LGAGHDKEDOCNDKDLMJLMHBGEBLJKAAFNLAIF(ByVal v As VectorMath.DVector3, ByVal m As TV_3DMATRIX) As VectorMath.DVector3
             Dim mTrans, mTemp As TV_3DMATRIX
-            Dim vResult As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+            Dim vResult As VectorMath.DVector3
 
-            Dim vv As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+            Dim vv As VectorMath.DVector3
 
             vv = v.HLCIALELNIOCLLBHBALBIKBNHPNJMOEGJDKN()
             CKGKBBDAMPLJOFLOJAJDCHBIJIDKKKIKAFEG.TVMatrixTranslation(mTrans, CType(vv.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM, System.Single), CType(vv.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP, System.Single), CType(vv.NEJOKPGKIBPBFBAKKGOENGPLLHHFFKDHJNPK, System.Single))
             CKGKBBDAMPLJOFLOJAJDCHBIJIDKKKIKAFEG.TVMatrixMultiply(mTemp, mTrans, m)
 
 
-            vResult = New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(CType(mTemp.m41, Double), CType(mTemp.m42, Double), CType(mTemp.m43, Double))
+            vResult = New VectorMath.DVector3(CType(mTemp.m41, Double), CType(mTemp.m42, Double), CType(mTemp.m43, Double))
             vResult = vResult.HLCIALELNIOCLLBHBALBIKBNHPNJMOEGJDKN()
             Return vResult.AJDHMLBPDKEOKDOGINLFKGNBPLPIBFFPDAAL(v.EDIMFAICMKDPLNAEBDMBMKIGOJHDJABOFFEI())
         End Function

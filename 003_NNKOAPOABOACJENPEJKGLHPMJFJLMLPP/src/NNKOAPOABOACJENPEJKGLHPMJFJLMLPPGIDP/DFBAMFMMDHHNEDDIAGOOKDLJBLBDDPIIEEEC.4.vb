@@ -6,8 +6,8 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
     ''' Each component is parsed on its own through the single-text overload. An unknown unit in one
     ''' entry warns for that entry only and does not affect the other two.
     ''' </summary>
-    Public Function ECLMPPEECPPKMKCOBGMFLJGOAKHHAHLBHCEF(ByVal first As String, ByVal second As String, ByVal third As String) As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-        Dim result As New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Public Function ECLMPPEECPPKMKCOBGMFLJGOAKHHAHLBHCEF(ByVal first As String, ByVal second As String, ByVal third As String) As VectorMath.DVector3
+        Dim result As New VectorMath.DVector3
         result.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM = ECLMPPEECPPKMKCOBGMFLJGOAKHHAHLBHCEF(first)
         result.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP = ECLMPPEECPPKMKCOBGMFLJGOAKHHAHLBHCEF(second)
         result.NEJOKPGKIBPBFBAKKGOENGPLLHHFFKDHJNPK = ECLMPPEECPPKMKCOBGMFLJGOAKHHAHLBHCEF(third)
@@ -18,8 +18,8 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
     ''' All three components go through the two-argument overload with the same 0 argument, so they
     ''' are read the same way.
     ''' </summary>
-    Public Function CLCCKLILGLGJECHONBBIEHIIAOCJHPDBJLAB(ByVal first As String, ByVal second As String, ByVal third As String) As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-        Dim result As New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Public Function CLCCKLILGLGJECHONBBIEHIIAOCJHPDBJLAB(ByVal first As String, ByVal second As String, ByVal third As String) As VectorMath.DVector3
+        Dim result As New VectorMath.DVector3
         result.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM = CLCCKLILGLGJECHONBBIEHIIAOCJHPDBJLAB(first, 0)
         result.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP = CLCCKLILGLGJECHONBBIEHIIAOCJHPDBJLAB(second, 0)
         result.NEJOKPGKIBPBFBAKKGOENGPLLHHFFKDHJNPK = CLCCKLILGLGJECHONBBIEHIIAOCJHPDBJLAB(third, 0)

@@ -95,7 +95,7 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
     ''' A zero-length direction makes the Acos argument 0/0, so pitch comes out NaN. The Double
     ''' results are narrowed to the Single ByRef outputs.
     ''' </summary>
-    Public Sub MPALAJFKKDGBLFKOKDIGFIFBJIPGMAPEMCOD(ByVal direction As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByRef yaw As Single, ByRef pitch As Single)
+    Public Sub MPALAJFKKDGBLFKOKDIGFIFBJIPGMAPEMCOD(ByVal direction As VectorMath.DVector3, ByRef yaw As Single, ByRef pitch As Single)
         Dim length As Double = Math.Sqrt(direction.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM * direction.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM + direction.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP * direction.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP + direction.NEJOKPGKIBPBFBAKKGOENGPLLHHFFKDHJNPK * direction.NEJOKPGKIBPBFBAKKGOENGPLLHHFFKDHJNPK)
         yaw = Math.Atan2(direction.NEJOKPGKIBPBFBAKKGOENGPLLHHFFKDHJNPK, direction.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM)
         pitch = Math.Acos(direction.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP / length)
@@ -106,9 +106,9 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
     ''' <summary>
     ''' yScale stretches only the Y component of the direction before both angles are applied.
     ''' </summary>
-    Public Function PLKMJGNNGJCDJCENIIPNAIHBKDJNNAHPKIAK(ByVal origin As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal angleA As Double, ByVal angleB As Double, Optional ByVal yScale As Single = 1) As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-        Dim offset As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-        Dim direction As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = ECPOOKBPFKKOMKFNINHAELNKPEPEHINOOJAO()
+    Public Function PLKMJGNNGJCDJCENIIPNAIHBKDJNNAHPKIAK(ByVal origin As VectorMath.DVector3, ByVal angleA As Double, ByVal angleB As Double, Optional ByVal yScale As Single = 1) As VectorMath.DVector3
+        Dim offset As VectorMath.DVector3
+        Dim direction As VectorMath.DVector3 = ECPOOKBPFKKOMKFNINHAELNKPEPEHINOOJAO()
         direction.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP = direction.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP * yScale
         offset = direction.HLCIALELNIOCLLBHBALBIKBNHPNJMOEGJDKN().AJDHMLBPDKEOKDOGINLFKGNBPLPIBFFPDAAL(angleA) + direction.AJDHMLBPDKEOKDOGINLFKGNBPLPIBFFPDAAL(angleB - angleA)
         Return origin + offset
@@ -118,7 +118,7 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
     ''' Returns the point at distance from origin, heading toward target. If target equals origin,
     ''' pitch is NaN, as described above.
     ''' </summary>
-    Public Function KNFLJFAHLAGHJGBACPOEBGLIGNFAPFJJHGFP(ByVal origin As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal target As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal distance As Double) As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Public Function KNFLJFAHLAGHJGBACPOEBGLIGNFAPFJJHGFP(ByVal origin As VectorMath.DVector3, ByVal target As VectorMath.DVector3, ByVal distance As Double) As VectorMath.DVector3
         Dim yaw, pitch As Single
         MPALAJFKKDGBLFKOKDIGFIFBJIPGMAPEMCOD(target - origin, yaw, pitch)
         Return JJIFNHNJFCBIMLLGDIEFBKAHFEHBBJEBENGN(origin, distance, yaw, pitch)
@@ -130,10 +130,10 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
     ''' The converted yaw and pitch both at zero put the point distance along +Z. A positive
     ''' converted pitch lowers Y. Keep this identical to the Single overload.
     ''' </summary>
-    Public Function JJIFNHNJFCBIMLLGDIEFBKAHFEHBBJEBENGN(ByVal origin As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal distance As Double, ByVal yaw As Double, ByVal pitch As Double) As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Public Function JJIFNHNJFCBIMLLGDIEFBKAHFEHBBJEBENGN(ByVal origin As VectorMath.DVector3, ByVal distance As Double, ByVal yaw As Double, ByVal pitch As Double) As VectorMath.DVector3
         yaw = HBLJFFDMJNFPPHLJHIMNEPHFNIILAEEPHNNI(yaw)
         pitch = HBLJFFDMJNFPPHLJHIMNEPHFNIILAEEPHNNI(pitch)
-        Dim result As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Dim result As VectorMath.DVector3
         result.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM = origin.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM + distance * Math.Sin(CDbl(yaw)) * Math.Cos(CDbl(pitch))
         result.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP = origin.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP - distance * Math.Sin(CDbl(pitch))
         result.NEJOKPGKIBPBFBAKKGOENGPLLHHFFKDHJNPK = origin.NEJOKPGKIBPBFBAKKGOENGPLLHHFFKDHJNPK + distance * Math.Cos(CDbl(yaw)) * Math.Cos(CDbl(pitch))
@@ -145,10 +145,10 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
     ''' The converted angles are stored back into Single parameters, so they are narrowed before Sin
     ''' and Cos are taken.
     ''' </summary>
-    Public Function JJIFNHNJFCBIMLLGDIEFBKAHFEHBBJEBENGN(ByVal origin As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal distance As Double, ByVal yaw As Single, ByVal pitch As Single) As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Public Function JJIFNHNJFCBIMLLGDIEFBKAHFEHBBJEBENGN(ByVal origin As VectorMath.DVector3, ByVal distance As Double, ByVal yaw As Single, ByVal pitch As Single) As VectorMath.DVector3
         yaw = HBLJFFDMJNFPPHLJHIMNEPHFNIILAEEPHNNI(yaw)
         pitch = HBLJFFDMJNFPPHLJHIMNEPHFNIILAEEPHNNI(pitch)
-        Dim result As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Dim result As VectorMath.DVector3
         result.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM = origin.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM + distance * Math.Sin(CDbl(yaw)) * Math.Cos(CDbl(pitch))
         result.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP = origin.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP - distance * Math.Sin(CDbl(pitch))
         result.NEJOKPGKIBPBFBAKKGOENGPLLHHFFKDHJNPK = origin.NEJOKPGKIBPBFBAKKGOENGPLLHHFFKDHJNPK + distance * Math.Cos(CDbl(yaw)) * Math.Cos(CDbl(pitch))
@@ -163,7 +163,7 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
 
     End Function
 
-    Public Function KPIOGMABIHDKFPOGODMOHHLNNJOFCNIDELNH(ByVal vector As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, Optional ByVal precision As Integer = 3) As String
+    Public Function KPIOGMABIHDKFPOGODMOHHLNNJOFCNIDELNH(ByVal vector As VectorMath.DVector3, Optional ByVal precision As Integer = 3) As String
         Return KPIOGMABIHDKFPOGODMOHHLNNJOFCNIDELNH(vector.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM, precision) & " | " & KPIOGMABIHDKFPOGODMOHHLNNJOFCNIDELNH(vector.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP, precision) & " | " & KPIOGMABIHDKFPOGODMOHHLNNJOFCNIDELNH(vector.NEJOKPGKIBPBFBAKKGOENGPLLHHFFKDHJNPK, precision)
     End Function
 

@@ -17,7 +17,7 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
 #End Region
 
 #Region " Distance Strings "
-    Public Function AJPLPJMGDKPNOMLPNNDHBDGEJHEGMPJBKBMG(ByVal distance As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN) As String
+    Public Function AJPLPJMGDKPNOMLPNNDHBDGEJHEGMPJBKBMG(ByVal distance As VectorMath.DVector3) As String
         'units: meters
         Dim size As Double
 

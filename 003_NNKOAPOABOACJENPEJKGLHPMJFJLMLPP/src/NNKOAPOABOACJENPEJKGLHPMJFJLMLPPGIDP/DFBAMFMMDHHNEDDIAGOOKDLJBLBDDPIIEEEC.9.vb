@@ -73,7 +73,7 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
         End Select
     End Function
 
-    Public Function RandomPointInSphere() As NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Public Function RandomPointInSphere() As NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.DVector3
         Dim LenSqr As Single
         Dim tempX, tempY, tempZ As Single
 
@@ -87,7 +87,7 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
             LenSqr = tempX * tempX + tempY * tempY + tempZ * tempZ
         Loop While LenSqr > 1.0
 
-        Dim result As NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Dim result As NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.DVector3
         result.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM = tempX
         result.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP = tempY
         result.NEJOKPGKIBPBFBAKKGOENGPLLHHFFKDHJNPK = tempZ
@@ -147,7 +147,7 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
     Public Sub RandomPointInCircleXY(ByRef x As Single, ByRef y As Single)
         ' The third field of the circle point is always 0, so only the first two fields are copied
         ' out.
-        Dim rv As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = RandomPointInCircle()
+        Dim rv As VectorMath.DVector3 = RandomPointInCircle()
         x = rv.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM
         y = rv.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP
     End Sub
@@ -169,7 +169,7 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
 
         Return tempZ
     End Function
-    Public Function RandomPointInCircle() As NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Public Function RandomPointInCircle() As NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.DVector3
         Dim LenSqr As Single
         Dim tempX, tempY As Single
 
@@ -181,7 +181,7 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
             LenSqr = tempX * tempX + tempY * tempY
         Loop While LenSqr > 1.0
 
-        Dim result As NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Dim result As NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.DVector3
         result.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM = tempX
         result.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP = tempY
         ' Setting the third field to 0 keeps the point in the plane of the first two fields.
@@ -242,16 +242,16 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
 
     Public Structure IntersectionInfo
         Public Found As Boolean
-        Public PointA As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-        Public PointB As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Public PointA As VectorMath.DVector3
+        Public PointB As VectorMath.DVector3
         Public Index As Integer
         Public ValueA As Double
         Public ValueB As Double
     End Structure
 
     Public Structure VectorPair
-        Public Origin As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-        Public Value As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Public Origin As VectorMath.DVector3
+        Public Value As VectorMath.DVector3
     End Structure
 
 End Module

@@ -117,7 +117,7 @@ Public Class EDJLKJAKJCPLECINMLCDMHGJFGMAIELMFOFC
     End Function
 
     ' Index of the body nearest to a point, 0 when there is none.
-    Public Function BPMPIJGFMGGGFGEBMNHHANPBJFOBBONBKPBG(ByVal p As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN) As Integer
+    Public Function BPMPIJGFMGGGFGEBMNHHANPBJFOBBONBKPBG(ByVal p As VectorMath.DVector3) As Integer
         Dim best As Integer = 0, bestD As Double = Double.MaxValue
         For i As Integer = 1 To DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.IKCDKINFNPIMLDPKKINICMOCIJBPDNBCKHNM()
             Dim b As Body = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(i)
@@ -143,7 +143,7 @@ Public Class EDJLKJAKJCPLECINMLCDMHGJFGMAIELMFOFC
         Dim i As Integer = NJNJJNCNGEBCBBAGHPKIJIIAPPAEPEGMBKPA(name)
         If src < 1 OrElse src > DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.IKCDKINFNPIMLDPKKINICMOCIJBPDNBCKHNM() OrElse src = i Then Return i
         Dim a As Double = angle * Math.PI / 180
-        Dim dir As New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(Math.Cos(a), 0, Math.Sin(a))
+        Dim dir As New VectorMath.DVector3(Math.Cos(a), 0, Math.Sin(a))
         Dim s As Body = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(src)
         With DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(i)
             .Position = s.Position + dir * (s.JMAPJLBHMDENJDGLEPNONMEMOFMEICHLEEHK * 1.1)
@@ -158,8 +158,8 @@ Public Class EDJLKJAKJCPLECINMLCDMHGJFGMAIELMFOFC
         Dim bodies As Body() = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO
         Dim ma As Double = bodies(A).Mass, mb As Double = bodies(B).Mass, m As Double = ma + mb
         Dim ra As Double = bodies(A).JMAPJLBHMDENJDGLEPNONMEMOFMEICHLEEHK, rb As Double = bodies(B).JMAPJLBHMDENJDGLEPNONMEMOFMEICHLEEHK
-        Dim pa As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = bodies(A).Position, pb As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = bodies(B).Position
-        Dim va As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = bodies(A).Velocity, vb As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = bodies(B).Velocity
+        Dim pa As VectorMath.DVector3 = bodies(A).Position, pb As VectorMath.DVector3 = bodies(B).Position
+        Dim va As VectorMath.DVector3 = bodies(A).Velocity, vb As VectorMath.DVector3 = bodies(B).Velocity
         Dim i As Integer = POFEPHJDBHJBHPMKNIIIMHKHINFDAONHBEPC.GEIDFNFPFGGBKILKFGKEIPFMKAJLCAMOJCKJ()
         With DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(i)
             .Position = pa + (pb - pa) * If(ra + rb > 0, ra / (ra + rb), 0.5)
@@ -285,19 +285,19 @@ Public Class DustGroups
         Next
     End Sub
 
-    Public Sub GMINKEJPAHAMGGCFHJHDEEFODFILIJDJEPPO(ByVal id As Integer, ByVal p As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal v As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal m As MTV3D65.TV_3DMATRIX)
+    Public Sub GMINKEJPAHAMGGCFHJHDEEFODFILIJDJEPPO(ByVal id As Integer, ByVal p As VectorMath.DVector3, ByVal v As VectorMath.DVector3, ByVal m As MTV3D65.TV_3DMATRIX)
         For Each g As DustGroup In Owned(id)
             g.GMINKEJPAHAMGGCFHJHDEEFODFILIJDJEPPO(p, v, m)
         Next
     End Sub
 
-    Public Sub LJIAGHOLNNPNILJKAOBKIJJDFOPIOHDLKDJF(ByVal id As Integer, ByVal offset As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN)
+    Public Sub LJIAGHOLNNPNILJKAOBKIJJDFOPIOHDLKDJF(ByVal id As Integer, ByVal offset As VectorMath.DVector3)
         For Each g As DustGroup In Owned(id)
             g.LJIAGHOLNNPNILJKAOBKIJJDFOPIOHDLKDJF(offset)
         Next
     End Sub
 
-    Public Sub KPLNABKMDDICDLOJOHHGFNFIIDKHINADLDOL(ByVal id As Integer, ByVal offset As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN)
+    Public Sub KPLNABKMDDICDLOJOHHGFNFIIDKHINADLDOL(ByVal id As Integer, ByVal offset As VectorMath.DVector3)
         For Each g As DustGroup In Owned(id)
             g.KPLNABKMDDICDLOJOHHGFNFIIDKHINADLDOL(offset)
         Next

@@ -7,9 +7,9 @@ End Module
 
 Public Class BodyDragStart
     Public BodyIndex As Integer
-    Public Position As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Public Position As VectorMath.DVector3
 
-    Public Sub JALCLJPAFAOOJAOILJFAIMIEBPNMDFMAMBGG(ByVal index As Integer, ByVal startPosition As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN)
+    Public Sub JALCLJPAFAOOJAOILJFAIMIEBPNMDFMAMBGG(ByVal index As Integer, ByVal startPosition As VectorMath.DVector3)
         BodyIndex = index
         Position = startPosition
     End Sub

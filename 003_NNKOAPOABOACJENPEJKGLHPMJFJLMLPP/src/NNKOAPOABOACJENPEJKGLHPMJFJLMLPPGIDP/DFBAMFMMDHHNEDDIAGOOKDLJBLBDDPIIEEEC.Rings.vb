@@ -9,7 +9,7 @@ Public Class DistanceRings
     ' Fade of the rings, advanced by the frame loop.
     Public DNPFDKJBBKKIDLLFPFFKEBHIMGIBMNHPGBDK As New GLNFNBPPMCMPCBBAPBMOPMHPALAGHAPPFKAI
     Private mShown As Boolean = True
-    Private ReadOnly mRings As New List(Of Tuple(Of VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, Double, Integer, Integer))
+    Private ReadOnly mRings As New List(Of Tuple(Of VectorMath.DVector3, Double, Integer, Integer))
 
     Public Sub New()
         DNPFDKJBBKKIDLLFPFFKEBHIMGIBMNHPGBDK.BIOOFFDHIMEFKDMMIEJDNDKMILNKDDNJNHFN()
@@ -22,14 +22,14 @@ Public Class DistanceRings
         Return mShown
     End Function
     ' Ring of the given radius and number of segments around a centre; colour as ARGB.
-    Public Sub FMHFMPMCLGIKAJBJHLNCGNKDAPBNMKLGCBHI(ByVal centre As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal radius As Double, ByVal segments As Integer, ByVal color As Integer)
+    Public Sub FMHFMPMCLGIKAJBJHLNCGNKDAPBNMKLGCBHI(ByVal centre As VectorMath.DVector3, ByVal radius As Double, ByVal segments As Integer, ByVal color As Integer)
         If radius > 0 AndAlso segments > 2 Then mRings.Add(Tuple.Create(centre, radius, segments, color))
     End Sub
     ' Draws the rings asked for since the last pass (alpha scaled by the fade) and forgets them.
     Public Sub DEEJPGIHCGCBLJAGNLCGADPIHLAFABGPAEAB()
         Dim fade As Double = DNPFDKJBBKKIDLLFPFFKEBHIMGIBMNHPGBDK.GNIOHOMHBCPHEGPGCLDOLFGOAONEAGHIGJCM()
         If fade > 0 Then
-            For Each r As Tuple(Of VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, Double, Integer, Integer) In mRings
+            For Each r As Tuple(Of VectorMath.DVector3, Double, Integer, Integer) In mRings
                 Dim c As Color = Color.FromArgb(r.Item4)
                 Dim col As Integer = Color.FromArgb(CInt(c.A * Math.Min(1, fade)), c).ToArgb()
                 For i As Integer = 0 To r.Item3 - 1
@@ -39,9 +39,9 @@ Public Class DistanceRings
         End If
         mRings.Clear()
     End Sub
-    Private Shared Function RingPoint(ByVal r As Tuple(Of VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, Double, Integer, Integer), ByVal i As Integer) As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Private Shared Function RingPoint(ByVal r As Tuple(Of VectorMath.DVector3, Double, Integer, Integer), ByVal i As Integer) As VectorMath.DVector3
         Dim a As Double = 2 * Math.PI * i / r.Item3
-        Return r.Item1 + New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(Math.Cos(a) * r.Item2, 0, Math.Sin(a) * r.Item2)
+        Return r.Item1 + New VectorMath.DVector3(Math.Cos(a) * r.Item2, 0, Math.Sin(a) * r.Item2)
     End Function
 End Class
 End Namespace

@@ -8,12 +8,12 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
     Public Const NHNFNDGPLFJPIIJGOKLDFGFFMBNNMBBCFEHA As Double = 0.000000056704
 
     ' A random point inside the unit sphere (PLKMJG… turns it into a point of a shell between two radii).
-    Public Function ECPOOKBPFKKOMKFNINHAELNKPEPEHINOOJAO() As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Public Function ECPOOKBPFKKOMKFNINHAELNKPEPEHINOOJAO() As VectorMath.DVector3
         Dim x, y, z As Double
         Do
             x = OMOCJNGOMNKMIODCHGJPLLKKJPHLMMINEHJN(-1, 1) : y = OMOCJNGOMNKMIODCHGJPLLKKJPHLMMINEHJN(-1, 1) : z = OMOCJNGOMNKMIODCHGJPLLKKJPHLMMINEHJN(-1, 1)
         Loop While x * x + y * y + z * z > 1
-        Return New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(x, y, z)
+        Return New VectorMath.DVector3(x, y, z)
     End Function
 
     ' The Wii remote: connected when the input starts, its lights set by the input step.

@@ -111,7 +111,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         ''' startx is 1 and starty is 2. The y component is always 0, so the points lie in one
         ''' plane.
         ''' </summary>
-        Public Function PPNIGAIGFBAFOFKFJJBBBHMIMDBMJLONJNLD(ByVal total As Integer, ByVal index As Integer, ByVal flag As Boolean) As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Public Function PPNIGAIGFBAFOFKFJJBBBHMIMDBMJLONJNLD(ByVal total As Integer, ByVal index As Integer, ByVal flag As Boolean) As DVector3
             Dim s As Integer
             Dim startx As Double
             Dim starty As Double
@@ -125,7 +125,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             End If
 
             Dim goh As Double = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.AJDHMLBPDKEOKDOGINLFKGNBPLPIBFFPDAAL(starty, 0, s - 1, -1, 1)
-            Dim poo As New JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(gow, 0, goh)
+            Dim poo As New DVector3(gow, 0, goh)
             Return poo
         End Function
 
@@ -134,7 +134,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         ''' Ignores index. Each call steps to the next cell, and the Static counters persist between
         ''' calls on the same instance.
         ''' </summary>
-        Public Function GMEDFNMDNCGHKNBIEOLICAOOAJMCIEFELPKM(ByVal total As Integer, ByVal index As Integer, ByVal flag As Boolean) As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Public Function GMEDFNMDNCGHKNBIEOLICAOOAJMCIEFELPKM(ByVal total As Integer, ByVal index As Integer, ByVal flag As Boolean) As DVector3
             Static centerX As Integer = -1
             Static centerY As Integer = 0
 
@@ -157,7 +157,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             gow = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.AJDHMLBPDKEOKDOGINLFKGNBPLPIBFFPDAAL(startx, 0, s - 1, -1, 1)
             goh = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.AJDHMLBPDKEOKDOGINLFKGNBPLPIBFFPDAAL(starty, 0, s - 1, -1, 1)
             Dim goz As Double = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.AJDHMLBPDKEOKDOGINLFKGNBPLPIBFFPDAAL(startz, 0, s - 1, -1, 1)
-            Dim poo As New JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(gow, goz, goh)
+            Dim poo As New DVector3(gow, goz, goh)
             Return poo
         End Function
 
@@ -165,13 +165,13 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         ''' Sums the offsets from each body past the threshold, then adds random jitter with
         ''' components in -1..1, scaled by 0.1.
         ''' </summary>
-        Public Function CJKDHCELFFMGAAIHIAOCEBEMEBPCLKNHBEKD(ByVal position As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN) As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-            Dim WORKVECTOR As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = Nothing
+        Public Function CJKDHCELFFMGAAIHIAOCEBEMEBPCLKNHBEKD(ByVal position As DVector3) As DVector3
+            Dim WORKVECTOR As DVector3 = Nothing
             Dim first As Integer = 0
             Dim last As Integer = 0
 
             If Not FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1996) Then
-                WORKVECTOR = JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN.DPKKPGEEHPPDEPNDCHLGILAHPEPFENEEDGMD()
+                WORKVECTOR = DVector3.DPKKPGEEHPPDEPNDCHLGILAHPEPFENEEDGMD()
                 first = 1
                 last = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.IKCDKINFNPIMLDPKKINICMOCIJBPDNBCKHNM()
             End If
@@ -183,7 +183,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             Next
 
 
-            Dim lala As New JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(Rnd() * 2 - 1, Rnd() * 2 - 1, Rnd() * 2 - 1)
+            Dim lala As New DVector3(Rnd() * 2 - 1, Rnd() * 2 - 1, Rnd() * 2 - 1)
 
             Return (WORKVECTOR.HLCIALELNIOCLLBHBALBIKBNHPNJMOEGJDKN() + lala.HLCIALELNIOCLLBHBALBIKBNHPNJMOEGJDKN().AJDHMLBPDKEOKDOGINLFKGNBPLPIBFFPDAAL(0.1)).HLCIALELNIOCLLBHBALBIKBNHPNJMOEGJDKN()
         End Function

@@ -3,7 +3,7 @@
 ' with the body, full alpha) for the shared placer PJLPBE… (.6, not in the build); this places the
 ' particles the way that placer does for such a description. Its look-colouring step (HDNPHM…) is
 ' missing, so the particles keep the placer's default colours and the name goes unused.
-Imports DVec = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+Imports DVec = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.DVector3
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Partial Public Class DustGroup
     Public Sub GEMDHDIMNPGIJBOOJHCPDNGLGIADFPMCKDMC(ByVal bodyIndex As Integer, ByVal name As String, ByVal minimum As Double, ByVal maximum As Double, ByVal model As Integer)

@@ -147,7 +147,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 			End If
 			Dim rotation As TV_3DMATRIX = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.DHBGGOMJOGBCACANFOBBALKPHAMAANKDGKCI(DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(Me.m_Data.HostBody).HJFENHBMCPBPFPNCLBEOBNDPIGCHIOGFHKCF()).GetRotationMatrix()
 			Dim result As TV_3DMATRIX
-			Dim offset As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+			Dim offset As VectorMath.DVector3
 			Dim worldMatrix As TV_3DMATRIX
 			Dim translation As TV_3DMATRIX
 			Dim facing As TV_3DMATRIX
@@ -259,8 +259,8 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 				Me.m_Data.Count = particleCount
 				' VB array sizes are upper bounds, so each array holds Count + 1 slots. Only slots
 				' 0 to Count - 1 are ever used.
-				Me.m_Data.Velocities = New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(Me.m_Data.Count) {}
-				Me.m_Data.Positions = New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(Me.m_Data.Count) {}
+				Me.m_Data.Velocities = New VectorMath.DVector3(Me.m_Data.Count) {}
+				Me.m_Data.Positions = New VectorMath.DVector3(Me.m_Data.Count) {}
 				Me.m_Data.DeathTimes = New Double(Me.m_Data.Count) {}
 				Me.m_Data.BirthTimes = New Double(Me.m_Data.Count) {}
 				Me.m_Data.Colors = New TV_COLOR(Me.m_Data.Count) {}
@@ -320,7 +320,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 			End If
 		End Sub
 
-		Public Function PPNIGAIGFBAFOFKFJJBBBHMIMDBMJLONJNLD(ByVal total As Integer, ByVal index As Integer, ByVal flag As Boolean) As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+		Public Function PPNIGAIGFBAFOFKFJJBBBHMIMDBMJLONJNLD(ByVal total As Integer, ByVal index As Integer, ByVal flag As Boolean) As VectorMath.DVector3
 			Dim side As Integer
 			Dim row As Double
 			Dim rowPosition As Double
@@ -336,7 +336,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 			End If
 			Dim columnPosition As Double = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.AJDHMLBPDKEOKDOGINLFKGNBPLPIBFFPDAAL(column, 0.0, side - 1, -1.0, 1.0)
 			' Y is always 0, so the grid lies flat in the XZ plane.
-			Dim result As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(rowPosition, 0.0, columnPosition)
+			Dim result As VectorMath.DVector3 = New VectorMath.DVector3(rowPosition, 0.0, columnPosition)
 			Return result
 		End Function
 
@@ -398,7 +398,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 			Return DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.CFFHFFIOELNALEBNOGEAFGODNOGLPFHOKFBJ.DecodeRGBA(pixel)
 		End Function
 
-		Public Sub MKHEBHHAGPHAGJGCNMKNOENJJGJNDHMPIBBK(ByVal position As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal velocity As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal strength As Single, ByVal hostIndex As Integer, ByVal otherIndex As Integer, ByVal duration As Double)
+		Public Sub MKHEBHHAGPHAGJGCNMKNOENJJGJNDHMPIBBK(ByVal position As VectorMath.DVector3, ByVal velocity As VectorMath.DVector3, ByVal strength As Single, ByVal hostIndex As Integer, ByVal otherIndex As Integer, ByVal duration As Double)
 			If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1188) Then
 				Return
 			End If
@@ -464,14 +464,14 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 			Public EmitInterval As Double
 			Public LastEmitTime As Double
 			Public SourceBody As Integer
-			Public Positions() As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+			Public Positions() As VectorMath.DVector3
 			Public Alive() As Boolean
 			Public DeathTimes() As Double
 			Public Colors() As TV_COLOR
 			Public RealColors() As TV_COLOR
 			Public VividColors() As TV_COLOR
 			Public Sizes() As Double
-			Public Velocities() As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+			Public Velocities() As VectorMath.DVector3
 			Public Strengths() As Integer
 			Public BirthTimes() As Double
 			Public LocalMatrix As TV_3DMATRIX

@@ -2,14 +2,14 @@
 ' the length of the segment that starts at it, the length up to it, and the speed and acceleration there.
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Public Class IICNGMMOGEPMCEDEHFNLCPIBNCFOJANEMOBM
-    Public HDHLLGEMDMDKPOHBAHACMCMDEEJNPGPMKGLM As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Public HDHLLGEMDMDKPOHBAHACMCMDEEJNPGPMKGLM As VectorMath.DVector3
     ' Parameters used when the point starts a segment (MCPILI…) and when it ends one (KDKLKI…).
     Public MCPILIELAODFGCCONMGKIDCAODIBBMIKKOJL, KDKLKILIIGDMNDGKMEIACBFAIKJMPAAHOLMJ As JGGGEOCLOAIKOIECGNDKNJAHNCOANHGHOPLL
     Public LMEDLKAFEGFLLIBFNMPGFFACOHLKKMIJENMC, GADJBPKLNJOKHJGKFLMJMNFJHJFGHNMBHKPJ, GLKMFJNEJEBPGNFFINKFMPHDMDKFMHNILFFI, OEDOCCADDBAJCMFNLCFFNLFFHFGEFAMAIDID As Double
     ' Kind of entry for tracks that hold events rather than places.
     Public Kind As String = ""
 
-    Public Sub New(ByVal position As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN)
+    Public Sub New(ByVal position As VectorMath.DVector3)
         HDHLLGEMDMDKPOHBAHACMCMDEEJNPGPMKGLM = position
     End Sub
 
@@ -19,7 +19,7 @@ Public Class IICNGMMOGEPMCEDEHFNLCPIBNCFOJANEMOBM
 
     Public Sub New(ByVal type As String, ByVal t As Double, ByVal y As Single, ByVal z As Single)
         Kind = type
-        HDHLLGEMDMDKPOHBAHACMCMDEEJNPGPMKGLM = New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(t, y, z)
+        HDHLLGEMDMDKPOHBAHACMCMDEEJNPGPMKGLM = New VectorMath.DVector3(t, y, z)
     End Sub
 
     ' Keeps tension, continuity and bias within -1..1, the range the curve is defined for.

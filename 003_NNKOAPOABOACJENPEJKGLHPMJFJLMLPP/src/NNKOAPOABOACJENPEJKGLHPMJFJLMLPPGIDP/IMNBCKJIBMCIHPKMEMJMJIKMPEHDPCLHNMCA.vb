@@ -85,9 +85,9 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                     ToIndex = P2
 
                     PEEBBIINFPJGJLPDNDIEELEONKAPJNKMLMJJ = True
-                    Dim FirstPosition As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-                    Dim LastPosition As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-                    Dim V As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+                    Dim FirstPosition As VectorMath.DVector3
+                    Dim LastPosition As VectorMath.DVector3
+                    Dim V As VectorMath.DVector3
                     ' V points from P1 toward P2, so subtracting multiples of V walks from the P2
                     ' end back toward P1.
                     V = (HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(P2).Position - HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(P1).Position).HLCIALELNIOCLLBHBALBIKBNHPNJMOEGJDKN() 'The unit vector along the line.

@@ -10,7 +10,7 @@ Partial Public Class INFBBKKKEOBNJLDIDGLJDHPAANMKEIKBEMBI
     Private fieldOfView As NFBGKEPJEOOLGPKCKIMFJLPNNJLGKPADMHFM
     Private savedView1 As CameraView
     Private savedView2 As CameraView
-    Private shipDestination As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Private shipDestination As VectorMath.DVector3
     Private elevation As NFBGKEPJEOOLGPKCKIMFJLPNNJLGKPADMHFM
     Private azimuth As NFBGKEPJEOOLGPKCKIMFJLPNNJLGKPADMHFM
     Private zoomDistance As NFBGKEPJEOOLGPKCKIMFJLPNNJLGKPADMHFM
@@ -22,7 +22,7 @@ Partial Public Class INFBBKKKEOBNJLDIDGLJDHPAANMKEIKBEMBI
     Private smoothedTarget As KKMOHANOKDBOFLFKFKCJJEHKDIKMJJKNPFOC
     Private targetOffset As KKMOHANOKDBOFLFKFKCJJEHKDIKMJJKNPFOC
     Private storedOffset As KKMOHANOKDBOFLFKFKCJJEHKDIKMJJKNPFOC
-    Private reservedVector1 As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Private reservedVector1 As VectorMath.DVector3
     Private cameraMode As GEHIBJNHFHNMMDHKEHOJGIIFNGIJHHFONBND
     Private previousMode As GEHIBJNHFHNMMDHKEHOJGIIFNGIJHHFONBND
     Private trackedPlanet As Integer
@@ -31,7 +31,7 @@ Partial Public Class INFBBKKKEOBNJLDIDGLJDHPAANMKEIKBEMBI
     Private lastSecondPlanet As Integer
     Private smoothTracking As Boolean
     Private restoreOffset As Boolean
-    Private reservedVector2 As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Private reservedVector2 As VectorMath.DVector3
     Private savedViews As CameraView()
     Private maxDistance As Double
     Private minDistance As Double
@@ -39,7 +39,7 @@ Partial Public Class INFBBKKKEOBNJLDIDGLJDHPAANMKEIKBEMBI
 
     Public LPDLMBMPMKJIIBDDBHDLDCCCFECFNFGEJLAP As MTV3D65.TVCamera
 
-    Private stableTarget As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Private stableTarget As VectorMath.DVector3
 
     Private orbitRotation As MTV3D65.TV_3DMATRIX 'what rotation should be applied to moon's orbit?
     Private surfaceRotation As MTV3D65.TV_3DMATRIX 'what rotation should be applied to the moon's surface?
@@ -68,7 +68,7 @@ Partial Public Class INFBBKKKEOBNJLDIDGLJDHPAANMKEIKBEMBI
         Public animatedValue1 As NFBGKEPJEOOLGPKCKIMFJLPNNJLGKPADMHFM
         Public view1 As CameraView
         Public view2 As CameraView
-        Public point1 As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Public point1 As VectorMath.DVector3
         Public animatedValue2 As NFBGKEPJEOOLGPKCKIMFJLPNNJLGKPADMHFM
         Public animatedValue3 As NFBGKEPJEOOLGPKCKIMFJLPNNJLGKPADMHFM
         Public animatedValue4 As NFBGKEPJEOOLGPKCKIMFJLPNNJLGKPADMHFM
@@ -81,8 +81,8 @@ Partial Public Class INFBBKKKEOBNJLDIDGLJDHPAANMKEIKBEMBI
         Public animatedVector2 As KKMOHANOKDBOFLFKFKCJJEHKDIKMJJKNPFOC
         Public animatedVector3 As KKMOHANOKDBOFLFKFKCJJEHKDIKMJJKNPFOC
 
-        Public point2 As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-        Public point3 As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Public point2 As VectorMath.DVector3
+        Public point3 As VectorMath.DVector3
 
         Public mode1 As INFBBKKKEOBNJLDIDGLJDHPAANMKEIKBEMBI.GEHIBJNHFHNMMDHKEHOJGIIFNGIJHHFONBND
         Public mode2 As INFBBKKKEOBNJLDIDGLJDHPAANMKEIKBEMBI.GEHIBJNHFHNMMDHKEHOJGIIFNGIJHHFONBND
@@ -94,7 +94,7 @@ Partial Public Class INFBBKKKEOBNJLDIDGLJDHPAANMKEIKBEMBI
         Public index6 As Integer
 
         Public flag2 As Boolean
-        Public point4 As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Public point4 As VectorMath.DVector3
 
         Public Sub Initialize()
             animatedValue1 = New NFBGKEPJEOOLGPKCKIMFJLPNNJLGKPADMHFM
@@ -118,8 +118,8 @@ Partial Public Class INFBBKKKEOBNJLDIDGLJDHPAANMKEIKBEMBI
         Public elevation As Single
         Public spare1 As Single
         Public spare2 As Single
-        Public target As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-        Public spareVector As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Public target As VectorMath.DVector3
+        Public spareVector As VectorMath.DVector3
         Public fov As Single
         Public distance As Double
     End Structure

@@ -11,7 +11,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         ''' </summary>
         Private attachedObject As Body
         Private displaySettings As GLNFNBPPMCMPCBBAPBMOPMHPALAGHAPPFKAI
-        Private lastDirection As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Private lastDirection As VectorMath.DVector3
         Private detached As Boolean
         Private fade As GLNFNBPPMCMPCBBAPBMOPMHPALAGHAPPFKAI
         Private fadeScale As Double
@@ -39,7 +39,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             Public SpareA As Single
             Public SpareB As Single
             Public MaxLength As Integer
-            Public LastPosition As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+            Public LastPosition As VectorMath.DVector3
             Public SegmentCount As Integer
             Public Age As Double
             Public Hidden As Boolean
@@ -227,7 +227,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         End Sub
 
         Public Sub PBLDFINPEMJLOCNCPDODKEFKCEHNBBNCKHOD()
-            state.LastPosition = VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN.DPKKPGEEHPPDEPNDCHLGILAHPEPFENEEDGMD()
+            state.LastPosition = VectorMath.DVector3.DPKKPGEEHPPDEPNDCHLGILAHPEPFENEEDGMD()
             state.Count = 0
             state.Head = -1
             ' The point flags are cleared before the segments are destroyed. OKFGN resets every
@@ -236,7 +236,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             OKFGNJLCNNHFKFPOBKEJECEJGIBDMCFGIHPN()
         End Sub
 
-        Private Sub UpdateHead(ByVal position As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN)
+        Private Sub UpdateHead(ByVal position As VectorMath.DVector3)
             If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2208) Then Exit Sub
             ' The head point is always drawn at full strength.
             points(state.Head).DNPFDKJBBKKIDLLFPFFKEBHIMGIBMNHPGBDK = 1
@@ -252,7 +252,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             End If
         End Sub
 
-        Public Sub EJLDLCDLPHALDIAIPHBBDLHLOICDMCADEJFK(ByVal position As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, Optional ByVal refresh As Boolean = False)
+        Public Sub EJLDLCDLPHALDIAIPHBBDLHLOICDMCADEJFK(ByVal position As VectorMath.DVector3, Optional ByVal refresh As Boolean = False)
             ' Only a refreshing call subtracts the offset here. HBDJ subtracts it before calling
             ' in.
             If DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.OKGPJKEAINKJIPNAHODHCEONOEIEAIJMNLNL And refresh = True Then
@@ -269,7 +269,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             If refresh Then OIHJFEIKCKILCHMONHBLGLHFNGMAPPCFNJNC()
         End Sub
 
-        Private Sub AddPoint(ByVal position As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN)
+        Private Sub AddPoint(ByVal position As VectorMath.DVector3)
             If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2212) Then Exit Sub
             ' A repeated position is skipped so that no zero-length segment or direction is
             ' produced. The first point is never skipped.
@@ -331,7 +331,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             End If
         End Sub
 
-        Public Sub HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL(ByVal position As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal color As TV_COLOR, ByVal width As Single)
+        Public Sub HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL(ByVal position As VectorMath.DVector3, ByVal color As TV_COLOR, ByVal width As Single)
             If Not FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2220) Then Exit Sub
             If DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.OKGPJKEAINKJIPNAHODHCEONOEIEAIJMNLNL Then
                 position -= DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.AFFHKINDMFPHMOEGGBCEILAEHNEADGEPPODJ
@@ -361,7 +361,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                 EFJCDCMJEBGNFNLMICMBIAGJNKPMJCFFDBGD()
             End If
             If sampleFrame Then
-                Dim direction As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = (position - state.LastPosition).HLCIALELNIOCLLBHBALBIKBNHPNJMOEGJDKN()
+                Dim direction As VectorMath.DVector3 = (position - state.LastPosition).HLCIALELNIOCLLBHBALBIKBNHPNJMOEGJDKN()
                 ' lastDirection only changes when a point is added. A gradual turn therefore adds
                 ' up against it until it passes AngleThreshold.
                 Dim dot As Double = direction.MCODNGMCODOFEPGGAPDBIMCMEHCOMEJKOHCJ(lastDirection)

@@ -24,8 +24,8 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
 
             With DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(i)
 
-                .PODLBINMNPOFBFPCFMLHEFOJNEDFKAOKKPFA = New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(0, 0, 0)
-                .BABPNCGGDJCLNEELDOCKAPLFCFJBCFGLKIKG = New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(0, 0, 0)
+                .PODLBINMNPOFBFPCFMLHEFOJNEDFKAOKKPFA = New VectorMath.DVector3(0, 0, 0)
+                .BABPNCGGDJCLNEELDOCKAPLFCFJBCFGLKIKG = New VectorMath.DVector3(0, 0, 0)
 
                 ' The scratch state starts at the current state. Each stage below overwrites it
                 ' with the previous stage's result.
@@ -103,8 +103,8 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
             Dim jvi, dst, dstmin, jvimax As Double
             Dim jjj As Integer
             Dim imass, jmass As Double
-            Dim ipos, jpos As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-            Dim newacc As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+            Dim ipos, jpos As VectorMath.DVector3
+            Dim newacc As VectorMath.DVector3
             Dim i As Integer
 
             i = a
@@ -119,7 +119,7 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
             ' from their own side.
             If DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(i).PEEBBIINFPJGJLPDNDIEELEONKAPJNKMLMJJ And Not DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(i).LBGPFAOJPBFJAJOFOPOOMFDLEICLPKCDAFJB() Then
 
-                newacc = VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN.DPKKPGEEHPPDEPNDCHLGILAHPEPFENEEDGMD()
+                newacc = VectorMath.DVector3.DPKKPGEEHPPDEPNDCHLGILAHPEPFENEEDGMD()
 
                 ipos = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(i).Position
                 imass = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(i).Mass
@@ -237,7 +237,7 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
     ''' Returns the pull magnitude of mass jmass at jpos on a point at ipos. Equal positions make
     ''' dst 0, and Double division then yields infinity or NaN rather than an error.
     ''' </summary>
-    Public Function ODMHHJIKCLMBFNCNFFOOMGEKBJLPMLGJGGNM(ipos As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, jpos As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, jmass As Double) As Double
+    Public Function ODMHHJIKCLMBFNCNFFOOMGEKBJLPMLGJGGNM(ipos As VectorMath.DVector3, jpos As VectorMath.DVector3, jmass As Double) As Double
         Dim dst, drv As Double
         dst = VectorMath.PAGGCIDGCIKKCGPEPHAPPLDICPKJOHNMOOHO(ipos, jpos)
         drv = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.BOPCDJEKEFALLFOCIAONAMOGANJBPPBIHJBG * (jmass / (dst * dst))

@@ -16,7 +16,7 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
         '-----------------------------------------------------------------------
         Dim i, j, k, bodyId1, bodyId2 As Integer
         Dim vel As Single
-        Dim impulse As Double, ForceNormal As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Dim impulse As Double, ForceNormal As VectorMath.DVector3
         Dim collisionEvent As MTV3D65.TV_EVENT_PHYSICSCOLLISION
 
         ' Simulations are numbered from 1 to the count inclusive, and inactive ones are not
@@ -124,13 +124,13 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
     End Function
 
 
-    Public Sub OOIPEPOEAJNIKPKNJDLDCPCHJANDBIJEEKKI(ByVal orgin As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal direction As Double, ByRef position As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByRef distance As Double, Optional ByVal Ignore As Integer = 0)
+    Public Sub OOIPEPOEAJNIKPKNJDLDCPCHJANDBIJEEKKI(ByVal orgin As VectorMath.DVector3, ByVal direction As Double, ByRef position As VectorMath.DVector3, ByRef distance As Double, Optional ByVal Ignore As Integer = 0)
 
         If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1988) Then
 
             ' The position is rebuilt around a zero origin and then shifted by orgin below. If the
             ' guard fails, position and distance keep whatever the caller passed in.
-            position = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.PLKMJGNNGJCDJCENIIPNAIHBKDJNNAHPKIAK(New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(0, 0, 0), 0, direction, 1.0F)
+            position = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.PLKMJGNNGJCDJCENIIPNAIHBKDJNNAHPKIAK(New VectorMath.DVector3(0, 0, 0), 0, direction, 1.0F)
 
             Dim dist As Double
             ' The flag records whether any body has qualified yet. If every body is skipped, the distance

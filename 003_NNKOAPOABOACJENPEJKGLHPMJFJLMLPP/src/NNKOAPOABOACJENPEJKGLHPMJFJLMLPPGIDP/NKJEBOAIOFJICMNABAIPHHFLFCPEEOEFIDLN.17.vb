@@ -25,7 +25,7 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
                     Case 5
                         Exit Sub
                 End Select
-                Dim offset As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+                Dim offset As VectorMath.DVector3
                 Dim distance As Double
                 Dim piece As Integer
                 Dim newRadius As Double
@@ -57,7 +57,7 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
                             newRadius = distance
                             If piece = 1 Then
                                 target = bodyIndex
-                                offset = VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN.DPKKPGEEHPPDEPNDCHLGILAHPEPFENEEDGMD()
+                                offset = VectorMath.DVector3.DPKKPGEEHPPDEPNDCHLGILAHPEPFENEEDGMD()
                             Else
                                 target = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.POFEPHJDBHJBHPMKNIIIMHKHINFDAONHBEPC.GEIDFNFPFGGBKILKFGKEIPFMKAJLCAMOJCKJ()
                                 DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.LNNIEHEGJOIGEGNAMINDFJMPLAAAAKDIIOPC.KCBDKNDMLOHEADPMHMCJEKOBFIGEDICGDALA = 0
@@ -99,44 +99,44 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
                     Select Case point
                         Case 1
                             ' Zero offset: the core keeps the parent's position.
-                            offset = New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(scale * 0, scale * 0, scale * 0)
+                            offset = New VectorMath.DVector3(scale * 0, scale * 0, scale * 0)
                         Case 2
                             ' Fixed directions scaled by the parent radius. Each has a length of
                             ' about 0.655 (e.g. 0.553² + 0.250² + 0.248² ≈ 0.430).
-                            offset = New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(scale * -0.553212909403186, _
+                            offset = New VectorMath.DVector3(scale * -0.553212909403186, _
                                 scale * -0.249643213123448, scale * 0.248350290531705)
                         Case 3
-                            offset = New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(scale * 0.549734627103204, _
+                            offset = New VectorMath.DVector3(scale * 0.549734627103204, _
                                 scale * -0.104253522948028, scale * 0.344577422378608)
                         Case 4
-                            offset = New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(scale * 0.254773611171139, _
+                            offset = New VectorMath.DVector3(scale * 0.254773611171139, _
                                 scale * 0.518962547530894, scale * 0.316679825380887)
                         Case 5
-                            offset = New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(scale * 0.0562585171242562, _
+                            offset = New VectorMath.DVector3(scale * 0.0562585171242562, _
                                 scale * -0.00245397268425446, scale * -0.652728668840263)
                         Case 6
-                            offset = New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(scale * -0.25402142267819, _
+                            offset = New VectorMath.DVector3(scale * -0.25402142267819, _
                                 scale * -0.516187727788469, scale * -0.313902313295984)
                         Case 7
-                            offset = New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(scale * -0.0519173739096584, _
+                            offset = New VectorMath.DVector3(scale * -0.0519173739096584, _
                                 scale * 0.581062668806695, scale * -0.299335915167871)
                         Case 8
-                            offset = New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(scale * 0.427985158548373, _
+                            offset = New VectorMath.DVector3(scale * 0.427985158548373, _
                                 scale * -0.425738886710721, scale * -0.253467638537187)
                         Case 9
-                            offset = New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(scale * 0.0511492536825613, _
+                            offset = New VectorMath.DVector3(scale * 0.0511492536825613, _
                                 scale * -0.581213801728745, scale * 0.302230872922379)
                         Case 10
-                            offset = New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(scale * -0.549589577857747, _
+                            offset = New VectorMath.DVector3(scale * -0.549589577857747, _
                                 scale * 0.106379022782513, scale * -0.341552508699688)
                         Case 11
-                            offset = New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(scale * -0.428173454840453, _
+                            offset = New VectorMath.DVector3(scale * -0.428173454840453, _
                                 scale * 0.42965162717579, scale * 0.257823567968638)
                         Case 12
-                            offset = New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(scale * 0.55215064369312, _
+                            offset = New VectorMath.DVector3(scale * 0.55215064369312, _
                                 scale * 0.253122164269896, scale * -0.245312700799367)
                         Case 13
-                            offset = New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(scale * -0.0569399623869067, _
+                            offset = New VectorMath.DVector3(scale * -0.0569399623869067, _
                                 scale * 0.0054294939364741, scale * 0.654266610613783)
                     End Select
                     ' With a negative speed no body is created, resized or moved. Only point 13's
@@ -193,7 +193,7 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
         ''' passes. Otherwise the function ends with no Return and gives the default value of the
         ''' vector type.
         ''' </summary>
-        Public Function AMPGBCHLGAKODPNGLOKOALKIPNMPAGJDDKOA(ByVal position As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal bodyIndex As Integer) As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Public Function AMPGBCHLGAKODPNGLOKOALKIPNMPAGJDDKOA(ByVal position As VectorMath.DVector3, ByVal bodyIndex As Integer) As VectorMath.DVector3
             If DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.HBOODJEEFLMCJLCNPDFDJGDFANOOBCMCABEM(bodyIndex) = True Then
                 Return AMPGBCHLGAKODPNGLOKOALKIPNMPAGJDDKOA(position, DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(bodyIndex).Position, DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(bodyIndex).Velocity, DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(bodyIndex).Mass)
             End If
@@ -205,14 +205,14 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
         ''' source, in the plane of the first two components, plus the source's own velocity. For G
         ''' = 1, M = 1000, r = 10: a = 10, speed ≈ 10.
         ''' </summary>
-        Public Function AMPGBCHLGAKODPNGLOKOALKIPNMPAGJDDKOA(ByVal position As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal sourcePosition As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal sourceVelocity As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal sourceMass As Double) As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Public Function AMPGBCHLGAKODPNGLOKOALKIPNMPAGJDDKOA(ByVal position As VectorMath.DVector3, ByVal sourcePosition As VectorMath.DVector3, ByVal sourceVelocity As VectorMath.DVector3, ByVal sourceMass As Double) As VectorMath.DVector3
             Dim distance, accel, multiplier, travel As Double
-            Dim result As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+            Dim result As VectorMath.DVector3
             Dim timeStep As Double
-            Dim direction As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+            Dim direction As VectorMath.DVector3
             Dim clamped As Boolean
             Dim minAccel, speed, chord As Double
-            Dim difference As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+            Dim difference As VectorMath.DVector3
             Dim outOfReach As Boolean
             ' The whole calculation is skipped when this check returns True.
             If Not FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1996) Then
@@ -296,7 +296,7 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
         ''' Sets the body's velocity to a circular orbit about the given source state. Nothing
         ''' happens unless the check on bodyIndex passes.
         ''' </summary>
-        Public Sub GLENLNKEPNHEFICECIBHIBDDOMBECJEFENOB(ByVal bodyIndex As Integer, ByVal sourcePosition As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal sourceVelocity As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal sourceMass As Double)
+        Public Sub GLENLNKEPNHEFICECIBHIBDDOMBECJEFENOB(ByVal bodyIndex As Integer, ByVal sourcePosition As VectorMath.DVector3, ByVal sourceVelocity As VectorMath.DVector3, ByVal sourceMass As Double)
             If DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.HBOODJEEFLMCJLCNPDFDJGDFANOOBCMCABEM(bodyIndex) = True Then
                 DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(bodyIndex).Velocity = AMPGBCHLGAKODPNGLOKOALKIPNMPAGJDDKOA(DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(bodyIndex).Position, sourcePosition, sourceVelocity, sourceMass)
             End If

@@ -1,11 +1,11 @@
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
 
-    Public Function PCENJFMGFKEICMFIPJAGOJIBOBOGIHDCJPNL(ByVal position1 As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal position2 As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal velocity As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal mass As Double) As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Public Function PCENJFMGFKEICMFIPJAGOJIBOBOGIHDCJPNL(ByVal position1 As VectorMath.DVector3, ByVal position2 As VectorMath.DVector3, ByVal velocity As VectorMath.DVector3, ByVal mass As Double) As VectorMath.DVector3
 
-        Dim upVector, orbitVelocity As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Dim upVector, orbitVelocity As VectorMath.DVector3
         Dim distance As Double
-        Dim direction, sideVector, tangent, normal As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Dim direction, sideVector, tangent, normal As VectorMath.DVector3
 
         If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2000) Then GoTo SkipSetup
 
@@ -28,8 +28,8 @@ SkipSetup:
         direction = normal.AJDHMLBPDKEOKDOGINLFKGNBPLPIBFFPDAAL(distance)
 
         ' Both the second and the third arguments passed in are zero vectors.
-        normal = New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(0, 0, 0)
-        orbitVelocity = Me.AMPGBCHLGAKODPNGLOKOALKIPNMPAGJDDKOA(direction, normal, New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(0, 0, 0), mass)
+        normal = New VectorMath.DVector3(0, 0, 0)
+        orbitVelocity = Me.AMPGBCHLGAKODPNGLOKOALKIPNMPAGJDDKOA(direction, normal, New VectorMath.DVector3(0, 0, 0), mass)
 
         ' Up axis of the mesh once it is aimed from position2 toward position1.
         upVector = IFBKCAHOFBCIGMBPKKEHMBJILGGBIHNJLLLB(position2, position1)
@@ -40,10 +40,10 @@ SkipSetup:
 
     End Function
 
-    Public Function LGKPENJHDJMHCMAOJFBJADLJILHMCMMIPMLJ(ByVal position1 As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal position2 As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal velocity As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal mass As Double) As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-        Dim upVector, orbitVelocity As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Public Function LGKPENJHDJMHCMAOJFBJADLJILHMCMMIPMLJ(ByVal position1 As VectorMath.DVector3, ByVal position2 As VectorMath.DVector3, ByVal velocity As VectorMath.DVector3, ByVal mass As Double) As VectorMath.DVector3
+        Dim upVector, orbitVelocity As VectorMath.DVector3
         Dim distance As Double
-        Dim direction, sideVector, tangent, normal As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Dim direction, sideVector, tangent, normal As VectorMath.DVector3
 
         If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(2004) Then GoTo SkipSetup
 
@@ -64,8 +64,8 @@ SkipSetup:
 SkipSetup:
         direction = normal.AJDHMLBPDKEOKDOGINLFKGNBPLPIBFFPDAAL(distance)
 
-        normal = New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(0, 0, 0)
-        orbitVelocity = Me.AMPGBCHLGAKODPNGLOKOALKIPNMPAGJDDKOA(direction, normal, New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(0, 0, 0), mass)
+        normal = New VectorMath.DVector3(0, 0, 0)
+        orbitVelocity = Me.AMPGBCHLGAKODPNGLOKOALKIPNMPAGJDDKOA(direction, normal, New VectorMath.DVector3(0, 0, 0), mass)
 
         upVector = IFBKCAHOFBCIGMBPKKEHMBJILGGBIHNJLLLB(position2, position1)
         sideVector = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.NDDNEFNKMGNEHHLFJDHFAKABDOFBMBGKJBGC(upVector, direction.HLCIALELNIOCLLBHBALBIKBNHPNJMOEGJDKN())
@@ -80,7 +80,7 @@ SkipSetup:
     ''' Returns the up basis vector of mesh slot 0 after aiming it along the direction from
     ''' fromPosition to toPosition. Slot 0 must already hold a mesh.
     ''' </summary>
-    Public Function IFBKCAHOFBCIGMBPKKEHMBJILGGBIHNJLLLB(ByVal fromPosition As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal toPosition As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN) As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Public Function IFBKCAHOFBCIGMBPKKEHMBJILGGBIHNJLLLB(ByVal fromPosition As VectorMath.DVector3, ByVal toPosition As VectorMath.DVector3) As VectorMath.DVector3
 
 
         ' The mesh is moved to the origin, so looking at the unit direction as a point aims it
@@ -89,15 +89,15 @@ SkipSetup:
 
         Dim lookAxis, lookTarget, rightAxis, upAxis As MTV3D65.TV_3DVECTOR
 
-        Dim offset As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = toPosition - fromPosition
-        Dim direction As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = offset.HLCIALELNIOCLLBHBALBIKBNHPNJMOEGJDKN()
+        Dim offset As VectorMath.DVector3 = toPosition - fromPosition
+        Dim direction As VectorMath.DVector3 = offset.HLCIALELNIOCLLBHBALBIKBNHPNJMOEGJDKN()
 
         lookTarget = direction.HIOMHJCKONDLGMPKDOLCGCNKHIIPHPFKJFKA()
         DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.DHBGGOMJOGBCACANFOBBALKPHAMAANKDGKCI(0).LookAtPoint(lookTarget)
 
         ' Only upAxis is used. The other two basis vectors are discarded.
         DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.DHBGGOMJOGBCACANFOBBALKPHAMAANKDGKCI(0).GetBasisVectors(lookAxis, upAxis, rightAxis)
-        direction = New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(upAxis)
+        direction = New VectorMath.DVector3(upAxis)
 
         Return direction
     End Function
@@ -106,11 +106,11 @@ SkipSetup:
     ''' Orbit velocity for a point around body bodyIndex, which is passed as position2. If the index
     ''' check fails, it returns a zero vector.
     ''' </summary>
-    Public Function PCENJFMGFKEICMFIPJAGOJIBOBOGIHDCJPNL(ByVal position As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal bodyIndex As Integer) As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Public Function PCENJFMGFKEICMFIPJAGOJIBOBOGIHDCJPNL(ByVal position As VectorMath.DVector3, ByVal bodyIndex As Integer) As VectorMath.DVector3
         If DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.HBOODJEEFLMCJLCNPDFDJGDFANOOBCMCABEM(bodyIndex) Then Return PCENJFMGFKEICMFIPJAGOJIBOBOGIHDCJPNL(position, _
             DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(bodyIndex).Position, DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(bodyIndex).Velocity, _
              DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(bodyIndex).Mass)
-        Return New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(0, 0, 0)
+        Return New VectorMath.DVector3(0, 0, 0)
     End Function
 
     ''' <summary>

@@ -71,7 +71,7 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
     ''' <summary>
     ''' Computes the elements of A's motion relative to B and stores every angle in degrees.
     ''' </summary>
-    Public Function CDNCGHMJMACELFBLHBHFAKCDMMKAMOCOLJAJ(positionA As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, velocityA As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, positionB As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, velocityB As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, Ma As Double, Mb As Double) As DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.CAOOAPAKELIKIIBNPFJIBKGICEGDBJBKGNMH
+    Public Function CDNCGHMJMACELFBLHBHFAKCDMMKAMOCOLJAJ(positionA As VectorMath.DVector3, velocityA As VectorMath.DVector3, positionB As VectorMath.DVector3, velocityB As VectorMath.DVector3, Ma As Double, Mb As Double) As DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.CAOOAPAKELIKIIBNPFJIBKGICEGDBJBKGNMH
 
         Dim nms_ As DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.CAOOAPAKELIKIIBNPFJIBKGICEGDBJBKGNMH
         Dim Rp, Rv, Jx, Jy, Jz, Ma_plus_Mb, r As Double
@@ -212,7 +212,7 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
     ''' Computes the same elements from the eccentricity vector and also fills the eccentric anomaly
     ''' field.
     ''' </summary>
-    Public Function IDOLDHOPBPDEGGNHOCDPNBGFPCKKMHFOFOCE(positionA As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, velocityA As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, positionB As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, velocityB As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, Ma As Double, Mb As Double) As DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.CAOOAPAKELIKIIBNPFJIBKGICEGDBJBKGNMH
+    Public Function IDOLDHOPBPDEGGNHOCDPNBGFPCKKMHFOFOCE(positionA As VectorMath.DVector3, velocityA As VectorMath.DVector3, positionB As VectorMath.DVector3, velocityB As VectorMath.DVector3, Ma As Double, Mb As Double) As DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.CAOOAPAKELIKIIBNPFJIBKGICEGDBJBKGNMH
 
         Dim Rp, Rv As Double
         Dim inclination, node, periapsis, trueAnomaly, eccentricAnomaly, meanAnomaly, d_x, d_y, d_z, d_vx, d_vy, d_vz, w2, ex, ey, ez As Double

@@ -235,7 +235,7 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
         Dim newIndex As Integer
         Dim visViva As Double
         Dim meanAnomaly, ascendingNode As Single
-        Dim position As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Dim position As VectorMath.DVector3
         Dim newBody As DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.EBEKPIOPFCBPKOGAECDMDODLFFCJDLMOEGNE
 
         If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1752) Then
@@ -243,7 +243,7 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
             eccentricity = 0.5F
 
             Dim px, py, pz, qx, qy, qz, sinE, sinInclination, sinNode, sinPeriapsis, sinPeriapsisCosInclination, speed As Double
-            Dim velocity As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+            Dim velocity As VectorMath.DVector3
             Dim periapsisArgument As Single
             Dim perifocalVelocityX, perifocalX, perifocalVelocityY, perifocalY As Double
             Dim angleDegrees As Single = 0

@@ -14,7 +14,7 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
    ''' Transforms a world position into render space. The optional pivot step runs first, then the
    ''' second transform, then the uniform scale, so the scale also applies to the pivot offset.
    ''' </summary>
-   Public Function ToRenderPosition(ByVal position As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN) As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+   Public Function ToRenderPosition(ByVal position As VectorMath.DVector3) As VectorMath.DVector3
       If DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.CHAOGAHFKMPHPLAHPEMOJIINMGIFJIKHPJLL.PEEBBIINFPJGJLPDNDIEELEONKAPJNKMLMJJ Then
          ' Subtract the pivot, transform, then add the pivot back so the transform acts about that
          ' point rather than about the origin. Reordering these three lines moves every body.
@@ -23,7 +23,7 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
          position += DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.CHAOGAHFKMPHPLAHPEMOJIINMGIFJIKHPJLL.AALHKCMBHPDDJJGNOLKCIHJHBHJGHDBEHJAO
       End If
       position = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.JFGGIHEPPKJAGFIFNCMMDGBEKPBAILJBFNKJ(position)
-      Dim scaled As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+      Dim scaled As VectorMath.DVector3
       ' Each axis uses the same factor, so proportions are kept. For example, a factor of 1e-8
       ' maps 2e9 on an axis to 20.
       scaled.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM = position.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM * DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.AJDHMLBPDKEOKDOGINLFKGNBPLPIBFFPDAAL
@@ -36,7 +36,7 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
    ''' The offset is subtracted only while the flag is set. Otherwise the position is returned
    ''' unchanged.
    ''' </summary>
-   Public Function ApplyOriginOffset(ByVal position As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN) As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+   Public Function ApplyOriginOffset(ByVal position As VectorMath.DVector3) As VectorMath.DVector3
       If DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.OEBOCHFHEHLEBIBGMBDDNJIJEHFKEPLLOJKN Then
          Return position - DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.JLHDFMJOLPCFPCLEJGBMMPLNKBLOBIANONBJ
       End If
@@ -56,7 +56,7 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
    ''' Converts each axis separately through the scalar overload, so the same divisors and Single
    ''' rounding apply to x, y and z.
    ''' </summary>
-   Public Function ScaleDistancePerTime(ByVal value As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN) As MTV3D65.TV_3DVECTOR
+   Public Function ScaleDistancePerTime(ByVal value As VectorMath.DVector3) As MTV3D65.TV_3DVECTOR
       Dim result As MTV3D65.TV_3DVECTOR
       result.x = ScaleDistancePerTime(value.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM)
       result.y = ScaleDistancePerTime(value.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP)
@@ -64,7 +64,7 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
       Return result
    End Function
 
-   Public Function ToRenderUnits(ByVal value As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN) As MTV3D65.TV_3DVECTOR
+   Public Function ToRenderUnits(ByVal value As VectorMath.DVector3) As MTV3D65.TV_3DVECTOR
       Dim result As MTV3D65.TV_3DVECTOR
       result.x = ToRenderUnits(value.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM)
       result.y = ToRenderUnits(value.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP)
@@ -88,8 +88,8 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
       Return value * MNOIMFHACKCPKCOMILAPIICNKBOMGFDNBKOP
    End Function
 
-   Public Function FromRenderUnits(ByVal value As MTV3D65.TV_3DVECTOR) As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-      Dim result As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+   Public Function FromRenderUnits(ByVal value As MTV3D65.TV_3DVECTOR) As VectorMath.DVector3
+      Dim result As VectorMath.DVector3
       result.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM = FromRenderUnits(value.x)
       result.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP = FromRenderUnits(value.y)
       result.NEJOKPGKIBPBFBAKKGOENGPLLHHFFKDHJNPK = FromRenderUnits(value.z)
@@ -118,13 +118,13 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
       Return value * MNOIMFHACKCPKCOMILAPIICNKBOMGFDNBKOP * DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG.OJCGMKCHBKEDDMGPAOOGNCEGKBIMNPIACMMH()
    End Function
 
-   Public Function ToVector(ByVal value As MTV3D65.TV_3DVECTOR) As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-      Dim result As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(value)
+   Public Function ToVector(ByVal value As MTV3D65.TV_3DVECTOR) As VectorMath.DVector3
+      Dim result As VectorMath.DVector3 = New VectorMath.DVector3(value)
       Return result
    End Function
 
-   Public Function UnscaleDistancePerTime(ByVal value As MTV3D65.TV_3DVECTOR) As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-      Dim result As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+   Public Function UnscaleDistancePerTime(ByVal value As MTV3D65.TV_3DVECTOR) As VectorMath.DVector3
+      Dim result As VectorMath.DVector3
       result.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM = UnscaleDistancePerTime(value.x)
       result.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP = UnscaleDistancePerTime(value.y)
       result.NEJOKPGKIBPBFBAKKGOENGPLLHHFFKDHJNPK = UnscaleDistancePerTime(value.z)
@@ -153,11 +153,11 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
          ' The loop starts at 1, so index 0 is never measured.
          Dim firstIndex As Integer = 1
          Dim defaultDistance As Double
-         Dim origin As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+         Dim origin As VectorMath.DVector3
          For index = firstIndex To DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.IKCDKINFNPIMLDPKKINICMOCIJBPDNBCKHNM()
             If HBOODJEEFLMCJLCNPDFDJGDFANOOBCMCABEM(index) Then
-               Dim position As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(index).Position
-               origin = New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(0, 0, 0)
+               Dim position As VectorMath.DVector3 = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(index).Position
+               origin = New VectorMath.DVector3(0, 0, 0)
                ' Only the distance from the origin counts, not the distance between bodies.
                distance = VectorMath.PAGGCIDGCIKKCGPEPHAPPLDICPKJOHNMOOHO(position, origin)
                If distance > maxDistance Then

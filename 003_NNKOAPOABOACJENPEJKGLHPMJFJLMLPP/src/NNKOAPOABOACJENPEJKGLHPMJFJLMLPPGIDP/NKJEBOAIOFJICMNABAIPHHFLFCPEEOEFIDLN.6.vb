@@ -55,7 +55,7 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
 
     End Function
 
-    Public Sub JNLBNPEHGNPFIAHIKGMFMNFBLNOKLIBJENMJ(ByVal Position As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal Velocity As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN)
+    Public Sub JNLBNPEHGNPFIAHIKGMFMNFBLNOKLIBJENMJ(ByVal Position As VectorMath.DVector3, ByVal Velocity As VectorMath.DVector3)
 
 
         ' This loop runs exactly once; each iteration creates one body.
@@ -155,7 +155,7 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
     ''' Handles an encounter between bodies A and B. Distance is made non-negative before any
     ''' threshold test.
     ''' </summary>
-    Public Sub KCELGADOLGGJHHPIMDIGLPGCGJFHNHAJLBNF(ByVal Distance As Double, ByVal Force As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal mass As Double, ByVal A As Integer, ByVal B As Integer, Optional ByVal PreventSpin As Boolean = False)
+    Public Sub KCELGADOLGGJHHPIMDIGLPGCGJFHNHAJLBNF(ByVal Distance As Double, ByVal Force As VectorMath.DVector3, ByVal mass As Double, ByVal A As Integer, ByVal B As Integer, Optional ByVal PreventSpin As Boolean = False)
 
         Distance = Math.Abs(Distance)
 
@@ -181,7 +181,7 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
         End If
 
 
-        Dim normal As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Dim normal As VectorMath.DVector3
 
         ' Both masses zero, as for spawned particles, would divide by zero, so the plain average
         ' of the two velocities is used instead.
@@ -192,7 +192,7 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
         End If
 
         ' Despite its name, this holds the sum of the two velocities and is passed on as such.
-        Dim Position As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(A).Velocity + DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(B).Velocity
+        Dim Position As VectorMath.DVector3 = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(A).Velocity + DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(B).Velocity
 
 
         If DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.ICAPHNPPBGJIKKKPMALKFNEDLBPAJEALLKCI Then

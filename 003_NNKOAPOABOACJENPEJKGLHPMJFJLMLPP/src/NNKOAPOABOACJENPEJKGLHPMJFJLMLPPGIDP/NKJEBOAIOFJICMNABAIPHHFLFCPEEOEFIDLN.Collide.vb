@@ -11,10 +11,10 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
                 Dim t As Integer = a : a = b : b = t
             End If
             Dim ba As Body = Bodies()(a), bb As Body = Bodies()(b)
-            Dim between As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = (bb.Position - ba.Position).HLCIALELNIOCLLBHBALBIKBNHPNJMOEGJDKN()
+            Dim between As VectorMath.DVector3 = (bb.Position - ba.Position).HLCIALELNIOCLLBHBALBIKBNHPNJMOEGJDKN()
             ' Impact speed: the relative speed, counted fully head-on (0 or 180 degrees between the
             ' relative motion and the line of centres) and not at all grazing (90 degrees).
-            Dim rel As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = bb.Velocity - ba.Velocity
+            Dim rel As VectorMath.DVector3 = bb.Velocity - ba.Velocity
             Dim angle As Double = Math.Acos(Math.Max(-1, Math.Min(1, rel.HLCIALELNIOCLLBHBALBIKBNHPNJMOEGJDKN().FPLNLGFKHGJEIIAKDNGGIEEJDAPFIGHLGIAL(between)))) * 180 / Math.PI
             Dim speed As Double = rel.EDIMFAICMKDPLNAEBDMBMKIGOJHDJABOFFEI() * Math.Abs(angle - 90) / 90
             Dim total As Double = ba.Mass + bb.Mass

@@ -107,13 +107,13 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
     ''' (0,0,0), second at (10,0,0), relative velocity (0,1,0). The predicted offset is (10,1000,0),
     ''' and the cross product of the two directions points along (0,0,1).
     ''' </summary>
-    Public Function FDCDNPBGOINBKIFJMDPFAIFNNFBPEFCPEIKJ(firstIndex As Integer, secondIndex As Integer) As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-        Dim relativePosition As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-        Dim predictedOffset As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Public Function FDCDNPBGOINBKIFJMDPFAIFNNFBPEFCPEIKJ(firstIndex As Integer, secondIndex As Integer) As VectorMath.DVector3
+        Dim relativePosition As VectorMath.DVector3
+        Dim predictedOffset As VectorMath.DVector3
         Dim positionDirection As MTV3D65.TV_3DVECTOR
         Dim predictedDirection As MTV3D65.TV_3DVECTOR
         Dim crossProduct As New MTV3D65.TV_3DVECTOR
-        Dim collisionNormal As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Dim collisionNormal As VectorMath.DVector3
 
         If Not NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1716) Then
             If Not (HBOODJEEFLMCJLCNPDFDJGDFANOOBCMCABEM(firstIndex) = True And HBOODJEEFLMCJLCNPDFDJGDFANOOBCMCABEM(secondIndex) = True) Then Return Nothing
@@ -121,15 +121,15 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
             If HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(secondIndex).CMBAALBCAOALPGKMEIMKCGIIIHELPNAAPNDA = 0 Then Return Nothing
 
             relativePosition = HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(secondIndex).Position - HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(firstIndex).Position
-            Dim targetPosition As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(secondIndex).Position
-            Dim relativeVelocity As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(secondIndex).Velocity - HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(firstIndex).Velocity
+            Dim targetPosition As VectorMath.DVector3 = HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(secondIndex).Position
+            Dim relativeVelocity As VectorMath.DVector3 = HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(secondIndex).Velocity - HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(firstIndex).Velocity
             ' The relative velocity is scaled by 1000 so the predicted offset differs clearly from
             ' the current separation.
-            Dim predictedPosition As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = targetPosition + relativeVelocity.AJDHMLBPDKEOKDOGINLFKGNBPLPIBFFPDAAL(1000)
+            Dim predictedPosition As VectorMath.DVector3 = targetPosition + relativeVelocity.AJDHMLBPDKEOKDOGINLFKGNBPLPIBFFPDAAL(1000)
             predictedOffset = predictedPosition - HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(firstIndex).Position
-            Dim normalizedPosition As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = relativePosition.HLCIALELNIOCLLBHBALBIKBNHPNJMOEGJDKN
+            Dim normalizedPosition As VectorMath.DVector3 = relativePosition.HLCIALELNIOCLLBHBALBIKBNHPNJMOEGJDKN
             positionDirection = normalizedPosition.HIOMHJCKONDLGMPKDOLCGCNKHIIPHPFKJFKA
-            Dim normalizedOffset As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = predictedOffset.HLCIALELNIOCLLBHBALBIKBNHPNJMOEGJDKN
+            Dim normalizedOffset As VectorMath.DVector3 = predictedOffset.HLCIALELNIOCLLBHBALBIKBNHPNJMOEGJDKN
             predictedDirection = normalizedOffset.HIOMHJCKONDLGMPKDOLCGCNKHIIPHPFKJFKA
             Dim origin As MTV3D65.TV_3DVECTOR = KOADGFIFJBAIPEEMBJOODKFPPLFFLBPFEAPE(0, 0, 0)
         End If
@@ -138,10 +138,10 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
         ' plane to cross. A fixed vector is returned instead.
         If relativePosition <> predictedOffset Then
             CKGKBBDAMPLJOFLOJAJDCHBIJIDKKKIKAFEG.TVVec3Cross(crossProduct, positionDirection, predictedDirection)
-            Dim crossVector As New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(crossProduct)
+            Dim crossVector As New VectorMath.DVector3(crossProduct)
             collisionNormal = crossVector.HLCIALELNIOCLLBHBALBIKBNHPNJMOEGJDKN
         Else
-            collisionNormal = VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN.DPKKPGEEHPPDEPNDCHLGILAHPEPFENEEDGMD
+            collisionNormal = VectorMath.DVector3.DPKKPGEEHPPDEPNDCHLGILAHPEPFENEEDGMD
         End If
 
         ' Debug lines start at the first body's position. A color of -1 as ARGB is opaque white
@@ -165,9 +165,9 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
         If NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1720) Then Exit Sub
 
         If HBOODJEEFLMCJLCNPDFDJGDFANOOBCMCABEM(firstIndex) = True And HBOODJEEFLMCJLCNPDFDJGDFANOOBCMCABEM(secondIndex) = True Then
-            Dim collisionNormal As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = FDCDNPBGOINBKIFJMDPFAIFNNFBPEFCPEIKJ(firstIndex, secondIndex)
+            Dim collisionNormal As VectorMath.DVector3 = FDCDNPBGOINBKIFJMDPFAIFNNFBPEFCPEIKJ(firstIndex, secondIndex)
             Dim collisionDirection As MTV3D65.TV_3DVECTOR = collisionNormal.HIOMHJCKONDLGMPKDOLCGCNKHIIPHPFKJFKA
-            Dim directionVector As New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(collisionDirection)
+            Dim directionVector As New VectorMath.DVector3(collisionDirection)
             ' A zero-length direction cannot define a rotation, so this is logged and nothing is
             ' moved.
             If directionVector.EDIMFAICMKDPLNAEBDMBMKIGOJHDJABOFFEI = 0 Then
@@ -196,13 +196,13 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
 
         ' The position is shifted into the center body's frame before rotating and shifted back
         ' afterwards. Rotating absolute coordinates would swing the body around the world origin.
-        Dim relativePosition As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = otherBody.Position - centerBody.Position
+        Dim relativePosition As VectorMath.DVector3 = otherBody.Position - centerBody.Position
         relativePosition = HIGANEBNAELFBLDHONBIJGGGECHIPLMAAJLG(relativePosition, rotationMatrix)
         otherBody.Position = relativePosition + centerBody.Position
 
         ' The velocity is handled the same way, relative to the center body's velocity, so the
         ' relative motion is turned along with the position.
-        Dim relativeVelocity As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = otherBody.Velocity - centerBody.Velocity
+        Dim relativeVelocity As VectorMath.DVector3 = otherBody.Velocity - centerBody.Velocity
         relativeVelocity = HIGANEBNAELFBLDHONBIJGGGECHIPLMAAJLG(relativeVelocity, rotationMatrix)
         otherBody.Velocity = relativeVelocity + centerBody.Velocity
 
@@ -217,9 +217,9 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
 
 
         If HBOODJEEFLMCJLCNPDFDJGDFANOOBCMCABEM(firstIndex) = True And HBOODJEEFLMCJLCNPDFDJGDFANOOBCMCABEM(secondIndex) = True Then
-            Dim collisionNormal As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = FDCDNPBGOINBKIFJMDPFAIFNNFBPEFCPEIKJ(firstIndex, secondIndex)
+            Dim collisionNormal As VectorMath.DVector3 = FDCDNPBGOINBKIFJMDPFAIFNNFBPEFCPEIKJ(firstIndex, secondIndex)
             Dim collisionDirection As MTV3D65.TV_3DVECTOR = collisionNormal.HIOMHJCKONDLGMPKDOLCGCNKHIIPHPFKJFKA
-            Dim directionVector As New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(collisionDirection)
+            Dim directionVector As New VectorMath.DVector3(collisionDirection)
             If directionVector.EDIMFAICMKDPLNAEBDMBMKIGOJHDJABOFFEI = 0 Then
                 JKCMOBBIGCHNGJNKKPODGOIJPIENIOHOJENC.ILPCNFHBAFDDIADLGCACOBADOHDDPHOCJEKC("COllided objects didn't have a direction vector", False)
                 Return
@@ -238,7 +238,7 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
             ' The axis is perpendicular to both the down vector and the collision direction. It is
             ' only drawn, scaled up from the first body's position.
             CKGKBBDAMPLJOFLOJAJDCHBIJIDKKKIKAFEG.TVVec3Cross(rotationAxis, downVector, collisionDirection)
-            Dim axisVector As New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(rotationAxis)
+            Dim axisVector As New VectorMath.DVector3(rotationAxis)
 
             JKCMOBBIGCHNGJNKKPODGOIJPIENIOHOJENC.GPBOALLJLKCAOFDPKKCGKCGMKGMJPDMNEHAJ(firstIndex.ToString & NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(122360), HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(firstIndex).Position, axisVector.AJDHMLBPDKEOKDOGINLFKGNBPLPIBFFPDAAL(1000000000), Color.GreenYellow.ToArgb)
             DHBGGOMJOGBCACANFOBBALKPHAMAANKDGKCI(HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(firstIndex).HJFENHBMCPBPFPNCLBEOBNDPIGCHIOGFHKCF).SetRotationMatrix(rotationMatrix)

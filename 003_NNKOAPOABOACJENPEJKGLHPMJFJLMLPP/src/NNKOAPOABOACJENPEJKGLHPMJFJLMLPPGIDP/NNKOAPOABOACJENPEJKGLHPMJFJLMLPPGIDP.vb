@@ -228,7 +228,7 @@ Public Module DBLGOBOBBMPJEBNMAIEONLKELPLNFECPJBMH
 
 			Dim offsetX As Double
 			Dim offsetZ As Double
-			Dim normal As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+			Dim normal As VectorMath.DVector3
 			Dim vertexX As Double
 			Dim vertexZ As Double
 			Dim height As Double = tubeRadius*Math.Sin(sideAngle)

@@ -99,16 +99,16 @@ Public Class PEAOHHNJDBPONKNOAOEODAIDHCHENDGENIJN
                 ' gives 2. Any exception in this block goes to the message call in the Catch.
                 LaunchVVal = Force / AOLLJDOAEMKNLEJFKCFHEPENECEHPOOFPHMM.GNHHIDELHFDJIDHKLEIBOJGODAMKIIOIDHJI(DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(Index).Mass)
 
-                Dim ToSub As New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(LaunchVVal, 0.0, 0.0)
+                Dim ToSub As New VectorMath.DVector3(LaunchVVal, 0.0, 0.0)
 
                 Dim SubFr_, SubUp_, SubRt_ As MTV3D65.TV_3DVECTOR
-                Dim ToSubH As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+                Dim ToSubH As VectorMath.DVector3
 
                 ' Only the forward basis vector of the body's orientation is used. It sets the
                 ' push direction, so the push follows the way the body faces.
                 DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.DHBGGOMJOGBCACANFOBBALKPHAMAANKDGKCI(DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(Index).HJFENHBMCPBPFPNCLBEOBNDPIGCHIOGFHKCF()).GetBasisVectors(SubFr_, SubUp_, SubRt_)
 
-                ToSubH = New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(SubFr_)
+                ToSubH = New VectorMath.DVector3(SubFr_)
                 ToSubH = ToSubH.HLCIALELNIOCLLBHBALBIKBNHPNJMOEGJDKN()
                 ToSubH *= LaunchVVal
 

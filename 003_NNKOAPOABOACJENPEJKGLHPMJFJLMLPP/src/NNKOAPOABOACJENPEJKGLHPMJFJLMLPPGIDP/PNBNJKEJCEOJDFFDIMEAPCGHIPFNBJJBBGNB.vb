@@ -13,19 +13,19 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 #Region "Vars"
         Public MCBJEPCDABHKPLEMGCANACDPGOOPMEFOMBBF As Single
         Dim areaSize As Double
-        Dim lastPosition As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Dim lastPosition As DVector3
         Dim viewMatrix As TV_3DMATRIX
         Dim areaRotation As TV_3DMATRIX
 
         ''' True if the camera should be moved to the target area
         Dim moveToTarget As Boolean
 
-        Dim minBounds As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-        Dim maxBounds As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-        Dim areaOffset As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Dim minBounds As DVector3
+        Dim maxBounds As DVector3
+        Dim areaOffset As DVector3
 
-        Dim targetPosition As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-        Dim lastTarget As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Dim targetPosition As DVector3
+        Dim lastTarget As DVector3
 
         Dim childCount As Integer
         Dim spacing As Double
@@ -132,8 +132,8 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         Sub CMJAMPIAHKGJIGFJHOFPAAMNMAJAGIFPEPLG()
             ResetDefaults()
 
-            targetPosition = VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN.DPKKPGEEHPPDEPNDCHLGILAHPEPFENEEDGMD()
-            lastTarget = VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN.DPKKPGEEHPPDEPNDCHLGILAHPEPFENEEDGMD()
+            targetPosition = VectorMath.DVector3.DPKKPGEEHPPDEPNDCHLGILAHPEPFENEEDGMD()
+            lastTarget = VectorMath.DVector3.DPKKPGEEHPPDEPNDCHLGILAHPEPFENEEDGMD()
 
             isActive = False
             isTracking = False
@@ -440,22 +440,22 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 
                 DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.CKGKBBDAMPLJOFLOJAJDCHBIJIDKKKIKAFEG.TVMatrixMultiply(viewMatrix, ROTATEDMATRIX, viewMatrix)
 
-                Dim targetDir As New JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(0, 0, 1)
+                Dim targetDir As New DVector3(0, 0, 1)
 
                 'Ensure this vector shows the right way to go
                 'Vector that shows the current space dir
-                Dim thisSpaceVec As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HIGANEBNAELFBLDHONBIJGGGECHIPLMAAJLG(targetDir, viewMatrix)
+                Dim thisSpaceVec As DVector3 = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HIGANEBNAELFBLDHONBIJGGGECHIPLMAAJLG(targetDir, viewMatrix)
 
-                Dim nullVec As New JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(0, 0, 0)
+                Dim nullVec As New DVector3(0, 0, 0)
 
                 ' Subtracting the transformed origin removes the matrix's translation, leaving
                 ' only the forward direction.
-                Dim FTargetDirVec As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = thisSpaceVec - DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HIGANEBNAELFBLDHONBIJGGGECHIPLMAAJLG(nullVec, viewMatrix)
+                Dim FTargetDirVec As DVector3 = thisSpaceVec - DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HIGANEBNAELFBLDHONBIJGGGECHIPLMAAJLG(nullVec, viewMatrix)
                 'Rotate so the forward dir is this one
                 Dim rot As TVMathLibrary = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.CKGKBBDAMPLJOFLOJAJDCHBIJIDKKKIKAFEG
                 Dim axisRotation As TV_3DMATRIX
 
-                Dim direction As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = FTargetDirVec.HLCIALELNIOCLLBHBALBIKBNHPNJMOEGJDKN()
+                Dim direction As DVector3 = FTargetDirVec.HLCIALELNIOCLLBHBALBIKBNHPNJMOEGJDKN()
                 rot.TVMatrixRotationAxis(axisRotation, direction.HIOMHJCKONDLGMPKDOLCGCNKHIIPHPFKJFKA(), 90)
 
                 ' The result goes to areaRotation, which the target area only picks up when its
@@ -523,13 +523,13 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(588) = True Then
 
                 Dim position As TV_3DVECTOR
-                Dim offset As New JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(0.5, -0.15, 0)
+                Dim offset As New DVector3(0.5, -0.15, 0)
 
                 If CKBEIEHJAIPNMKFIDOPDFJEPOMGAPCLEKHFC = PNBNJKEJCEOJDFFDIMEAPCGHIPFNBJJBBGNB.GDIPEAKKMGNIHDCAIKKDODBOIIFHDDGINKPA.KMCEPMMJEFFPCBEINOPHGJHHHFIINNJMJJNC Then
                     ' Comparison mode places the area by the bodies' bounds. For example, a
                     ' first-axis span from -4 to 6 gives 5, and the second component sits 0.55
                     ' below the lowest body.
-                    offset = New JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN((maxBounds.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM - minBounds.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM) / 2, minBounds.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP - 0.55, 0)
+                    offset = New DVector3((maxBounds.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM - minBounds.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM) / 2, minBounds.EGEEOCIFKNHENBOGKOFPCCNBICLALDJGMOKP - 0.55, 0)
                 End If
 
 
@@ -551,7 +551,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 
 
         Private Function GetChildOffset(ByVal bodyIndex As Integer, ByVal stepIndex As Integer) _
-        As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        As DVector3
             ' The work runs only when this check is False. When it is True, the default vector is
             ' returned, but offsetTotal still advances below.
             If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(592) = True Then
@@ -573,7 +573,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                 ' grows by twice that value plus the gap. For example, with a total of 10, a value
                 ' of 3 and a gap of 1.25, the body sits at 14.25 and the total becomes 10 + 1.25 +
                 ' 6 + 1.25 = 18.5.
-                GetChildOffset = New JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(offsetTotal + DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(bodyIndex).JMAPJLBHMDENJDGLEPNONMEMOFMEICHLEEHK, 0, 0)
+                GetChildOffset = New DVector3(offsetTotal + DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(bodyIndex).JMAPJLBHMDENJDGLEPNONMEMOFMEICHLEEHK, 0, 0)
             End If
 
 
@@ -663,8 +663,8 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         End Sub
 
         ''' Puts the vector inside the area the camera's allowed to be in
-        Public Function FDPFOAGOPIEPAGPAJEGFGKNGCNGAHEMLCJMN(ByVal position As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN) As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-            Dim clamped As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Public Function FDPFOAGOPIEPAGPAJEGFGKNGCNGAHEMLCJMN(ByVal position As DVector3) As DVector3
+            Dim clamped As DVector3
 
             If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(604) = True Then
 

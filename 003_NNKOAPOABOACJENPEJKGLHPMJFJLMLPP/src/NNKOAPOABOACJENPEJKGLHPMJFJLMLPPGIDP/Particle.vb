@@ -12,16 +12,16 @@ Public Class Particle
     ''' These runtime fields are not saved. A loaded particle gets their defaults, including
     ''' ColorDark, VanishAge and TempScale.
     ''' </summary>
-    <Xml.Serialization.XmlIgnore()> Public Position As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-    <Xml.Serialization.XmlIgnore()> Public Velocity As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    <Xml.Serialization.XmlIgnore()> Public Position As VectorMath.DVector3
+    <Xml.Serialization.XmlIgnore()> Public Velocity As VectorMath.DVector3
     <Xml.Serialization.XmlIgnore()> Public IsNew As Boolean
     <Xml.Serialization.XmlIgnore()> Public VanishAge As Double
     <Xml.Serialization.XmlIgnore()> Public TempScale As Double
     <Xml.Serialization.XmlIgnore()> Public Color As TV_COLOR
     <Xml.Serialization.XmlIgnore()> Public ColorB As TV_COLOR
     <Xml.Serialization.XmlIgnore()> Public ColorDark As TV_COLOR
-    <Xml.Serialization.XmlIgnore()> Public ColDelta As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-    <Xml.Serialization.XmlIgnore()> Public Nudge As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    <Xml.Serialization.XmlIgnore()> Public ColDelta As VectorMath.DVector3
+    <Xml.Serialization.XmlIgnore()> Public Nudge As VectorMath.DVector3
     <Xml.Serialization.XmlIgnore()> Public PNum As Integer
     ''' <summary>
     ''' Size sits in this region but is still serialized, as the last element.

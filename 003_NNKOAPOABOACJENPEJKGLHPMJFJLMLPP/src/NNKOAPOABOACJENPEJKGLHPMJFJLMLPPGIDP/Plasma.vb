@@ -476,7 +476,7 @@ Public Class Plasma
     Public Sub SetEnergyPosition(ByVal vPos As TV_3DVECTOR)
         If Not (m_pEnergy3 Is Nothing) Then m_pEnergy3.SetPosition(vPos.x, vPos.y, vPos.z)
     End Sub
-    Public Sub SetPosition(ByVal oPosition As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN)
+    Public Sub SetPosition(ByVal oPosition As VectorMath.DVector3)
         Dim vPos As TV_3DVECTOR
         vPos = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.EDMPNEMJDJKCBCIAGJKLNEAJCCKCDEMPAMDP(oPosition)
 

@@ -184,13 +184,13 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 
     ' The dialog's names on a camera path.
     Partial Public Class PILCJLDOONGDMDBFAFDCHPKKAGGNPIHLIPNO
-        Public Sub AddPoint(ByVal time As Single, ByVal point As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN)
+        Public Sub AddPoint(ByVal time As Single, ByVal point As VectorMath.DVector3)
             HHBHNHALHPKCHAOGAMGOEMIOMMPJCDGGPOCB(time, point)
         End Sub
-        Public Function GetCurrentPosition(ByVal time As Single) As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Public Function GetCurrentPosition(ByVal time As Single) As VectorMath.DVector3
             Return NPDOACADADNOPKIJEDJCCKDMLDIBMPGBJDLE(time)
         End Function
-        Public Function GetCurrentTarget(ByVal time As Single) As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Public Function GetCurrentTarget(ByVal time As Single) As VectorMath.DVector3
             Return NPDOACADADNOPKIJEDJCCKDMLDIBMPGBJDLE(time)
         End Function
         ' Pads the ends so every segment has outside neighbours.

@@ -39,7 +39,7 @@ Partial Public Class SimState
             Me.GBOOFFLPOPLGCPAELNMGHEILJLKFIHKCGCIL(i).Size = AKJAOMGNLGJIPHBMBFJMNOPAJLKKNICBEIPN()
             ' The offset comes from a zero origin and is then shifted by the body's position on
             ' the next line, so the offset stays relative to the body.
-            Me.GBOOFFLPOPLGCPAELNMGHEILJLKFIHKCGCIL(i).Position = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.PLKMJGNNGJCDJCENIIPNAIHBKDJNNAHPKIAK(New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(0, 0, 0), 0.0, DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(a).JMAPJLBHMDENJDGLEPNONMEMOFMEICHLEEHK, 1.0F)
+            Me.GBOOFFLPOPLGCPAELNMGHEILJLKFIHKCGCIL(i).Position = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.PLKMJGNNGJCDJCENIIPNAIHBKDJNNAHPKIAK(New VectorMath.DVector3(0, 0, 0), 0.0, DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(a).JMAPJLBHMDENJDGLEPNONMEMOFMEICHLEEHK, 1.0F)
             Me.GBOOFFLPOPLGCPAELNMGHEILJLKFIHKCGCIL(i).Position += DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(a).Position
             Me.GBOOFFLPOPLGCPAELNMGHEILJLKFIHKCGCIL(i).Velocity = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(a).Velocity
             Me.GBOOFFLPOPLGCPAELNMGHEILJLKFIHKCGCIL(i).IsNew = True
@@ -58,7 +58,7 @@ Partial Public Class SimState
         FJKFCABFGJFGDMODHFAOEMKNEDOBDPKKHGMF(DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(a).Position, DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(a).Velocity, a)
     End Sub
 
-    Public Sub refreshParticle(ByVal pos As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal vel As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal expScale As Single, ByVal a As Integer, ByVal explosionBodySlot As Integer, ByVal explosionArea As Double, Optional ByVal inExplosion As Boolean = False)
+    Public Sub refreshParticle(ByVal pos As VectorMath.DVector3, ByVal vel As VectorMath.DVector3, ByVal expScale As Single, ByVal a As Integer, ByVal explosionBodySlot As Integer, ByVal explosionArea As Double, Optional ByVal inExplosion As Boolean = False)
         Dim x As Integer
         Dim pScale As Single
         ' Unlike processParticles, this returns when the check succeeds.
@@ -104,13 +104,13 @@ Partial Public Class SimState
                 With Me.GBOOFFLPOPLGCPAELNMGHEILJLKFIHKCGCIL(i)
                     ' In an explosion the inherited body velocity from above is replaced, not
                     ' added to, and Size overrides the value set just before.
-                    .Velocity = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.PLKMJGNNGJCDJCENIIPNAIHBKDJNNAHPKIAK(New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(0, 0, 0), explosionArea, explosionArea, 0.0F)
+                    .Velocity = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.PLKMJGNNGJCDJCENIIPNAIHBKDJNNAHPKIAK(New VectorMath.DVector3(0, 0, 0), explosionArea, explosionArea, 0.0F)
                     .Size = 0.5F
                 End With
             Else
                 ' Outside an explosion the random part is added to the velocity inherited from the
                 ' chosen body.
-                Me.GBOOFFLPOPLGCPAELNMGHEILJLKFIHKCGCIL(i).Velocity += DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.PLKMJGNNGJCDJCENIIPNAIHBKDJNNAHPKIAK(New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(0, 0, 0), 0.0, explosionArea, 1.0F)
+                Me.GBOOFFLPOPLGCPAELNMGHEILJLKFIHKCGCIL(i).Velocity += DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.PLKMJGNNGJCDJCENIIPNAIHBKDJNNAHPKIAK(New VectorMath.DVector3(0, 0, 0), 0.0, explosionArea, 1.0F)
             End If
             Me.GBOOFFLPOPLGCPAELNMGHEILJLKFIHKCGCIL(i).IsNew = True
 

@@ -117,7 +117,7 @@ Public Class StringFunctions
     ''' <summary>
     ''' Writes three values with the same separator that StringToVector3 splits on.
     ''' </summary>
-    Public Shared Function Vector3ToString(ByVal vector As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN) As String
+    Public Shared Function Vector3ToString(ByVal vector As VectorMath.DVector3) As String
         Dim f As String() = New String(4) {}
         f(0) = CStr(vector.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM)
         f(1) = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(36652)
@@ -157,8 +157,8 @@ Public Class StringFunctions
     ''' <summary>
     ''' Extra parts beyond the third are ignored. Errors are logged, not thrown.
     ''' </summary>
-    Public Shared Function StringToVector3(ByVal text As String) As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-        Dim r As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Public Shared Function StringToVector3(ByVal text As String) As VectorMath.DVector3
+        Dim r As VectorMath.DVector3
         Try
             Dim Strings() As String = text.Split(New String() {";", FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(36652), FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(36658)}, StringSplitOptions.None)
             r.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM = CSng(Strings(0))

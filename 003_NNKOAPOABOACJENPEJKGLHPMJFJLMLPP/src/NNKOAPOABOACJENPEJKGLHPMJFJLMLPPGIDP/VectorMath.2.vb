@@ -1,7 +1,7 @@
 ' Conversions of the double vector to and from the engine's single-precision MTV3D65.TV_3DVECTOR.
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     Partial Module VectorMath
-        Partial Structure JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Partial Structure DVector3
             Public Sub New(ByVal v As MTV3D65.TV_3DVECTOR)
                 FHJFAEHADBACPOLCAJKPNCDPMGJJNBHAJEGG(v)
             End Sub
@@ -22,11 +22,11 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                 Return v
             End Function
 
-            Public Shared Widening Operator CType(ByVal v As MTV3D65.TV_3DVECTOR) As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-                Return New JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(v)
+            Public Shared Widening Operator CType(ByVal v As MTV3D65.TV_3DVECTOR) As DVector3
+                Return New DVector3(v)
             End Operator
 
-            Public Shared Narrowing Operator CType(ByVal v As JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN) As MTV3D65.TV_3DVECTOR
+            Public Shared Narrowing Operator CType(ByVal v As DVector3) As MTV3D65.TV_3DVECTOR
                 Return v.HIOMHJCKONDLGMPKDOLCGCNKHIIPHPFKJFKA()
             End Operator
         End Structure

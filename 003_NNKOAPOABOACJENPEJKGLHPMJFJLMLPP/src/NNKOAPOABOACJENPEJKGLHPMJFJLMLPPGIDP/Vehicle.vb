@@ -130,11 +130,11 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         ' Fields
         Private _targetMass As Double
         Public TimeStep As Double
-        Public Position As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-        Public PreviousPosition As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-        Private _velocity As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-        Private _targetVelocity As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
-        Private _targetPosition As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Public Position As VectorMath.DVector3
+        Public PreviousPosition As VectorMath.DVector3
+        Private _velocity As VectorMath.DVector3
+        Private _targetVelocity As VectorMath.DVector3
+        Private _targetPosition As VectorMath.DVector3
         Private _bodyIndex As Integer
 
         ' Methods
@@ -168,7 +168,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                     k = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.BOPCDJEKEFALLFOCIAONAMOGANJBPPBIHJBG * (Me._targetMass / (i * i))
                     ' Dividing the offset by i scales it to length k, pointing from the body to
                     ' the target.
-                    Dim jvel As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = ((k * (Me._targetPosition - _
+                    Dim jvel As VectorMath.DVector3 = ((k * (Me._targetPosition - _
                         Me.Position)) / i)
                     ' Velocity is updated before position, so the position step below already uses
                     ' the new velocity.
@@ -183,10 +183,10 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                 Else
                     Dim F As Body
                     F = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(Me._bodyIndex)
-                    Dim jv As New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(0.0, 0.0, 0.0)
+                    Dim jv As New VectorMath.DVector3(0.0, 0.0, 0.0)
                     F.PODLBINMNPOFBFPCFMLHEFOJNEDFKAOKKPFA = jv
                     F = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(Me._bodyIndex)
-                    jv = New VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN(0.0, 0.0, 0.0)
+                    jv = New VectorMath.DVector3(0.0, 0.0, 0.0)
                     F.BABPNCGGDJCLNEELDOCKAPLFCFJBCFGLKIKG = jv
                     DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(Me._bodyIndex).KJKDKHLMJAMNAAJHLOBDAINFNKNFKDCIEJBD = Me.Position
                     DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(Me._bodyIndex).FBFFFLDNGPDOFFFPGBJCDCOHCJPGAJLNEOOF = Me._velocity

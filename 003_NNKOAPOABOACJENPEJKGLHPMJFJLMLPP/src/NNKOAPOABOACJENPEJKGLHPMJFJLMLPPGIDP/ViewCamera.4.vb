@@ -11,7 +11,7 @@ Partial Public Class ViewCamera
 
     Public Sub LLKAKLLFHMOOGCPBHEGDPNDPDPIGFKDIDFDK(ByVal firstBody As Integer, ByVal secondBody As Integer, _
     ByVal chordLength As Double, ByVal tiltAngle As Single, _
-    ByRef focusPoint As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByRef orbitDirection As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, _
+    ByRef focusPoint As VectorMath.DVector3, ByRef orbitDirection As VectorMath.DVector3, _
     ByRef resultChord As Double)
 
         Dim reportedDistance As Double
@@ -31,10 +31,10 @@ Partial Public Class ViewCamera
 
             ' Offset points from the second body toward the first and is the starting direction
             ' rotated below.
-            Dim offset As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = _
+            Dim offset As VectorMath.DVector3 = _
                 DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(firstBody).Position - _
                 DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(secondBody).Position
-            Dim normalOffset As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = offset.HLCIALELNIOCLLBHBALBIKBNHPNJMOEGJDKN()
+            Dim normalOffset As VectorMath.DVector3 = offset.HLCIALELNIOCLLBHBALBIKBNHPNJMOEGJDKN()
             Dim direction As TV_3DVECTOR = normalOffset.HIOMHJCKONDLGMPKDOLCGCNKHIIPHPFKJFKA()
             ' The fixed base angle sets every other angle. The apex is always twice it, 64°.
             Dim baseAngle As Single = 32.0!
@@ -66,7 +66,7 @@ Partial Public Class ViewCamera
             ' the first body.
             Dim sideLength As Double = innerRadius * 2 * System.Math.Sin(DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HBLJFFDMJNFPPHLJHIMNEPHFNIILAEEPHNNI(baseAngle))
             ' The vector runs from the first body toward the second, the reverse of offset.
-            Dim chordPoint As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(secondBody).Position - _
+            Dim chordPoint As VectorMath.DVector3 = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(secondBody).Position - _
                                                     DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(firstBody).Position
             ' sideLength / separation turns the side length into a fraction of the distance
             ' between the bodies.
@@ -118,16 +118,16 @@ Partial Public Class ViewCamera
     End Sub
 
     Public Sub BANFPDBDFBEIMODNLGFBKMGLBJKJHKFICLBO()
-        Dim planeDirection As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Dim planeDirection As VectorMath.DVector3
         Dim chordLength As Double
-        Dim focusPoint As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+        Dim focusPoint As VectorMath.DVector3
 
         ' When this check passes, nothing is placed and the target position keeps its old value.
         If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1120) Then
 
         ElseIf DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.HBOODJEEFLMCJLCNPDFDJGDFANOOBCMCABEM(DGDHOIGFHAKIBBAAFDBKLCCAJJBBPNFCHAEL) Then
 
-            Dim center As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+            Dim center As VectorMath.DVector3
             ' A positive second index places the body through the orbit calculation. Zero or a
             ' negative index falls back to a center taken from the first body.
             If GPHAMOLKDBBHGBONHOFCAIDJNHJANDEKNEMP > 0 Then
@@ -141,7 +141,7 @@ Partial Public Class ViewCamera
             Else
 
                 ' Center starts from a default so that it is set whichever branch follows.
-                center = VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN.DPKKPGEEHPPDEPNDCHLGILAHPEPFENEEDGMD()
+                center = VectorMath.DVector3.DPKKPGEEHPPDEPNDCHLGILAHPEPFENEEDGMD()
                 If OKGFCILBNJBHHENBNCFOFOCEFOBGKEFIEPOD Then
                     PGBLKEMJCPJBBAOBLHPGBOGDNOALKFMMGOJB.BFNLOGPPKILMLMBPOGHHHKGFKCECPOALEIHC(DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(DGDHOIGFHAKIBBAAFDBKLCCAJJBBPNFCHAEL).Position)
                     ' This call must come between setting the position and reading it back,
@@ -168,13 +168,13 @@ Partial Public Class ViewCamera
 #End Region
 
 #Region "Properties"
-    Public ReadOnly Property Velocity() As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Public ReadOnly Property Velocity() As VectorMath.DVector3
         Get
             Return NMOENLGPNPMGFFEHOCOOOFEPHOJLHEBKBCNO
         End Get
     End Property
 
-    Public ReadOnly Property Position() As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Public ReadOnly Property Position() As VectorMath.DVector3
         Get
             ' Position reads NBEKGBEIJENCINOABGGNPLLPDIDOKMNDLMFI. The placement above writes
             ' CJMAFMECOABLHJBLDLGNDBGOCMNDOGKNODJF instead, and
@@ -183,11 +183,11 @@ Partial Public Class ViewCamera
         End Get
     End Property
 
-    Public Function MPOMJMMJJNPNCCPHPIBPKMDMBMGGDOBKCIHD() As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Public Function MPOMJMMJJNPNCCPHPIBPKMDMBMGGDOBKCIHD() As VectorMath.DVector3
         Return CJMAFMECOABLHJBLDLGNDBGOCMNDOGKNODJF.OBEDJGNLIEANNKCIPJPBHFKLJOPAFHPHMDIJ()
     End Function
 
-    Public Function HNNOLAFLKIKGMOLACHALPCPFKMDGMMDEBBOD() As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+    Public Function HNNOLAFLKIKGMOLACHALPCPFKMDGMMDEBBOD() As VectorMath.DVector3
         ' Same source as Position, shifted by the shared value
         ' LFHJFOINFKHOCGOJGFCBHOGBAMAIAJHHLJPG.
         Return NBEKGBEIJENCINOABGGNPLLPDIDOKMNDLMFI.OBEDJGNLIEANNKCIPJPBHFKLJOPAFHPHMDIJ() + DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.LFHJFOINFKHOCGOJGFCBHOGBAMAIAJHHLJPG
@@ -207,7 +207,7 @@ Partial Public Class ViewCamera
     ''' This overload converts the point first, then tests it with the same camera as the
     ''' TV_3DVECTOR version.
     ''' </summary>
-    Public Function JIAFLFFGHDKPJHEBANEKLPDCMNPDMFBFKBNN(ByVal point As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN) As Boolean
+    Public Function JIAFLFFGHDKPJHEBANEKLPDCMNPDMFBFKBNN(ByVal point As VectorMath.DVector3) As Boolean
         Return LPDLMBMPMKJIIBDDBHDLDCCCFECFNFGEJLAP.IsPointVisible(DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.OKHCELLKBGOLBEHBMCAABGEIOGGKKGKGFPFM(point))
     End Function
 #End Region

@@ -17,18 +17,18 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             ' Static locals keep their value between calls on the same instance. When the
             ' recompute conditions further down are false, the last computed followPosition and
             ' followAngle are reused. Before the first computation they hold their default value.
-            Static followPosition As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+            Static followPosition As VectorMath.DVector3
             Static followAngle As Single
             Dim angle As Single
-            Dim orbitVector As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+            Dim orbitVector As VectorMath.DVector3
             Dim orbitTime As Single
-            Dim orbitPosition As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+            Dim orbitPosition As VectorMath.DVector3
             Dim angle2 As Single
             ' When this check fails, nothing in the method runs, including the animator updates.
             If FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.IACFFOACCOKJCFDNOEHNPHCJCAFFDJKFDDMF(1124) Then
-                Dim offset, surfacePoint, localOffset As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+                Dim offset, surfacePoint, localOffset As VectorMath.DVector3
                 Dim facingMatrix As TV_3DMATRIX
-                Dim toParent, difference, rotatedDifference, viewDirection, toParentNow As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+                Dim toParent, difference, rotatedDifference, viewDirection, toParentNow As VectorMath.DVector3
                 Select Case OEOHIOPPGLONEDCBBBAKMEKKLJGEAGGJMEDE
                     Case 1
                         ' In every mode, when DKCLAFKAJDPHFHIKAEEAEMINHBDPLMEJDIBJ is true the
@@ -145,7 +145,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                     ' This runs even when LOBMKGKFFLAPILFAABGNMNIPKLDCJLJPJEGK is false. In that
                     ' case the position is blended toward the followPosition stored on an earlier
                     ' frame, using the same weight.
-                    NBEKGBEIJENCINOABGGNPLLPDIDOKMNDLMFI.BLCLLHGDOBOBBBHLPMFBOCPJLMFIADJFFMDE(VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN.BDEEFNLEFNGOGAKAGOAFFMGEFHEHEGPLAEGN(LKPGJJKOELELDFEFLHIAGJLHCOGBBPIGOPIB.OMGCKGEHJPKCEHKIPAIAENCBJGFFLOMGLMBL(), NBEKGBEIJENCINOABGGNPLLPDIDOKMNDLMFI.OBEDJGNLIEANNKCIPJPBHFKLJOPAFHPHMDIJ(), followPosition))
+                    NBEKGBEIJENCINOABGGNPLLPDIDOKMNDLMFI.BLCLLHGDOBOBBBHLPMFBOCPJLMFIADJFFMDE(VectorMath.DVector3.BDEEFNLEFNGOGAKAGOAFFMGEFHEHEGPLAEGN(LKPGJJKOELELDFEFLHIAGJLHCOGBBPIGOPIB.OMGCKGEHJPKCEHKIPAIAENCBJGFFLOMGLMBL(), NBEKGBEIJENCINOABGGNPLLPDIDOKMNDLMFI.OBEDJGNLIEANNKCIPJPBHFKLJOPAFHPHMDIJ(), followPosition))
                 End If
             End If
         End Sub

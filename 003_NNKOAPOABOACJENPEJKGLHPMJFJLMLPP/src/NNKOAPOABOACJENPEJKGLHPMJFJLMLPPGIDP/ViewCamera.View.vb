@@ -64,7 +64,7 @@ Partial Public Class ViewCamera
     ' Camera moves of the copy INFBBK…, on this class's fields (azimuth PJLI…, elevation NPPL…, zoom BGHH…, track
     ' distance GLBC…, field of view PDKH…, position NBEK…, target CJMA…, mode OEOH…). A view placed so (the path
     ' playback) takes the mode the per-frame step leaves alone, as after the reset.
-    Public Sub LFNHLCIIAJAHLBNOEOHIJHEFJJKPMGFNKDAN(ByVal position As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN, ByVal target As VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN)
+    Public Sub LFNHLCIIAJAHLBNOEOHIJHEFJJKPMGFNKDAN(ByVal position As VectorMath.DVector3, ByVal target As VectorMath.DVector3)
         OEOHIOPPGLONEDCBBBAKMEKKLJGEAGGJMEDE = GEHIBJNHFHNMMDHKEHOJGIIFNGIJHHFONBND.FlashRender
         NBEKGBEIJENCINOABGGNPLLPDIDOKMNDLMFI.BLCLLHGDOBOBBBHLPMFBOCPJLMFIADJFFMDE(position)
         CJMAFMECOABLHJBLDLGNDBGOCMNDOGKNODJF.BLCLLHGDOBOBBBHLPMFBOCPJLMFIADJFFMDE(target)

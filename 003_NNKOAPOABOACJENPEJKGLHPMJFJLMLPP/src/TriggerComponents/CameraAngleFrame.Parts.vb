@@ -1,7 +1,7 @@
 ' The camera keyframe editor's readable names (CameraAngleFrame), written from its calls. A keyframe is a
 ' point of the program's camera path (CameraScript, DFBAMF….NLOOED…); its Rotation is where the camera looks
 ' there: the point of the target path (EHIALE…) at the same rank. The fields are the program's number box.
-Imports V = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.JNBKBJKIOOHEMLKOJILMIHKEOIFFHEBPHHBN
+Imports V = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.DVector3
 
 Namespace TriggerComponents
     Public Class PropertyFrame
