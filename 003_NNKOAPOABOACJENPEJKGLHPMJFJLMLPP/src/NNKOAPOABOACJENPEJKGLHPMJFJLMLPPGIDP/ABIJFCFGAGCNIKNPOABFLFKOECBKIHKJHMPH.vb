@@ -14,14 +14,14 @@ Public Class ABIJFCFGAGCNIKNPOABFLFKOECBKIHKJHMPH
     ''' WithEvents is required for the Handles clause on cmdRelative_OnMouseClick. Assigning the
     ''' field in New attaches the handler.
     ''' </summary>
-    Public WithEvents cmdRelative As KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+    Public WithEvents cmdRelative As GuiButton
     Dim fs As String
 
     Public Sub New()
         FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
 
         AKGJMIKJPKJDCHJLLELOPMOCPIOLMCCOOEOM = New AMPKMLPGGAGIIPLDNCMHDBNKNGNHDNONLLPL
-        cmdRelative = New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+        cmdRelative = New GuiButton
         ' 140 by 20 panel; the field spans x 20–120 within it.
         Me.Size = DBCAGHEIPCGHEJHBDBPNNFNEEHOKPDDEDBKB.AOGJJNDDGLNDDOOBEPIKIOKOHBIGAGGBGGDF(140, 20)
 

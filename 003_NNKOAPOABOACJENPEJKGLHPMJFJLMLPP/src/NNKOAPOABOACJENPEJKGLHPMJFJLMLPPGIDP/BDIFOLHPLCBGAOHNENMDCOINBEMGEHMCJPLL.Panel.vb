@@ -14,7 +14,7 @@ Partial Public Class BDIFOLHPLCBGAOHNENMDCOINBEMGEHMCJPLL
         cmdMakeLive = New DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL
         sldScale = New MAHFHIPMIOJGEOIEMGEJPGACAFGPJJLDDNCH
         groupList = New JMPEFIMDHMLAHHOOKEONGKLJJAOICGDPCJJE
-        Close = New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+        Close = New GuiButton
         Dim y = 0
         For Each c As Squid.Control In {chkAutoCamera, chkHeadLamp, chkLineUpOrProportional, cmdMakeLive, sldScale, groupList, Close}
             c.Position = New Squid.Point(10, y)

@@ -1,5 +1,5 @@
 ' Base types of the view side's panels, written from their callers: the property-panel section
-' (BOPDHNKL…), the scrolling stack of sections (LCKNEABA…), the skin button (KLECDIOL…), the play/pause
+' (BOPDHNKL…), the scrolling stack of sections (LCKNEABA…), the skin button (GuiButton), the play/pause
 ' button (OJLJFLCP…) and the caption label (PDFEFGOI…).
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     ' A section of a property panel; UpdateValues copies the current state into its controls.
@@ -75,7 +75,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     End Class
 
     ' A button drawn with a skin style; NNMGCJLG… sets that style by name.
-    Public Class KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+    Public Class GuiButton
         Inherits Squid.Button
 
         Public Sub NNMGCJLGFCKNIAMBCGFNEBAGPENMOIHFCIMG(ByVal styleName As String)
@@ -85,7 +85,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 
     ' The play/pause button of the time bar: checked while it shows the paused state.
     Public Class OJLJFLCPMIPMMICDNELBPEKAFCFHADBEGJNJ
-        Inherits KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+        Inherits GuiButton
 
         Public Function CPEMLPMLBHCDFMOADGAFABPAGCHNFHDIGDJL() As Squid.Control
             Return Me

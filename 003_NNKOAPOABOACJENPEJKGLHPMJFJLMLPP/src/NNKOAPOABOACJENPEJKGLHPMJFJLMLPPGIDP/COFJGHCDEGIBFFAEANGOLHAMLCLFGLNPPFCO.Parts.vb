@@ -16,7 +16,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             Next
             groupList = New JMPEFIMDHMLAHHOOKEONGKLJJAOICGDPCJJE With {.Size = New Squid.Point(415, 130)}
             NewCtrls = New IPDALCDHMKHFEHKBBHGHNICIOAHIBKHDGGAL With {.Position = New Squid.Point(10, 40)}
-            Close = New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI With {.Position = New Squid.Point(415, 5), .Size = New Squid.Point(20, 20)}
+            Close = New GuiButton With {.Position = New Squid.Point(415, 5), .Size = New Squid.Point(20, 20)}
             For Each c As Squid.Control In {GHJIOKAHGCLIPNPLOKHLEDFNFBAAKCHHCPEM, tabList, groupList, NewCtrls, Close}
                 Controls.Add(c)
             Next

@@ -17,7 +17,7 @@ Public Class COFJGHCDEGIBFFAEANGOLHAMLCLFGLNPPFCO
 	Public WithEvents NewCtrls As IPDALCDHMKHFEHKBBHGHNICIOAHIBKHDGGAL
 	Public GHJIOKAHGCLIPNPLOKHLEDFNFBAAKCHHCPEM As Squid.Frame
 	
-	Public WithEvents Close As KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+	Public WithEvents Close As GuiButton
 	Private mBusy As Boolean
 	''' <summary>
 	''' Index into HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO of the body being placed, or NoBody when

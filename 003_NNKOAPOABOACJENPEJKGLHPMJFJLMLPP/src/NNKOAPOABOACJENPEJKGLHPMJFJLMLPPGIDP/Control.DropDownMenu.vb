@@ -9,7 +9,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 
         Private _tintStyleCreated As Boolean
         Private _originalStyle As String
-        Private _overlay As KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+        Private _overlay As GuiButton
 
         Public Sub New()
             MyBase.New()
@@ -50,7 +50,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         End Sub
 
         Public Sub CCEJNDONBMOFBBJKELGDCPAHCAHBNOEIAKIB(ByVal a As String)
-            _overlay = New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI()
+            _overlay = New GuiButton()
 
             _overlay.NNMGCJLGFCKNIAMBCGFNEBAGPENMOIHFCIMG(a)
             ' Requires the button to already be in a container.

@@ -14,9 +14,9 @@ Public Class EIGIDBCEKMEENOPLEGNJNLELLALAHDONHAAE
     Private WithEvents cmbLook As MCOAIOHAAKCNKCBDCDBHIJFCMDHGDGMAKKIM
     Private WithEvents cmdMake As DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL
     Private WithEvents cmdReplace As DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL
-    Private WithEvents cmdDel As KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+    Private WithEvents cmdDel As GuiButton
     Private WithEvents chkReverse As IGMOBLMPOBAIAOPGECMPPDGPPEGCONOJPNMO
-    Private WithEvents cmdSelectBody As KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+    Private WithEvents cmdSelectBody As GuiButton
     Private WithEvents useRadius As IGMOBLMPOBAIAOPGECMPPDGPPEGCONOJPNMO
 
     ''' <summary>

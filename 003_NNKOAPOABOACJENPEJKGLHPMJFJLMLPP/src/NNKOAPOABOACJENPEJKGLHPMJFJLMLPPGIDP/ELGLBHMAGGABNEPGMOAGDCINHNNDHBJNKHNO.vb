@@ -45,8 +45,8 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     Partial Public Class BCHMEPEDDAOHAJJLCGINEBCNNBIHNINCKNEH
         Inherits Squid.Frame
 
-        Private ReadOnly first As New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
-        Private ReadOnly second As New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+        Private ReadOnly first As New GuiButton
+        Private ReadOnly second As New GuiButton
 
         Public Sub New()
             first.Size = New Squid.Point(20, 20)

@@ -9,9 +9,9 @@ Partial Public Class EPAPOPMBKHEBBJEAFNHJLLPJMIOMNHLDDABP
     Private WithEvents chkMovie As IGMOBLMPOBAIAOPGECMPPDGPPEGCONOJPNMO
     Private WithEvents txtFrame As AMPKMLPGGAGIIPLDNCMHDBNKNGNHDNONLLPL
 
-    Private WithEvents cmdOpenFolder As KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
-    Private WithEvents cmdOpenLastScreenshot As KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
-    Private WithEvents cmdOpenMovieFolder As KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+    Private WithEvents cmdOpenFolder As GuiButton
+    Private WithEvents cmdOpenLastScreenshot As GuiButton
+    Private WithEvents cmdOpenMovieFolder As GuiButton
 
     Public Sub LPFJFEDCKDHIMNFONECANNIELFGKDNMFGCJO()
 

@@ -31,7 +31,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 
         Public Sub New(ByVal count As Integer)
             For i = 0 To count - 1
-                Dim b As New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+                Dim b As New GuiButton
                 b.Size = New Squid.Point(40, 40)
                 b.Position = New Squid.Point(i * 45, 0)
                 parts.Add(b)

@@ -5,7 +5,7 @@ Public Class FOPNOIMNNALGIGELDMGBOIOLGLNIGPGODCBK
     Private WithEvents cList As FPDJIGHJBDBAINOHGJMNIHOAHGOJIDDBFBNF
     Private WithEvents cmdOpenSim As DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL
     Public WithEvents PauseOnLoad As IGMOBLMPOBAIAOPGECMPPDGPPEGCONOJPNMO
-    Private WithEvents cmdOpenFolder As KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+    Private WithEvents cmdOpenFolder As GuiButton
     Dim ddParts As IO.DirectoryInfo
     Dim ddModels As IO.DirectoryInfo
     Dim ddPlanets As IO.DirectoryInfo
@@ -37,7 +37,7 @@ Public Class FOPNOIMNNALGIGELDMGBOIOLGLNIGPGODCBK
         cList = New FPDJIGHJBDBAINOHGJMNIHOAHGOJIDDBFBNF
         cmdOpenSim = New DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL
         PauseOnLoad = New IGMOBLMPOBAIAOPGECMPPDGPPEGCONOJPNMO
-        cmdOpenFolder = New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+        cmdOpenFolder = New GuiButton
         FuncLoad = New NFBGKEPJEOOLGPKCKIMFJLPNNJLGKPADMHFM
         Dim folder As String = JGNIBCLLDFAPFNEHIGFOOHNLIIMMAHCOBNAI.JDLANDBBAHEEEOFJHAKEHDDBNLGHNDNIGAPI("")
         ddModels = IO.Directory.CreateDirectory(IO.Path.Combine(folder, "Models"))

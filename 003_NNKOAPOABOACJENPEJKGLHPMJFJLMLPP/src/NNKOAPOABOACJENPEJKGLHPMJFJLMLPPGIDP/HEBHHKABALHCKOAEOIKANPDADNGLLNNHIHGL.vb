@@ -8,8 +8,8 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 
         Public Event MPIFKKLHKDGEBKHAJKAOJPKHDOCAPJANHBBL(ByVal Up As Boolean)
         Public Event FNGIPJNBFGPOMDKACHHAMAHPIODALFJIKBBC(ByVal Up As Boolean)
-        Private ReadOnly arrowUp As New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
-        Private ReadOnly arrowDown As New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+        Private ReadOnly arrowUp As New GuiButton
+        Private ReadOnly arrowDown As New GuiButton
 
         Public Sub New()
             Size = New Squid.Point(16, 20)

@@ -425,7 +425,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         End Function
 
         Public Sub MFFDHIEKJDHDDDEKBFBOEGBJIDPIAACGGEHO()
-            For i = 0 To 2 : CType(Part(i), KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI).Checked = False : Next
+            For i = 0 To 2 : CType(Part(i), GuiButton).Checked = False : Next
         End Sub
     End Class
 

@@ -7,7 +7,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         Inherits Squid.Frame
 
         Public WithEvents txtName As AMPKMLPGGAGIIPLDNCMHDBNKNGNHDNONLLPL
-        Public WithEvents bntFocus As KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+        Public WithEvents bntFocus As GuiButton
         Dim index As Integer
 
         Private Sub txtName_Clicked(c As Squid.Control) Handles txtName.DDDMFJJGDIEBPMIPEPCJFLBFMGDLKAAOBHOK

@@ -11,10 +11,10 @@ Public Class IJDEKDDGGBDCEEGELNAECPNKIFDEIIFPGCPA
 #Region "Declarations"
 
     Private _debuggerControl As GLOPAFJECAFBGCEOEMBLJBDAMMJDNNAKHPOK
-    Private _hotControlVis As KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+    Private _hotControlVis As GuiButton
     Private _nameLabel As Squid.Label
 
-    Public WithEvents _iNfo As KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+    Public WithEvents _iNfo As GuiButton
 
     Private EventValue As String
     Public WithEvents _popup As JLCGCGOEIEKCDLAFCFHDLOKPIIBJNJINEHLK
@@ -247,7 +247,7 @@ Public Class IJDEKDDGGBDCEEGELNAECPNKIFDEIIFPGCPA
 
     Public Function ShowInfoButton(ByVal value As String) As Squid.Control
         If _iNfo Is Nothing Then
-            _iNfo = New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI()
+            _iNfo = New GuiButton()
             AddToParent(_iNfo)
             _iNfo.NNMGCJLGFCKNIAMBCGFNEBAGPENMOIHFCIMG(DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.GPIOONJLKBMHJKDDEPBFBBNPIJALEMMEKBBM.DBGMBBHJIPJOHKECKIKIOCHDHNFHEGGINNII)
         End If
@@ -272,7 +272,7 @@ Public Class IJDEKDDGGBDCEEGELNAECPNKIFDEIIFPGCPA
 
     Public Function ShowSideButton(ByVal BaseControlList As DBCAGHEIPCGHEJHBDBPNNFNEEHOKPDDEDBKB.MMFCIJHLCFMPEHLLMJKJOBCOCKPJOADBCKFE) As Squid.Control
         If _hotControlVis Is Nothing Then
-            _hotControlVis = New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI()
+            _hotControlVis = New GuiButton()
             AddToParent(_hotControlVis)
         End If
         _hotControlVis.NNMGCJLGFCKNIAMBCGFNEBAGPENMOIHFCIMG(BaseControlList)

@@ -8,8 +8,8 @@ Public Class JLHEMOFEKLCGOKFCKBKOJFLBJIEHDKKOHKPF
     Inherits FGIAMILBNODNHONHIJFHNPJDCBPGCBDMPALL
 
     Public WithEvents PlayPause As OJLJFLCPMIPMMICDNELBPEKAFCFHADBEGJNJ
-    Public WithEvents cmdStep As KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
-    Public WithEvents ResetTime As KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+    Public WithEvents cmdStep As GuiButton
+    Public WithEvents ResetTime As GuiButton
     Private WithEvents _Skin As Squid.Frame
     Private WithEvents labDate As Squid.Label
     Public WithEvents txtGravity As AMPKMLPGGAGIIPLDNCMHDBNKNGNHDNONLLPL

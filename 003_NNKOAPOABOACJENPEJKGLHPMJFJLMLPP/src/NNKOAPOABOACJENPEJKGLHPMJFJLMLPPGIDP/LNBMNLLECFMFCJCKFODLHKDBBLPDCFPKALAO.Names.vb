@@ -11,12 +11,12 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 
         ' Buttons 20 pixels wide from the left: back, forward, home, reload, open outside, close.
         Public Sub New()
-            cmdPrev = New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
-            cmdNext = New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
-            cmdHome = New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
-            cmdReload = New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
-            cmdOpenInExternal = New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
-            cmdClose = New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+            cmdPrev = New GuiButton
+            cmdNext = New GuiButton
+            cmdHome = New GuiButton
+            cmdReload = New GuiButton
+            cmdOpenInExternal = New GuiButton
+            cmdClose = New GuiButton
             txtTitle = New Squid.Label
             Dim x = 0
             For Each b In {cmdPrev, cmdNext, cmdHome, cmdReload, cmdOpenInExternal, cmdClose}
@@ -27,19 +27,19 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             Next
         End Sub
 
-        Public ReadOnly Property NIIHNAMOJCAIKMBFKCACLHPOKADIJICLDGFK As KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+        Public ReadOnly Property NIIHNAMOJCAIKMBFKCACLHPOKADIJICLDGFK As GuiButton
             Get
                 Return cmdPrev
             End Get
         End Property
 
-        Public ReadOnly Property KIBMKGHADGIGNHFIIDONJDONGHDBNJIPHMPO As KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+        Public ReadOnly Property KIBMKGHADGIGNHFIIDONJDONGHDBNJIPHMPO As GuiButton
             Get
                 Return cmdPrev
             End Get
         End Property
 
-        Public ReadOnly Property EOALFOIAGDOKMFBAOOBHMLEKEOPGMNGHBFGP As KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+        Public ReadOnly Property EOALFOIAGDOKMFBAOOBHMLEKEOPGMNGHBFGP As GuiButton
             Get
                 Return cmdNext
             End Get

@@ -8,12 +8,12 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Public Class FNKMKJOKEBKHJDHCPINOFFNDINLGLKNILGPC
 Inherits Squid.Frame
 
-Public WithEvents cmdPrev As KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
-Public WithEvents cmdNext As KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
-Public WithEvents cmdHome As KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
-Public WithEvents cmdClose As KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
-Public WithEvents cmdReload As KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
-Public WithEvents cmdOpenInExternal As KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+Public WithEvents cmdPrev As GuiButton
+Public WithEvents cmdNext As GuiButton
+Public WithEvents cmdHome As GuiButton
+Public WithEvents cmdClose As GuiButton
+Public WithEvents cmdReload As GuiButton
+Public WithEvents cmdOpenInExternal As GuiButton
 Public WithEvents txtTitle As Squid.Label
 
 Private m_Ready As Boolean

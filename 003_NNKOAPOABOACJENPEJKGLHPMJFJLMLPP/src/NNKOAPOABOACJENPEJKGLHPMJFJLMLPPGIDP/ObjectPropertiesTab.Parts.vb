@@ -22,7 +22,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             Section17 = New PNEKCOFHBMFLOJKDPNNMGBEHFPBLNGPMAKNO : Section18 = New BGMIBHLNCCFKOHFBBKIOPMDOCBIECDANCJDE
             Section19 = New MLHFEMLLOFBDNLACGAAGNPAOLDIJPCMBMGDC
             PreviewCamera = New ViewCamera
-            Close = New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+            Close = New GuiButton
             txtName = New AMPKMLPGGAGIIPLDNCMHDBNKNGNHDNONLLPL
             InnerFrame.Controls.Add(Box)
             For Each c As Squid.Control In {tabList, SummaryPanel, InnerFrame, MessageLabel, Close, txtName}

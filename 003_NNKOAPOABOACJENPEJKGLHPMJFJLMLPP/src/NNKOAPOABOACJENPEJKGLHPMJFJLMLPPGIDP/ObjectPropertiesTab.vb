@@ -40,7 +40,7 @@ Public Class ObjectPropertiesTab
     Public Section18 As BGMIBHLNCCFKOHFBBKIOPMDOCBIECDANCJDE
     Public Section19 As MLHFEMLLOFBDNLACGAAGNPAOLDIJPCMBMGDC
     Public PreviewCamera As ViewCamera
-    Public WithEvents Close As KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+    Public WithEvents Close As GuiButton
     Public WithEvents txtName As AMPKMLPGGAGIIPLDNCMHDBNKNGNHDNONLLPL
 
     ''' <summary>

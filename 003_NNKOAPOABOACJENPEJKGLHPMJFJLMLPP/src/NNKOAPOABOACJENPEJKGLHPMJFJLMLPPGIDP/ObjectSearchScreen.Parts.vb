@@ -7,9 +7,9 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         Public Sub New()
             txtLocation = New AMPKMLPGGAGIIPLDNCMHDBNKNGNHDNONLLPL With {.Position = New Squid.Point(20, 20)}
             btnNext = New Squid.Button : btnPrev = New Squid.Button : labInfo = New Squid.Label : labMain = New Squid.Label
-            cmdGo = New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI : cmdFocus = New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
-            cmdHome = New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI : Search = New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
-            Close = New KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+            cmdGo = New GuiButton : cmdFocus = New GuiButton
+            cmdHome = New GuiButton : Search = New GuiButton
+            Close = New GuiButton
             List = New FPDJIGHJBDBAINOHGJMNIHOAHGOJIDDBFBNF With {.Position = New Squid.Point(20, 50)}
             ExitFrame = New Squid.Frame With {.Visible = False} : ExitButton = New DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL
             ExitX = New PMDAPECNKOHFMHFALPKPINFANEHLJLCHNEOM

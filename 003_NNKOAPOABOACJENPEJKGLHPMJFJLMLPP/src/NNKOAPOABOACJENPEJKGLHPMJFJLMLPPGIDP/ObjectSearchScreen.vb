@@ -13,11 +13,11 @@ Public Class ObjectSearchScreen
     Public WithEvents labInfo As Squid.Label
     Public WithEvents labMain As Squid.Label
 
-    Public WithEvents cmdGo As KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+    Public WithEvents cmdGo As GuiButton
 
-    Public WithEvents cmdFocus As KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
-    Public WithEvents cmdHome As KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
-    Public WithEvents Search As KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+    Public WithEvents cmdFocus As GuiButton
+    Public WithEvents cmdHome As GuiButton
+    Public WithEvents Search As GuiButton
     Private WithEvents List As FPDJIGHJBDBAINOHGJMNIHOAHGOJIDDBFBNF
 
     Public WithEvents ExitFrame As Squid.Frame
@@ -32,7 +32,7 @@ Public Class ObjectSearchScreen
 #Region " Variable declarations "
     Private SelIndex As Integer ' The selected index
     Private EverythingList() As MANADOCDLDBOGFKEFHOKDNNKBKIOMBJNNNGB
-    Public WithEvents Close As KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI ' Button
+    Public WithEvents Close As GuiButton ' Button
 
     Private PreviewX As Integer
     Private PreviewUpdate As Boolean

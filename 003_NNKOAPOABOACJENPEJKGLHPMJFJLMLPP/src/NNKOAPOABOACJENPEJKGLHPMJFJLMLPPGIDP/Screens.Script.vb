@@ -10,11 +10,11 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     End Class
 
     Public Class UButton
-        Inherits KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+        Inherits GuiButton
     End Class
 
     Public Class UIconButton
-        Inherits KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+        Inherits GuiButton
     End Class
 
     Public Class ULabel

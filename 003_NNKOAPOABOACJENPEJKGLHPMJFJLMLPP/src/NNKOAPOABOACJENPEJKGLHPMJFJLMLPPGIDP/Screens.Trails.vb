@@ -21,7 +21,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     End Class
 
     Public Class PanelButton
-        Inherits KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+        Inherits GuiButton
     End Class
 
     ' The number box: a typed value is committed, the wheel scrolls it; the items are its list of choices.

@@ -28,7 +28,7 @@ Public Class SearchBox
     ''' </summary>
     Private results() As MANADOCDLDBOGFKEFHOKDNNKBKIOMBJNNNGB
 
-    Public WithEvents Close As KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI 'Close search
+    Public WithEvents Close As GuiButton 'Close search
 
     Public Sub Setup()
 

@@ -6,7 +6,7 @@ Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPI
 
 ' A menu entry: a skin button showing its Text.
 Public Class MenuButton
-    Inherits NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+    Inherits NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.GuiButton
 End Class
 
 Namespace UniverseSandbox
@@ -19,7 +19,7 @@ Namespace UniverseSandbox
     ' A button that asks first: a click arms it and shows the confirm caption, a second click confirms;
     ' leaving it while armed cancels.
     Public Class ConfirmButton
-        Inherits NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+        Inherits NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.GuiButton
         Public Event Confirmed()
         Public Event Cancelled()
         Private caption, tip, confirmCaption, confirmTip As String

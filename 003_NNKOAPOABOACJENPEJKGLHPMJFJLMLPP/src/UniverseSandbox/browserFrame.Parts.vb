@@ -71,7 +71,7 @@ Namespace UniverseSandbox
     End Class
 
     Public Class TutorialButton
-        Inherits N.KLECDIOLBHHOJKILCIDMLPJFBAEIJCMEGJOI
+        Inherits N.GuiButton
         Public Sub SetStyle(ByVal styleName As String)
             NNMGCJLGFCKNIAMBCGFNEBAGPENMOIHFCIMG(styleName)
         End Sub
