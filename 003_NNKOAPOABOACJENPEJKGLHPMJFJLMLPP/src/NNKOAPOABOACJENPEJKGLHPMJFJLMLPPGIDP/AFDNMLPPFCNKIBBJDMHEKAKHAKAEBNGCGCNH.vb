@@ -8,7 +8,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     End Class
 
     ' An icon drawn from a skin style.
-    Public Class PMDAPECNKOHFMHFALPKPINFANEHLJLCHNEOM
+    Public Class GuiImage
         Inherits Squid.Frame
     End Class
 

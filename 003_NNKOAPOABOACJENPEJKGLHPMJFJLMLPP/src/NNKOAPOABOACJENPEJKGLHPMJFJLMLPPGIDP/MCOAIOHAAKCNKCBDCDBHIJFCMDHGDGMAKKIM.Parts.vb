@@ -5,7 +5,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         Protected Overrides Sub Initialize()
             MyBase.Initialize()
             _Button = New Squid.Button With {.Dock = Squid.DockStyle.Fill}
-            _DoubleArrow = New PMDAPECNKOHFMHFALPKPINFANEHLJLCHNEOM With {.Dock = Squid.DockStyle.Right}
+            _DoubleArrow = New GuiImage With {.Dock = Squid.DockStyle.Right}
             Controls.Add(_Button)
             Controls.Add(_DoubleArrow)
         End Sub

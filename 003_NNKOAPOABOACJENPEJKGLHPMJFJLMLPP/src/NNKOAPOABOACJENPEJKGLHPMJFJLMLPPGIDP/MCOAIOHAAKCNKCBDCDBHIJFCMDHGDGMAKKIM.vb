@@ -1,7 +1,7 @@
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Partial Public Class MCOAIOHAAKCNKCBDCDBHIJFCMDHGDGMAKKIM : Inherits IJDEKDDGGBDCEEGELNAECPNKIFDEIIFPGCPA
 
-    Private WithEvents _DoubleArrow As PMDAPECNKOHFMHFALPKPINFANEHLJLCHNEOM
+    Private WithEvents _DoubleArrow As GuiImage
     Private WithEvents _Button As Squid.Button
 
     Public Event Custom_Dropdown_IndexChanged As Custom_Dropdown_IndexChanged_Handler

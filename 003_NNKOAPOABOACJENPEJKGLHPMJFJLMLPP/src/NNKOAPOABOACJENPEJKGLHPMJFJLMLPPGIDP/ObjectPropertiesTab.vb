@@ -15,7 +15,7 @@ Public Class ObjectPropertiesTab
     Public WithEvents tabList As LICPMIOIGJEGKBBNDEIKNHDMMHPNMMBMIBEO
     Private WithEvents Box As LCKNEABAJAOFFODPDEFNIDMFICMFMNJMELKA
     Public InnerFrame As Squid.Frame
-    Dim m_Aux As PMDAPECNKOHFMHFALPKPINFANEHLJLCHNEOM
+    Dim m_Aux As GuiImage
     Dim m_BodyIndex As Integer
     Dim m_State As LLFBAIFCPKCICMPKPALNKMGABICMGIDFHHIP
     Public SummaryPanel As IGOIPAKAAKEDJIMJCCLOJKBNDKLKNBPOPMPD

@@ -12,7 +12,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             Close = New GuiButton
             List = New FPDJIGHJBDBAINOHGJMNIHOAHGOJIDDBFBNF With {.Position = New Squid.Point(20, 50)}
             ExitFrame = New Squid.Frame With {.Visible = False} : ExitButton = New DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL
-            ExitX = New PMDAPECNKOHFMHFALPKPINFANEHLJLCHNEOM
+            ExitX = New GuiImage
             ExitAnim = New GLNFNBPPMCMPCBBAPBMOPMHPALAGHAPPFKAI : ListAnim = New GLNFNBPPMCMPCBBAPBMOPMHPALAGHAPPFKAI
             FlashAnim = New GLNFNBPPMCMPCBBAPBMOPMHPALAGHAPPFKAI
             ExitFrame.Controls.Add(ExitButton) : ExitFrame.Controls.Add(ExitX)

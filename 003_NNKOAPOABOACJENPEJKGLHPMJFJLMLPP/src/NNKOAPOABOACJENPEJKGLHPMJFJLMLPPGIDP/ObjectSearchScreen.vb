@@ -22,7 +22,7 @@ Public Class ObjectSearchScreen
 
     Public WithEvents ExitFrame As Squid.Frame
     Public WithEvents ExitButton As DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL
-    Public WithEvents ExitX As PMDAPECNKOHFMHFALPKPINFANEHLJLCHNEOM
+    Public WithEvents ExitX As GuiImage
 
     Public ExitAnim As GLNFNBPPMCMPCBBAPBMOPMHPALAGHAPPFKAI
     Public ListAnim As GLNFNBPPMCMPCBBAPBMOPMHPALAGHAPPFKAI
