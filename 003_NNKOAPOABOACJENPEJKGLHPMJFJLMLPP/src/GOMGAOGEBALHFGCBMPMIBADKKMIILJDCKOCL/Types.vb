@@ -130,7 +130,7 @@ Namespace OLEANCMGMIMMEJDNJIPCLEDBNINLACIAKMJL
         ''' The buffer passed as file needs a capacity of at least maxPath characters, and findData
         ''' must be the Unicode layout below.
         ''' </summary>
-        Sub GetPath(<Out(), MarshalAs(UnmanagedType.LPWStr)> ByVal file As System.Text.StringBuilder, ByVal maxPath As Int32, <Out()> ByRef findData As Win32FindDataW, ByVal flags As IGMDCPIOHCGEJEKNGNLCCDDBAJCLAONACHNJ)
+        Sub GetPath(<Out(), MarshalAs(UnmanagedType.LPWStr)> ByVal file As System.Text.StringBuilder, ByVal maxPath As Int32, <Out()> ByRef findData As Win32FindDataW, ByVal flags As ShellLinkGetPathFlags)
         ''' <summary>
         ''' The returned item ID list belongs to the caller and is freed with Marshal.FreeCoTaskMem.
         ''' </summary>

@@ -23,7 +23,7 @@ End Namespace
 
 Namespace OLEANCMGMIMMEJDNJIPCLEDBNINLACIAKMJL
     ' IShellLinkW.GetPath flags (SLGP_UNCPRIORITY = 2).
-    Public Enum IGMDCPIOHCGEJEKNGNLCCDDBAJCLAONACHNJ
+    Public Enum ShellLinkGetPathFlags
         UncPriority = 2
     End Enum
 
