@@ -77,7 +77,7 @@ Public Class SimJobs5Tests
     <Fact> Public Sub BarycentreButtonAddsAHelperBody()
         Sim()
         Squid.GUI.Renderer = New Gui.SquidRenderer
-        G.DDCIBICOAKGGABNJMCMJGPJDHJHIIPIMLFNK = New JKLBIHABODDCIMOECLPEKCFGPDJKMDFHMEGL With {.OIPGOODHAPOBNKGEKLNEOBACDHLGHLHMJPAA = New JKLBIHABODDCIMOECLPEKCFGPDJKMDFHMEGL.BECOBCKIKLFHGIKPOMOGAAPNJDJJNMLIPBOP}
+        G.DDCIBICOAKGGABNJMCMJGPJDHJHIIPIMLFNK = New InputManager With {.OIPGOODHAPOBNKGEKLNEOBACDHLGHLHMJPAA = New InputManager.BECOBCKIKLFHGIKPOMOGAAPNJDJJNMLIPBOP}
         Add(1, 1, 1)
         Dim section = New ObjectPropertiesTab().Section3
         section.GetType().GetMethod("AddBarycenter_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(section, {Nothing})

@@ -172,7 +172,7 @@ Public Class StartTests
         Dim ui = ShownInterface()
         Dim desk = ui.UIClsInstance
         Dim read As New JDPPLEBMOKDHBAJLGMOLKMMFKKGKAAKMMAIK With {.HDHLLGEMDMDKPOHBAHACMCMDEEJNPGPMKGLM = New MTV3D65.TV_3DVECTOR(5, 5, 0), .AOFDPOENMKHDAAECCDHPNCFLEIHGKJMHNFFH = True}
-        GetType(JKLBIHABODDCIMOECLPEKCFGPDJKMDFHMEGL).GetField("AKDPLNFIEAKFCBEAMHHJCLLHPFEGMMAHHBLL", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(G.DDCIBICOAKGGABNJMCMJGPJDHJHIIPIMLFNK, read)
+        GetType(InputManager).GetField("AKDPLNFIEAKFCBEAMHHJCLLHPFEGMMAHHBLL", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(G.DDCIBICOAKGGABNJMCMJGPJDHJHIIPIMLFNK, read)
         ' The input step's first frame only sets its baseline (pointer at the corner, no button); the press comes next.
         ui.HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL()
         Dim button = Assert.IsType(Of GLOPAFJECAFBGCEOEMBLJBDAMMJDNNAKHPOK)(desk.HotControl)

@@ -47,7 +47,7 @@ Public Class ViewJobs7Tests
     ' One frame with the pointer at (x, y), the left button held or not, as the input step reads the mouse.
     Friend Shared Sub Frame(x As Integer, y As Integer, Optional held As Boolean = False)
         Dim read As New JDPPLEBMOKDHBAJLGMOLKMMFKKGKAAKMMAIK With {.HDHLLGEMDMDKPOHBAHACMCMDEEJNPGPMKGLM = New MTV3D65.TV_3DVECTOR(x, y, 0), .AOFDPOENMKHDAAECCDHPNCFLEIHGKJMHNFFH = held}
-        GetType(JKLBIHABODDCIMOECLPEKCFGPDJKMDFHMEGL).GetField("AKDPLNFIEAKFCBEAMHHJCLLHPFEGMMAHHBLL", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(G.DDCIBICOAKGGABNJMCMJGPJDHJHIIPIMLFNK, read)
+        GetType(InputManager).GetField("AKDPLNFIEAKFCBEAMHHJCLLHPFEGMMAHHBLL", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(G.DDCIBICOAKGGABNJMCMJGPJDHJHIIPIMLFNK, read)
         G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL()
     End Sub
 

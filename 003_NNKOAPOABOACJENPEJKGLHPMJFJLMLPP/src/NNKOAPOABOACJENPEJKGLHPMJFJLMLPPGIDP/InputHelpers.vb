@@ -65,7 +65,7 @@ Partial Module InputHelpers
     Public Function BJLMHFNNGGEMIBHLEKDEHHKJOGPAODKCAADK(Optional reset As Boolean = False) As Boolean
         Static lastPosition As MTV3D65.TV_3DVECTOR
         Static lastTime As Double
-        Static lastBody As JKLBIHABODDCIMOECLPEKCFGPDJKMDFHMEGL.LGOBANJCBMPAGJENCJBAGMCADBLOHPANEAMF
+        Static lastBody As InputManager.LGOBANJCBMPAGJENCJBAGMCADBLOHPANEAMF
         Dim result As Boolean
         ' While this option flag is set the result is always False, but the stored event below is
         ' still refreshed; reset is honoured only when the flag is clear.

@@ -1,7 +1,7 @@
 ' The input manager's capture flags as the panels set them: keys held by the menu or a number
 ' box, by the web page, and by a search box.
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
-Partial Public Class JKLBIHABODDCIMOECLPEKCFGPDJKMDFHMEGL
+Partial Public Class InputManager
     Public Sub LNEHGKCBJJPOLBFOINJBJHPBLLJPFOCKAPPM(ByVal value As Boolean)
         EJDLDCKAGIIILJOPMKKCDNBAMBHOIGCIBMKJ = value
     End Sub
