@@ -13,7 +13,7 @@ Public Class SimJobs5Tests
     ' The start's globals, with the program clock the statistics pass reads.
     Private Shared Function Sim() As NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
         Dim s = SimJobs4Tests.Sim(1)
-        G.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG = New LLCJNCBMJPABPBGKBGOBIIEDDGBFKOCOAKIM
+        G.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG = New FrameTimer
         Return s
     End Function
 

@@ -7,7 +7,7 @@ Imports V = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.DVector3
 <Collection("Program globals")>
 Public Class ViewJobs8Tests
     Public Sub New()
-        G.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG = New LLCJNCBMJPABPBGKBGOBIIEDDGBFKOCOAKIM
+        G.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG = New FrameTimer
         NewWorld()
         For i = 1 To 2
             AddBody(1, 0.1, New V(10 * i, 0, 0))

@@ -8,7 +8,7 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
     ''' <summary>
     ''' The frame-time helpers read ElapsedGlobal and FrameCount from this field.
     ''' </summary>
-    Public POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG As LLCJNCBMJPABPBGKBGOBIIEDDGBFKOCOAKIM
+    Public POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG As FrameTimer
 
     ''' <summary>
     ''' Maps value from one range to another after clamping it to the source range, so the result

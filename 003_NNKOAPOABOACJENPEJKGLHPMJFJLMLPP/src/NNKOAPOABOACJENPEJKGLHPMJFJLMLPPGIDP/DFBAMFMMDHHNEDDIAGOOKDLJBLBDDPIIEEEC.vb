@@ -247,7 +247,7 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
     Public fixDepth_object As ALGGCMBNJNBAEFHAHIHPFCINGGNCEDHGCICO
     Public load_object As AHBHNDKJAMHONOCIOOIJKPLCFDIBHPGAPOHL
     Public audio_object As DLNMBNBKBGPOKEHNDHKCAPLIFLAPDOHLMOEK
-    Public visual_object As LLCJNCBMJPABPBGKBGOBIIEDDGBFKOCOAKIM
+    Public visual_object As FrameTimer
     Public C_object As ViewCamera
     Public actorInfo_object As InputManager
     Public save_object As NAHIHPONAPONIIFJPOHPFIJAPHKOAANEFLKM

@@ -144,7 +144,7 @@ Public NotInheritable Class Common
     Public Shared ReadOnly AppState As New ProgramState
     Public Shared ReadOnly Controller As New SimulationController
     Public Shared ReadOnly Reporter As New ReportInfo
-    Public Shared ReadOnly Property Renderer As NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.LLCJNCBMJPABPBGKBGOBIIEDDGBFKOCOAKIM
+    Public Shared ReadOnly Property Renderer As NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.FrameTimer
         Get
             Return N.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG
         End Get

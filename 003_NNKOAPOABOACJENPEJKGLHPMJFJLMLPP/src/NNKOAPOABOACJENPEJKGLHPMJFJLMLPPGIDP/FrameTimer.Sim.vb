@@ -1,6 +1,6 @@
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 ' The frame clock's named profiling counters (the simulated time is the world's SimulationClock).
-Partial Public Class LLCJNCBMJPABPBGKBGOBIIEDDGBFKOCOAKIM
+Partial Public Class FrameTimer
     ' What a named profiling counter reports.
     Public Enum FKMKIPLFAPFLBPFFMCLMCLCLJDFFPBBKOOHA
         RDTSCCNTR_RESET
