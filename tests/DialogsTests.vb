@@ -92,7 +92,7 @@ Public Class DialogsTests
     <Fact> Public Sub BusyPopUpShowsDuringSave()
         Dim name = Guid.NewGuid().ToString()
         Dim shown = SeenDuring(Function() Application.OpenForms.OfType(Of NBNDIFOLENMCPONEIKDFBCHHJFLIBAMBEEIH)().Any(Function(f) f.Visible),
-                               Sub() HPHDGAKNCKJNHLIBKDOBPOPHCFIGONADIDDK.FCKIFCEPFBIFEKINIIGIEHLEGDKONOFFKELJ(name))
+                               Sub() SimulationFile.FCKIFCEPFBIFEKINIIGIEHLEGDKONOFFKELJ(name))
         IO.File.Delete(IO.Path.Combine(JGNIBCLLDFAPFNEHIGFOOHNLIIMMAHCOBNAI.JDLANDBBAHEEEOFJHAKEHDDBNLGHNDNIGAPI(""), name & G.FILE_EXTENSION))
         Assert.True(shown)
         Assert.Equal(1.0, G.KKADOLAACAHBKEHDPICHCFDDAPKGBEIIPFPF.Opacity)

@@ -32,7 +32,7 @@ Public Class FileJobs3Tests
     <InlineData("mine", "mine.ubox")>
     <InlineData("Mine.UBOX", "Mine.UBOX")>
     Public Sub SaveUnderNameWritesTheArchiveAndListsIt(name As String, file As String)
-        HPHDGAKNCKJNHLIBKDOBPOPHCFIGONADIDDK.FCKIFCEPFBIFEKINIIGIEHLEGDKONOFFKELJ(IO.Path.Combine(Folder, name))
+        SimulationFile.FCKIFCEPFBIFEKINIIGIEHLEGDKONOFFKELJ(IO.Path.Combine(Folder, name))
         Dim path = IO.Path.Combine(Folder, file)
         Assert.Equal({file}, IO.Directory.GetFiles(Folder).Select(Function(f) IO.Path.GetFileName(f)).ToArray())
         Assert.True(Z.BLIBJOPFEPBNGDIKKMNMIIKOFFBPKPAJJAPO(path))
@@ -48,9 +48,9 @@ Public Class FileJobs3Tests
         page.SetupLanguage()
         Dim list = page.Controls.OfType(Of FPDJIGHJBDBAINOHGJMNIHOAHGOJIDDBFBNF)().Single()
         Dim a = IO.Path.Combine(Folder, "a"), b = IO.Path.Combine(Folder, "b")
-        HPHDGAKNCKJNHLIBKDOBPOPHCFIGONADIDDK.FCKIFCEPFBIFEKINIIGIEHLEGDKONOFFKELJ(a)
+        SimulationFile.FCKIFCEPFBIFEKINIIGIEHLEGDKONOFFKELJ(a)
         MGOHLLPAEBPCGJGOCFLBJABABCOBNHGBPGFH.JGCPPMDOJFJHKCIBJDAMFDGDLCPAEOKGALDI({a & ".ubox"})
-        HPHDGAKNCKJNHLIBKDOBPOPHCFIGONADIDDK.FCKIFCEPFBIFEKINIIGIEHLEGDKONOFFKELJ(b)
+        SimulationFile.FCKIFCEPFBIFEKINIIGIEHLEGDKONOFFKELJ(b)
         page.UpdateStatus()
         Dim shown = list.Content.Controls.OfType(Of BDABGEJOGCPLCEHJLIJKKCHIEBOJAKEFHPBA)().Select(Function(i) i.MHHPMHJNDIMHIALAKGOHPLGHNDFDFPMFHPBK()).ToList()
         Assert.Equal({b & ".ubox", a & ".ubox"}, shown.Where(Function(t) t.StartsWith(Folder)).ToArray())

@@ -55,7 +55,7 @@ Public Class FileJobsTests
         clock.EGBMHMINDLINNJHFOLJKOCEBHNELKCGPHEMF(1)
         clock.Update(False)
         AddBody("Moon", New V(5, 5, 5), New V(0, 0, 0), 0.0123, 1737)
-        Assert.True(HPHDGAKNCKJNHLIBKDOBPOPHCFIGONADIDDK.LoadSimulation(path))
+        Assert.True(SimulationFile.LoadSimulation(path))
         Assert.Equal(2, GL.IKCDKINFNPIMLDPKKINICMOCIJBPDNBCKHNM())
         Dim earth = GL.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(2)
         Assert.Equal("Earth", earth.Name)
@@ -98,7 +98,7 @@ Public Class FileJobsTests
             End Using
         End If
         AddBody("Kept", New V(1, 1, 1), New V(0, 0, 0), 2, 3)
-        Assert.False(HPHDGAKNCKJNHLIBKDOBPOPHCFIGONADIDDK.LoadSimulation(path))
+        Assert.False(SimulationFile.LoadSimulation(path))
         Assert.Equal(1, GL.IKCDKINFNPIMLDPKKINICMOCIJBPDNBCKHNM())
         Assert.Equal("Kept", GL.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(1).Name)
     End Sub

@@ -56,7 +56,7 @@ Friend Module TestWorld
         KGEKJNKOCBNLBIBFJAFBENEFLEKJHNJGGMJM.DNLHNFNFJDGNNBFDIJIFNEGCINNNGJLBABEG(path)
         If between IsNot Nothing Then between()
         Try
-            Return HPHDGAKNCKJNHLIBKDOBPOPHCFIGONADIDDK.LoadSimulation(path)
+            Return SimulationFile.LoadSimulation(path)
         Finally
             IO.File.Delete(path)
         End Try

@@ -205,7 +205,7 @@ End Class
 ' The autosave: the running simulation saved under the given name by the program's simulation save.
 Public NotInheritable Class AutoSave
     Public Shared Sub SaveSimulation(ByVal name As String, ByVal quiet As Boolean, ByVal overwrite As Boolean, ByVal folder As String)
-        NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.HPHDGAKNCKJNHLIBKDOBPOPHCFIGONADIDDK.FCKIFCEPFBIFEKINIIGIEHLEGDKONOFFKELJ(name)
+        NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.SimulationFile.FCKIFCEPFBIFEKINIIGIEHLEGDKONOFFKELJ(name)
     End Sub
 End Class
 

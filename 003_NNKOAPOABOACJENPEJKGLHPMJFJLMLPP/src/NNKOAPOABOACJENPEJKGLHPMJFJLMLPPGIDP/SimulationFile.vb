@@ -1,6 +1,6 @@
 ' Simulation save: the XML entries of the .ubox archive (bodies, dust groups, trails, main) and saving under a name.
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
-Public Module HPHDGAKNCKJNHLIBKDOBPOPHCFIGONADIDDK
+Public Module SimulationFile
     Private Function ToXml(ByVal value As Object) As IO.MemoryStream
         Dim ms As New IO.MemoryStream
         Dim serializer As New Xml.Serialization.XmlSerializer(value.GetType())
