@@ -38,7 +38,7 @@ Public Class SimJobs5Tests
         Sim()
         Dim text = If(key = 0, "?", " " & T.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(key).ToUpper() & " ")
         Dim xml As New XElement("objects", New XElement("obj", New XElement("name", "b"), New XElement("type", text)))
-        Call New Xml.Serialization.XmlSerializer(GetType(LIOBJLMHJPDNOCJKMHDEIOJNEGFHPHOKKEBN)).Deserialize(xml.CreateReader())
+        Call New Xml.Serialization.XmlSerializer(GetType(BodyList)).Deserialize(xml.CreateReader())
         Assert.Equal("b", G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(1).Name)
         Assert.Equal(expected, G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(1).Type)
     End Sub

@@ -50,7 +50,7 @@ Public Module SimulationFile
             Dim doc As Xml.Linq.XElement = Xml.Linq.XElement.Load(main)
             If DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE IsNot Nothing Then DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.CBJBLJHNPPFEFOPJDAMEBFKEMOGIOEILDEPL()
             ' The bodies and dust-group lists put what they read into the world themselves (their setters).
-            FromXml(Of LIOBJLMHJPDNOCJKMHDEIOJNEGFHPHOKKEBN)(path, 23924)
+            FromXml(Of BodyList)(path, 23924)
             ' The read bodies get their save-names, by which the trails below find the body they follow.
             world.POFEPHJDBHJBHPMKNIIIMHKHINFDAONHBEPC.DLJBMGGPJBPEHJFOFLMHPEKMPKCPINEIFBCF()
             ' The render scale is fitted to the farthest read body.

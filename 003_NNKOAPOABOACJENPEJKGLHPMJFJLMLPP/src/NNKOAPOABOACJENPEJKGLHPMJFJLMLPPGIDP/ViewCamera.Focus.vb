@@ -1,5 +1,5 @@
 ' The camera's saved focus (the "focus" element of ViewCamera.6): the name of the body it follows, in the form the
-' loader looks it up by (LIOBJLMH….DHKMIPCO…), or empty when it follows none.
+' loader looks it up by (BodyList.DHKMIPCO…), or empty when it follows none.
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     Partial Public Class ViewCamera
         Public Function KBMFAEOBCNMLBKJABFOGNGNCDAONHHILFGGA() As String
