@@ -1,6 +1,6 @@
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 <Xml.Serialization.XmlRoot("dust")> _
-Public Class OMNAGPCINDKEKNHBLHFMHACAHBNLMIMOBLNO
+Public Class DustGroupList
     <Xml.Serialization.XmlElement("group")> _
     Public Property BCAMLJFCLMHHLNGLJEFLCJHPOANCCLMLPJAK() As DustGroup()
         Get
