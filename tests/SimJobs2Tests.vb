@@ -118,11 +118,11 @@ Public Class SimJobs2Tests
         Dim times = recorded.Select(Function(p) p.NBIGJOCNGCFHJLIALNMPDKDDIOKMOLFPCAJL).ToArray()
         Assert.Equal(times.OrderByDescending(Function(t) t), times)
         Assert.Equal(moon.Position.Z, recorded.First().HDHLLGEMDMDKPOHBAHACMCMDEEJNPGPMKGLM.Z, 9)
-        Dim xs As New Xml.Serialization.XmlSerializer(GetType(KPADIEILOJBJMGCILCPINGJPELIIHLGCOAKA))
+        Dim xs As New Xml.Serialization.XmlSerializer(GetType(TrailList))
         Dim text As New IO.StringWriter
         xs.Serialize(text, world.INPBOFKDDFOCPCOMONIPMPPPONEKGDPEENPE)
         moon.CKLAAOPECKNDJDDKKHMHPGMDHDIJIJDMHDDC()
-        Dim loaded = DirectCast(xs.Deserialize(New IO.StringReader(text.ToString())), KPADIEILOJBJMGCILCPINGJPELIIHLGCOAKA)
+        Dim loaded = DirectCast(xs.Deserialize(New IO.StringReader(text.ToString())), TrailList)
         Dim back = loaded.GIGPLMDHDBEILFKDNLCLJBEHBCOKPEHOKPJI.Single()
         Assert.Equal("moon", back.BKNIGNKBAOPLLEKOJNJJFBBLGBKJBGLCKBHI)
         Dim played = back.BDKAIKIOKGLPLHIFPLAEDCPADMBAAOLAHOGF

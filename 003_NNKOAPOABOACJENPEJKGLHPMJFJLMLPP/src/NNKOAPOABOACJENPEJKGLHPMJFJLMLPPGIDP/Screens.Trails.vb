@@ -1,6 +1,6 @@
 ' The trails options panel's readable names (TrailsPanel), written from its calls: its widgets are the
 ' program's check box, caption label, number box and skin button; its settings are the world's trail
-' manager (KPADIE… of NENDDA…): shown, auto length, current and base length, clearing.
+' manager (TrailList of NENDDA…): shown, auto length, current and base length, clearing.
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     Public Class PanelCheckBox
         Inherits OptionCheckBox
@@ -66,7 +66,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     End Class
 
     Public NotInheritable Class TrailManager
-        Friend Shared ReadOnly Property Trails As KPADIEILOJBJMGCILCPINGJPELIIHLGCOAKA
+        Friend Shared ReadOnly Property Trails As TrailList
             Get
                 Return DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.INPBOFKDDFOCPCOMONIPMPPPONEKGDPEENPE
             End Get

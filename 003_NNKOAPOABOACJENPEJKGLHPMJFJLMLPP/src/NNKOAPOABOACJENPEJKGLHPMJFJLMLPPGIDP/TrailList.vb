@@ -9,7 +9,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 ''' stored: the version, the trail array, and whatever the trail type itself exposes.
 ''' </summary>
 <XmlRoot("trails")> _
-Public Class KPADIEILOJBJMGCILCPINGJPELIIHLGCOAKA
+Public Class TrailList
     <XmlIgnore()> Public DCEPEKECGMLLBKMDAPNJKCAOBOGIOOEEHDCI As GLNFNBPPMCMPCBBAPBMOPMHPALAGHAPPFKAI
     Private trailsHandled As Boolean
     <XmlIgnore()> Public NPPKGFBBCPDJEEBDJDNLDBBOKCDOEENKMADJ As Boolean
