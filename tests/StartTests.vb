@@ -129,7 +129,7 @@ Public Class StartTests
         AppState.Controllers.Attach(IntPtr.Zero)
         AppState.TextureFactory = New MTV3D65.TVTextureFactory
         ' The renderer, which the start makes with the interface (the interface's frame step hands it the active slot).
-        G.GHBFMIIMPKECLMBGEPEPJHDJGHGELACOHDAA = New GBPKNDNGNADFBNACECFMFKODGKEJJMMHFOEH
+        G.GHBFMIIMPKECLMBGEPEPJHDJGHGELACOHDAA = New FrameRenderer
         Dim gui As New GuiManager
         gui.Initialize()
         G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.Initialize()

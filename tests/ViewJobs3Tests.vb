@@ -12,7 +12,7 @@ Public Class ViewJobs3Tests
         NewWorld()
         GetType(ALGGCMBNJNBAEFHAHIHPFCINGGNCEDHGCICO).GetField("screenText", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(G.JKCMOBBIGCHNGJNKKPODGOIJPIENIOHOJENC, New MTV3D65.TVScreen2DText)
         G.BKMNBCKKAEIILNHMCKJFEANLEDPDKAPGBDPN = New MTV3D65.TVScreen2DText
-        G.GHBFMIIMPKECLMBGEPEPJHDJGHGELACOHDAA = New GBPKNDNGNADFBNACECFMFKODGKEJJMMHFOEH
+        G.GHBFMIIMPKECLMBGEPEPJHDJGHGELACOHDAA = New FrameRenderer
         For i = 1 To 3
             AddBody(1, 0.1, New V(5 * i, 0, 0))
         Next

@@ -22,7 +22,7 @@ Public Class WebAndSearchTests
     Public Sub TutorialPageOpensTheWebFrameAndRunsItsStartScript(script As String, caption As Integer)
         ViewJobs7Tests.StartInterface()
         ' The render pipeline and the camera-path manager, as the start makes and sets them up.
-        G.GHBFMIIMPKECLMBGEPEPJHDJGHGELACOHDAA = New GBPKNDNGNADFBNACECFMFKODGKEJJMMHFOEH
+        G.GHBFMIIMPKECLMBGEPEPJHDJGHGELACOHDAA = New FrameRenderer
         G.NLOOEDJCFAPOECCJGJFOOCLKFIOLAFLHBGDP = New CameraScript
         G.NLOOEDJCFAPOECCJGJFOOCLKFIOLAFLHBGDP.NNMGCJLGFCKNIAMBCGFNEBAGPENMOIHFCIMG()
         Dim file = UniverseSandbox.AppPaths.DataFolder() & "tour-test.xml"

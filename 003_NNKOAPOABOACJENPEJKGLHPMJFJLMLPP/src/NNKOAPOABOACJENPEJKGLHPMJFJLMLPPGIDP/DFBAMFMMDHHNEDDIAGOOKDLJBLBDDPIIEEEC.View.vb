@@ -6,7 +6,7 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
     ' Camera paths and their playback (the unused Eng3pht_object has the same type).
     Public NLOOEDJCFAPOECCJGJFOOCLKFIOLAFLHBGDP As CameraScript
     ' Per-frame renderer (the unused PS_object has the same type).
-    Public GHBFMIIMPKECLMBGEPEPJHDJGHGELACOHDAA As GBPKNDNGNADFBNACECFMFKODGKEJJMMHFOEH
+    Public GHBFMIIMPKECLMBGEPEPJHDJGHGELACOHDAA As FrameRenderer
     ' Movie recorder: frame divisor, frame count, start time, disk space.
     Public HJGKDLJLPLFIEAJNJCMCDDAIFMHLFJGAIBAH As New VideoRecorder
     ' Keyboard and mouse of the engine; the input manager initialises it.

@@ -1,4 +1,4 @@
-' Helpers of the per-frame renderer (GBPKND…): body labels shown per body with their own fade, the all-labels switch, and
+' Helpers of the per-frame renderer (FrameRenderer): body labels shown per body with their own fade, the all-labels switch, and
 ' the frame count kept between resets.
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 ' A body whose label is shown (LMEGJL… = body index, -99 when closed) and the fade of that label.
