@@ -1,4 +1,4 @@
-' The object the mouse tool (FADNDFGH….vb:501) informs at the start of a body drag, with the held body and its
+' The object the mouse tool (DragTool.vb:501) informs at the start of a body drag, with the held body and its
 ' position. Nothing else in the program uses it, so it keeps what it is given; the code shows nothing more.
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC

@@ -4,7 +4,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 ''' and sets their velocity along a preview path. HCIJMJKNBJDLBGEKKJILEMFBELOBFEONLNJB is the index
 ''' of the held body, and -99 once released.
 ''' </summary>
-Public Class FADNDFGHPKMGBIIIBNDMBJMHJIAFJCBCLHND
+Public Class DragTool
     Public HCIJMJKNBJDLBGEKKJILEMFBELOBFEONLNJB As Integer
     Dim m_VelocityTool As PIKDECLHCCNJKOBJDLCIGDLOAMJHDGKAOOIG
     Dim m_SpinTool As GPGOEGEDDDEHJJJCDEHPDDFHKJAHJIAOKAPH

@@ -1,4 +1,4 @@
-' Handles the mouse tool (FADNDF…) draws around the selected body: the spin rings, the velocity arrow, and the orbit
+' Handles the mouse tool (DragTool) draws around the selected body: the spin rings, the velocity arrow, and the orbit
 ' guides shown while a body is placed or moved. LDKKONNP… prepares, GJBNLB… shows or hides, HBDJNK… follows the
 ' mouse, MFNIDL… draws, KEKCIIL… tells whether the mouse is on the handle (and takes it).
 Imports Vec = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.DVector3
