@@ -1,6 +1,6 @@
 Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
-Imports Z = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.KGEKJNKOCBNLBIBFJAFBENEFLEKJHNJGGMJM
+Imports Z = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.ZipHelpers
 
 ' Issue 3: the start's rules that run without the draw loop: the file a second copy hands over, the main
 ' window's close (which ends the draw loop), the splash's close and the launch count, on the globals the

@@ -53,7 +53,7 @@ Friend Module TestWorld
     ' path; the file is removed after. True when it loads.
     Friend Function SaveAndLoad(Optional between As Action = Nothing) As Boolean
         Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString() & ".ubox")
-        KGEKJNKOCBNLBIBFJAFBENEFLEKJHNJGGMJM.DNLHNFNFJDGNNBFDIJIFNEGCINNNGJLBABEG(path)
+        ZipHelpers.DNLHNFNFJDGNNBFDIJIFNEGCINNNGJLBABEG(path)
         If between IsNot Nothing Then between()
         Try
             Return SimulationFile.LoadSimulation(path)

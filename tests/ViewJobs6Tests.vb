@@ -51,7 +51,7 @@ Public Class ViewJobs6Tests
         G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK = New HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD
         G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.UIClsInstance = New FHAOGDHKPMIEHBNLDNKDNELFEJOKELMILPEN
         Dim path = IO.Path.Combine(Folder, "dropped.ubox")
-        KGEKJNKOCBNLBIBFJAFBENEFLEKJHNJGGMJM.DNLHNFNFJDGNNBFDIJIFNEGCINNNGJLBABEG(path)
+        ZipHelpers.DNLHNFNFJDGNNBFDIJIFNEGCINNNGJLBABEG(path)
         Dim e As New DragEventArgs(New DataObject(DataFormats.FileDrop, New String() {path}), 0, Window.Left + 3000, Window.Top + 3000, DragDropEffects.All, DragDropEffects.None)
         For Each handler In {"OnDragOver", "OnDragDrop"}
             GetType(Control).GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Window, {e})

@@ -42,8 +42,8 @@ Public Module SimulationFile
     ' entries take its place and the main entry gives the simulated time and time step. A file that is no archive or
     ' has no readable main entry changes nothing and gives False; a damaged entry is logged and gives False.
     Public Function LoadSimulation(ByVal path As String) As Boolean
-        If String.IsNullOrEmpty(path) OrElse Not IO.File.Exists(path) OrElse Not KGEKJNKOCBNLBIBFJAFBENEFLEKJHNJGGMJM.BLIBJOPFEPBNGDIKKMNMIIKOFFBPKPAJJAPO(path) Then Return False
-        Dim main As IO.Stream = KGEKJNKOCBNLBIBFJAFBENEFLEKJHNJGGMJM.JJKKGJDJFPGJMEJBLFAEGJLCHICABBKNLFFE(path, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(23994).ToLower())
+        If String.IsNullOrEmpty(path) OrElse Not IO.File.Exists(path) OrElse Not ZipHelpers.BLIBJOPFEPBNGDIKKMNMIIKOFFBPKPAJJAPO(path) Then Return False
+        Dim main As IO.Stream = ZipHelpers.JJKKGJDJFPGJMEJBLFAEGJLCHICABBKNLFFE(path, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(23994).ToLower())
         If main Is Nothing Then Return False
         Dim world As EDJLKJAKJCPLECINMLCDMHGJFGMAIELMFOFC = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH
         Try
@@ -77,7 +77,7 @@ Public Module SimulationFile
 
     ' The entry under the name the save gives it (string key), read as T; Nothing when the archive lacks it.
     Private Function FromXml(Of T)(ByVal path As String, ByVal key As Integer) As T
-        Dim entry As IO.Stream = KGEKJNKOCBNLBIBFJAFBENEFLEKJHNJGGMJM.JJKKGJDJFPGJMEJBLFAEGJLCHICABBKNLFFE(path, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(key).ToLower())
+        Dim entry As IO.Stream = ZipHelpers.JJKKGJDJFPGJMEJBLFAEGJLCHICABBKNLFFE(path, FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(key).ToLower())
         If entry Is Nothing Then Return Nothing
         Return CType(New Xml.Serialization.XmlSerializer(GetType(T)).Deserialize(entry), T)
     End Function
@@ -92,7 +92,7 @@ Public Module SimulationFile
         Dim busy As New LoadingIndicator(DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.KKADOLAACAHBKEHDPICHCFDDAPKGBEIIPFPF)
         Try
             IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(path))
-            KGEKJNKOCBNLBIBFJAFBENEFLEKJHNJGGMJM.DNLHNFNFJDGNNBFDIJIFNEGCINNNGJLBABEG(path)
+            ZipHelpers.DNLHNFNFJDGNNBFDIJIFNEGCINNNGJLBABEG(path)
             DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HAPPMFGJLILAALAEKEIMMAHAEHDEJIHAPILA.IONDIDBIAEPBJCOJHDOHBBFCMGIGJHMHGNHF(path, If(DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG Is Nothing, 0, DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG.FrameCount), GCKEGNJFKFBNBBDJOEFPAENBCGLBAFBCODLG.Snapshot)
             ' The main window stays open, so it is not left dimmed as a form the success hides would be.
             busy.Succeed(False)

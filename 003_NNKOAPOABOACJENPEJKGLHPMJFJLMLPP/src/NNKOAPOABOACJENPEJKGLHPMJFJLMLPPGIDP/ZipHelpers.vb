@@ -6,7 +6,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 ''' timestamp copying, reading single entries into memory, and writing password-protected bundles
 ''' and simulation archives.
 ''' </summary>
-Public Class KGEKJNKOCBNLBIBFJAFBENEFLEKJHNJGGMJM
+Public Class ZipHelpers
 
     ''' <summary>
     ''' Existing files are replaced without prompting. Any failure is logged, not rethrown, so
