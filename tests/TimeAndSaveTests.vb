@@ -24,7 +24,7 @@ Public Class TimeAndSaveTests
     End Property
 
     ' One program frame: the simulation step while time runs, the single-step request cleared (as the frame loop
-    ' BJKEAM….3 does, before the world's work), the world's clock, then the interface.
+    ' BJKEAM….FrameStep does, before the world's work), the world's clock, then the interface.
     Private Shared Sub RunFrame()
         If Not G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.NFGIAEICIHGJHCMPIPHPLDKJDGGADEKLIIJL() Then G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.ELBCLPJCIOHPOMLNLHJEMNBINHNGEHOGHNEH() : G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.CAIPKFPPDFDMNLNKGIKPCADKHFBIPJBDOFKG()
         G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.JHEBBEPIPEKABFJCKBHHIBBDGNLHLFOPCACN = False

@@ -2,7 +2,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Partial Public Class Body
 
     ' Kind of body (only the enum; the XML keeps the kind as text, see the "type" property). The
-    ' first five have the values the star promotion (Body.8) tests by number: 0-4.
+    ' first five have the values the star promotion (Body.StarState) tests by number: 0-4.
     Public Enum JIHPHLFHEJHHIPBADOFJKBIJKPMOGFCCDDEK
         NONE
         PLANET

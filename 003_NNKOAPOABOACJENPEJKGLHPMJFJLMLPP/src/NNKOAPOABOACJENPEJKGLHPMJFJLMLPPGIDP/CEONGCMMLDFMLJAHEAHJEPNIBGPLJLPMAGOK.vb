@@ -1,4 +1,4 @@
-' Comparison of a catalogue filter rule (LOFELN….5): none found (0), equal (=), less (<), greater (>).
+' Comparison of a catalogue filter rule (LOFELN….Angles): none found (0), equal (=), less (<), greater (>).
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     Public Enum CEONGCMMLDFMLJAHEAHJEPNIBGPLJLPMAGOK
         E = 1

@@ -1,4 +1,4 @@
-' The interface manager's calls from the scene start (BJKEAMIJ….2: the start dialog closes before the load, the
+' The interface manager's calls from the scene start (BJKEAMIJ….SceneLoad: the start dialog closes before the load, the
 ' cursor state returns to normal after it) and from the updater (EGOCAJCO…: the page refresh), joined to the
 ' manager's own parts in HELHDBCI….vb; the confirm key (InputHelpers.vb:19, key entries 57 or 28);
 ' and the render pipeline's two draws (FrameRenderer: the report/tutorial overlay it draws each frame, and the manager's

@@ -292,7 +292,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         End Sub
     End Class
 
-    ' The camera's per-frame step (ViewCamera.5) takes 1 = the saved free point, 2 = the followed body, 3 = the pair view
+    ' The camera's per-frame step (ViewCamera.Update) takes 1 = the saved free point, 2 = the followed body, 3 = the pair view
     ' (the two-body framing sets DepthRender).
     Public Enum GEHIBJNHFHNMMDHKEHOJGIIFNGIJHHFONBND
         Free = 1

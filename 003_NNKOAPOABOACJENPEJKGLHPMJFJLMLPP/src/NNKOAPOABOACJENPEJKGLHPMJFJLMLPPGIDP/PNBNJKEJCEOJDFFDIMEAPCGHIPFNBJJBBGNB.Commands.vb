@@ -1,4 +1,4 @@
-' The camera's calls from the command handler (CameraScript.3): before entering focus mode, and after each focus or
+' The camera's calls from the command handler (CameraScript.Commands): before entering focus mode, and after each focus or
 ' mode command.
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Partial Public Class PNBNJKEJCEOJDFFDIMEAPCGHIPFNBJJBBGNB

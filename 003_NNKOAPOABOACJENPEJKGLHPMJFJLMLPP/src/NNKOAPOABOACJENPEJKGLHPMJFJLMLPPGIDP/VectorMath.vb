@@ -1,5 +1,5 @@
 ' Double-precision 3D vector of the simulation (positions, velocities, forces), written from its callers.
-' FALOFE…/EGEEOC…/NEJOKP… are x/y/z; the engine conversions are in VectorMath.2.vb.
+' FALOFE…/EGEEOC…/NEJOKP… are x/y/z; the engine conversions are in VectorMath.Conversions.vb.
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     Public Module VectorMath
 

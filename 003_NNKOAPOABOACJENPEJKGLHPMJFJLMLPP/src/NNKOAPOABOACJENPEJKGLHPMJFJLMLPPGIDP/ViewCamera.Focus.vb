@@ -1,4 +1,4 @@
-' The camera's saved focus (the "focus" element of ViewCamera.6): the name of the body it follows, in the form the
+' The camera's saved focus (the "focus" element of ViewCamera.State): the name of the body it follows, in the form the
 ' loader looks it up by (BodyList.DHKMIPCO…), or empty when it follows none.
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
     Partial Public Class ViewCamera
@@ -7,7 +7,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
             Return DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(PKNJHFGMEFJMNDIAEFFABMBPJEHHNCDFICNN).LHNAAKABJCFPOLLFELEOIPAHDEPIBHCLCOPA
         End Function
 
-        ' Frames body first as seen from body second (the frame task of InputHelpers.2 passes the body it names and the
+        ' Frames body first as seen from body second (the frame task of InputHelpers.Cancel passes the body it names and the
         ' followed body): the camera's two-body framing, HCINDCAD….
         Public Sub HDEIEAAHKHNBIEEKOJMNLCOAGMIAJPJOPLOM(ByVal first As Integer, ByVal second As Integer)
             HCINDCADBGNJNANJIIEGELILIFKJCMPNPADC(first, second)

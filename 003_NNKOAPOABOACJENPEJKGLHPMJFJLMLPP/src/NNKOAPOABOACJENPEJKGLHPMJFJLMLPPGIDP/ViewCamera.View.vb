@@ -12,7 +12,7 @@ Partial Public Class ViewCamera
 
     Public Sub CNBNJNEDCJGILLEIPCHMIGJGBDONBCFCPBPE(ByVal aim As Boolean)
         If LPDLMBMPMKJIIBDDBHDLDCCCFECFNFGEJLAP Is Nothing Then Return
-        ' The field of view PDKH… moves toward its target here (the first commit's per-frame step, .5.vb, moves the eight
+        ' The field of view PDKH… moves toward its target here (the first commit's per-frame step, .Update.vb, moves the eight
         ' others) at the speed and easing NMIEEP…/FBHJMJ… give it, and the frustum takes it as the property's setter hands it.
         PDKHNHAENHKHGDDAJLKBJCPLADHAKMPMEMON.HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL()
         If PDKHNHAENHKHGDDAJLKBJCPLADHAKMPMEMON.ADCBLMPKDNHKPPAAPHKDEDNHOPHKNPAGAODE() Then LPDLMBMPMKJIIBDDBHDLDCCCFECFNFGEJLAP.SetViewFrustum(CSng(PDKHNHAENHKHGDDAJLKBJCPLADHAKMPMEMON.GNIOHOMHBCPHEGPGCLDOLFGOAONEAGHIGJCM()), CSng(DBBPFGIGOHHENLIHMFOOIMBIMAKHKCHNMFCB), CSng(HDPBLFPGGKJHCLCFIHDGCFCMAHMCACGBNPNN))
@@ -48,7 +48,7 @@ Partial Public Class ViewCamera
 
     ' The constructor's reset: every smoothed value of the camera (field of view, angles, distances, positions,
     ' offsets) and its fader get fresh instances; the near clip depth is the engine camera's default 1, the far one
-    ' the zoom's upper limit (.3.vb), so whatever the camera looks at is in view (nothing else sets them, and the
+    ' the zoom's upper limit (.Follow.vb), so whatever the camera looks at is in view (nothing else sets them, and the
     ' mouse ray divides by their difference); other plain numbers and flags keep their values.
     Public Sub PMKLEHIPMKMJIKEPGFNCEKGDIPNELKPHLJLA()
         HDPBLFPGGKJHCLCFIHDGCFCMAHMCACGBNPNN = 1 : DBBPFGIGOHHENLIHMFOOIMBIMAKHKCHNMFCB = 9.46073047258E+28

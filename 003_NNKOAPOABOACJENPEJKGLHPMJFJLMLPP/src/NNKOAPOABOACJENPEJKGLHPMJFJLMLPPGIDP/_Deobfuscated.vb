@@ -3,7 +3,7 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
     ''' <summary>
     ''' Metres per astronomical unit.
     ''' </summary>
-    ' (also declared in .8.vb) Public Const HOLKODDLJKMENOBNMLIICMNJMIOGJKICEACD As Double = 149597870691.0
+    ' (also declared in .UnitText.vb) Public Const HOLKODDLJKMENOBNMLIICMNJMIOGJKICEACD As Double = 149597870691.0
     ''' <summary>
     ''' Metres per light year. The prefixed and named light-year branches both scale by this value.
     ''' </summary>

@@ -5,7 +5,7 @@ Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
     ''' <summary>
     ''' 86400 × 365.25 = 31,557,600 seconds. The year band starts at this value and divides by it.
     ''' </summary>
-    ' (also declared in .5.vb) Public Const CNJPCOKECGEHJEDMJHHINEKOHOBCFLLJLLPD As Double = CFBPIAGBPKAPJNFPKLLMMEMODNMGCGJMLBDL * 365.25
+    ' (also declared in .TimeParsing.vb) Public Const CNJPCOKECGEHJEDMJHHINEKOHOBCFLLJLLPD As Double = CFBPIAGBPKAPJNFPKLLMMEMODNMGCGJMLBDL * 365.25
 
     Public Function FormatDuration( _
             ByVal seconds As Double, _
