@@ -2,7 +2,7 @@ Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Imports T = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN
 Imports Z = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.ZipHelpers
 
-' Issue 5, job 5: the simulation saved as a .ubox archive, checked, read back and extracted, in a
+' The simulation saved as a .ubox archive, checked, read back and extracted, in a
 ' temp folder.
 <Collection("Program globals")>
 Public Class ArchiveTests

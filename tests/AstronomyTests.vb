@@ -1,6 +1,6 @@
 Imports DNEBNLCPILPPOBCBABDCNFCNCADKOBCCPLGC
 
-' Issue 7, job 1: calendar, sidereal time, sky coordinates and degrees-minutes-seconds.
+' Calendar, sidereal time, sky coordinates and degrees-minutes-seconds.
 Public Class AstronomyTests
     <Fact> Public Sub JulianDayRoundTripsAtJ2000()
         Assert.Equal(2451545.0, Meeus.JulianDay(New DateTime(2000, 1, 1, 12, 0, 0), 0), 6)

@@ -2,7 +2,7 @@ Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
 Imports T = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN
 
-' Session 5 audit of added Subs left empty and of first-commit methods nothing called: focus mode's target area,
+' Added Subs left empty and first-commit methods nothing called: focus mode's target area,
 ' run through the command handler (the view's command lines) and the camera's own steps.
 <Collection("Program globals")>
 Public Class AuditEmptiesTests

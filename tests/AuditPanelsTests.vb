@@ -1,7 +1,7 @@
 Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
 
-' Session 5 audit, panels and settings: values set under one name and read under another, restored through the
+' Panels and settings: values set under one name and read under another, restored through the
 ' program's own interface code (the started interface as ViewJobs7Tests builds it).
 <Collection("Program globals")>
 Public Class AuditPanelsTests
@@ -37,7 +37,7 @@ Public Class AuditPanelsTests
         Assert.Equal(HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD.AJNBEDJEFIIJCAPEPEINCKBBPOLIBKFODIGA.Selector, ui.EMNGODHEBLEMOMAALMIMILHKMPGCMLMLCNFM())
     End Sub
 
-    ' Job: the UI width the start sets as its default (Startup.Initialize: Settings.PanelWidth = 352) is the
+    ' The UI width the start sets as its default (Startup.Initialize: Settings.PanelWidth = 352) is the
     ' width the browser panel's layout gives its page view.
     <Fact> Public Sub StartUiWidthIsTheBrowserPageWidth()
         AppState.Settings.PanelWidth = 352

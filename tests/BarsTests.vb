@@ -1,7 +1,7 @@
 Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
 
-' Issue 15: the desktop's bars and pop-up toggles, and the time bar's number box drag, on the interface the start shows
+' The desktop's bars and pop-up toggles, and the time bar's number box drag, on the interface the start shows
 ' (ViewJobs7Tests.StartInterface), driven by the pointer the input step reads.
 <Collection("Program globals")>
 Public Class BarsTests
@@ -17,7 +17,7 @@ Public Class BarsTests
         Squid.GUI.Renderer = Nothing
     End Sub
 
-    ' Job 5: pressing in the time bar's time-step box and dragging the pointer up steps the box's value up (its events
+    ' Pressing in the time bar's time-step box and dragging the pointer up steps the box's value up (its events
     ' are on from its set-up); Return then gives the simulation that time step.
     <Fact> Public Sub DraggingUpInTheTimeStepBoxRaisesItsValue()
         Dim bar = Root.TimeBar, clock = G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG
@@ -57,7 +57,7 @@ Public Class BarsTests
         ViewJobs7Tests.Frame(x, y) : ViewJobs7Tests.Frame(x, y, True) : ViewJobs7Tests.Frame(x, y)
     End Sub
 
-    ' Job 1: the camera bar's pop-up toggles open their own pop-ups: the photo toggle's side part the screenshot
+    ' The camera bar's pop-up toggles open their own pop-ups: the photo toggle's side part the screenshot
     ' pop-up, the rotate toggle's the orbit pop-up, the field-of-view toggle the field-of-view pop-up.
     <Fact> Public Sub CameraBarTogglesOpenTheirOwnPopups()
         Dim cam = Bar(Of IFPJBDKFPLCMNMIBFJMOKBOKFPEHONIDNBNB)()
@@ -69,7 +69,7 @@ Public Class BarsTests
         Assert.True(Opened(Of KPLPEIILHHJLFEBMBNBIFIEEPEEIIAFPPHMP)())
     End Sub
 
-    ' Job 2, camera bar: it shows on the desktop, and its photo button asks the render loop for a screenshot.
+    ' Camera bar: it shows on the desktop, and its photo button asks the render loop for a screenshot.
     <Fact> Public Sub CameraBarPhotoButtonAsksForAScreenshot()
         Dim cam = Bar(Of IFPJBDKFPLCMNMIBFJMOKBOKFPEHONIDNBNB)()
         Assert.True(cam.Visible)
@@ -78,7 +78,7 @@ Public Class BarsTests
         Assert.True(G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.HPIGCDDDBEBLLJJCBAIJKNKFGDEDGOPFPDKK)
     End Sub
 
-    ' Job 2, quick bar: its chart button turns focus mode on, and the camera's frame in focus mode runs.
+    ' Quick bar: its chart button turns focus mode on, and the camera's frame in focus mode runs.
     <Fact> Public Sub QuickBarChartButtonTurnsOnFocusMode()
         Dim quick = Bar(Of AHANGJAKKCKOFLOIOPLGEIEGAGBMDPNPPDFC)()
         Assert.False(G.LFIMOIPHPNIPKEJCDPLJLPJHJNOFMEIDFDAF.DKCLAFKAJDPHFHIKAEEAEMINHBDPLMEJDIBJ())
@@ -87,7 +87,7 @@ Public Class BarsTests
         G.LFIMOIPHPNIPKEJCDPLJLPJHJNOFMEIDFDAF.HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL() ' the camera's next frame places its target area
     End Sub
 
-    ' Job 2, button bar: its buttons fade in once the pointer reaches its first button, and its interface button
+    ' Button bar: its buttons fade in once the pointer reaches its first button, and its interface button
     ' hides the interface.
     <Fact> Public Sub ButtonBarFadesInAndItsInterfaceButtonHidesTheInterface()
         Dim buttons = Bar(Of PCGGAPJPHFAPHBGGKLGELJFDHIDFIJNCKNPH)()
@@ -101,7 +101,7 @@ Public Class BarsTests
         Assert.True(G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.KAIBFLHPGLFLOCJOHIHDFHOHFGDEJLKNJLDI())
     End Sub
 
-    ' Job 2, button bar: its Open opens a page in the web-page panel (the root's page opener, OpenPage), so the pointer
+    ' Button bar: its Open opens a page in the web-page panel (the root's page opener, OpenPage), so the pointer
     ' state becomes the page state.
     <Fact> Public Sub ButtonBarOpenOpensAPage()
         Dim buttons = Bar(Of PCGGAPJPHFAPHBGGKLGELJFDHIDFIJNCKNPH)()
@@ -109,7 +109,7 @@ Public Class BarsTests
         Assert.Equal(BAINDEEKHIAMPKIKMNOPFGHOGAMEHMHDAIEI.NHMCCKKMMNHCBBOCJHEECBPGGEPEHCAFDFGG.Documentation, G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.StateClsInstance.Kind)
     End Sub
 
-    ' Job 2, gizmo: with a body selected in view and the move tool on (as the add-body window's entry sets it), the
+    ' Gizmo: with a body selected in view and the move tool on (as the add-body window's entry sets it), the
     ' gizmo shows under the body, and its rotate button switches to the rotate tool.
     <Fact> Public Sub GizmoShowsUnderTheSelectedBodyAndSwitchesTool()
         Dim gizmo = Bar(Of GBAMDCLIBCIOJPFLPCKKNELCGIHMHBFGHEFJ)()
@@ -126,7 +126,7 @@ Public Class BarsTests
         Assert.Equal(HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD.AJNBEDJEFIIJCAPEPEINCKBBPOLIBKFODIGA.Rotate, ui.EMNGODHEBLEMOMAALMIMILHKMPGCMLMLCNFM())
     End Sub
 
-    ' Issue 22, job 2: the time bar's quality slider, opened out with the bar's expand button, takes clicks at 20 % and
+    ' The time bar's quality slider, opened out with the bar's expand button, takes clicks at 20 % and
     ' 80 % of its bar, and the simulation's quality follows it.
     <Fact> Public Sub TimeBarQualitySliderTakesClicks()
         Dim bar = Root.TimeBar
@@ -144,7 +144,7 @@ Public Class BarsTests
         Next
     End Sub
 
-    ' Issue 22, job 6: after the quick bar's edit button, its sun button and (edit again) its chart button each leave
+    ' After the quick bar's edit button, its sun button and (edit again) its chart button each leave
     ' edit mode without failing (leaving hides the target area entering made).
     <Fact> Public Sub QuickBarSunOrChartAfterEditKeepsRunning()
         Dim quick = Bar(Of AHANGJAKKCKOFLOIOPLGEIEGAGBMDPNPPDFC)()
@@ -155,7 +155,7 @@ Public Class BarsTests
         Next
     End Sub
 
-    ' Issue 22 item 5: in the camera bar's orbit pop-up, "30" typed in the H box and ended with Return becomes the
+    ' In the camera bar's orbit pop-up, "30" typed in the H box and ended with Return becomes the
     ' orbit's horizontal setting (read as the handler reads it), which the orbit turns the camera by.
     <Fact> Public Sub TypedOrbitAngleSetsTheOrbit()
         ViewJobs7Tests.Click(Bar(Of IFPJBDKFPLCMNMIBFJMOKBOKFPEHONIDNBNB)().cmdRotate._Sub)
@@ -170,7 +170,7 @@ Public Class BarsTests
         Assert.Equal(CSng(G.GOCCNJJCLBDBFHEHFLBCEEPMJIILJKIODCDI("30")), G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.EIFMJCKAJHDLKJLCLMPMKIICBPPHEOOIDDJP)
     End Sub
 
-    ' Issue 25, item 3: edit, then sun on the quick bar gives the sun view back once the program's frame step runs: the
+    ' Edit, then sun on the quick bar gives the sun view back once the program's frame step runs: the
     ' edit camera, a second camera object the start makes, leaves edit mode in that step.
     <Fact> Public Sub QuickBarSunAfterEditGivesTheSunViewBack()
         Dim quick = Bar(Of AHANGJAKKCKOFLOIOPLGEIEGAGBMDPNPPDFC)()

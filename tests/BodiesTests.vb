@@ -1,6 +1,6 @@
 Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 
-' Issue 5: bodies and the simulation.
+' Bodies and the simulation.
 Public Class BodiesTests
     ' A body's spin comes from its rotation period: one turn per period, and the same formula turns
     ' the spin back into the period. A period of zero means the body does not spin.

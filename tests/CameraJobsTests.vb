@@ -29,7 +29,7 @@ Public Class CameraJobsTests
         Return G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.OKHCELLKBGOLBEHBMCAABGEIOGGKKGKGFPFM(G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(1).Position)
     End Function
 
-    ' Job 1: after a load the camera follows the heaviest body from the distance fitted to its neighbour: its eye is
+    ' After a load the camera follows the heaviest body from the distance fitted to its neighbour: its eye is
     ' off the star and the star is in view.
     <Fact> Public Sub LoadedSimulationComesIntoView()
         Dim star = LoadedStar()
@@ -40,15 +40,15 @@ Public Class CameraJobsTests
         Assert.True(camera.JIAFLFFGHDKPJHEBANEKLPDCMNPDMFBFKBNN(star))
     End Sub
 
-    ' Job 1 with the star away from the origin: the distance is fitted as for a star at the origin, so it is in view.
+    ' As above with the star away from the origin: the distance is fitted as for a star at the origin, so it is in view.
     <Fact> Public Sub LoadedSimulationAwayFromTheOriginComesIntoView()
         Dim star = LoadedStar(1, 5)
         Assert.True(G.ANDFDBIGBELBJGNFAIFBJKCOIGKAKBIHLHCI.JIAFLFFGHDKPJHEBANEKLPDCMNPDMFBFKBNN(star))
     End Sub
 
-    ' Job 2: with the tool bar's pointer tool, which the start chooses and marks (issue 25, item 1), a click (the left
+    ' With the tool bar's pointer tool, which the start chooses and marks, a click (the left
     ' button let go) on the star selects it, and the properties tab takes it on the next frame; also in a world wide
-    ' enough that the start view's eye is thousands of units from the star (issue 21, item 1).
+    ' enough that the start view's eye is thousands of units from the star.
     <Fact> Public Sub ClickOnABodyWithThePointerToolSelectsIt()
         Dim star = LoadedStar(1000)
         Call New MTV3D65.TVEngine().SetCamera(G.ANDFDBIGBELBJGNFAIFBJKCOIGKAKBIHLHCI.LPDLMBMPMKJIIBDDBHDLDCCCFECFNFGEJLAP)
@@ -67,7 +67,7 @@ Public Class CameraJobsTests
         Assert.True(Ui.UIClsInstance.KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM.cmdNormal.Checked)
     End Sub
 
-    ' Issue 21, item 2: with the multi-select tool, clicks (as in job 2) on the star and then on the planet select
+    ' With the multi-select tool, clicks (as with the pointer tool above) on the star and then on the planet select
     ' both (the eye set back so that both are in view).
     <Fact> Public Sub MultiSelectToolClicksSelectTwoBodies()
         LoadedStar()
@@ -87,7 +87,7 @@ Public Class CameraJobsTests
         Assert.Equal({1, 2}, Ui.PCBADGKMGDMAGAIOFPBBBFDOGCGPIFLKKDBF.OOKONHCBBLLHBJHPLPKBFGAABMGMOJDDCGGB())
     End Sub
 
-    ' Job 3: the marker draw of the hovered star keeps it, both seen from afar (its label, of the largest size the
+    ' The marker draw of the hovered star keeps it, both seen from afar (its label, of the largest size the
     ' text drawer loads) and with the camera's eye on it (no finite screen size: no ring).
     <Fact> Public Sub HoveredStarKeepsItsMarkerFromAfarAndOnTheEye()
         Dim star = LoadedStar()

@@ -2,7 +2,7 @@ Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
 Imports T = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN
 
-' Issue 16, jobs 4-7: the object browser, the licence form, the theme and the busy pop-up, as the interface the start
+' The object browser, the licence form, the theme and the busy pop-up, as the interface the start
 ' builds and shows them (over the main window the start makes).
 <Collection("Program globals")>
 Public Class DialogsTests
@@ -30,7 +30,7 @@ Public Class DialogsTests
         Return seen
     End Function
 
-    ' Job 4: the browser panel's object browser has its four folders in the user's folder from its creation, and its
+    ' The browser panel's object browser has its four folders in the user's folder from its creation, and its
     ' rebuild (the page's language setup sets the default filter) reads them; it stops only at the list's sort, whose
     ' culture name is a hidden text the stand-in lookup gives as no culture.
     <Fact> Public Sub ObjectBrowserReadsItsFolders()
@@ -41,7 +41,7 @@ Public Class DialogsTests
         Assert.Throws(Of Globalization.CultureNotFoundException)(Sub() browser.SetupLanguage())
     End Sub
 
-    ' Job 6: the theme is set up when the interface starts: its style names are set and registered with the theme's
+    ' The theme is set up when the interface starts: its style names are set and registered with the theme's
     ' look, and the controls the interface makes take them (the frames the theme's frame style).
     <Fact> Public Sub ThemeStylesAreSet()
         Dim theme = Ui.GPIOONJLKBMHJKDDEPBFBBNPIJALEMMEKBBM
@@ -57,7 +57,7 @@ Public Class DialogsTests
         Assert.Contains(all, Function(c) c.Style = theme.PNEHJLFLOLEAIGKBODDIPJKFPCPAFLKDEBFG)
     End Sub
 
-    ' Job 5: the options' licence button asks for the licence action, which the interface's frame step carries out on
+    ' The options' licence button asks for the licence action, which the interface's frame step carries out on
     ' its next frames: the activation form opens, takes a made-up code and refuses it (no licence is owned).
     <Fact> Public Sub LicenceButtonOpensActivationThatRefusesCode()
         Dim options = Ui.UIClsInstance.NAIAEPKANFBGILDEPPEDLNDLGPAKKBFLJENL.ECCEODIFEBAMDBDFDAFGFJFAHPBICFJDALGL
@@ -88,7 +88,7 @@ Public Class DialogsTests
         Assert.True(refused)
     End Sub
 
-    ' Job 7: the program's save shows the busy pop-up over the main window while it runs; the window is not left dimmed.
+    ' The program's save shows the busy pop-up over the main window while it runs; the window is not left dimmed.
     <Fact> Public Sub BusyPopUpShowsDuringSave()
         Dim name = Guid.NewGuid().ToString()
         Dim shown = SeenDuring(Function() Application.OpenForms.OfType(Of NBNDIFOLENMCPONEIKDFBCHHJFLIBAMBEEIH)().Any(Function(f) f.Visible),

@@ -2,7 +2,7 @@ Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Imports Z = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.ZipHelpers
 Imports GL = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
 
-' Issue 5, job 5 leftovers: the crash-recovery file, in a temp folder.
+' The crash-recovery file, in a temp folder.
 <Collection("Program globals")>
 Public Class FileJobs2Tests
     Implements IDisposable

@@ -2,7 +2,7 @@ Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Imports Z = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.ZipHelpers
 Imports GL = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
 
-' Issue 5, files audit: the save under a name (the launch checks' autosave runs it) and the saved-simulation
+' The save under a name (the launch checks' autosave runs it) and the saved-simulation
 ' list, in a temp folder.
 <Collection("Program globals")>
 Public Class FileJobs3Tests
@@ -26,7 +26,7 @@ Public Class FileJobs3Tests
         GL.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH = Saved(3)
     End Sub
 
-    ' Job: the save under the name the user gives writes the simulation archive with the program's
+    ' The save under the name the user gives writes the simulation archive with the program's
     ' extension (added once) and lists it as a snapshot with the saved simulations.
     <Theory>
     <InlineData("mine", "mine.ubox")>
@@ -41,7 +41,7 @@ Public Class FileJobs3Tests
         Assert.Equal(GCKEGNJFKFBNBBDJOEFPAENBCGLBAFBCODLG.Snapshot, last.MGINMDKBICINJHDEGNLEDGGKAFONFNDOBKAO)
     End Sub
 
-    ' Job: the saved-simulation page opens on the snapshots; once more is saved its next update lists
+    ' The saved-simulation page opens on the snapshots; once more is saved its next update lists
     ' the snapshots newest first and leaves out opened files and log lines.
     <Fact> Public Sub SavedListShowsSnapshotsNewestFirst()
         Dim page As New KPDANFMNLCJOMNGDOOPMEBNFENDMEIJNIHJF("saved")
@@ -56,7 +56,7 @@ Public Class FileJobs3Tests
         Assert.Equal({b & ".ubox", a & ".ubox"}, shown.Where(Function(t) t.StartsWith(Folder)).ToArray())
     End Sub
 
-    ' Issue 25, item 4: a body's texture set by an image file's full path still resolves after the save and a load.
+    ' A body's texture set by an image file's full path still resolves after the save and a load.
     <Fact> Public Sub TextureByFullPathSurvivesSaveAndLoad()
         ViewJobs7Tests.StartInterface()
         Dim file = IO.Path.Combine(Folder, "red.png")

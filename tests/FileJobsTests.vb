@@ -4,7 +4,7 @@ Imports Z = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.ZipHelpers
 Imports GL = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
 Imports V = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.DVector3
 
-' Issue 5, job 5: file jobs not covered by ArchiveTests/FilesTests, in a temp folder.
+' File handling not covered by ArchiveTests/FilesTests, in a temp folder.
 <Collection("Program globals")>
 Public Class FileJobsTests
     Implements IDisposable

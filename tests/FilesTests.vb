@@ -1,7 +1,7 @@
 Imports DataStorage
 Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 
-' Issue 5, job 5: object serialisation to XML and binary.
+' Object serialisation to XML and binary.
 Public Class FilesTests
     <Fact> Public Sub ObjectRoundTripsThroughXml()
         Dim o As New Scenario.OffsetVector With {.X = 1.5F, .Y = -2.0F, .Z = 3.25F}

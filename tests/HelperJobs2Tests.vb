@@ -3,7 +3,7 @@ Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
 Imports T = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN
 
-' Issue 7, session 4: masses shown on the panels, texture files found in the program's folders, the draw loop's
+' Masses shown on the panels, texture files found in the program's folders, the draw loop's
 ' frame clock, star colours. Unit names are hidden texts, so each case uses the lookup's own text for its key.
 Public Class HelperJobs2Tests
     ' Masses (in Earth masses) as the object panel shows them: each range in its own unit, a name in the plural
@@ -23,7 +23,7 @@ Public Class HelperJobs2Tests
         Assert.Equal(expected, G.FFBCGOKKCFMBFOLANGAILFCIBJAFBMPNNOMH(earthMasses, 3))
     End Sub
 
-    ' Job: a body's texture is looked for by name in the content and user folders, as given and then with each image
+    ' A body's texture is looked for by name in the content and user folders, as given and then with each image
     ' extension. The user folder stays where it is once the content folder itself has been asked for (that call
     ' wiped the folder prefix the first search found: mended). In a fresh domain, as the search runs once a run.
     <Fact> Public Sub TextureFileIsFoundInTheUserFolder()
@@ -51,7 +51,7 @@ Public Class HelperJobs2Tests
         End Try
     End Sub
 
-    ' Job: each pass of the draw loop ticks the program's frame clock: one more frame, its measured time added to the
+    ' Each pass of the draw loop ticks the program's frame clock: one more frame, its measured time added to the
     ' running time and, while no camera fade holds time, to the simulated time; the reset before the loop restarts
     ' the frame count only.
     <Fact> Public Sub DrawLoopTicksTheFrameClock()

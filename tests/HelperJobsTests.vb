@@ -6,7 +6,7 @@ Imports V = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.DVector3
 Imports HSB = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.IDHGDAIPADMFGJOAAMLGDFPEDEKEKEJLFOIL
 Imports T = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN
 
-' Issue 7: the helper jobs (string functions, colours and vectors from text, colour utilities, animated colour,
+' Helper functions (string functions, colours and vectors from text, colour utilities, animated colour,
 ' degree trigonometry, Data3D, body transforms, callback queue, typed values and angles, astrophysics formulas).
 Public Class HelperJobsTests
     Public Sub New()

@@ -2,7 +2,7 @@ Imports System.IO
 Imports Engine
 Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 
-' Issue 7, jobs 2 and 3: units, degree trigonometry, 2D vectors, easing, comparers, timed entries, timing.
+' Units, degree trigonometry, 2D vectors, easing, comparers, timed entries, timing.
 Public Class HelpersTests
     <Theory>
     <InlineData(-30.0, 330.0)>

@@ -1,6 +1,6 @@
 Imports KeySequences
 
-' Issue 6, job 7: the key sequences fed with each frame's newly pressed key (DirectInput codes, 0 = none).
+' The key sequences fed with each frame's newly pressed key (DirectInput codes, 0 = none).
 Public Class InputSequenceTests
     Private Shared ReadOnly Konami As Integer() = {200, 0, 200, 208, 0, 208, 203, 205, 203, 205, 0, 48, 30}
 

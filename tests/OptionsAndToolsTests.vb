@@ -2,7 +2,7 @@ Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
 Imports V = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.DVector3
 
-' Issue 15, jobs 2-4: the display and screen options (with the trails panel) in the side window's options panel, and
+' The display and screen options (with the trails panel) in the side window's options panel, and
 ' the marker of the body under the pointer, on the interface as the start builds it (ViewJobs7Tests), driven by the
 ' pointer the input step reads and the interface's frame step.
 <Collection("Program globals")>
@@ -82,7 +82,7 @@ Public Class OptionsAndToolsTests
         Assert.False(markers.IsOpen(1))
     End Sub
 
-    ' Issue 22, job 3: the overlay lines box, which lay under the light group's phantom-sun box, switches the lines only.
+    ' The overlay lines box, which lay under the light group's phantom-sun box, switches the lines only.
     <Fact> Public Sub OverlayLinesBoxTakesItsOwnClick()
         Dim lines = AppState.Overlay.ShowLines, phantom = G.KNLJEGMFNJPGDMMOGLECIABCKFGOOFCLOLNN.PEBHGGKLEPGKCBJLLDGLELILOPEADFNLHMLK
         ViewJobs7Tests.Click(Options.ScreenOptions.grpConstellations.chkLines)
@@ -90,7 +90,7 @@ Public Class OptionsAndToolsTests
         Assert.Equal(phantom, G.KNLJEGMFNJPGDMMOGLECIABCKFGOOFCLOLNN.PEBHGGKLEPGKCBJLLDGLELILOPEADFNLHMLK)
     End Sub
 
-    ' Issue 22, job 4: the stereo group's pop-up toggle opens the 3D pop-up, whose mode list sets the stereo mode.
+    ' The stereo group's pop-up toggle opens the 3D pop-up, whose mode list sets the stereo mode.
     <Fact> Public Sub StereoPopupListsItsModesAndSetsTheChosenOne()
         ViewJobs7Tests.Click(Options.Display.grp3D.cmd3DPopup)
         Dim popup = Ui.UIClsInstance.Controls.OfType(Of JDMPJOCLHBGMDDLBJOIABOFEBNDOBAGCHDFF)().Single()
@@ -102,7 +102,7 @@ Public Class OptionsAndToolsTests
         G.CCAINOCEEMBBIDBLMPJDLKNIGKJNDACBDEGE = New StereoSettings
     End Sub
 
-    ' Issue 22, jobs 2-3: the background brightness slider's bar (sized by the slider's set-up) takes a click at a fifth
+    ' The background brightness slider's bar (sized by the slider's set-up) takes a click at a fifth
     ' of its length, and the brightness follows.
     <Fact> Public Sub BrightnessSliderTakesAClick()
         Dim bar = Options.Display.grpBackground.sldBrightness._Hscrollbar
@@ -112,7 +112,7 @@ Public Class OptionsAndToolsTests
         Simulation.BodyInfo.Background.Brightness = 1
     End Sub
 
-    ' Issue 26, item 2: sliders that had no range (a click set 0) give values inside theirs, clicked at a fifth of their
+    ' Sliders that had no range (a click set 0) give values inside theirs, clicked at a fifth of their
     ' bars: the view options' scale, the field-of-view pop-up's (its reset puts 60 back), and the rope pop-up's five
     ' (its reset puts their reset values on them; a click then writes a whole segment count).
     <Fact> Public Sub SlidersClickInsideTheirRanges()
@@ -145,7 +145,7 @@ Public Class OptionsAndToolsTests
         Assert.Equal(5, G.GJLKNNEEJDHJBPILIAIOEAMOMFDJGOHMGAEF.HFPMHEPJBOLLPBLNMBELICBEBJJIOPJKMHMK)
     End Sub
 
-    ' Issue 26, item 4: a click on the trails panel's segments box focuses its text field; a number typed and ended
+    ' A click on the trails panel's segments box focuses its text field; a number typed and ended
     ' with Return becomes the trails' segment count, and "abc" with Return is taken without an error.
     <Fact> Public Sub TrailsSegmentsBoxTakesATypedNumber()
         Dim box = CType(Options.ScreenOptions.grpTrails.txtMinSegments.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM, Squid.TextBox)

@@ -2,7 +2,7 @@ Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
 Imports V = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.DVector3
 
-' Issue 14: the selected body's properties tab as the interface root makes it, handed the selection by the
+' The selected body's properties tab as the interface root makes it, handed the selection by the
 ' root's frame step (the interface as the start shows it, ViewJobs7Tests.StartInterface).
 <Collection("Program globals")>
 Public Class PropertiesTabTests
@@ -104,7 +104,7 @@ Public Class PropertiesTabTests
         Assert.NotNull(tab.Section1.Parent)
     End Sub
 
-    ' Issue 21: the tab's fourth page tab takes a click and shows its page (the type section is only on it).
+    ' The tab's fourth page tab takes a click and shows its page (the type section is only on it).
     <Fact> Public Sub FourthPageOpensByAClick()
         ViewJobs7Tests.StartInterface()
         Dim tab = Selected(TestWorld.AddBody(1, 1, New V(0, 0, 0)))
@@ -134,7 +134,7 @@ Public Class PropertiesTabTests
         Assert.Equal(G.KBJIIPMHHPNKJDJMLABHCLJGCKOAECMGFIHO("6000"), star.Temperature)
     End Sub
 
-    ' Issue 21 item 7: a click on the light section's on/off toggle (its middle, on its label) turns it on and gives the body its light layer.
+    ' A click on the light section's on/off toggle (its middle, on its label) turns it on and gives the body its light layer.
     <Fact> Public Sub LightToggleAddsTheLightLayer()
         ViewJobs7Tests.StartInterface()
         Dim body = TestWorld.AddBody(1, 1, New V(0, 0, 0))
@@ -157,7 +157,7 @@ Public Class PropertiesTabTests
         ViewJobs7Tests.Frame(900, 900)
     End Sub
 
-    ' Issue 25, item 2: right after the start (its rope settings hold zeros until then), the rope button's rope has the
+    ' Right after the start (its rope settings hold zeros until then), the rope button's rope has the
     ' rope pop-up's 10 segments and pulls a body that has moved away back toward the other.
     <Fact> Public Sub RopeAtStartHasTenSegmentsAndPulls()
         G.GJLKNNEEJDHJBPILIAIOEAMOMFDJGOHMGAEF.HFPMHEPJBOLLPBLNMBELICBEBJJIOPJKMHMK = 0

@@ -2,7 +2,7 @@ Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Imports GL = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
 Imports T = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN
 
-' Issue 6, job 5: the report dialog, the licence status and the activation form, as the program opens them.
+' The report dialog, the licence status and the activation form, as the program opens them.
 <Collection("Program globals")>
 Public Class ReportsTests
     Implements IDisposable

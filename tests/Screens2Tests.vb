@@ -3,7 +3,7 @@ Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPI
 Imports V = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.DVector3
 Imports Body = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.Body
 
-' Issue 6, jobs 6 and 2: the camera-path script dialog, the camera keyframe editor and the object action
+' The camera-path script dialog, the camera keyframe editor and the object action
 ' panel as a user clicks them, on the globals the start makes (Startup.State: the log, the scene, the
 ' interface manager, the settings, the world, the simulation, the camera controller and the path manager).
 <Collection("Program globals")>
@@ -41,7 +41,7 @@ Public Class Screens2Tests
         curve.LMAIDOGBNNJCPKLCOGFIFCCIOCLPOFIFIONH()
     End Sub
 
-    ' Job 6, script dialog: "add point" puts a keyframe on the camera's position path at the slider's
+    ' Script dialog: "add point" puts a keyframe on the camera's position path at the slider's
     ' time, at the place the path passes then.
     <Fact> Public Sub AddPointPutsAKeyframeOnThePositionPath()
         Dim curve = paths.CLGCAABEGHFMJGAFEKPIHOOLFIPPMFNHFJFF
@@ -56,7 +56,7 @@ Public Class Screens2Tests
         Assert.False(paths.EHIALEIDBNDLBFLANNKPCDJGNFFKDLNCJODL.BFBBBKIHLCOLPMGGKJDNIODJDCKOLNCLMLKN.ContainsKey(2.0F))
     End Sub
 
-    ' Job 6, keyframe editor with cascade: a keyframe moved earlier by more than the gap to the one before takes
+    ' Keyframe editor with cascade: a keyframe moved earlier by more than the gap to the one before takes
     ' every later keyframe along by the same step, each once.
     <Fact> Public Sub CascadedMoveEarlierShiftsEachLaterKeyframeOnce()
         Dim curve = paths.CLGCAABEGHFMJGAFEKPIHOOLFIPPMFNHFJFF
@@ -81,7 +81,7 @@ Public Class Screens2Tests
         Assert.False(paths.HOAMJNDGELNLAKGNEBCGJMFFLJPDHIGGMINM)
     End Sub
 
-    ' Job 6, keyframe editor: the fields show where the camera looks at the keyframe, each axis in its
+    ' Keyframe editor: the fields show where the camera looks at the keyframe, each axis in its
     ' own box; an index past the path shows nothing.
     <Theory>
     <InlineData(1, True)>
@@ -101,7 +101,7 @@ Public Class Screens2Tests
         End If
     End Sub
 
-    ' Job 2, object action panel: delete asks first, and the second click removes the selected body.
+    ' Object action panel: delete asks first, and the second click removes the selected body.
     <Fact> Public Sub DeleteRemovesTheSelectedBodyOnConfirm()
         AddBody(1, 0.1, New V(0, 0, 0))
         Dim b = AddBody(1, 0.1, New V(5, 0, 0))
@@ -148,7 +148,7 @@ Public Class Screens2Tests
         Assert.NotEqual(Body.JIHPHLFHEJHHIPBADOFJKBIJKPMOGFCCDDEK.BLACKHOLE, G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(1).Type)
     End Sub
 
-    ' Job 4, side-panel tab: a click opens the side panel and checks the tab's icon, the next click
+    ' Side-panel tab: a click opens the side panel and checks the tab's icon, the next click
     ' closes it again; the tooltip follows.
     <Fact> Public Sub TabClicksOpenAndCloseTheSidePanel()
         Dim tab As New Gui.PanelTab
@@ -162,7 +162,7 @@ Public Class Screens2Tests
         Assert.False(panel.IsOpen())
     End Sub
 
-    ' Job 1, web page panel: pages visited go into the history; back and forward walk it and show the
+    ' Web page panel: pages visited go into the history; back and forward walk it and show the
     ' buttons that still lead somewhere.
     <Fact> Public Sub BrowserHistoryGoesBackAndForward()
         Dim frame As New UniverseSandbox.BrowserFrame

@@ -1,7 +1,7 @@
 Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
 
-' Issue 6, job 3 (option windows) and job 2 (the object panel's temperature section) as the screens
+' The option windows and the object panel's temperature section as the screens
 ' run them on a user's clicks, on the globals the start makes (Startup.State: the interface manager
 ' for status lines, the settings, the world with its trails, the simulation and the bodies).
 <Collection("Program globals")>

@@ -3,7 +3,7 @@ Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPI
 Imports V = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.DVector3
 Imports Body = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.Body
 
-' Issue 5, jobs 1, 3 and 4 from where the user triggers them: the time bar's handlers and the
+' Time, gravity, trails and bodies from where the user triggers them: the time bar's handlers and the
 ' commands they call (KENCAKNP…, a module of the program reached here by name), the frame step
 ' that reads what they set, trails, the add-body button and the object panel's totals.
 <Collection("Program globals")>
@@ -31,7 +31,7 @@ Public Class SimJobs2Tests
         End Get
     End Property
 
-    ' Job 1, time bar: play/pause holds the simulated clock, a single step lets one frame through
+    ' Time bar: play/pause holds the simulated clock, a single step lets one frame through
     ' while paused, play lets time run again and reset time goes back to the start date.
     <Fact> Public Sub PlayPauseStepAndResetDriveTheClock()
         Sim(10)
@@ -52,7 +52,7 @@ Public Class SimJobs2Tests
         Assert.Equal(0.0, Clock.MGJCDEDJFBLKINKAMLICMOBBGCALAGGJMCEN())
     End Sub
 
-    ' Job 1, real-time setting: in real-time mode the frame step derives the time step from the
+    ' Real-time setting: in real-time mode the frame step derives the time step from the
     ' ratio (simulated seconds per real second) and the frame rate; in fixed-step mode it reports
     ' the ratio that the step gives.
     <Theory>
@@ -74,7 +74,7 @@ Public Class SimJobs2Tests
         End If
     End Sub
 
-    ' Job 1, gravity setting: the value the gravity box stores is the one the frame step pulls
+    ' Gravity setting: the value the gravity box stores is the one the frame step pulls
     ' with; a negative value (the box's sign-flip entry) pushes instead.
     <Theory>
     <InlineData(1.0)>
@@ -90,7 +90,7 @@ Public Class SimJobs2Tests
         Assert.Equal(-gravity * 0.001, moon.Velocity.X, 6)
     End Sub
 
-    ' Job 3, trails: a body's trail records where it went while time runs; saved with the
+    ' Trails: a body's trail records where it went while time runs; saved with the
     ' simulation (the "trails" XML) and loaded back, the trail is attached to the body again and
     ' plays back the same points in the same order.
     <Fact> Public Sub TrailIsRecordedSavedAndPlayedBack()
@@ -132,7 +132,7 @@ Public Class SimJobs2Tests
         Next
     End Sub
 
-    ' Job 4, the add-body HUD's create button: a body is made from the HUD's description (name,
+    ' The add-body HUD's create button: a body is made from the HUD's description (name,
     ' mass, radius, density) and becomes a planet; a second click within half a second adds none.
     <Fact> Public Sub CreateButtonAddsTheDescribedBodyOnce()
         Sim(1)
@@ -154,7 +154,7 @@ Public Class SimJobs2Tests
         Assert.Equal(Body.JIHPHLFHEJHHIPBADOFJKBIJKPMOGFCCDDEK.PLANET, b.Type)
     End Sub
 
-    ' Job 4, system totals of the selection as the object panel reads them (mass, momentum, kinetic
+    ' System totals of the selection as the object panel reads them (mass, momentum, kinetic
     ' energy, centre of mass) and its "balance" button, which removes the common motion.
     <Fact> Public Sub SelectionTotalsAndBalance()
         Dim s = Sim(1)

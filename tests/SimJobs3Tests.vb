@@ -4,7 +4,7 @@ Imports V = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.DVector3
 Imports Body = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.Body
 Imports Layer = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DCEANKILNBIKHMEHFPCFCJDMNJPCNMHPOGAA.LHLHLLJEDPBOHHPPFIFJAMFHEPEMMEONCNPB
 
-' Issue 5, job 4 (bodies), part 3, from where the user triggers it or the frame step runs it: star
+' Bodies, from where the user triggers them or the frame step runs them: star
 ' promotion in the body's update, the object panel's ring section (rings and particle clouds), the
 ' overlay toggles (body layers), the frame step's dust pass, and the speed-scaling commands.
 <Collection("Program globals")>
@@ -18,7 +18,7 @@ Public Class SimJobs3Tests
         Return G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE
     End Function
 
-    ' Job 4, star promotion in the body's update: a planet that has gained more than about 0.09
+    ' Star promotion in the body's update: a planet that has gained more than about 0.09
     ' solar masses becomes a star with its glow billboard and glow layer (kind 4, the clouds kind);
     ' losing the mass again makes it a planet and takes the layer away.
     <Fact> Public Sub HeavyPlanetBecomesAStarAndBack()
@@ -46,7 +46,7 @@ Public Class SimJobs3Tests
         Return owner.GetType().GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(owner)
     End Function
 
-    ' Job 4, rings: on the object panel's ring section the user types inner and outer distance and
+    ' Rings: on the object panel's ring section the user types inner and outer distance and
     ' a count for the selected planet and presses "make": a group of particles owned by the planet
     ' circles it between the two distances; "delete" frees the planet's groups.
     <Fact> Public Sub RingPanelMakesARingAroundTheBodyAndDeletesIt()
@@ -76,7 +76,7 @@ Public Class SimJobs3Tests
         Assert.Equal(-99, groups.GPFJFJDBICMPAFPMKBFKHDJNKONNPJPLALCB(tab.BodyIndex))
     End Sub
 
-    ' Job 4, scale speeds: the stop-everything command scales every body's speed and every ring
+    ' Scale speeds: the stop-everything command scales every body's speed and every ring
     ' particle's speed by zero.
     <Fact> Public Sub StopCommandHaltsBodiesAndRingParticles()
         Sim(0.001)
@@ -95,7 +95,7 @@ Public Class SimJobs3Tests
         Next
     End Sub
 
-    ' Job 4, particle clouds: "make" on the ring section while Ctrl is held fills a cube of
+    ' Particle clouds: "make" on the ring section while Ctrl is held fills a cube of
     ' particles (the count's cube root per side), while Shift is held a square grid (its square
     ' root per side); the cloud moves with the body.
     <Theory>
@@ -134,7 +134,7 @@ Public Class SimJobs3Tests
         Return G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(section.BodyIndex).JIJJEDGDJDFIPIHKDOOIGEKIOIEEPMKOCMMN
     End Function
 
-    ' Job 4, body layers: ticking "Roche limit" on the object panel gives the body its Roche-limit
+    ' Body layers: ticking "Roche limit" on the object panel gives the body its Roche-limit
     ' layer, which keeps the satellite density typed into the panel (3 until then) once the user
     ' leaves the box.
     <Fact> Public Sub RocheLimitToggleAddsTheLayerThatKeepsTheDensity()
@@ -154,7 +154,7 @@ Public Class SimJobs3Tests
         Assert.False(Layers(section).KOGOLJMLPBKCCNFNHCGFELODLILFOLAKOEAO(Layer.RocheLimit))
     End Sub
 
-    ' Job 4, rings in motion: the frame step's dust pass moves a ring's particles on their orbits
+    ' Rings in motion: the frame step's dust pass moves a ring's particles on their orbits
     ' around the planet (pulled by it, moved by their speed), staying between the ring's edges.
     <Fact> Public Sub FramesCarryTheRingAroundThePlanet()
         Dim s = Sim(0.01)

@@ -4,7 +4,7 @@ Imports V = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.DVector3
 Imports Body = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.Body
 Imports Layer = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DCEANKILNBIKHMEHFPCFCJDMNJPCNMHPOGAA.LHLHLLJEDPBOHHPPFIFJAMFHEPEMMEONCNPB
 
-' Issue 5, collisions and orbits as the frame step and the overlay pass run them: the debris and the
+' Collisions and orbits as the frame step and the overlay pass run them: the debris and the
 ' flash an impact leaves (read from the collision-effects settings), and the Hill-sphere ring a
 ' body's Hill-sphere layer draws around it.
 <Collection("Program globals")>
@@ -38,7 +38,7 @@ Public Class SimJobs4Tests
         s.CAIPKFPPDFDMNLNKGIKPCADKHFBIPJBDOFKG()
     End Sub
 
-    ' Job: debris after an impact. With the dust setting on, the impact leaves a cloud of debris
+    ' Debris after an impact. With the dust setting on, the impact leaves a cloud of debris
     ' at the point of contact, 10 to 165 particles as the impact speed goes from 100 to 3000,
     ' times the dust multiplier; with the setting off, none.
     <Theory>
@@ -61,7 +61,7 @@ Public Class SimJobs4Tests
         Next
     End Sub
 
-    ' Job: the flash after an impact. With the collision-light settings on (the light system and
+    ' The flash after an impact. With the collision-light settings on (the light system and
     ' collision lights), an impact faster than 1000 leaves a flash where the bodies touched: a helper
     ' body moving with their common momentum, whose light reaches four times the two radii and fades
     ' out over 6000 s of simulated time; a slower impact leaves none. The flash sits between the
@@ -90,7 +90,7 @@ Public Class SimJobs4Tests
         Assert.Equal(4.0, G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(1).Mass)
     End Sub
 
-    ' Job: the Hill-sphere ring. A planet with its Hill-sphere layer (the object panel's Hill-sphere
+    ' The Hill-sphere ring. A planet with its Hill-sphere layer (the object panel's Hill-sphere
     ' box adds it) gets, in the renderer's overlay pass, a ring around it whose radius is its Hill
     ' radius about the body that pulls it hardest, as the frame step finds it: d (m / 3M)^(1/3).
     <Fact> Public Sub OverlayPassRingsThePlanetAtItsHillRadius()

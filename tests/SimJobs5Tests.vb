@@ -5,7 +5,7 @@ Imports V = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.DVector3
 Imports Body = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.Body
 Imports Kind = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.Body.JIHPHLFHEJHHIPBADOFJKBIJKPMOGFCCDDEK
 
-' Issue 5, bodies: the body kind read back by name when a simulation loads, clearing the world by
+' Bodies: the body kind read back by name when a simulation loads, clearing the world by
 ' loading a save without bodies, the statistics pass the paused frame runs, and the helper body the
 ' system section's barycentre button adds.
 <Collection("Program globals")>

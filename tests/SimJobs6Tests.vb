@@ -19,7 +19,7 @@ Public Class SimJobs6Tests
         G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.EJBEBJAJJDPKCMBKJJBADCLCFOFBGNONHHJO()
     End Sub
 
-    ' Job: an impact's effect lives on after the impact. With the collision-effects setting on, the
+    ' An impact's effect lives on after the impact. With the collision-effects setting on, the
     ' impact's particle fades frame by frame as simulated time passes (it lasts 4e7 to 1e8 s), and
     ' the effect ends on the first frame past 1e8 s.
     <Fact> Public Sub ImpactEffectFadesAndEndsOverFrames()

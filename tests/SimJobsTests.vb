@@ -3,7 +3,7 @@ Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPI
 Imports V = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.DVector3
 Imports Body = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.Body
 
-' Issue 5, jobs 1, 2 and 4 as the per-frame tick runs them: the simulation's frame step (ELBCLP…)
+' Gravity, collisions and bodies as the per-frame tick runs them: the simulation's frame step (ELBCLP…)
 ' and then the step applied to every body (CAIPKF…), on the globals the start makes
 ' (Splash.Start: the log; Startup.State: the simulation and the world).
 <Collection("Program globals")>
@@ -20,7 +20,7 @@ Public Class SimJobsTests
         s.CAIPKFPPDFDMNLNKGIKPCADKHFBIPJBDOFKG()
     End Sub
 
-    ' Job 1: frames of the tick carry a light moon around a unit mass (G = 1, r = 1) on its
+    ' Frames of the tick carry a light moon around a unit mass (G = 1, r = 1) on its
     ' circle, with either integrator.
     <Theory>
     <InlineData(False)>
@@ -39,7 +39,7 @@ Public Class SimJobsTests
         Assert.Equal(1.0, moon.EDIMFAICMKDPLNAEBDMBMKIGOJHDJABOFFEI(), 2)
     End Sub
 
-    ' Job 2: two touching bodies merge in the frame, with either integrator: the heavier keeps
+    ' Two touching bodies merge in the frame, with either integrator: the heavier keeps
     ' the total mass and momentum and the volume of both; the lighter leaves the simulation.
     <Theory>
     <InlineData(False)>
@@ -57,7 +57,7 @@ Public Class SimJobsTests
         Assert.Equal(2.0 ^ (1 / 3.0), a.JMAPJLBHMDENJDGLEPNONMEMOFMEICHLEEHK, 9)
     End Sub
 
-    ' Job 2: the collision-effects setting decides whether an impact leaves an explosion; the
+    ' The collision-effects setting decides whether an impact leaves an explosion; the
     ' bodies merge either way.
     <Theory>
     <InlineData(True)>
@@ -93,7 +93,7 @@ Public Class SimJobsTests
         Assert.Equal(3.0, G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(1).Mass)
     End Sub
 
-    ' Job 1, auto-spawns: with the automatic system on, a frame makes sure there is a central
+    ' Auto-spawns: with the automatic system on, a frame makes sure there is a central
     ' body (the heaviest, as the statistics pass records it) and adds one more body around it.
     <Fact> Public Sub AutomaticSystemSpawnsABodyEachFrame()
         Dim s = Sim(1)
@@ -115,7 +115,7 @@ Public Class SimJobsTests
         Next
     End Sub
 
-    ' Job 4, the object panel's buttons on the selection: "orbit the parent" puts the selected
+    ' The object panel's buttons on the selection: "orbit the parent" puts the selected
     ' moon on a circular orbit around the body that pulls it hardest, "stop" halts it.
     <Fact> Public Sub SelectedBodyOrbitsItsParentAndStops()
         Dim s = Sim(0.001)
@@ -133,7 +133,7 @@ Public Class SimJobsTests
         Assert.Equal(0.0, moon.Velocity.EDIMFAICMKDPLNAEBDMBMKIGOJHDJABOFFEI())
     End Sub
 
-    ' Job 2, fragmenting: the object panel's "to dust" turns the selected body into a cloud of
+    ' Fragmenting: the object panel's "to dust" turns the selected body into a cloud of
     ' 1000 x the dust setting particles, and the body leaves the simulation.
     <Fact> Public Sub BodyTurnsIntoDust()
         Dim s = Sim(0.001)
@@ -145,7 +145,7 @@ Public Class SimJobsTests
         Assert.Equal(250, G.PFBCOFHJPJDBLMDMMAAOLAIAPKKDPEHGCKND(1).FFGLIOPDNPKDGLIKFNDLDPFNJNMPNLACGDNG())
     End Sub
 
-    ' Job 4, star demotion in the body's update: a star that has lost mass below about 0.09 solar
+    ' Star demotion in the body's update: a star that has lost mass below about 0.09 solar
     ' masses becomes a planet again; a planet that light stays one.
     <Theory>
     <InlineData(Body.JIHPHLFHEJHHIPBADOFJKBIJKPMOGFCCDDEK.STAR, Body.JIHPHLFHEJHHIPBADOFJKBIJKPMOGFCCDDEK.PLANET)>

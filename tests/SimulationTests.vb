@@ -1,7 +1,7 @@
 Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Imports V = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.DVector3
 
-' Issue 5, jobs 1 and 3: gravity steps and orbits, on the simulation object the start creates
+' Gravity steps and orbits, on the simulation object the start creates
 ' (Startup.State: BodiesState.Initialize) with its gravity factor set to 1, and the globals Splash.Start makes.
 <Collection("Program globals")>
 Public Class SimulationTests

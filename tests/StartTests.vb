@@ -2,7 +2,7 @@ Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
 Imports Z = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.ZipHelpers
 
-' Issue 3: the start's rules that run without the draw loop: the file a second copy hands over, the main
+' The start's rules that run without the draw loop: the file a second copy hands over, the main
 ' window's close (which ends the draw loop), the splash's close and the launch count, on the globals the
 ' start makes (Splash.Start: global state, Form_Main, the updater wrapper).
 <Collection("Program globals")>
@@ -36,7 +36,7 @@ Public Class StartTests
         Return path
     End Function
 
-    ' Job: a second start hands its file to the running copy (its IPC end); on the main window's thread the
+    ' A second start hands its file to the running copy (its IPC end); on the main window's thread the
     ' file becomes the load request that the frame step carries out.
     <Fact> Public Sub HandedOverFileBecomesTheLoadRequest()
         Dim path = Saved("handed.ubox")
@@ -56,7 +56,7 @@ Public Class StartTests
         Assert.Null(G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.GHCAGODANJHNPJIMBJHBBPPGAEBGMJCFBPPF)
     End Sub
 
-    ' Job: the user closes the main window; it stays open and the draw loop sees the close and ends.
+    ' The user closes the main window; it stays open and the draw loop sees the close and ends.
     <Fact> Public Sub UserCloseEndsTheDrawLoop()
         Window.Show()
         Assert.False(MainWindow.IsClosed())
@@ -141,7 +141,7 @@ Public Class StartTests
         Return G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK
     End Function
 
-    ' Job: the shown interface's first frame paints the browser view's first frame, which marks the
+    ' The shown interface's first frame paints the browser view's first frame, which marks the
     ' interface ready; only then does the load step carry out a queued file (it leaves the request
     ' pending before).
     <Fact> Public Sub FirstInterfaceFrameLetsTheQueuedFileLoad()
@@ -166,7 +166,7 @@ Public Class StartTests
         Assert.Null(ui.UIClsInstance.HotControl)
     End Sub
 
-    ' Job: a press of the mouse, as the input step read it, goes through the frame step's feed to the GUI:
+    ' A press of the mouse, as the input step read it, goes through the frame step's feed to the GUI:
     ' the control under the pointer (the tool bar's first button in the top-left corner) takes the press and the focus.
     <Fact> Public Sub MousePressReachesTheGui()
         Dim ui = ShownInterface()
@@ -182,7 +182,7 @@ Public Class StartTests
         Assert.True(pressed)
         Assert.Same(button, desk.FocusedControl)
     End Sub
-    ' Job: the program's exit (ExitProgram, once per run) unloads the scene: the simulation's bodies are cleared,
+    ' The program's exit (ExitProgram, once per run) unloads the scene: the simulation's bodies are cleared,
     ' the meshes and lights the engine made are destroyed and the engine is let go.
     <Fact> Public Sub ExitUnloadsTheScene()
         Dim saved As Object() = {G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO, G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE, G.DFHJEAFHPNMAPGFAFHFHENIGNEJFFLAPPJOA, G.IHOJHCMPGACPJIJOMMHMGNPMDPONDJBLBDJP, G.ANDFDBIGBELBJGNFAIFBJKCOIGKAKBIHLHCI, G.PFBCOFHJPJDBLMDMMAAOLAIAPKKDPEHGCKND}

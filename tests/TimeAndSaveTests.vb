@@ -3,7 +3,7 @@ Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPI
 Imports V = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.DVector3
 Imports Body = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.Body
 
-' Issue 13: the time bar the interface root makes (play, reset, gravity box), the world's simulated clock, the kinds
+' The time bar the interface root makes (play, reset, gravity box), the world's simulated clock, the kinds
 ' and bodies a save keeps, and the saved-simulation list's open, on the interface and world the start builds.
 <Collection("Program globals")>
 Public Class TimeAndSaveTests
@@ -32,7 +32,7 @@ Public Class TimeAndSaveTests
         ViewJobs7Tests.Frame(1, 1)
     End Sub
 
-    ' Jobs 1, 2 and 6: a planet at circular speed round a star (at the gravity the program starts with), time started
+    ' A planet at circular speed round a star (at the gravity the program starts with), time started
     ' from the time bar's own play button: the distance stays, the angle grows and the shown time advances.
     <Fact> Public Sub PlanetGoesRoundOnceTimeIsStartedFromTheTimeBar()
         G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.JJDDKKFAPNKOJMAALIEJGHMEIKFKLPFCDFOG = True
@@ -53,7 +53,7 @@ Public Class TimeAndSaveTests
         Assert.Equal(100.0, G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG.MGJCDEDJFBLKINKAMLICMOBBGCALAGGJMCEN(), 3)
     End Sub
 
-    ' Job 2: the gravity box shows 1 at the start, and that value committed back leaves the pull as it was.
+    ' The gravity box shows 1 at the start, and that value committed back leaves the pull as it was.
     <Fact> Public Sub GravityBoxShowsTheStartingPull()
         RunFrame()
         Dim s = G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE, start = s.BOPCDJEKEFALLFOCIAONAMOGANJBPPBIHJBG
@@ -66,7 +66,7 @@ Public Class TimeAndSaveTests
         Assert.Equal(1.0, s.BOPCDJEKEFALLFOCIAONAMOGANJBPPBIHJBG / start, 9)
     End Sub
 
-    ' Job 3: a world opened and saved again keeps every body and its kind, a body of no kind included.
+    ' A world opened and saved again keeps every body and its kind, a body of no kind included.
     <Fact> Public Sub SavedWorldKeepsEveryBodyAndItsKind()
         AddBody(1, 1, New V(0, 0, 0))
         AddBody(1, 1, New V(5, 0, 0)).Type = Body.JIHPHLFHEJHHIPBADOFJKBIJKPMOGFCCDDEK.DUMMY
@@ -76,7 +76,7 @@ Public Class TimeAndSaveTests
         Assert.Equal(Body.JIHPHLFHEJHHIPBADOFJKBIJKPMOGFCCDDEK.DUMMY, G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(2).Type)
     End Sub
 
-    ' Job 5: choosing an entry of the saved-simulation list makes it the current file and asks for its load.
+    ' Choosing an entry of the saved-simulation list makes it the current file and asks for its load.
     <Fact> Public Sub SavedListEntryIsAskedToLoad()
         Dim page = G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.UIClsInstance.NAIAEPKANFBGILDEPPEDLNDLGPAKKBFLJENL.GAMJGPGCDFKFAPKNAPLIPOCCOEAKDFBDNNKO
         Dim entry As New BDABGEJOGCPLCEHJLIJKKCHIEBOJAKEFHPBA
@@ -87,7 +87,7 @@ Public Class TimeAndSaveTests
         Assert.True(G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.HKFGPIILPAEFNFEPJGHICAMGFOLKIBLAIMPJ)
     End Sub
 
-    ' Job 6: the world's clock counts the time step on each running frame from its start, and the time bar's reset
+    ' The world's clock counts the time step on each running frame from its start, and the time bar's reset
     ' button takes it back to no time gone.
     <Fact> Public Sub TimeBarResetTakesTheClockBack()
         Dim clock = G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG
@@ -133,7 +133,7 @@ Public Class TimeAndSaveTests
         Assert.Equal(6027.0, [date].Date2000())
     End Sub
 
-    ' Issue 22, job 1: with time paused, the time bar's step button moves the world's clock on by one time step, once.
+    ' With time paused, the time bar's step button moves the world's clock on by one time step, once.
     <Fact> Public Sub StepWhilePausedMovesTheClockOneStep()
         Dim clock = G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG
         clock.EGBMHMINDLINNJHFOLJKOCEBHNELKCGPHEMF(60)

@@ -1,7 +1,7 @@
 Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Imports T = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN
 
-' Issue 7, job 2: distances typed with units, read by the global module. Unit names are hidden
+' Distances typed with units, read by the global module. Unit names are hidden
 ' texts, so each case types the lookup's own text for its key.
 Public Class UnitsTests
     <Theory>

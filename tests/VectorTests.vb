@@ -3,7 +3,7 @@ Imports System.Xml.Serialization
 Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath
 
-' Issue 5 foundation: the double vector, through the particle element that saves it as XML.
+' The double vector, through the particle element that saves it as XML.
 Public Class VectorTests
     <Fact> Public Sub ParticleXmlKeepsPositionAndVelocityOnce()
         Dim p As New IDHAEOBGOOLLFINCDPLLNIFHEBLMPNGMLFBJ

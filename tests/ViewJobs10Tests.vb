@@ -2,7 +2,7 @@ Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
 Imports T = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN
 
-' Issue 6 job 4 and issue 5 job 4: the add-body window and its tool in the side window as the start builds the
+' The add-body window and its tool in the side window as the start builds the
 ' interface and its frame step runs them (tool bar button, group tab, entry, the pending body the step carries
 ' with the pointer, the click in the scene that places it), and the side window's view options.
 <Collection("Program globals")>
@@ -69,7 +69,7 @@ Public Class ViewJobs10Tests
     End Sub
 
     ' The side window's view options: the auto-camera and head-lamp boxes show their settings (on) once the panel is
-    ' shown (issue 26, item 3), so one click on each switches its setting off, and the camera's reset (which the
+    ' shown, so one click on each switches its setting off, and the camera's reset (which the
     ' make-live command and the end of tracking run) sets the auto-camera box back to the setting's default.
     <Fact> Public Sub ViewOptionsBoxSetsTheCameraSetting()
         Dim side = Ui.UIClsInstance.PEKCPCMOEPNHAIHKPKDFAGFAKMCMDFGKNJHE, panel = side.HGLLOLEDGPMNOHDFFIFOPEOLDOHGDOKBBNMH
@@ -83,7 +83,7 @@ Public Class ViewJobs10Tests
         Assert.True(panel.chkAutoCamera.AIBACHBKONGGJNJGLLLMCAGFDPDIDMPIMDBP())
     End Sub
 
-    ' Issue 26, item 1: a field of view given to the camera reaches the engine camera's frustum through the per-frame
+    ' A field of view given to the camera reaches the engine camera's frustum through the per-frame
     ' placement (read back from its projection), where before only the smoothed value's target moved.
     <Fact> Public Sub CameraFieldOfViewReachesTheFrustum()
         Dim camera = G.ANDFDBIGBELBJGNFAIFBJKCOIGKAKBIHLHCI, fov As Double

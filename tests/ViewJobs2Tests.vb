@@ -1,7 +1,7 @@
 Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
 
-' Issue 6, job 7: the frame step's input step, and the held-key commands of the command module (KENCAKNP…,
+' The frame step's input step, and the held-key commands of the command module (KENCAKNP…,
 ' reached by name) for gravity, time ratio and time step, and the draw-mode ring. Each held step scales its
 ' value by the program's frame factor, which for a slow frame (0.03 s or more) is capped at three times the
 ' per-step rate.
@@ -27,7 +27,7 @@ Public Class ViewJobs2Tests
         GetType(G).Assembly.GetType("NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.KENCAKNPLIPGPIOFHCMJHNGAMAJCOKLKAEKC").GetMethod(name).Invoke(Nothing, Nothing)
     End Sub
 
-    ' Job 7, the frame step's input step: while the menu screen is open the keyboard belongs to the menu (the
+    ' The frame step's input step: while the menu screen is open the keyboard belongs to the menu (the
     ' input manager's menu capture is set each frame).
     <Fact> Public Sub FrameStepGivesTheKeysToTheOpenMenu()
         Dim input As New InputManager With {.OIPGOODHAPOBNKGEKLNEOBACDHLGHLHMJPAA = New InputManager.BECOBCKIKLFHGIKPOMOGAAPNJDJJNMLIPBOP,

@@ -2,7 +2,7 @@ Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
 Imports V = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.DVector3
 
-' Issue 6, jobs 7 and 8: the selection model (a script callback hands the selection a group of bodies, the
+' The selection model (a script callback hands the selection a group of bodies, the
 ' delete command acts on the selected body and the whole group) and the body labels of the renderer's 2D
 ' pass (opened per body, faded each frame, dropped once closed and faded out or once the body is gone).
 <Collection("Program globals")>
@@ -37,7 +37,7 @@ Public Class ViewJobs3Tests
         Return Enumerable.Range(1, 3).Where(Function(i) G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.HBOODJEEFLMCJLCNPDFDJGDFANOOBCMCABEM(i)).ToArray()
     End Function
 
-    ' Job 7, the selection model: a script callback hands the selection two bodies; the delete command (the
+    ' The selection model: a script callback hands the selection two bodies; the delete command (the
     ' object panel's delete button) then removes the selected body and the rest of the group.
     <Fact> Public Sub ScriptSelectedGroupIsDeletedTogether()
         Dim queue As New CallbackQueue
@@ -61,7 +61,7 @@ Public Class ViewJobs3Tests
         Assert.Equal(left, Alive())
     End Sub
 
-    ' Job 8, body labels: a label opened for a body (as the script command does) fades in over the frames of
+    ' Body labels: a label opened for a body (as the script command does) fades in over the frames of
     ' the renderer's 2D pass; closed (the script's other command), it is gone from the next pass.
     <Fact> Public Sub BodyLabelFadesInUntilClosed()
         Dim renderer = G.GHBFMIIMPKECLMBGEPEPJHDJGHGELACOHDAA
@@ -107,7 +107,7 @@ Public Class ViewJobs3Tests
         Assert.Equal(-99, G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.HODJHBKNDLLHPCGFBCNDFDKJLOCJOALCEBEL)
     End Sub
 
-    ' Job 6, focus mode: the next / previous body keys move the camera's focus to the next body that exists,
+    ' Focus mode: the next / previous body keys move the camera's focus to the next body that exists,
     ' wrapping round the ends of the body list.
     <Theory>
     <InlineData(1, 0, "IOANCOMEFFAOLBFMIILKOANNEAMPAGMOAEDM", 2)>

@@ -3,7 +3,7 @@ Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPI
 Imports V = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.DVector3
 Imports Body = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.Body
 
-' Issue 6, job 8, texture loading: a strip texture the interface asks for by name is made and loaded once.
+' Texture loading: a strip texture the interface asks for by name is made and loaded once.
 ' Lights: a star's light made with the star, following it in the body's per-frame update, switched
 ' off and on as the object panel's light section does, and fading out on the simulation clock.
 <Collection("Program globals")>
@@ -33,7 +33,7 @@ Public Class ViewJobs4Tests
         Return G.KNLJEGMFNJPGDMMOGLECIABCKFGOOFCLOLNN.GCOEEMKLOPDKAEMJINGLEODDJADHIKBBHBII()
     End Function
 
-    ' Job 8, lights: the promoted star's light is on and shines where the star is; the body's per-frame layer
+    ' Lights: the promoted star's light is on and shines where the star is; the body's per-frame layer
     ' update moves it with the star; the light section's off switch takes it out of the scene (the scene falls back to
     ' its fallback sun), on puts one back.
     <Fact> Public Sub StarLightFollowsTheStarAndSwitchesOffAndOn()
@@ -70,7 +70,7 @@ Public Class ViewJobs4Tests
         Assert.Equal(lit, G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.HBOODJEEFLMCJLCNPDFDJGDFANOOBCMCABEM(Array.IndexOf(G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO, Star)))
     End Sub
 
-    ' Job 8, texture loading: the slider's strip texture (made by name as the slider control asks for it) is drawn and
+    ' Texture loading: the slider's strip texture (made by name as the slider control asks for it) is drawn and
     ' loaded once under its name, 100 x 20 with its strip in the middle rows; asked for again, the loaded one stays.
     <Fact> Public Sub StripTextureIsMadeOnceUnderItsName()
         Global.AppState.TextureFactory = New MTV3D65.TVTextureFactory

@@ -2,7 +2,7 @@ Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
 Imports Body = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.Body
 
-' Issue 6, job 8: a generated texture handed to a body by its full path, and the sky's texture load and on/off command.
+' A generated texture handed to a body by its full path, and the sky's texture load and on/off command.
 <Collection("Program globals")>
 Public Class ViewJobs5Tests
     Public Sub New()

@@ -2,7 +2,7 @@ Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
 Imports T = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN
 
-' Issue 6, jobs 1 and 2: the main window's full-screen switch, a file dropped on the window, the log file;
+' The main window's full-screen switch, a file dropped on the window, the log file;
 ' on the globals the start makes (Splash.Start: the log, the clock, the global state, Form_Main).
 <Collection("Program globals")>
 Public Class ViewJobs6Tests
@@ -28,7 +28,7 @@ Public Class ViewJobs6Tests
         IO.Directory.Delete(Folder, True)
     End Sub
 
-    ' Job 1: the full-screen command (the browser panel page's windowed-mode button calls it) takes the shown main
+    ' The full-screen command (the browser panel page's windowed-mode button calls it) takes the shown main
     ' window to a frameless window over its whole screen; the second time it gets its frame and place back.
     <Fact> Public Sub FullScreenSwitchFillsTheScreenAndComesBack()
         Dim switch = Sub() GetType(G).Assembly.GetType("NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.KENCAKNPLIPGPIOFHCMJHNGAMAJCOKLKAEKC").GetMethod("IOKILOLIJAFMDGLPAPMNLIGMEFAKBCOPHFIG").Invoke(Nothing, Nothing)
@@ -44,7 +44,7 @@ Public Class ViewJobs6Tests
         Assert.Equal(framed, Window.Bounds)
     End Sub
 
-    ' Job 1: one saved simulation dragged over the window away from the browser panel is accepted (copy effect);
+    ' One saved simulation dragged over the window away from the browser panel is accepted (copy effect);
     ' dropped, it opens in place: it becomes the current file and the next frame's load request.
     <Fact> Public Sub DroppedSimulationFileOpensOnTheNextFrame()
         G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH = New EDJLKJAKJCPLECINMLCDMHGJFGMAIELMFOFC
@@ -61,7 +61,7 @@ Public Class ViewJobs6Tests
         Assert.True(G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.HKFGPIILPAEFNFEPJGHICAMGFOLKIBLAIMPJ)
     End Sub
 
-    ' Job 2, the log file: lines logged before the start opens it wait and come first; the start writes its
+    ' The log file: lines logged before the start opens it wait and come first; the start writes its
     ' summary; a line repeated is written once and, when another line follows, counted in one summary line.
     <Fact> Public Sub LogFileKeepsEarlyLinesAndCountsRepeats()
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", Folder)
@@ -82,7 +82,7 @@ Public Class ViewJobs6Tests
         Assert.EndsWith("last", lines(lines.Length - 1))
     End Sub
 
-    ' Job 2, the console's error command: the error's text, its exception's message and stack go into the log
+    ' The console's error command: the error's text, its exception's message and stack go into the log
     ' as one line, and the program's error flag is raised.
     <Fact> Public Sub LoggedErrorWritesItsMessageAndRaisesTheFlag()
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", Folder)

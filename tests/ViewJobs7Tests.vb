@@ -3,7 +3,7 @@ Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPI
 Imports Tool = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD.AJNBEDJEFIIJCAPEPEINCKBBPOLIBKFODIGA
 Imports Pointer = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.BAINDEEKHIAMPKIKMNOPFGHOGAMEHMHDAIEI.NHMCCKKMMNHCBBOCJHEECBPGGEPEHCAFDFGG
 
-' Issue 6, jobs 4 and 7: the tool bar, hover hints and pop-up list of the interface as the start builds and shows it
+' The tool bar, hover hints and pop-up list of the interface as the start builds and shows it
 ' (GuiManager and the interface manager, with the screen, camera controller and input), driven by the pointer the
 ' input step reads and the interface manager's frame step.
 <Collection("Program globals")>
@@ -56,7 +56,7 @@ Public Class ViewJobs7Tests
         Frame(x, y) : Frame(x, y, True) : Frame(x, y)
     End Sub
 
-    ' Job 4, hover hints: a control's hint shows by the pointer once the pointer has rested on it past the show
+    ' Hover hints: a control's hint shows by the pointer once the pointer has rested on it past the show
     ' delay (1 s of frame time), with its two lines, and the pointer takes the hint look.
     <Fact> Public Sub HoverHintShowsAfterTheDelay()
         Frame(5, 5)
@@ -89,7 +89,7 @@ Public Class ViewJobs7Tests
         Assert.Equal(kind, Ui.LFFJACGGHHMCJOIDKCFGBLGPECNFPAEDAAFB.Kind)
     End Sub
 
-    ' Job 4, pointer tools: a click on a tool bar button picks its pointer tool, and the bar's update marks that
+    ' Pointer tools: a click on a tool bar button picks its pointer tool, and the bar's update marks that
     ' tool's button. The normal and find buttons both give the selector (find also opens the side window's find
     ' panel), the new-body button the creator (it opens the add-body panel), the action button no tool.
     <Theory>
@@ -120,7 +120,7 @@ Public Class ViewJobs7Tests
         Assert.Equal(Tool.Selector, Ui.EMNGODHEBLEMOMAALMIMILHKMPGCMLMLCNFM())
     End Sub
 
-    ' Job 4, pop-up list: a click on a drop-down opens its list beside it; a click on an entry picks it (the
+    ' Pop-up list: a click on a drop-down opens its list beside it; a click on an entry picks it (the
     ' drop-down shows its text and tells its listeners) and closes the list.
     <Fact> Public Sub DropDownListPicksAnEntry()
         Dim box As New MCOAIOHAAKCNKCBDCDBHIJFCMDHGDGMAKKIM With {.Position = New Squid.Point(400, 300), .Size = New Squid.Point(120, 20)}

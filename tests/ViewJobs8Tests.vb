@@ -2,7 +2,7 @@ Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
 Imports V = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.DVector3
 
-' Issue 6, jobs 3 and 6: the orbit camera's focus mode (the camera follows the focused body, or a pair of bodies,
+' The orbit camera's focus mode (the camera follows the focused body, or a pair of bodies,
 ' in its per-frame step, and stays put once focus is left).
 <Collection("Program globals")>
 Public Class ViewJobs8Tests
@@ -26,7 +26,7 @@ Public Class ViewJobs8Tests
         Return cam.GFCLOFAPFMNFGBJCHBMBKPLIKAFDINJKJEEJ
     End Function
 
-    ' Job 6, focus mode: a body given focus (focus keys, a click, the search box) is followed: when it moves, the
+    ' Focus mode: a body given focus (focus keys, a click, the search box) is followed: when it moves, the
     ' camera's target moves with it in the next frame.
     <Fact> Public Sub CameraTargetFollowsTheFocusedBody()
         G.ANDFDBIGBELBJGNFAIFBJKCOIGKAKBIHLHCI.HCINDCADBGNJNANJIIEGELILIFKJCMPNPADC(2)

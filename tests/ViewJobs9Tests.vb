@@ -4,7 +4,7 @@ Imports V = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.DVector3
 Imports Body = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.Body
 Imports Mode = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DEGBJBPPOJEIAOGNPACDNJJHPDIHPLGJDMAI.PFPNLMKBPDPNHLGPLGPCEAMEFEMCAPIPGNGM
 
-' Issue 6, job 8, rendering side: the renderer's frame in mono and stereo, a star's glow billboard and its halo
+' Rendering: the renderer's frame in mono and stereo, a star's glow billboard and its halo
 ' marker in the body's per-frame display update, and the particle mesh an impact leaves.
 <Collection("Program globals")>
 Public Class ViewJobs9Tests
@@ -41,7 +41,7 @@ Public Class ViewJobs9Tests
         Return G.ANDFDBIGBELBJGNFAIFBJKCOIGKAKBIHLHCI.LPDLMBMPMKJIIBDDBHDLDCCCFECFNFGEJLAP.GetPosition()
     End Function
 
-    ' Job 8, frame rendering: the renderer's frame (the main loop's draw, after the frame step has taken the window's
+    ' Frame rendering: the renderer's frame (the main loop's draw, after the frame step has taken the window's
     ' resize request) with stereo output off makes no eye surfaces; in a composite stereo mode (anaglyph) it fills both
     ' eye surfaces, made at the screen's width, and leaves the camera where it was. Its scene pass draws each eye with the
     ' camera half the eye separation to one side and then to the other (the second eye last); swapped eyes swap the sides.
@@ -83,7 +83,7 @@ Public Class ViewJobs9Tests
         Assert.Equal({-sides(0).x, -sides(0).y, -sides(0).z}, {sides(1).x, sides(1).y, sides(1).z})
     End Sub
 
-    ' Job 8, particle-effect meshes: an impact's effects started (as the collision handling starts them, at the contact
+    ' Particle-effect meshes: an impact's effects started (as the collision handling starts them, at the contact
     ' point on the heavier body) with the collision-effects setting on leave an effect whose mesh shows one particle at
     ' that point (in view coordinates), sized between a twentieth and two thirds of the host's radius.
     <Fact> Public Sub ImpactLeavesOneParticleAtThePoint()
@@ -101,7 +101,7 @@ Public Class ViewJobs9Tests
         Assert.InRange(CType(Field(mesh, "mScale"), MTV3D65.TV_3DVECTOR())(0).x, sim.OKHCELLKBGOLBEHBMCAABGEIOGGKKGKGFPFM(1.5), sim.OKHCELLKBGOLBEHBMCAABGEIOGGKKGKGFPFM(20.0))
     End Sub
 
-    ' Job 8, billboards and markers: in the simulation's per-frame display update a star's glow billboard (its body's slot of
+    ' Billboards and markers: in the simulation's per-frame display update a star's glow billboard (its body's slot of
     ' the pool) is placed at the star and tinted with its colour, and its halo marker sits on the camera's side of the
     ' star, 1.4 times the star's shown size away from it.
     <Fact> Public Sub StarGlowBillboardAndHaloFollowTheStar()

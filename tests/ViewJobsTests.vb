@@ -2,7 +2,7 @@ Imports System.IO
 Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Imports N = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
 
-' Issue 6, jobs 6 to 8: camera control, bookmarks and paths; key records; screenshots to PNG, movie frames to AVI, texture fonts.
+' Camera control, bookmarks and paths; key records; screenshots to PNG, movie frames to AVI, texture fonts.
 Public Class ViewJobsTests
     Public Sub New()
         If N.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG Is Nothing Then N.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG = New FrameTimer
@@ -111,7 +111,7 @@ Public Class ViewJobsTests
         Return path
     End Function
 
-    ' Job 8: a skin font is read once from its XML character table and image, then found again by name in any case;
+    ' A skin font is read once from its XML character table and image, then found again by name in any case;
     ' a font without files gives -1.
     <Fact> Public Sub TextureFontLoadsOnceFromItsFiles()
         If N.BKMNBCKKAEIILNHMCKJFEANLEDPDKAPGBDPN Is Nothing Then N.BKMNBCKKAEIILNHMCKJFEANLEDPDKAPGBDPN = New MTV3D65.TVScreen2DText
@@ -134,7 +134,7 @@ Public Class ViewJobsTests
         IO.File.Delete(dir & name & ".xml") : IO.File.Delete(dir & name & ".png")
     End Sub
 
-    ' Issue 6, job 7: one key or button record over the frames: counted once per press, "pressed" only on its
+    ' One key or button record over the frames: counted once per press, "pressed" only on its
     ' first frame, released only in a later frame, and a second quick press at the same place is a double click.
     <Fact> Public Sub KeyRecordFollowsPressHoldAndRelease()
         Dim input As New InputManager With {.BOIGIHFFKNECFGHLPOJCEGAPLMLJPKMDIJGE = New InputManager.DPCBDIGOLFNKMFPCFBIIMFMNEBPIEIHIMGOP}

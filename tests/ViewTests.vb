@@ -1,6 +1,6 @@
 Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 
-' Issue 6: the smoothing, fading and stacking rules the camera, windows and panels rest on.
+' The smoothing, fading and stacking rules the camera, windows and panels rest on.
 Public Class ViewTests
     Private Shared Function Smoothed(mode As NFBGKEPJEOOLGPKCKIMFJLPNNJLGKPADMHFM.AKCNDFELLIALOJGDPGJMPGPIDNLFFPDGAGKD, rate As Double) As NFBGKEPJEOOLGPKCKIMFJLPNNJLGKPADMHFM
         Dim v As New NFBGKEPJEOOLGPKCKIMFJLPNNJLGKPADMHFM

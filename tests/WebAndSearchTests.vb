@@ -13,7 +13,7 @@ Public Class WebAndSearchTests
         G.JNOOBGMEOPJDFFMMJAKMOCPEMCKEGBNBAIPC = New IHJDHMFPJEEGADNNMJEKCIJLJDHOEJGAEAFB
     End Sub
 
-    ' Job: a tutorial page handed to the tour panel (as a help page's tutorial link is handed over; pages load nothing
+    ' A tutorial page handed to the tour panel (as a help page's tutorial link is handed over; pages load nothing
     ' here) opens in the tutorial web frame, which fades in, reads the tutorial's details from the data folder and
     ' plays its start script: a named one is the intro, the discovery tutorial's the tours (told by a first caption).
     <Theory>
@@ -41,7 +41,7 @@ Public Class WebAndSearchTests
         End Try
     End Sub
 
-    ' Job: the tutorial pointer the interface start made follows the tour: a tutorial's command (the web frame's
+    ' The tutorial pointer the interface start made follows the tour: a tutorial's command (the web frame's
     ' tutorial panel passes it on) shows the tour panel's next button, and the pointer's step to that button puts
     ' the pointer on the button's centre, where the frames keep it.
     <Fact> Public Sub TutorialPointerFollowsATourCommand()
@@ -59,7 +59,7 @@ Public Class WebAndSearchTests
         Assert.Equal(CInt(nextButton.Size.y / 2 + nextButton.Location.y), tab.Position.y + tab.Size.y \ 2)
     End Sub
 
-    ' Job: the tool bar's Find fades in the find window with its name box focused; a part of a body's name typed
+    ' The tool bar's Find fades in the find window with its name box focused; a part of a body's name typed
     ' there (taken when the box loses the focus, here by a click on the empty scene) turns the camera to that body.
     <Fact> Public Sub FindShowsTheSearchBoxAndFindsABodyByName()
         ViewJobs7Tests.StartInterface()
