@@ -20,19 +20,19 @@ Public Class AuditHandlersTests
     ' pop-up list of speeds, and a click on an entry puts that entry's value in the box (read and shown in the box's
     ' number format, as a box whose events are on does).
     <Fact> Public Sub PopupChoicePutsTheSpeedInTheVelocityBox()
-        ViewJobs7Tests.StartInterface()
+        ToolBarAndHintsTests.StartInterface()
         Dim root = G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.UIClsInstance
         Dim panel = root.GNIHCJNGHLDKCKKOAFIOKKDMIPAKFNGFFIPB.FCIPPKHMMMEJMEJOLEACEEGBPNDAAEGNHDEI()
         panel.FCCCOKJJPAIPAPAGNGNBMOKPADCGKHNIGMME()
-        ViewJobs7Tests.Click(root.KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM.cmdNew)
-        ViewJobs7Tests.Frame(900, 900)
+        ToolBarAndHintsTests.Click(root.KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM.cmdNew)
+        ToolBarAndHintsTests.Frame(900, 900)
         Dim number = panel.Velocity
         Dim box = CType(number.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM, Squid.TextBox)
-        ViewJobs7Tests.Click(box)
+        ToolBarAndHintsTests.Click(box)
         Assert.True(box.IsFocused)
         Dim entry = number.AGGMMNHEBBEALPCKGPELFKLEALCGDFKPIAMF().Controls(1)
         Assert.NotEqual(CStr(entry.Tag), box.Text)
-        ViewJobs7Tests.Click(entry)
+        ToolBarAndHintsTests.Click(entry)
         Assert.Equal(number.MCIPDKHMNJFOPDJMKACCJFNJFLHGGFDDMCDC(G.PLOOPLJPAILOLCHGCCBIKACFKFFCJFKKKAKI(CStr(entry.Tag))), box.Text)
     End Sub
 End Class

@@ -2,13 +2,13 @@ Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
 
 ' Panels and settings: values set under one name and read under another, restored through the
-' program's own interface code (the started interface as ViewJobs7Tests builds it).
+' program's own interface code (the started interface as ToolBarAndHintsTests builds it).
 <Collection("Program globals")>
 Public Class AuditPanelsTests
     Implements IDisposable
 
     Public Sub New()
-        ViewJobs7Tests.StartInterface()
+        ToolBarAndHintsTests.StartInterface()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -33,7 +33,7 @@ Public Class AuditPanelsTests
     <Fact> Public Sub ToolBarFirstButtonTakesAClickWhereTheStartLeavesIt()
         Dim ui = G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK
         ui.JOKCBEFABOCIKIJOHDDIFFCKHADEDLHIAMHP(HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD.AJNBEDJEFIIJCAPEPEINCKBBPOLIBKFODIGA.Hand)
-        ViewJobs7Tests.Click(ui.UIClsInstance.KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM.cmdNormal)
+        ToolBarAndHintsTests.Click(ui.UIClsInstance.KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM.cmdNormal)
         Assert.Equal(HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD.AJNBEDJEFIIJCAPEPEINCKBBPOLIBKFODIGA.Selector, ui.EMNGODHEBLEMOMAALMIMILHKMPGCMLMLCNFM())
     End Sub
 

@@ -2,14 +2,14 @@ Imports NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
 
 ' The desktop's bars and pop-up toggles, and the time bar's number box drag, on the interface the start shows
-' (ViewJobs7Tests.StartInterface), driven by the pointer the input step reads.
+' (ToolBarAndHintsTests.StartInterface), driven by the pointer the input step reads.
 <Collection("Program globals")>
 Public Class BarsTests
     Implements IDisposable
     Private ReadOnly Root As FHAOGDHKPMIEHBNLDNKDNELFEJOKELMILPEN
 
     Public Sub New()
-        ViewJobs7Tests.StartInterface()
+        ToolBarAndHintsTests.StartInterface()
         Root = G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.UIClsInstance
     End Sub
 
@@ -22,17 +22,17 @@ Public Class BarsTests
     <Fact> Public Sub DraggingUpInTheTimeStepBoxRaisesItsValue()
         Dim bar = Root.TimeBar, clock = G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG
         clock.EGBMHMINDLINNJHFOLJKOCEBHNELKCGPHEMF(1)
-        ViewJobs7Tests.Frame(1, 1)
+        ToolBarAndHintsTests.Frame(1, 1)
         Dim box = bar.txtTimeStep.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM
         Dim x = box.Location.x + 2, y = box.Location.y + 2
-        ViewJobs7Tests.Frame(x, y) : ViewJobs7Tests.Frame(x, y, True)
+        ToolBarAndHintsTests.Frame(x, y) : ToolBarAndHintsTests.Frame(x, y, True)
         Dim before = bar.txtTimeStep.GNIOHOMHBCPHEGPGCLDOLFGOAONEAGHIGJCM
         ' The input update's reading of the drag: the left button held since the press, the pointer 40 px higher.
         Dim mouse = G.DDCIBICOAKGGABNJMCMJGPJDHJHIIPIMLFNK.ABKIBLPCLBFHMDMLNDAMHFJGKLNCGMIPHHMC
         mouse.IPJLENIGOJEKPFJDBMNKCGKPCJNPPNNCOHBL(1).CCJMHHGDLFGGPHPMBIINMOIODNDFJIAFOFGJ = True
         mouse.IPJLENIGOJEKPFJDBMNKCGKPCJNPPNNCOHBL(1).NMOIBIAFOAJJILIEHNJFBCAMMFDNOODIBHLN = New MTV3D65.TV_3DVECTOR(x, y, 0)
         mouse.HDHLLGEMDMDKPOHBAHACMCMDEEJNPGPMKGLM = New MTV3D65.TV_3DVECTOR(x, y - 40, 0)
-        ViewJobs7Tests.Frame(x, y - 40, True)
+        ToolBarAndHintsTests.Frame(x, y - 40, True)
         mouse.IPJLENIGOJEKPFJDBMNKCGKPCJNPPNNCOHBL(1).CCJMHHGDLFGGPHPMBIINMOIODNDFJIAFOFGJ = False
         Dim after = bar.txtTimeStep.GNIOHOMHBCPHEGPGCLDOLFGOAONEAGHIGJCM
         Assert.True(after > before, before & " -> " & after)
@@ -54,18 +54,18 @@ Public Class BarsTests
     ' A click in the middle of a control (the camera bar's rows overlap by a few pixels at their edges).
     Private Shared Sub ClickMiddle(c As Squid.Control)
         Dim x = c.Location.x + c.Size.x \ 2, y = c.Location.y + c.Size.y \ 2
-        ViewJobs7Tests.Frame(x, y) : ViewJobs7Tests.Frame(x, y, True) : ViewJobs7Tests.Frame(x, y)
+        ToolBarAndHintsTests.Frame(x, y) : ToolBarAndHintsTests.Frame(x, y, True) : ToolBarAndHintsTests.Frame(x, y)
     End Sub
 
     ' The camera bar's pop-up toggles open their own pop-ups: the photo toggle's side part the screenshot
     ' pop-up, the rotate toggle's the orbit pop-up, the field-of-view toggle the field-of-view pop-up.
     <Fact> Public Sub CameraBarTogglesOpenTheirOwnPopups()
         Dim cam = Bar(Of IFPJBDKFPLCMNMIBFJMOKBOKFPEHONIDNBNB)()
-        ViewJobs7Tests.Click(cam.cmdPhoto._Sub)
+        ToolBarAndHintsTests.Click(cam.cmdPhoto._Sub)
         Assert.True(Opened(Of EPAPOPMBKHEBBJEAFNHJLLPJMIOMNHLDDABP)())
-        ViewJobs7Tests.Click(cam.cmdRotate._Sub)
+        ToolBarAndHintsTests.Click(cam.cmdRotate._Sub)
         Assert.True(Opened(Of HGDJLNIEKPMOCLDFMPDANPOCKKHCNONIGNGF)())
-        ViewJobs7Tests.Click(cam.cmdFOV._Main)
+        ToolBarAndHintsTests.Click(cam.cmdFOV._Main)
         Assert.True(Opened(Of KPLPEIILHHJLFEBMBNBIFIEEPEEIIAFPPHMP)())
     End Sub
 
@@ -82,7 +82,7 @@ Public Class BarsTests
     <Fact> Public Sub QuickBarChartButtonTurnsOnFocusMode()
         Dim quick = Bar(Of AHANGJAKKCKOFLOIOPLGEIEGAGBMDPNPPDFC)()
         Assert.False(G.LFIMOIPHPNIPKEJCDPLJLPJHJNOFMEIDFDAF.DKCLAFKAJDPHFHIKAEEAEMINHBDPLMEJDIBJ())
-        ViewJobs7Tests.Click(quick.cmdChart)
+        ToolBarAndHintsTests.Click(quick.cmdChart)
         Assert.True(G.LFIMOIPHPNIPKEJCDPLJLPJHJNOFMEIDFDAF.DKCLAFKAJDPHFHIKAEEAEMINHBDPLMEJDIBJ())
         G.LFIMOIPHPNIPKEJCDPLJLPJHJNOFMEIDFDAF.HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL() ' the camera's next frame places its target area
     End Sub
@@ -91,13 +91,13 @@ Public Class BarsTests
     ' hides the interface.
     <Fact> Public Sub ButtonBarFadesInAndItsInterfaceButtonHidesTheInterface()
         Dim buttons = Bar(Of PCGGAPJPHFAPHBGGKLGELJFDHIDFIJNCKNPH)()
-        ViewJobs7Tests.Frame(900, 900)
+        ToolBarAndHintsTests.Frame(900, 900)
         Assert.Equal(0F, buttons.cmdUI.Opacity)
-        ViewJobs7Tests.Frame(buttons.cmdFullScreen.Location.x + 2, buttons.cmdFullScreen.Location.y + 2)
+        ToolBarAndHintsTests.Frame(buttons.cmdFullScreen.Location.x + 2, buttons.cmdFullScreen.Location.y + 2)
         Threading.Thread.Sleep(50)
-        ViewJobs7Tests.Frame(buttons.cmdFullScreen.Location.x + 2, buttons.cmdFullScreen.Location.y + 2)
+        ToolBarAndHintsTests.Frame(buttons.cmdFullScreen.Location.x + 2, buttons.cmdFullScreen.Location.y + 2)
         Assert.True(buttons.cmdUI.Opacity > 0F)
-        ViewJobs7Tests.Click(buttons.cmdUI)
+        ToolBarAndHintsTests.Click(buttons.cmdUI)
         Assert.True(G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.KAIBFLHPGLFLOCJOHIHDFHOHFGDEJLKNJLDI())
     End Sub
 
@@ -105,7 +105,7 @@ Public Class BarsTests
     ' state becomes the page state.
     <Fact> Public Sub ButtonBarOpenOpensAPage()
         Dim buttons = Bar(Of PCGGAPJPHFAPHBGGKLGELJFDHIDFIJNCKNPH)()
-        ViewJobs7Tests.Click(buttons.cmdOpen)
+        ToolBarAndHintsTests.Click(buttons.cmdOpen)
         Assert.Equal(BAINDEEKHIAMPKIKMNOPFGHOGAMEHMHDAIEI.NHMCCKKMMNHCBBOCJHEECBPGGEPEHCAFDFGG.Documentation, G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.StateClsInstance.Kind)
     End Sub
 
@@ -117,12 +117,12 @@ Public Class BarsTests
         G.ANDFDBIGBELBJGNFAIFBJKCOIGKAKBIHLHCI.LPDLMBMPMKJIIBDDBHDLDCCCFECFNFGEJLAP.SetPosition(0, 0, -100) ' looking at the body
         Dim body = TestWorld.AddBody(1, 1, New MTV3D65.TV_3DVECTOR(0, 0, 0))
         ui.PCBADGKMGDMAGAIOFPBBBFDOGCGPIFLKKDBF.AFKADEHOMOCBLAKLMNNJLILLCPGPNPDLKGKM(Array.IndexOf(G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO, body))
-        ViewJobs7Tests.Frame(900, 900)
+        ToolBarAndHintsTests.Frame(900, 900)
         Assert.False(gizmo.Visible)
         ui.HGIFAIAHFKNHEOCMJKPEGHIOGDIKBDGEPFPP(HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD.AJNBEDJEFIIJCAPEPEINCKBBPOLIBKFODIGA.Move)
-        For i = 1 To 3 : ViewJobs7Tests.Frame(900, 900) : Threading.Thread.Sleep(30) : Next
+        For i = 1 To 3 : ToolBarAndHintsTests.Frame(900, 900) : Threading.Thread.Sleep(30) : Next
         Assert.True(gizmo.Visible)
-        ViewJobs7Tests.Click(gizmo.cmdRotate)
+        ToolBarAndHintsTests.Click(gizmo.cmdRotate)
         Assert.Equal(HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD.AJNBEDJEFIIJCAPEPEINCKBBPOLIBKFODIGA.Rotate, ui.EMNGODHEBLEMOMAALMIMILHKMPGCMLMLCNFM())
     End Sub
 
@@ -132,14 +132,14 @@ Public Class BarsTests
         Dim bar = Root.TimeBar
         ClickMiddle(bar._ExpandButton)
         For i = 1 To 100
-            ViewJobs7Tests.Frame(1, 1) : Threading.Thread.Sleep(10)
+            ToolBarAndHintsTests.Frame(1, 1) : Threading.Thread.Sleep(10)
             If bar.Size.y = 150 Then Exit For
         Next
         Dim slider = bar.Controls.OfType(Of MAHFHIPMIOJGEOIEMGEJPGACAFGPJJLDDNCH)().Single()._Hscrollbar
         Dim y = slider.Location.y + slider.Size.y \ 2
         For Each share In {0.2, 0.8}
             Dim x = slider.Location.x + CInt(slider.Size.x * share)
-            ViewJobs7Tests.Frame(x, y) : ViewJobs7Tests.Frame(x, y, True) : ViewJobs7Tests.Frame(x, y)
+            ToolBarAndHintsTests.Frame(x, y) : ToolBarAndHintsTests.Frame(x, y, True) : ToolBarAndHintsTests.Frame(x, y)
             Assert.InRange(G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.MKGIIMOCAEHHLNBCIDHPGPNNKIPKMIMGDMFJ, share - 0.1, share + 0.1)
         Next
     End Sub
@@ -149,19 +149,19 @@ Public Class BarsTests
     <Fact> Public Sub QuickBarSunOrChartAfterEditKeepsRunning()
         Dim quick = Bar(Of AHANGJAKKCKOFLOIOPLGEIEGAGBMDPNPPDFC)()
         For Each other In {quick.cmdSun, quick.cmdChart}
-            ViewJobs7Tests.Click(quick.cmdEdit)
+            ToolBarAndHintsTests.Click(quick.cmdEdit)
             Assert.True(G.DBHIBOLICFMDDAMBCDFNFFJIDINHCDPPNLAB.DKCLAFKAJDPHFHIKAEEAEMINHBDPLMEJDIBJ())
-            ViewJobs7Tests.Click(other)
+            ToolBarAndHintsTests.Click(other)
         Next
     End Sub
 
     ' In the camera bar's orbit pop-up, "30" typed in the H box and ended with Return becomes the
     ' orbit's horizontal setting (read as the handler reads it), which the orbit turns the camera by.
     <Fact> Public Sub TypedOrbitAngleSetsTheOrbit()
-        ViewJobs7Tests.Click(Bar(Of IFPJBDKFPLCMNMIBFJMOKBOKFPEHONIDNBNB)().cmdRotate._Sub)
+        ToolBarAndHintsTests.Click(Bar(Of IFPJBDKFPLCMNMIBFJMOKBOKFPEHONIDNBNB)().cmdRotate._Sub)
         Dim box = CType(Bar(Of HGDJLNIEKPMOCLDFMPDANPOCKKHCNONIGNGF)().Controls.OfType(Of AMPKMLPGGAGIIPLDNCMHDBNKNGNHDNONLLPL)().First().GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM, Squid.TextBox)
         G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.EIFMJCKAJHDLKJLCLMPMKIICBPPHEOOIDDJP = 0
-        ViewJobs7Tests.Click(box)
+        ToolBarAndHintsTests.Click(box)
         box.Text = "30"
         Squid.GUI.SetKeyboard({New Squid.KeyData With {.Scancode = Squid.Keys.RETURN, .Pressed = True}})
         Root.Update()
@@ -177,10 +177,10 @@ Public Class BarsTests
         G.KKADOLAACAHBKEHDPICHCFDDAPKGBEIIPFPF = New OMOJKODOEHLHKOPGIABGPEJDEEIKMEOEKBFL ' the main window, as the start makes it
         G.NLOOEDJCFAPOECCJGJFOOCLKFIOLAFLHBGDP = New CameraScript ' the video capture, as CreateFrameObjects
         TestWorld.AddBody(1, 1, New VectorMath.DVector3(0, 0, 0))
-        ViewJobs7Tests.Click(quick.cmdEdit)
-        ViewJobs7Tests.Click(quick.cmdSun)
+        ToolBarAndHintsTests.Click(quick.cmdEdit)
+        ToolBarAndHintsTests.Click(quick.cmdSun)
         BJKEAMIJEHBJPPMCAHKKIIHPDGHPKEGCIJDA.HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL()
-        ViewJobs7Tests.Frame(1, 1)
+        ToolBarAndHintsTests.Frame(1, 1)
         Assert.False(G.DBHIBOLICFMDDAMBCDFNFFJIDINHCDPPNLAB.DKCLAFKAJDPHFHIKAEEAEMINHBDPLMEJDIBJ())
         Assert.Equal({True, False}, {quick.cmdSun.Checked, quick.cmdEdit.Checked})
     End Sub

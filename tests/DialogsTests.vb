@@ -10,7 +10,7 @@ Public Class DialogsTests
     Private ReadOnly Ui As HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD
 
     Public Sub New()
-        ViewJobs7Tests.StartInterface()
+        ToolBarAndHintsTests.StartInterface()
         Ui = G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK
         If G.KKADOLAACAHBKEHDPICHCFDDAPKGBEIIPFPF Is Nothing Then G.KKADOLAACAHBKEHDPICHCFDDAPKGBEIIPFPF = New OMOJKODOEHLHKOPGIABGPEJDEEIKMEOEKBFL
     End Sub
@@ -80,8 +80,8 @@ Public Class DialogsTests
                                     form.Close()
                                     Return True
                                 End Function, Sub()
-                                                  ViewJobs7Tests.Frame(0, 0)
-                                                  ViewJobs7Tests.Frame(0, 0)
+                                                  ToolBarAndHintsTests.Frame(0, 0)
+                                                  ToolBarAndHintsTests.Frame(0, 0)
                                               End Sub)
         answer.Dispose()
         Assert.True(opened)

@@ -3,7 +3,7 @@ Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPI
 Imports V = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.DVector3
 
 ' The display and screen options (with the trails panel) in the side window's options panel, and
-' the marker of the body under the pointer, on the interface as the start builds it (ViewJobs7Tests), driven by the
+' the marker of the body under the pointer, on the interface as the start builds it (ToolBarAndHintsTests), driven by the
 ' pointer the input step reads and the interface's frame step.
 <Collection("Program globals")>
 Public Class OptionsAndToolsTests
@@ -13,12 +13,12 @@ Public Class OptionsAndToolsTests
 
     ' The options panel as the side window shows it.
     Public Sub New()
-        ViewJobs7Tests.StartInterface()
+        ToolBarAndHintsTests.StartInterface()
         Ui = G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK
         Dim side = Ui.UIClsInstance.PEKCPCMOEPNHAIHKPKDFAGFAKMCMDFGKNJHE
         Options = side.HGLLOLEDGPMNOHDFFIFOPEOLDOHGDOKBBNMH
         side.DHKJGONBCBAODHCMIGOFDGGIBOONAPGMBJOK()
-        ViewJobs7Tests.Frame(900, 900) : ViewJobs7Tests.Frame(900, 900)
+        ToolBarAndHintsTests.Frame(900, 900) : ToolBarAndHintsTests.Frame(900, 900)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -30,13 +30,13 @@ Public Class OptionsAndToolsTests
     <Fact> Public Sub DisplayBoxesSwitchTheGridAndTheFrameRateMeter()
         Dim display = Options.Display, flags = G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH
         Dim grid = AppState.Settings.ShowGrid
-        ViewJobs7Tests.Click(display.chkGrid)
+        ToolBarAndHintsTests.Click(display.chkGrid)
         Assert.NotEqual(grid, AppState.Settings.ShowGrid)
         flags.KHDHKGPOMMMPHEENBACLPMMJMJIAKNMBEKGH = False
-        ViewJobs7Tests.Click(display.chkFPS)
+        ToolBarAndHintsTests.Click(display.chkFPS)
         Assert.True(flags.KHDHKGPOMMMPHEENBACLPMMJMJIAKNMBEKGH)
         flags.KHDHKGPOMMMPHEENBACLPMMJMJIAKNMBEKGH = False
-        ViewJobs7Tests.Frame(900, 900)
+        ToolBarAndHintsTests.Frame(900, 900)
         Assert.False(display.chkFPS.Checked)
     End Sub
 
@@ -45,11 +45,11 @@ Public Class OptionsAndToolsTests
     <Fact> Public Sub TrailsPanelInTheScreenOptionsSwitchesTheTrails()
         Dim trails = G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.INPBOFKDDFOCPCOMONIPMPPPONEKGDPEENPE
         trails.NLJGOADKHNMMPJJHGLBAEDMHGIKLDLGCJKDD = 120
-        ViewJobs7Tests.Frame(900, 900)
+        ToolBarAndHintsTests.Frame(900, 900)
         Dim panel = Options.ScreenOptions.grpTrails
         Assert.Equal(120.0, panel.txtMinSegments.GetValue())
         Assert.True(panel.chkTrails.GetChecked())
-        ViewJobs7Tests.Click(panel.chkTrails)
+        ToolBarAndHintsTests.Click(panel.chkTrails)
         Assert.False(trails.NPPKGFBBCPDJEEBDJDNLDBBOKCDOEENKMADJ)
         Assert.False(panel.chkAuto.Enabled)
     End Sub
@@ -57,7 +57,7 @@ Public Class OptionsAndToolsTests
     ' A frame with the pointer at (x, y), as the input step reads it for the interface and for the scene.
     Private Shared Sub Pointer(x As Integer, y As Integer)
         G.DDCIBICOAKGGABNJMCMJGPJDHJHIIPIMLFNK.ABKIBLPCLBFHMDMLNDAMHFJGKLNCGMIPHHMC.HDHLLGEMDMDKPOHBAHACMCMDEEJNPGPMKGLM = New MTV3D65.TV_3DVECTOR(x, y, 0)
-        ViewJobs7Tests.Frame(x, y)
+        ToolBarAndHintsTests.Frame(x, y)
     End Sub
 
     ' Marker: the body under the pointer becomes the interface's active slot and enters the renderer's marker list;
@@ -85,19 +85,19 @@ Public Class OptionsAndToolsTests
     ' The overlay lines box, which lay under the light group's phantom-sun box, switches the lines only.
     <Fact> Public Sub OverlayLinesBoxTakesItsOwnClick()
         Dim lines = AppState.Overlay.ShowLines, phantom = G.KNLJEGMFNJPGDMMOGLECIABCKFGOOFCLOLNN.PEBHGGKLEPGKCBJLLDGLELILOPEADFNLHMLK
-        ViewJobs7Tests.Click(Options.ScreenOptions.grpConstellations.chkLines)
+        ToolBarAndHintsTests.Click(Options.ScreenOptions.grpConstellations.chkLines)
         Assert.NotEqual(lines, AppState.Overlay.ShowLines)
         Assert.Equal(phantom, G.KNLJEGMFNJPGDMMOGLECIABCKFGOOFCLOLNN.PEBHGGKLEPGKCBJLLDGLELILOPEADFNLHMLK)
     End Sub
 
     ' The stereo group's pop-up toggle opens the 3D pop-up, whose mode list sets the stereo mode.
     <Fact> Public Sub StereoPopupListsItsModesAndSetsTheChosenOne()
-        ViewJobs7Tests.Click(Options.Display.grp3D.cmd3DPopup)
+        ToolBarAndHintsTests.Click(Options.Display.grp3D.cmd3DPopup)
         Dim popup = Ui.UIClsInstance.Controls.OfType(Of JDMPJOCLHBGMDDLBJOIABOFEBNDOBAGCHDFF)().Single()
-        ViewJobs7Tests.Click(popup.cmb3DOptions)
+        ToolBarAndHintsTests.Click(popup.cmb3DOptions)
         Dim list = popup.cmb3DOptions.AGGMMNHEBBEALPCKGPELFKLEALCGDFKPIAMF()
         Assert.Equal(5, list.Controls.Count)
-        ViewJobs7Tests.Click(list.Controls.Single(Function(c) c.Name = "SideBySide"))
+        ToolBarAndHintsTests.Click(list.Controls.Single(Function(c) c.Name = "SideBySide"))
         Assert.Equal(DEGBJBPPOJEIAOGNPACDNJJHPDIHPLGJDMAI.PFPNLMKBPDPNHLGPLGPCEAMEFEMCAPIPGNGM.SideBySide, G.CCAINOCEEMBBIDBLMPJDLKNIGKJNDACBDEGE.EDKNLGEFDNOFJJFBJODAPPKPMMLLHANDLJMB)
         G.CCAINOCEEMBBIDBLMPJDLKNIGKJNDACBDEGE = New StereoSettings
     End Sub
@@ -107,7 +107,7 @@ Public Class OptionsAndToolsTests
     <Fact> Public Sub BrightnessSliderTakesAClick()
         Dim bar = Options.Display.grpBackground.sldBrightness._Hscrollbar
         Dim x = bar.Location.x + bar.Size.x \ 5, y = bar.Location.y + bar.Size.y \ 2
-        ViewJobs7Tests.Frame(x, y) : ViewJobs7Tests.Frame(x, y, True) : ViewJobs7Tests.Frame(x, y)
+        ToolBarAndHintsTests.Frame(x, y) : ToolBarAndHintsTests.Frame(x, y, True) : ToolBarAndHintsTests.Frame(x, y)
         Assert.InRange(Simulation.BodyInfo.Background.Brightness, 0.1F, 0.3F)
         Simulation.BodyInfo.Background.Brightness = 1
     End Sub
@@ -119,24 +119,24 @@ Public Class OptionsAndToolsTests
         Dim root = Ui.UIClsInstance
         Dim clickAt = Function(s As MAHFHIPMIOJGEOIEMGEJPGACAFGPJJLDDNCH) As Single
                           Dim b = s._Hscrollbar, x = b.Location.x + b.Size.x \ 4, y = b.Location.y + b.Size.y \ 2
-                          ViewJobs7Tests.Frame(x, y) : ViewJobs7Tests.Frame(x, y, True) : ViewJobs7Tests.Frame(x, y)
+                          ToolBarAndHintsTests.Frame(x, y) : ToolBarAndHintsTests.Frame(x, y, True) : ToolBarAndHintsTests.Frame(x, y)
                           Return s.GNIOHOMHBCPHEGPGCLDOLFGOAONEAGHIGJCM()
                       End Function
-        ViewJobs7Tests.Click(Options.chkLineUpOrProportional.Controls(3)) ' the layout strip's second item (flag off) makes the scale usable
-        ViewJobs7Tests.Frame(900, 900)
+        ToolBarAndHintsTests.Click(Options.chkLineUpOrProportional.Controls(3)) ' the layout strip's second item (flag off) makes the scale usable
+        ToolBarAndHintsTests.Frame(900, 900)
         Assert.InRange(clickAt(Options.sldScale), 0.15F, 0.35F)
-        ViewJobs7Tests.Click(root.Controls.OfType(Of IFPJBDKFPLCMNMIBFJMOKBOKFPEHONIDNBNB)().Single().cmdFOV._Main)
+        ToolBarAndHintsTests.Click(root.Controls.OfType(Of IFPJBDKFPLCMNMIBFJMOKBOKFPEHONIDNBNB)().Single().cmdFOV._Main)
         Dim fov = root.Controls.OfType(Of KPLPEIILHHJLFEBMBNBIFIEEPEEIIAFPPHMP)().Single(), fovSlider = fov.Controls.OfType(Of MAHFHIPMIOJGEOIEMGEJPGACAFGPJJLDDNCH)().Single()
         Assert.InRange(clickAt(fovSlider), 30.0F, 60.0F)
-        ViewJobs7Tests.Click(fov.Controls.OfType(Of DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL)().Single())
+        ToolBarAndHintsTests.Click(fov.Controls.OfType(Of DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL)().Single())
         Assert.Equal(60.0F, fovSlider.GNIOHOMHBCPHEGPGCLDOLFGOAONEAGHIGJCM(), 3)
         Dim pair = {TestWorld.AddBody(1, 1, New V(0, 0, 0)), TestWorld.AddBody(1, 1, New V(10, 0, 0))}
         Ui.PCBADGKMGDMAGAIOFPBBBFDOGCGPIFLKKDBF.ALJLEJOILDNOGAKBABKPDLMKLEIDBHBDFHBP(pair.Select(Function(b) Array.IndexOf(G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO, b)).ToArray())
-        ViewJobs7Tests.Frame(900, 900) : ViewJobs7Tests.Frame(900, 900)
-        ViewJobs7Tests.Click(root.PropertiesTab.Section3.Controls.OfType(Of PKIPCELODLBODPGEFMEBBDCBADNJJLMOBGKM)().Single()._Sub)
+        ToolBarAndHintsTests.Frame(900, 900) : ToolBarAndHintsTests.Frame(900, 900)
+        ToolBarAndHintsTests.Click(root.PropertiesTab.Section3.Controls.OfType(Of PKIPCELODLBODPGEFMEBBDCBADNJJLMOBGKM)().Single()._Sub)
         Dim rope = root.Controls.OfType(Of BPLLEFBHNBECBJGJKBPOFGIILOIKGLCNPDID)().Single()
         Dim sliders = {rope.sldSegments, rope.sldMass, rope.sldInterFriction, rope.sldStiff, rope.sldStiffMult}
-        ViewJobs7Tests.Click(rope.Controls.OfType(Of DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL)().Last())
+        ToolBarAndHintsTests.Click(rope.Controls.OfType(Of DKAAMDJIEJLNHODICPEFOHFLPGLKCCAHJCJL)().Last())
         Dim resets = {10, 0.1, 10, 1, 3}
         Assert.Equal(resets, sliders.Select(Function(s) Math.Round(CDbl(s.GetNumber()), 3)))
         For i = 0 To 4
@@ -149,7 +149,7 @@ Public Class OptionsAndToolsTests
     ' with Return becomes the trails' segment count, and "abc" with Return is taken without an error.
     <Fact> Public Sub TrailsSegmentsBoxTakesATypedNumber()
         Dim box = CType(Options.ScreenOptions.grpTrails.txtMinSegments.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM, Squid.TextBox)
-        ViewJobs7Tests.Click(box)
+        ToolBarAndHintsTests.Click(box)
         Assert.True(box.IsFocused)
         PropertiesTabTests.Typed(box, "50")
         Assert.Equal(50, G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.INPBOFKDDFOCPCOMONIPMPPPONEKGDPEENPE.NLJGOADKHNMMPJJHGLBAEDMHGIKLDLGCJKDD)

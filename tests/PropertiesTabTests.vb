@@ -3,7 +3,7 @@ Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPI
 Imports V = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.DVector3
 
 ' The selected body's properties tab as the interface root makes it, handed the selection by the
-' root's frame step (the interface as the start shows it, ViewJobs7Tests.StartInterface).
+' root's frame step (the interface as the start shows it, ToolBarAndHintsTests.StartInterface).
 <Collection("Program globals")>
 Public Class PropertiesTabTests
     Implements IDisposable
@@ -15,7 +15,7 @@ Public Class PropertiesTabTests
     ' The interface with a body selected and one frame stepped; the tab the root holds.
     Private Shared Function Selected(ParamArray bodies As Body()) As ObjectPropertiesTab
         G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.PCBADGKMGDMAGAIOFPBBBFDOGCGPIFLKKDBF.ALJLEJOILDNOGAKBABKPDLMKLEIDBHBDFHBP(bodies.Select(Function(b) Array.IndexOf(G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO, b)).ToArray())
-        ViewJobs7Tests.Frame(900, 900)
+        ToolBarAndHintsTests.Frame(900, 900)
         Return G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.UIClsInstance.PropertiesTab
     End Function
 
@@ -29,17 +29,17 @@ Public Class PropertiesTabTests
 
     ' Selecting a body shows the tab with its mass in the mass box.
     <Fact> Public Sub SelectingABodyShowsItsValues()
-        ViewJobs7Tests.StartInterface()
+        ToolBarAndHintsTests.StartInterface()
         Dim body = TestWorld.AddBody(3, 1, New V(0, 0, 0))
         Dim tab = Selected(body)
-        ViewJobs7Tests.Frame(900, 900)
+        ToolBarAndHintsTests.Frame(900, 900)
         Assert.True(tab.Visible)
         Assert.NotNull(tab.Section1.Parent)
         Assert.Equal(G.PLOOPLJPAILOLCHGCCBIKACFKFFCJFKKKAKI(CType(tab.Section1.Mass.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM, Squid.TextBox).Text), 3.0, 6)
     End Sub
     ' A mass typed in the tab's mass box and ended with Return becomes the body's mass.
     <Fact> Public Sub TypedMassReachesTheBody()
-        ViewJobs7Tests.StartInterface()
+        ToolBarAndHintsTests.StartInterface()
         Dim body = TestWorld.AddBody(1, 1, New V(0, 0, 0))
         Dim box = CType(Selected(body).Section1.Mass.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM, Squid.TextBox)
         box.Focus()
@@ -49,34 +49,34 @@ Public Class PropertiesTabTests
 
     ' With two bodies selected the tab shows the system section; a click on its rope button joins them.
     <Fact> Public Sub RopeButtonJoinsTwoBodies()
-        ViewJobs7Tests.StartInterface()
+        ToolBarAndHintsTests.StartInterface()
         Dim tab = Selected(TestWorld.AddBody(1, 1, New V(0, 0, 0)), TestWorld.AddBody(1, 1, New V(10, 0, 0)))
-        ViewJobs7Tests.Frame(900, 900)
+        ToolBarAndHintsTests.Frame(900, 900)
         G.GIFMKLCMDNOHGICGFGMKHFJCAAJGGCLKENFJ.PEEBBIINFPJGJLPDNDIEELEONKAPJNKMLMJJ = False
         Dim rope = tab.Section3.Controls.OfType(Of PKIPCELODLBODPGEFMEBBDCBADNJJLMOBGKM)().Single()
-        ViewJobs7Tests.Click(rope.Controls(1))
+        ToolBarAndHintsTests.Click(rope.Controls(1))
         Assert.True(G.GIFMKLCMDNOHGICGFGMKHFJCAAJGGCLKENFJ.PEEBBIINFPJGJLPDNDIEELEONKAPJNKMLMJJ)
     End Sub
 
     ' On the tab's second page the axis toggle, clicked, gives the body its axis layer.
     <Fact> Public Sub LayerToggleAddsItsLayer()
-        ViewJobs7Tests.StartInterface()
+        ToolBarAndHintsTests.StartInterface()
         Dim body = TestWorld.AddBody(1, 1, New V(0, 0, 0))
         Dim tab = Selected(body)
-        ViewJobs7Tests.Click(tab.tabList.EFNPECDHCAFGOKGCHIAEFECFHGCPNGDFMEGC(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(168266)))
-        ViewJobs7Tests.Click(tab.Section13.chkAxis)
+        ToolBarAndHintsTests.Click(tab.tabList.EFNPECDHCAFGOKGCHIAEFECFHGCPNGDFMEGC(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(168266)))
+        ToolBarAndHintsTests.Click(tab.Section13.chkAxis)
         Assert.True(body.JIJJEDGDJDFIPIHKDOOIGEKIOIEEPMKOCMMN.KOGOLJMLPBKCCNFNHCGFELODLILFOLAKOEAO(DCEANKILNBIKHMEHFPCFCJDMNJPCNMHPOGAA.LHLHLLJEDPBOHHPPFIFJAMFHEPEMMEONCNPB.Axis))
     End Sub
     ' A semi-major axis typed in the orbit section and ended with Return puts the body on an orbit of that axis
     ' around its parent (the heavier body the simulation's step finds pulling it; read back as the simulation reads it).
     <Fact> Public Sub TypedOrbitAxisPlacesTheBody()
-        ViewJobs7Tests.StartInterface()
+        ToolBarAndHintsTests.StartInterface()
         Dim sun = TestWorld.AddBody(1000, 1, New V(0, 0, 0))
         Dim body = TestWorld.AddBody(1, 0.1, New V(5, 0, 0), New V(0, 0, 14))
         G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.MHLNIEPOCIGEEHHCFENHMCBIJFODMGFLBDJB(Array.IndexOf(G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO, body))
         Assert.Equal(Array.IndexOf(G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO, sun), body.MEMHIBBJPBHDFPDFEDLFDMGIEPFEAKIBHDAP)
         Dim box = CType(Selected(body).Section4.oeAxis.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM, Squid.TextBox)
-        ViewJobs7Tests.Frame(900, 900)
+        ToolBarAndHintsTests.Frame(900, 900)
         box.Focus()
         Typed(box, "8")
         Dim orbit = G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.CDNCGHMJMACELFBLHBHFAKCDMMKAMOCOLJAJ(Array.IndexOf(G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO, body), body.MEMHIBBJPBHDFPDFEDLFDMGIEPFEAKIBHDAP)
@@ -86,17 +86,17 @@ Public Class PropertiesTabTests
     ' A body with no parent (none found yet, as in a world loaded paused) has its orbit boxes disabled: a click
     ' does not reach the axis box's text, so no orbit is entered around a missing parent.
     <Fact> Public Sub OrbitBoxesTakeNoClickWithoutParent()
-        ViewJobs7Tests.StartInterface()
+        ToolBarAndHintsTests.StartInterface()
         Dim tab = Selected(TestWorld.AddBody(1, 1, New V(0, 0, 0)))
-        ViewJobs7Tests.Frame(900, 900)
+        ToolBarAndHintsTests.Frame(900, 900)
         Dim box = tab.Section4.oeAxis.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM
-        ViewJobs7Tests.Click(box)
+        ToolBarAndHintsTests.Click(box)
         Assert.False(box.IsFocused)
     End Sub
 
     ' Going from two selected bodies back to the first alone shows the one-body page again.
     <Fact> Public Sub OneBodyLessShowsTheOneBodyPage()
-        ViewJobs7Tests.StartInterface()
+        ToolBarAndHintsTests.StartInterface()
         Dim a = TestWorld.AddBody(1, 1, New V(0, 0, 0))
         Dim tab = Selected(a, TestWorld.AddBody(1, 1, New V(10, 0, 0)))
         Assert.Null(tab.Section1.Parent)
@@ -106,18 +106,18 @@ Public Class PropertiesTabTests
 
     ' The tab's fourth page tab takes a click and shows its page (the type section is only on it).
     <Fact> Public Sub FourthPageOpensByAClick()
-        ViewJobs7Tests.StartInterface()
+        ToolBarAndHintsTests.StartInterface()
         Dim tab = Selected(TestWorld.AddBody(1, 1, New V(0, 0, 0)))
-        ViewJobs7Tests.Click(tab.tabList.EFNPECDHCAFGOKGCHIAEFECFHGCPNGDFMEGC(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(168430)))
+        ToolBarAndHintsTests.Click(tab.tabList.EFNPECDHCAFGOKGCHIAEFECFHGCPNGDFMEGC(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(168430)))
         Assert.NotNull(tab.Section19.Parent)
     End Sub
 
     ' A name typed in the name row's box (clicked) and ended with Return becomes the body's name.
     <Fact> Public Sub TypedNameReachesTheBody()
-        ViewJobs7Tests.StartInterface()
+        ToolBarAndHintsTests.StartInterface()
         Dim body = TestWorld.AddBody(1, 1, New V(0, 0, 0))
         Dim box = CType(Selected(body).SummaryPanel.txtName.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM, Squid.TextBox)
-        ViewJobs7Tests.Click(box)
+        ToolBarAndHintsTests.Click(box)
         Typed(box, "Nova")
         Assert.Equal("Nova", body.Name)
     End Sub
@@ -125,23 +125,23 @@ Public Class PropertiesTabTests
     ' A value typed in the star section's first box (clicked) and ended with Return reaches the star (the box
     ' shows and takes its temperature).
     <Fact> Public Sub TypedStarValueReachesTheStar()
-        ViewJobs7Tests.StartInterface()
+        ToolBarAndHintsTests.StartInterface()
         Dim star = TestWorld.AddBody(333000, 1, New V(0, 0, 0))
         star.Type = Body.JIHPHLFHEJHHIPBADOFJKBIJKPMOGFCCDDEK.STAR
         Dim box = CType(Selected(star).Section11.Mass.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM, Squid.TextBox)
-        ViewJobs7Tests.Click(box)
+        ToolBarAndHintsTests.Click(box)
         Typed(box, "6000")
         Assert.Equal(G.KBJIIPMHHPNKJDJMLABHCLJGCKOAECMGFIHO("6000"), star.Temperature)
     End Sub
 
     ' A click on the light section's on/off toggle (its middle, on its label) turns it on and gives the body its light layer.
     <Fact> Public Sub LightToggleAddsTheLightLayer()
-        ViewJobs7Tests.StartInterface()
+        ToolBarAndHintsTests.StartInterface()
         Dim body = TestWorld.AddBody(1, 1, New V(0, 0, 0))
         Dim tab = Selected(body)
-        ViewJobs7Tests.Click(tab.tabList.EFNPECDHCAFGOKGCHIAEFECFHGCPNGDFMEGC(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(168266)))
+        ToolBarAndHintsTests.Click(tab.tabList.EFNPECDHCAFGOKGCHIAEFECFHGCPNGDFMEGC(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(168266)))
         Dim toggle = tab.Section9.LightOnOff, x = toggle.Location.x + toggle.Size.x \ 2, y = toggle.Location.y + toggle.Size.y \ 2
-        ViewJobs7Tests.Frame(x, y) : ViewJobs7Tests.Frame(x, y, True) : ViewJobs7Tests.Frame(x, y)
+        ToolBarAndHintsTests.Frame(x, y) : ToolBarAndHintsTests.Frame(x, y, True) : ToolBarAndHintsTests.Frame(x, y)
         Assert.True(tab.Section9.LightOnOff.AIBACHBKONGGJNJGLLLMCAGFDPDIDMPIMDBP())
         Assert.True(body.JIJJEDGDJDFIPIHKDOOIGEKIOIEEPMKOCMMN.KOGOLJMLPBKCCNFNHCGFELODLILFOLAKOEAO(DCEANKILNBIKHMEHFPCFCJDMNJPCNMHPOGAA.LHLHLLJEDPBOHHPPFIFJAMFHEPEMMEONCNPB.Light))
     End Sub
@@ -149,22 +149,22 @@ Public Class PropertiesTabTests
     ' Another body selected while a box of the star section (which the new body's page has not) is being edited: the
     ' frame step goes on (the box's leaving changes the root's windows while the root steps them).
     <Fact> Public Sub SelectingAnotherBodyWhileEditingAStarBoxKeepsStepping()
-        ViewJobs7Tests.StartInterface()
+        ToolBarAndHintsTests.StartInterface()
         Dim star = TestWorld.AddBody(333000, 1, New V(0, 0, 0))
         star.Type = Body.JIHPHLFHEJHHIPBADOFJKBIJKPMOGFCCDDEK.STAR
-        ViewJobs7Tests.Click(Selected(star).Section11.Mass.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM)
+        ToolBarAndHintsTests.Click(Selected(star).Section11.Mass.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM)
         Selected(TestWorld.AddBody(1, 1, New V(10, 0, 0)))
-        ViewJobs7Tests.Frame(900, 900)
+        ToolBarAndHintsTests.Frame(900, 900)
     End Sub
 
     ' Right after the start (its rope settings hold zeros until then), the rope button's rope has the
     ' rope pop-up's 10 segments and pulls a body that has moved away back toward the other.
     <Fact> Public Sub RopeAtStartHasTenSegmentsAndPulls()
         G.GJLKNNEEJDHJBPILIAIOEAMOMFDJGOHMGAEF.HFPMHEPJBOLLPBLNMBELICBEBJJIOPJKMHMK = 0
-        ViewJobs7Tests.StartInterface()
+        ToolBarAndHintsTests.StartInterface()
         Dim moved = TestWorld.AddBody(1, 1, New V(10000, 0, 0))
         Dim tab = Selected(TestWorld.AddBody(1, 1, New V(0, 0, 0)), moved)
-        ViewJobs7Tests.Click(tab.Section3.Controls.OfType(Of PKIPCELODLBODPGEFMEBBDCBADNJJLMOBGKM)().Single().Controls(1))
+        ToolBarAndHintsTests.Click(tab.Section3.Controls.OfType(Of PKIPCELODLBODPGEFMEBBDCBADNJJLMOBGKM)().Single().Controls(1))
         Assert.Equal(10, G.GJLKNNEEJDHJBPILIAIOEAMOMFDJGOHMGAEF.HFPMHEPJBOLLPBLNMBELICBEBJJIOPJKMHMK)
         moved.Position = New V(10010, 0, 0)
         G.GIFMKLCMDNOHGICGFGMKHFJCAAJGGCLKENFJ.HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL()
@@ -174,9 +174,9 @@ Public Class PropertiesTabTests
     ' Two bodies selected (masses 2 and 3, 4 apart): the system section's potential energy is -G * 2 * 3 / 4, the pair
     ' counted once.
     <Fact> Public Sub SystemSectionShowsThePairsPotentialEnergy()
-        ViewJobs7Tests.StartInterface()
+        ToolBarAndHintsTests.StartInterface()
         Dim tab = Selected(TestWorld.AddBody(2, 1, New V(0, 0, 0)), TestWorld.AddBody(3, 1, New V(4, 0, 0)))
-        ViewJobs7Tests.Frame(900, 900)
+        ToolBarAndHintsTests.Frame(900, 900)
         Dim expected = G.MKJBNJCAFJFAFBFLMEAAIACNIAEMDOMKPKCD(-G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.BOPCDJEKEFALLFOCIAONAMOGANJBPPBIHJBG * 2 * 3 / 4)
         Assert.Equal(expected, CType(tab.Section3.pEnergy.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM, Squid.TextBox).Text)
     End Sub

@@ -120,7 +120,7 @@ Public Class StartTests
     End Sub
     ' The interface as the start builds and shows it (Startup.Initialize's GUI set-up and first page,
     ' CreateFrameObjects' manager), with the screen, camera controller and input the frame step reads
-    ' (ViewJobs7Tests starts from it too).
+    ' (ToolBarAndHintsTests starts from it too).
     Friend Shared Function ShownInterface(Optional show As Boolean = True) As HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD
         G.HEAJJCCJFMPCLBIHIPICDFGGGCCHEPBOFDMD = New KBDFODBNBHKMOOFDJNCAFGPJADHDECOOLCJI
         ' The view camera (with its perspective) and the simulation, which the find window's frame step reads.

@@ -10,7 +10,7 @@ Public Class TimeAndSaveTests
     Implements IDisposable
 
     Public Sub New()
-        ViewJobs7Tests.StartInterface()
+        ToolBarAndHintsTests.StartInterface()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -29,7 +29,7 @@ Public Class TimeAndSaveTests
         If Not G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.NFGIAEICIHGJHCMPIPHPLDKJDGGADEKLIIJL() Then G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.ELBCLPJCIOHPOMLNLHJEMNBINHNGEHOGHNEH() : G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.CAIPKFPPDFDMNLNKGIKPCADKHFBIPJBDOFKG()
         G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.JHEBBEPIPEKABFJCKBHHIBBDGNLHLFOPCACN = False
         G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.EJBEBJAJJDPKCMBKJJBADCLCFOFBGNONHHJO()
-        ViewJobs7Tests.Frame(1, 1)
+        ToolBarAndHintsTests.Frame(1, 1)
     End Sub
 
     ' A planet at circular speed round a star (at the gravity the program starts with), time started
@@ -43,7 +43,7 @@ Public Class TimeAndSaveTests
         RunFrame()
         Dim shown = CType(GetType(JLHEMOFEKLCGOKFCKBKOJFLBJIEHDKKOHKPF).GetProperty("labDate", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Bar), Squid.Label)
         Dim before = shown.Text
-        ViewJobs7Tests.Click(Bar.PlayPause)
+        ToolBarAndHintsTests.Click(Bar.PlayPause)
         Assert.False(G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.JJDDKKFAPNKOJMAALIEJGHMEIKFKLPFCDFOG)
         For i = 1 To 200 : RunFrame() : Next
         Dim p = G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(2).Position - G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(1).Position
@@ -96,7 +96,7 @@ Public Class TimeAndSaveTests
         RunFrame() : RunFrame()
         Assert.Equal(120.0, clock.MGJCDEDJFBLKINKAMLICMOBBGCALAGGJMCEN())
         G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.JJDDKKFAPNKOJMAALIEJGHMEIKFKLPFCDFOG = True
-        ViewJobs7Tests.Click(Bar.ResetTime)
+        ToolBarAndHintsTests.Click(Bar.ResetTime)
         Assert.Equal(0.0, clock.MGJCDEDJFBLKINKAMLICMOBBGCALAGGJMCEN())
     End Sub
 
@@ -109,8 +109,8 @@ Public Class TimeAndSaveTests
         G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.JJDDKKFAPNKOJMAALIEJGHMEIKFKLPFCDFOG = False
         G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.EJBEBJAJJDPKCMBKJJBADCLCFOFBGNONHHJO() : G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.EJBEBJAJJDPKCMBKJJBADCLCFOFBGNONHHJO()
         G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.JJDDKKFAPNKOJMAALIEJGHMEIKFKLPFCDFOG = True
-        Assert.True(SaveAndLoad(Sub() ViewJobs7Tests.Click(Bar.ResetTime)))
-        ViewJobs7Tests.Frame(1, 1)
+        Assert.True(SaveAndLoad(Sub() ToolBarAndHintsTests.Click(Bar.ResetTime)))
+        ToolBarAndHintsTests.Frame(1, 1)
         Dim shown = CType(GetType(JLHEMOFEKLCGOKFCKBKOJFLBJIEHDKKOHKPF).GetProperty("labDate", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Bar), Squid.Label)
         Assert.Equal(2510.0, clock.MGJCDEDJFBLKINKAMLICMOBBGCALAGGJMCEN())
         Dim atSavedTime As New SimulationDate(New Date(2000, 1, 1).ToString())
@@ -139,7 +139,7 @@ Public Class TimeAndSaveTests
         clock.EGBMHMINDLINNJHFOLJKOCEBHNELKCGPHEMF(60)
         G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.JJDDKKFAPNKOJMAALIEJGHMEIKFKLPFCDFOG = True
         Dim before = clock.MGJCDEDJFBLKINKAMLICMOBBGCALAGGJMCEN()
-        ViewJobs7Tests.Click(Bar.cmdStep)
+        ToolBarAndHintsTests.Click(Bar.cmdStep)
         RunFrame() : RunFrame()
         Assert.Equal(before + 60.0, clock.MGJCDEDJFBLKINKAMLICMOBBGCALAGGJMCEN())
     End Sub

@@ -20,7 +20,7 @@ Public Class WebAndSearchTests
     <InlineData("intro", 85718)>
     <InlineData("disc_discovery", 55610)>
     Public Sub TutorialPageOpensTheWebFrameAndRunsItsStartScript(script As String, caption As Integer)
-        ViewJobs7Tests.StartInterface()
+        ToolBarAndHintsTests.StartInterface()
         ' The render pipeline and the camera-path manager, as the start makes and sets them up.
         G.GHBFMIIMPKECLMBGEPEPJHDJGHGELACOHDAA = New FrameRenderer
         G.NLOOEDJCFAPOECCJGJFOOCLKFIOLAFLHBGDP = New CameraScript
@@ -31,7 +31,7 @@ Public Class WebAndSearchTests
         Try
             Dim ui = G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK
             ui.UIClsInstance.AEIFACIAEIOJDKNJFJAEBBFDNFPEFHGMBEPK.BKAFOOOBHBPOEHCPKFLPAFOMKNABGDLJPOLK("tour-test.xml")
-            For i = 1 To 30 : ViewJobs7Tests.Frame(900, 900) : Next
+            For i = 1 To 30 : ToolBarAndHintsTests.Frame(900, 900) : Next
             Assert.True(ui.TutorialFrame.Visible)
             Assert.Equal("Tour", Globals.Interface.TutorialPanel.Name)
             Assert.Contains(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(caption), G.NLOOEDJCFAPOECCJGJFOOCLKFIOLAFLHBGDP.KBOEFIICNJLKFOGIFELIPCNCBIDNLOLIICKN.Entries.Values)
@@ -45,13 +45,13 @@ Public Class WebAndSearchTests
     ' tutorial panel passes it on) shows the tour panel's next button, and the pointer's step to that button puts
     ' the pointer on the button's centre, where the frames keep it.
     <Fact> Public Sub TutorialPointerFollowsATourCommand()
-        ViewJobs7Tests.StartInterface()
+        ToolBarAndHintsTests.StartInterface()
         Dim ui = G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK
         Dim nextButton = ui.UIClsInstance.AEIFACIAEIOJDKNJFJAEBBFDNFPEFHGMBEPK.FOOOKJEONDNPOBPAGLEFEEOHMOEKOEJFFIOF()
         Globals.Interface.TutorialPanel.RunCommand(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(156608))
         Assert.True(nextButton.Visible)
         ui.TutorialPointer.RunAction(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(156878))
-        ViewJobs7Tests.Frame(900, 900)
+        ToolBarAndHintsTests.Frame(900, 900)
         ' A new step hands the pointer over to its second tab.
         Dim tab = ui.UIClsInstance.Controls.OfType(Of APABJFICPKGOOKFGMKOJHPJKKPMILLAJJPDC)().Last()
         Assert.True(ui.TutorialPointer.IsActive)
@@ -62,19 +62,19 @@ Public Class WebAndSearchTests
     ' The tool bar's Find fades in the find window with its name box focused; a part of a body's name typed
     ' there (taken when the box loses the focus, here by a click on the empty scene) turns the camera to that body.
     <Fact> Public Sub FindShowsTheSearchBoxAndFindsABodyByName()
-        ViewJobs7Tests.StartInterface()
+        ToolBarAndHintsTests.StartInterface()
         Dim root = G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK.UIClsInstance
         TestWorld.AddBody(1, 1, New VectorMath.DVector3(0, 0, 0)).Name = "Ceres"
         Dim vesta = TestWorld.AddBody(1, 1, New VectorMath.DVector3(10, 0, 0))
         vesta.Name = "Vesta"
-        ViewJobs7Tests.Click(root.KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM.cmdFind)
-        For i = 1 To 30 : ViewJobs7Tests.Frame(900, 900) : Next
+        ToolBarAndHintsTests.Click(root.KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM.cmdFind)
+        For i = 1 To 30 : ToolBarAndHintsTests.Frame(900, 900) : Next
         Dim find = root.PEKCPCMOEPNHAIHKPKDFAGFAKMCMDFGKNJHE.KCGOAHLJPKBGNDKKGCHHDFAJKAKLEHLIDBNM
         Assert.True(find.Visible)
         Dim box = CType(find.IBBMFIBDKMJJAIJOCOIFBAHFDGJGBMMNPHFO(), Squid.TextBox)
         Assert.True(box.IsFocused)
         box.Text = "VEST"
-        ViewJobs7Tests.Click(root)
+        ToolBarAndHintsTests.Click(root)
         Assert.Equal(Array.IndexOf(G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO, vesta), G.ANDFDBIGBELBJGNFAIFBJKCOIGKAKBIHLHCI.LEIEHCJBCBLONILJNLHDFFLNEIPAFLCBLAAG())
     End Sub
 End Class

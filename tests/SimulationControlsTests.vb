@@ -7,8 +7,8 @@ Imports Body = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.Body
 ' commands they call (KENCAKNP…, a module of the program reached here by name), the frame step
 ' that reads what they set, trails, the add-body button and the object panel's totals.
 <Collection("Program globals")>
-Public Class SimJobs2Tests
-    ' The start's globals as SimJobsTests makes them, with a fresh clock.
+Public Class SimulationControlsTests
+    ' The start's globals as FrameTickTests makes them, with a fresh clock.
     Private Shared Function Sim(timeStep As Double) As NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
         G.DBHIBOLICFMDDAMBCDFNFFJIDINHCDPPNLAB = New PNBNJKEJCEOJDFFDIMEAPCGHIPFNBJJBBGNB
         G.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG = New FrameTimer

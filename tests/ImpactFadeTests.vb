@@ -5,9 +5,9 @@ Imports Body = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.Body
 
 ' Impact effects over the frames that follow the impact, as the frame step runs them.
 <Collection("Program globals")>
-Public Class SimJobs6Tests
+Public Class ImpactFadeTests
     Private Shared Function Sim(timeStep As Double) As NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
-        Return SimJobs4Tests.Sim(timeStep)
+        Return ImpactsAndHillSphereTests.Sim(timeStep)
     End Function
 
     ' A running frame as the frame step runs it: the simulation step, the bodies' step, the display

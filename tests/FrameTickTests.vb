@@ -7,7 +7,7 @@ Imports Body = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.Body
 ' and then the step applied to every body (CAIPKF…), on the globals the start makes
 ' (Splash.Start: the log; Startup.State: the simulation and the world).
 <Collection("Program globals")>
-Public Class SimJobsTests
+Public Class FrameTickTests
     ' The start's globals: the log, the scene (each new body gets its mesh there), maths, the main
     ' module's frame objects and camera, the settings, the world with its clock step, and the simulation.
     Private Shared Function Sim(timeStep As Double) As NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN

@@ -4,14 +4,14 @@ Imports V = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.DVector3
 Imports Tool = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD.AJNBEDJEFIIJCAPEPEINCKBBPOLIBKFODIGA
 
 ' The camera's view of a loaded star and planet, a click on a body with the pointer tool, and the marker draw of the
-' star, on the interface as the start builds and shows it (ViewJobs7Tests).
+' star, on the interface as the start builds and shows it (ToolBarAndHintsTests).
 <Collection("Program globals")>
-Public Class CameraJobsTests
+Public Class CameraViewAndPickingTests
     Implements IDisposable
     Private ReadOnly Ui As HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD
 
     Public Sub New()
-        ViewJobs7Tests.StartInterface()
+        ToolBarAndHintsTests.StartInterface()
         Ui = G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK
     End Sub
 
@@ -55,14 +55,14 @@ Public Class CameraJobsTests
         Assert.Equal(Tool.Selector, Ui.EMNGODHEBLEMOMAALMIMILHKMPGCMLMLCNFM())
         Dim x, y As Single
         G.CKGKBBDAMPLJOFLOJAJDCHBIJIDKKKIKAFEG.Project3DPointTo2D(star, x, y)
-        ViewJobs7Tests.Frame(CInt(x), CInt(y))
+        ToolBarAndHintsTests.Frame(CInt(x), CInt(y))
         Dim mouse = G.DDCIBICOAKGGABNJMCMJGPJDHJHIIPIMLFNK.ABKIBLPCLBFHMDMLNDAMHFJGKLNCGMIPHHMC
         mouse.HDHLLGEMDMDKPOHBAHACMCMDEEJNPGPMKGLM = New MTV3D65.TV_3DVECTOR(x, y, 0)
         mouse.IPJLENIGOJEKPFJDBMNKCGKPCJNPPNNCOHBL(1).AGMMICOALJMGBEDNNKHCLKKMPKCEOPJEPFBH = True
-        ViewJobs7Tests.Frame(CInt(x), CInt(y))
+        ToolBarAndHintsTests.Frame(CInt(x), CInt(y))
         mouse.IPJLENIGOJEKPFJDBMNKCGKPCJNPPNNCOHBL(1).AGMMICOALJMGBEDNNKHCLKKMPKCEOPJEPFBH = False
         Assert.Equal(1, Ui.PCBADGKMGDMAGAIOFPBBBFDOGCGPIFLKKDBF.IDJPLBGEDOIFJEMFAKDHDPACFCEIACLPDJBB())
-        ViewJobs7Tests.Frame(CInt(x), CInt(y))
+        ToolBarAndHintsTests.Frame(CInt(x), CInt(y))
         Assert.Equal(1, Ui.UIClsInstance.PropertiesTab.BodyIndex)
         Assert.True(Ui.UIClsInstance.KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM.cmdNormal.Checked)
     End Sub
@@ -74,14 +74,14 @@ Public Class CameraJobsTests
         Dim camera = G.ANDFDBIGBELBJGNFAIFBJKCOIGKAKBIHLHCI.LPDLMBMPMKJIIBDDBHDLDCCCFECFNFGEJLAP
         Call New MTV3D65.TVEngine().SetCamera(camera)
         camera.SetPosition(0.8, 0, 8)
-        ViewJobs7Tests.Click(Ui.UIClsInstance.KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM.cmdMultiSelect)
+        ToolBarAndHintsTests.Click(Ui.UIClsInstance.KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM.cmdMultiSelect)
         Dim mouse = G.DDCIBICOAKGGABNJMCMJGPJDHJHIIPIMLFNK.ABKIBLPCLBFHMDMLNDAMHFJGKLNCGMIPHHMC
         For Each i In {1, 2}
             Dim x, y As Single
             G.CKGKBBDAMPLJOFLOJAJDCHBIJIDKKKIKAFEG.Project3DPointTo2D(G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.OKHCELLKBGOLBEHBMCAABGEIOGGKKGKGFPFM(G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(i).Position), x, y)
             mouse.HDHLLGEMDMDKPOHBAHACMCMDEEJNPGPMKGLM = New MTV3D65.TV_3DVECTOR(x, y, 0)
             mouse.IPJLENIGOJEKPFJDBMNKCGKPCJNPPNNCOHBL(1).AGMMICOALJMGBEDNNKHCLKKMPKCEOPJEPFBH = True
-            ViewJobs7Tests.Frame(CInt(x), CInt(y))
+            ToolBarAndHintsTests.Frame(CInt(x), CInt(y))
             mouse.IPJLENIGOJEKPFJDBMNKCGKPCJNPPNNCOHBL(1).AGMMICOALJMGBEDNNKHCLKKMPKCEOPJEPFBH = False
         Next
         Assert.Equal({1, 2}, Ui.PCBADGKMGDMAGAIOFPBBBFDOGCGPIFLKKDBF.OOKONHCBBLLHBJHPLPKBFGAABMGMOJDDCGGB())

@@ -5,7 +5,7 @@ Imports GL = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDP
 ' The save under a name (the launch checks' autosave runs it) and the saved-simulation
 ' list, in a temp folder.
 <Collection("Program globals")>
-Public Class FileJobs3Tests
+Public Class SaveAndSavedListTests
     Implements IDisposable
     Private ReadOnly Folder As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString())
     Private ReadOnly Saved As Object() = {GL.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH, GL.JKCMOBBIGCHNGJNKKPODGOIJPIENIOHOJENC, GL.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK, GL.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH}
@@ -58,7 +58,7 @@ Public Class FileJobs3Tests
 
     ' A body's texture set by an image file's full path still resolves after the save and a load.
     <Fact> Public Sub TextureByFullPathSurvivesSaveAndLoad()
-        ViewJobs7Tests.StartInterface()
+        ToolBarAndHintsTests.StartInterface()
         Dim file = IO.Path.Combine(Folder, "red.png")
         Using bmp As New Drawing.Bitmap(8, 8) : bmp.Save(file, Drawing.Imaging.ImageFormat.Png) : End Using
         AddBody(1, 6371, New VectorMath.DVector3(0, 0, 0)).Texture = file

@@ -8,7 +8,7 @@ Imports T = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKL
 
 ' Helper functions (string functions, colours and vectors from text, colour utilities, animated colour,
 ' degree trigonometry, Data3D, body transforms, callback queue, typed values and angles, astrophysics formulas).
-Public Class HelperJobsTests
+Public Class TextAndMathHelpersTests
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.InvariantCulture
         If DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.CKGKBBDAMPLJOFLOJAJDCHBIJIDKKKIKAFEG Is Nothing Then DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.CKGKBBDAMPLJOFLOJAJDCHBIJIDKKKIKAFEG = New TVMathLibrary

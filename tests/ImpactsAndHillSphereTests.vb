@@ -8,9 +8,9 @@ Imports Layer = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DCEANKILNBIKHMEHFPCFCJDMNJP
 ' flash an impact leaves (read from the collision-effects settings), and the Hill-sphere ring a
 ' body's Hill-sphere layer draws around it.
 <Collection("Program globals")>
-Public Class SimJobs4Tests
-    ' The start's globals as SimJobs3Tests makes them, with the scene lights, the dust groups, the renderer and the
-    ' texture factory the bodies' display update reads (SimJobs5Tests and SimJobs6Tests start from them too).
+Public Class ImpactsAndHillSphereTests
+    ' The start's globals as RingsAndLayersTests makes them, with the scene lights, the dust groups, the renderer and the
+    ' texture factory the bodies' display update reads (BodyKindsAndStatisticsTests and ImpactFadeTests start from them too).
     Friend Shared Function Sim(timeStep As Double) As NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
         G.FDGOLEHIEGDKFCELEEJLJJBKJGKMFPGLANBO = New MTV3D65.TVTextureFactory
         NewWorld(timeStep)

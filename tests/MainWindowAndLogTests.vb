@@ -5,7 +5,7 @@ Imports T = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKL
 ' The main window's full-screen switch, a file dropped on the window, the log file;
 ' on the globals the start makes (Splash.Start: the log, the clock, the global state, Form_Main).
 <Collection("Program globals")>
-Public Class ViewJobs6Tests
+Public Class MainWindowAndLogTests
     Implements IDisposable
     Private ReadOnly Folder As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString())
     Private ReadOnly Saved As Object() = {G.KKADOLAACAHBKEHDPICHCFDDAPKGBEIIPFPF, G.JKCMOBBIGCHNGJNKKPODGOIJPIENIOHOJENC, G.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG, G.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH, G.HEAJJCCJFMPCLBIHIPICDFGGGCCHEPBOFDMD, G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK, G.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH}

@@ -5,7 +5,7 @@ Imports T = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKL
 
 ' Masses shown on the panels, texture files found in the program's folders, the draw loop's
 ' frame clock, star colours. Unit names are hidden texts, so each case uses the lookup's own text for its key.
-Public Class HelperJobs2Tests
+Public Class DisplayHelpersTests
     ' Masses (in Earth masses) as the object panel shows them: each range in its own unit, a name in the plural
     ' except at exactly one of it, the sign in front.
     <Theory>

@@ -9,10 +9,10 @@ Imports Kind = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.Body.JIHPHLFHEJHHIPBADOFJKBI
 ' loading a save without bodies, the statistics pass the paused frame runs, and the helper body the
 ' system section's barycentre button adds.
 <Collection("Program globals")>
-Public Class SimJobs5Tests
+Public Class BodyKindsAndStatisticsTests
     ' The start's globals, with the program clock the statistics pass reads.
     Private Shared Function Sim() As NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
-        Dim s = SimJobs4Tests.Sim(1)
+        Dim s = ImpactsAndHillSphereTests.Sim(1)
         G.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG = New FrameTimer
         Return s
     End Function

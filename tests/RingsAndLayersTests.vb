@@ -8,8 +8,8 @@ Imports Layer = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DCEANKILNBIKHMEHFPCFCJDMNJP
 ' promotion in the body's update, the object panel's ring section (rings and particle clouds), the
 ' overlay toggles (body layers), the frame step's dust pass, and the speed-scaling commands.
 <Collection("Program globals")>
-Public Class SimJobs3Tests
-    ' The start's globals as SimJobsTests makes them, with the interface for status
+Public Class RingsAndLayersTests
+    ' The start's globals as FrameTickTests makes them, with the interface for status
     ' lines, the glow billboards and the material manager the start sets up.
     Private Shared Function Sim(timeStep As Double) As NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
         NewWorld(timeStep)
@@ -37,7 +37,7 @@ Public Class SimJobs3Tests
         Assert.False(b.JIJJEDGDJDFIPIHKDOOIGEKIOIEEPMKOCMMN.KOGOLJMLPBKCCNFNHCGFELODLILFOLAKOEAO(Layer.Clouds))
     End Sub
 
-    ' A command of the program's command module (a Friend module, reached by name as SimJobs2Tests does).
+    ' A command of the program's command module (a Friend module, reached by name as SimulationControlsTests does).
     Private Shared Sub Command(name As String)
         GetType(G).Assembly.GetType("NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.KENCAKNPLIPGPIOFHCMJHNGAMAJCOKLKAEKC").GetMethod(name).Invoke(Nothing, Nothing)
     End Sub

@@ -6,13 +6,13 @@ Imports T = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKL
 ' interface and its frame step runs them (tool bar button, group tab, entry, the pending body the step carries
 ' with the pointer, the click in the scene that places it), and the side window's view options.
 <Collection("Program globals")>
-Public Class ViewJobs10Tests
+Public Class AddBodyWindowTests
     Implements IDisposable
     Private ReadOnly Ui As HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD
 
-    ' The interface and world as ViewJobs7Tests builds them, the windows where the start leaves them.
+    ' The interface and world as ToolBarAndHintsTests builds them, the windows where the start leaves them.
     Public Sub New()
-        ViewJobs7Tests.StartInterface()
+        ToolBarAndHintsTests.StartInterface()
         Ui = G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK
     End Sub
 
@@ -34,17 +34,17 @@ Public Class ViewJobs10Tests
     ' and a click there places it (the window holds no body any more).
     <Fact> Public Sub NewBodyButtonTabAndEntryPlaceABody()
         Dim root = Ui.UIClsInstance, win = root.GNIHCJNGHLDKCKKOAFIOKKDMIPAKFNGFFIPB
-        ViewJobs7Tests.Click(root.KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM.cmdNew)
-        ViewJobs7Tests.Frame(900, 900) : ViewJobs7Tests.Frame(900, 900)
+        ToolBarAndHintsTests.Click(root.KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM.cmdNew)
+        ToolBarAndHintsTests.Frame(900, 900) : ToolBarAndHintsTests.Frame(900, 900)
         Assert.True(win.Visible)
-        ViewJobs7Tests.Click(win.DJGJKEEFCBJHKGDJLOGIDKPCOFKBPCGPHNCG().EFNPECDHCAFGOKGCHIAEFECFHGCPNGDFMEGC(T.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(173290)))
+        ToolBarAndHintsTests.Click(win.DJGJKEEFCBJHKGDJLOGIDKPCOFKBPCGPHNCG().EFNPECDHCAFGOKGCHIAEFECFHGCPNGDFMEGC(T.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(173290)))
         Dim entries = win.JAOALGLKLGIPLPHLDFFALJPIELBEAIBILDPI().Content.Controls
         Assert.Equal(13, entries.Count)
-        ViewJobs7Tests.Click(entries(0))
+        ToolBarAndHintsTests.Click(entries(0))
         Assert.Equal(1, G.IKCDKINFNPIMLDPKKINICMOCIJBPDNBCKHNM())
         Assert.True(win.ALNLMIMGIBBFACNMKCHENBHDJNNJNDFKCNBE)
         Assert.False(G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(1).IBJHEDOLJBEEFJCLMDOODDADNANNOLOEDIBG)
-        ViewJobs7Tests.Frame(900, 900) : ViewJobs7Tests.Frame(900, 900)
+        ToolBarAndHintsTests.Frame(900, 900) : ToolBarAndHintsTests.Frame(900, 900)
         Assert.True(win.EADDDDKHJPAACKEIFNPGOKFPKOAHJKOJEKCP)
         Release(900, 900)
         Assert.False(win.ALNLMIMGIBBFACNMKCHENBHDJNNJNDFKCNBE)
@@ -55,8 +55,8 @@ Public Class ViewJobs10Tests
     ' The placement panel's velocity typed and ended with Return becomes the new body's launch speed.
     <Fact> Public Sub TypedVelocityEndedWithReturnSetsTheLaunchSpeed()
         Dim root = Ui.UIClsInstance, win = root.GNIHCJNGHLDKCKKOAFIOKKDMIPAKFNGFFIPB
-        ViewJobs7Tests.Click(root.KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM.cmdNew)
-        ViewJobs7Tests.Frame(900, 900)
+        ToolBarAndHintsTests.Click(root.KPGFKPFHJEMJIAAHDIABGJFFGFDDPKOLFHKM.cmdNew)
+        ToolBarAndHintsTests.Frame(900, 900)
         Dim box = CType(win.FCIPPKHMMMEJMEJOLEACEEGBPNDAAEGNHDEI().Velocity.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM, Squid.TextBox)
         box.Focus()
         box.Text = "5"
@@ -75,9 +75,9 @@ Public Class ViewJobs10Tests
         Dim side = Ui.UIClsInstance.PEKCPCMOEPNHAIHKPKDFAGFAKMCMDFGKNJHE, panel = side.HGLLOLEDGPMNOHDFFIFOPEOLDOHGDOKBBNMH
         Dim camera = G.LFIMOIPHPNIPKEJCDPLJLPJHJNOFMEIDFDAF
         side.DHKJGONBCBAODHCMIGOFDGGIBOONAPGMBJOK()
-        ViewJobs7Tests.Frame(900, 900) : ViewJobs7Tests.Frame(900, 900)
+        ToolBarAndHintsTests.Frame(900, 900) : ToolBarAndHintsTests.Frame(900, 900)
         Assert.True(panel.chkAutoCamera.Checked And panel.chkHeadLamp.Checked)
-        ViewJobs7Tests.Click(panel.chkAutoCamera) : ViewJobs7Tests.Click(panel.chkHeadLamp)
+        ToolBarAndHintsTests.Click(panel.chkAutoCamera) : ToolBarAndHintsTests.Click(panel.chkHeadLamp)
         Assert.False(camera.JFCFIKKIJODOCAOCKHBNMPCKNKEAFEJNPIGK Or camera.POHPCNDHADCBNJJLEPOAICFHEEOGEOPIOEGM)
         camera.CMJAMPIAHKGJIGFJHOFPAAMNMAJAGIFPEPLG()
         Assert.True(panel.chkAutoCamera.AIBACHBKONGGJNJGLLLMCAGFDPDIDMPIMDBP())

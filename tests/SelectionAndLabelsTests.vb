@@ -6,7 +6,7 @@ Imports V = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.DVector3
 ' delete command acts on the selected body and the whole group) and the body labels of the renderer's 2D
 ' pass (opened per body, faded each frame, dropped once closed and faded out or once the body is gone).
 <Collection("Program globals")>
-Public Class ViewJobs3Tests
+Public Class SelectionAndLabelsTests
     Public Sub New()
         G.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG = New FrameTimer
         NewWorld()

@@ -7,7 +7,7 @@ Imports Body = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.Body
 ' Lights: a star's light made with the star, following it in the body's per-frame update, switched
 ' off and on as the object panel's light section does, and fading out on the simulation clock.
 <Collection("Program globals")>
-Public Class ViewJobs4Tests
+Public Class LightsAndStripTextureTests
     Private ReadOnly Star As Body
 
     Public Sub New()
@@ -15,7 +15,7 @@ Public Class ViewJobs4Tests
         G.CADLPHDAIFLLKANIPHOCGICPMDKBAGMIJJBE.NNMGCJLGFCKNIAMBCGFNEBAGPENMOIHFCIMG()
         G.KNLJEGMFNJPGDMMOGLECIABCKFGOOFCLOLNN = New SceneLights
         Global.AppState.MaterialFactory = New UniverseSandbox.MaterialManager
-        ' A planet heavy enough to be promoted to a star in its update (as SimJobs3Tests makes one).
+        ' A planet heavy enough to be promoted to a star in its update (as RingsAndLayersTests makes one).
         Star = AddBody(30000, 1, New V(0, 0, 0))
         Star.Type = Body.JIHPHLFHEJHHIPBADOFJKBIJKPMOGFCCDDEK.PLANET
         Star.FPNLBGEPGLMENFENCOCNCJIJGMFFFIIPFFKD()

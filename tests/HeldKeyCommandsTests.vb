@@ -6,7 +6,7 @@ Imports G = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPI
 ' value by the program's frame factor, which for a slow frame (0.03 s or more) is capped at three times the
 ' per-step rate.
 <Collection("Program globals")>
-Public Class ViewJobs2Tests
+Public Class HeldKeyCommandsTests
     Public Sub New()
         G.JKCMOBBIGCHNGJNKKPODGOIJPIENIOHOJENC = New ALGGCMBNJNBAEFHAHIHPFCINGGNCEDHGCICO
         G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK = New HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD

@@ -6,7 +6,7 @@ Imports V = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.DVector3
 
 ' File handling not covered by ArchiveTests/FilesTests, in a temp folder.
 <Collection("Program globals")>
-Public Class FileJobsTests
+Public Class FileLoadAndPasswordTests
     Implements IDisposable
     Private ReadOnly Folder As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString())
 

@@ -5,7 +5,7 @@ Imports V = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.VectorMath.DVector3
 ' The orbit camera's focus mode (the camera follows the focused body, or a pair of bodies,
 ' in its per-frame step, and stays put once focus is left).
 <Collection("Program globals")>
-Public Class ViewJobs8Tests
+Public Class FocusModeTests
     Public Sub New()
         G.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG = New FrameTimer
         NewWorld()

@@ -4,7 +4,7 @@ Imports Body = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.Body
 
 ' A generated texture handed to a body by its full path, and the sky's texture load and on/off command.
 <Collection("Program globals")>
-Public Class ViewJobs5Tests
+Public Class BodyAndSkyTextureTests
     Public Sub New()
         G.JKCMOBBIGCHNGJNKKPODGOIJPIENIOHOJENC = New ALGGCMBNJNBAEFHAHIHPFCINGGNCEDHGCICO
         G.DFHJEAFHPNMAPGFAFHFHENIGNEJFFLAPPJOA = New MTV3D65.TVScene

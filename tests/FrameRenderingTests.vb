@@ -7,7 +7,7 @@ Imports Mode = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DEGBJBPPOJEIAOGNPACDNJJHPDIH
 ' Rendering: the renderer's frame in mono and stereo, a star's glow billboard and its halo
 ' marker in the body's per-frame display update, and the particle mesh an impact leaves.
 <Collection("Program globals")>
-Public Class ViewJobs9Tests
+Public Class FrameRenderingTests
     Public Sub New()
         G.POFBEFFKENPOBDEDJMKLBIJJONGCBHCCEGHG = New FrameTimer
         G.FDGOLEHIEGDKFCELEEJLJJBKJGKMFPGLANBO = New MTV3D65.TVTextureFactory

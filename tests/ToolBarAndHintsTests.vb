@@ -7,7 +7,7 @@ Imports Pointer = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.BAINDEEKHIAMPKIKMNOPFGHOG
 ' (GuiManager and the interface manager, with the screen, camera controller and input), driven by the pointer the
 ' input step reads and the interface manager's frame step.
 <Collection("Program globals")>
-Public Class ViewJobs7Tests
+Public Class ToolBarAndHintsTests
     Implements IDisposable
     Private ReadOnly Ui As HELHDBCIAAHBOEBDCELHCGCEADGAMKLHEILD
 
@@ -16,14 +16,14 @@ Public Class ViewJobs7Tests
         Ui = G.EHPLILELGIKOPPDMAACHNPNCAFLGKOGGOKPK
     End Sub
 
-    ' The interface as the start makes and shows it, over an empty world (ViewJobs10Tests starts from it too).
+    ' The interface as the start makes and shows it, over an empty world (AddBodyWindowTests starts from it too).
     Friend Shared Sub StartInterface()
         StartGlobals()
         StartTests.ShownInterface()
         G.BKMNBCKKAEIILNHMCKJFEANLEDPDKAPGBDPN = New MTV3D65.TVScreen2DText
         ' The chart camera as the start's CreateFrameObjects makes it, beside the edit camera SetUpCamera made.
         G.LFIMOIPHPNIPKEJCDPLJLPJHJNOFMEIDFDAF = New PNBNJKEJCEOJDFFDIMEAPCGHIPFNBJJBBGNB
-        ' An empty world as SimJobs2Tests makes it, which the side window's add-body step reads.
+        ' An empty world as SimulationControlsTests makes it, which the side window's add-body step reads.
         AppState.MaterialFactory = New UniverseSandbox.MaterialManager
         G.DFHJEAFHPNMAPGFAFHFHENIGNEJFFLAPPJOA = New MTV3D65.TVScene
         G.CKGKBBDAMPLJOFLOJAJDCHBIJIDKKKIKAFEG = New MTV3D65.TVMathLibrary
