@@ -13,8 +13,7 @@ Public Class UnitConverter
     Public Shared Function BytesToMegabytes(ByVal bytes As Long) As Double
         ' Megabytes here are binary: 1,048,576 bytes gives 1.0, and 1,000,000 bytes gives about
         ' 0.954.
-        Dim megabytes As Double = bytes / 1024 / 1024
-        Return megabytes
+        Return bytes / 1024 / 1024
     End Function
     Public Shared Function MetersToKilometers(ByVal value As Double) As Double
         Return value * 0.001
@@ -56,16 +55,16 @@ Public Class UnitConverter
         Return value * 60 * 60
     End Function
     Public Shared Function SecondsToHours(ByVal value As Double) As Double
-        Return value / 3600
+        Return value / SECONDS_HOUR
     End Function
     Public Shared Function SecondsToDays(ByVal value As Double) As Double
-        Return value / 86400
+        Return value / SECONDS_DAY
     End Function
     Public Shared Function JupiterMassesToEarthMasses(ByVal value As Double) As Double
-        Return value * 317.8317932235168
+        Return value * MASS_JUPITER_TO_EARTH
     End Function
     Public Shared Function MoonMassesToEarthMasses(ByVal value As Double) As Double
-        Return value * 0.012302464175706443
+        Return value * MASS_EARTH_TO_MOON
     End Function
     Public Shared Function EarthMassesToFineUnits(ByVal value As Double) As Double
         Return value * 1.9312943618588458E+17
@@ -79,25 +78,25 @@ Public Class UnitConverter
         Return value * 59736
     End Function
     Public Shared Function EarthMassesToKilograms(ByVal value As Double) As Double
-        Return value * 5.9736E+24
+        Return value * MASS_EARTH
     End Function
     Public Shared Function EarthMassesToGrams(ByVal value As Double) As Double
-        Return value * 5.9736E+24 * 1000
+        Return value * MASS_EARTH * 1000
     End Function
     Public Shared Function EarthMassesToJupiterMasses(ByVal value As Double) As Double
-        Return value / 317.8317932235168
+        Return value / MASS_JUPITER_TO_EARTH
     End Function
     Public Shared Function EarthMassesToSolarMasses(ByVal value As Double) As Double
-        Return value / 332981.7865273872
+        Return value / MASS_SOL_TO_EARTH
     End Function
     Public Shared Function FineUnitsToEarthMasses(ByVal value As Double) As Double
         Return value / 1.9312943618588458E+17
     End Function
     Public Shared Function EarthMassesToMoonMasses(ByVal value As Double) As Double
-        Return value / 0.012302464175706443
+        Return value / MASS_EARTH_TO_MOON
     End Function
     Public Shared Function KilogramsToEarthMasses(ByVal value As Double) As Double
-        Return value / 5.9736E+24
+        Return value / MASS_EARTH
     End Function
     Public Shared Function KilogramsToMassUnits(ByVal value As Double) As Double
         Return value / 1.0E+20
@@ -109,7 +108,7 @@ Public Class UnitConverter
         Return value / 1000000.0 / 1.0E+20
     End Function
     Public Shared Function GramsToEarthMasses(ByVal value As Double) As Double
-        Return value / 1000 / 5.9736E+24
+        Return value / 1000 / MASS_EARTH
     End Function
 End Class
 End Namespace
