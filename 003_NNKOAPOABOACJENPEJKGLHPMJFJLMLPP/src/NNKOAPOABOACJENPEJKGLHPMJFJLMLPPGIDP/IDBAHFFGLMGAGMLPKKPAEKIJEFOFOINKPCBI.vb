@@ -51,9 +51,8 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 		Private Function GetLifeFraction(ByVal index As Integer) As Double
 			' The life fraction counts down from 1 at birth to 0 once the age reaches 86400 clock
 			' units. An age of 43200 gives 0.5, and any older age stays at 0.
-			Dim day As Double = 86400.0
-			Dim remaining As Double = day - Me.GetAge(index)
-			Return If(remaining > 0.0, (day - Me.GetAge(index)) / day, 0.0)
+			Dim remaining As Double = SECONDS_DAY - Me.GetAge(index)
+			Return If(remaining > 0.0, (SECONDS_DAY - Me.GetAge(index)) / SECONDS_DAY, 0.0)
 		End Function
 
 		Private Sub UpdateColor(ByVal index As Integer)

@@ -173,8 +173,8 @@ Public Class SimulationDate
                 ' A step is split into whole Julian years and a remainder. The whole years go into
                 ' yearOffset and only the remainder is added to the Date, so one large step cannot
                 ' push the Date out of range.
-                isec = Truncate(seconds / 31557600)
-                rsec = seconds Mod 31557600
+                isec = Truncate(seconds / SECONDS_YEAR)
+                rsec = seconds Mod SECONDS_YEAR
 
                 ' A step shorter than one Julian year goes onto the date in full.
                 If isec = 0 Then rsec = seconds

@@ -75,7 +75,7 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
                 ' Placement is retried until the check returns 0. Each retry draws fresh random
                 ' positions.
                 Do
-                    DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(bodyIndex).Position = BDFMPGGMEACIHLLDDHGBALIINNGCEHLCAAFA(DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(centralIndex).Position, 0.0, 149597870691.0 * orbitScale, 2.0)
+                    DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(bodyIndex).Position = BDFMPGGMEACIHLLDDHGBALIINNGCEHLCAAFA(DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(centralIndex).Position, 0.0, ONE_AU * orbitScale, 2.0)
 
                     ' 80% of tries move the body next to a random existing body instead, at
                     ' between 1.1 and 25 times that body's value.
