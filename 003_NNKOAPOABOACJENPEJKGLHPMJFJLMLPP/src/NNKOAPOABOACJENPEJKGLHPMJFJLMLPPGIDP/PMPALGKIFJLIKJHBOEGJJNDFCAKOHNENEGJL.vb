@@ -180,7 +180,7 @@ Partial Public Class PMPALGKIFJLIKJHBOEGJJNDFCAKOHNENEGJL
             End If
             ' Above this fixed mass the body is handed on to the star settings together with the
             ' index of its locked property.
-            If DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(mBodyIndex).Mass > 29526.57359046471 Then
+            If DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO(mBodyIndex).Mass > G_EARTH_LOST Then
                 ' The checks below run in order, so the last true one wins: Radius (3) beats
                 ' Density (2), which beats Mass (1). The value stays 1 when none is true.
                 Dim lockedProperty As Integer = 1
