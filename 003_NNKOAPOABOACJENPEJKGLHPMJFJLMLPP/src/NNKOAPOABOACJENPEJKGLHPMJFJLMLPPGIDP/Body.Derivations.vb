@@ -82,7 +82,7 @@ Partial Public Class Body
             ' Stefan–Boltzmann law, L = 4πR²σT⁴ with σ = 5.6704e-8 W/m²K⁴, divided by 3.839e26 W
             ' so the result is in solar luminosities. R must be in metres. Example: R = 6.96e8 m
             ' and T = 5778 K give about 1.00.
-            Luminosity = 4 * Math.PI * EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.JMAPJLBHMDENJDGLEPNONMEMOFMEICHLEEHK * EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.JMAPJLBHMDENJDGLEPNONMEMOFMEICHLEEHK * 0.000000056704 * temperatureValue * temperatureValue * temperatureValue * temperatureValue / 3.839E+26
+            Luminosity = 4 * Math.PI * EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.JMAPJLBHMDENJDGLEPNONMEMOFMEICHLEEHK * EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.JMAPJLBHMDENJDGLEPNONMEMOFMEICHLEEHK * STEFAN_CONST * temperatureValue * temperatureValue * temperatureValue * temperatureValue / 3.839E+26
             KLPBPDHGINDJDLLDDHCOBNCDIJPMNKNABDGC = True
         End If
     End Sub
@@ -91,7 +91,7 @@ Partial Public Class Body
         If Luminosity > 0.0 And EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.JMAPJLBHMDENJDGLEPNONMEMOFMEICHLEEHK > 0.0 Then
             ' This inverts the luminosity formula: T = (L·3.839e26 / (4πR²σ))^0.25, with L in
             ' solar units and R in metres. Example: L = 1 and R = 6.96e8 m give roughly 5775 K.
-            Temperature = Math.Pow(Luminosity * 3.839E+26 / (4 * Math.PI * EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.JMAPJLBHMDENJDGLEPNONMEMOFMEICHLEEHK * EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.JMAPJLBHMDENJDGLEPNONMEMOFMEICHLEEHK * 0.000000056704), 0.25)
+            Temperature = Math.Pow(Luminosity * 3.839E+26 / (4 * Math.PI * EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.JMAPJLBHMDENJDGLEPNONMEMOFMEICHLEEHK * EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.JMAPJLBHMDENJDGLEPNONMEMOFMEICHLEEHK * STEFAN_CONST), 0.25)
             KLPBPDHGINDJDLLDDHCOBNCDIJPMNKNABDGC = True
         End If
     End Sub
@@ -101,7 +101,7 @@ Partial Public Class Body
             ' Solar-scaled form R = √L / (T/5778)² × 6.96e8 m. The ^ binds before / and *, so only
             ' the temperature ratio is squared. Example: L = 4 at T = 5778 K gives 2 × 6.96e8 =
             ' 1.392e9 m.
-            Dim newRadius As Double = Math.Sqrt(Luminosity) / (Temperature / 5778.0) ^ 2.0 * 696000000.0
+            Dim newRadius As Double = Math.Sqrt(Luminosity) / (Temperature / 5778.0) ^ 2.0 * RSUN
             JMAPJLBHMDENJDGLEPNONMEMOFMEICHLEEHK = newRadius
             KLPBPDHGINDJDLLDDHCOBNCDIJPMNKNABDGC = True
         End If

@@ -57,8 +57,8 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                     End With
                 Next
                 ' Body masses are in Earth masses.
-                If b2.Mass > 0 Then b2.Velocity = b2.Velocity + force(0) * (h / (b2.Mass * 5.9736E+24))
-                If b1.Mass > 0 Then b1.Velocity = b1.Velocity + force(n) * (h / (b1.Mass * 5.9736E+24))
+                If b2.Mass > 0 Then b2.Velocity = b2.Velocity + force(0) * (h / (b2.Mass * MASS_EARTH))
+                If b1.Mass > 0 Then b1.Velocity = b1.Velocity + force(n) * (h / (b1.Mass * MASS_EARTH))
             Next
         End Sub
     End Class

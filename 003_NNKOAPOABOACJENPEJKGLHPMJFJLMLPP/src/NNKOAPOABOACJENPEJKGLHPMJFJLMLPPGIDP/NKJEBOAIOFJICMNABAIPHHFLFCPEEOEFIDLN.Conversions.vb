@@ -36,7 +36,7 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
         ' This inverts the sphere volume formula: r = (V / 4.18879)^(1/3). A numerator equal to
         ' 33.51 × the divisor gives r = 2. A negative base gives NaN, and a zero divisor gives
         ' infinity.
-        Return Math.Pow(((a * 5.9736E+24R) / (4.1887902047863905 * AOLLJDOAEMKNLEJFKCFHEPENECEHPOOFPHMM.HKJDOAEADBMCOPAGFIGDHKIKAHEPHJIBDCDI(b))), (1 / 3.0R))
+        Return Math.Pow(((a * MASS_EARTH) / (4.1887902047863905 * AOLLJDOAEMKNLEJFKCFHEPENECEHPOOFPHMM.HKJDOAEADBMCOPAGFIGDHKIKAHEPHJIBDCDI(b))), (1 / 3.0R))
     End Function
     Public Function OKHCELLKBGOLBEHBMCAABGEIOGGKKGKGFPFM(ByVal a As Double) As Single
         Dim tmp As Single

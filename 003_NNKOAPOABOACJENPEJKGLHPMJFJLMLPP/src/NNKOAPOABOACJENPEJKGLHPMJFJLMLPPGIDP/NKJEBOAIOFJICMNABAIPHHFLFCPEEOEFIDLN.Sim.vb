@@ -9,7 +9,7 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
     ' The rigid-body engine works in kilometres and in units of 1e12 kg; the simulation in metres
     ' and Earth masses.
     Private Const PhysicsLength As Double = 0.001
-    Private Const PhysicsMass As Double = 5.9736E+24 / 1.0E+12
+    Private Const PhysicsMass As Double = MASS_EARTH / 1.0E+12
     ' Origin of the drawn scene (the camera), so positions are drawn relative to it.
     Private mOrigin As DVec
     Private mViewDistance As Double
