@@ -167,8 +167,8 @@ Public Class MJFMLGPGEMFFIGLEDPPFOCEMGOJGHOIPJKEK
                     DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.LFIDKFOOLAPEHFMKBEICMILPCFIAOAIOLPAH.Draw_Line3D(lineStart.x, lineStart.y, _
                                                                          lineStart.z, lineEnd.x, _
                                                                          lineEnd.y, lineEnd.z, _
-                                                                         EAADJLDHNMNKFPPHHOPFFGFKDBJNLNGHOECA.NFJINKFHMBGMAGNCAPBEEDEBPNLOEDOCKEGK(CSng(1), CSng(1), _
-                                                                                                                                  CSng(1), 0.5))
+                                                                         EAADJLDHNMNKFPPHHOPFFGFKDBJNLNGHOECA.NFJINKFHMBGMAGNCAPBEEDEBPNLOEDOCKEGK(1.0F, 1.0F, _
+                                                                                                                                  1.0F, 0.5))
                 Next
             End If
         Next
