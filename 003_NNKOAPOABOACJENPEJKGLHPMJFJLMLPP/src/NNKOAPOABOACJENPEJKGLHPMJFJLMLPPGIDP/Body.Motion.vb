@@ -140,8 +140,7 @@ Partial Public Class Body
         Public Function CAMJEMAIIDBGDEPINJHGAMDCCAAEBDAIGINB() As VectorMath.DVector3
             Dim axis1, axis2, axis3 As MTV3D65.TV_3DVECTOR
             DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.DHBGGOMJOGBCACANFOBBALKPHAMAANKDGKCI(Me.EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.FDNOKFPPCMNGGFBFKDLDDELMEPALCOGMMELC).GetBasisVectors(axis1, axis2, axis3)
-            Dim vec As VectorMath.DVector3 = New VectorMath.DVector3(axis2)
-            Return vec
+            Return New VectorMath.DVector3(axis2)
         End Function
 
         ''' <summary>
@@ -150,8 +149,7 @@ Partial Public Class Body
         Public Function BBLNONDCNIMNAFOGGDGDJEIGNEMILJFHBEPF() As VectorMath.DVector3
             Dim axis1, axis2, axis3 As MTV3D65.TV_3DVECTOR
             DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.DHBGGOMJOGBCACANFOBBALKPHAMAANKDGKCI(Me.EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.FDNOKFPPCMNGGFBFKDLDDELMEPALCOGMMELC).GetBasisVectors(axis1, axis2, axis3)
-            Dim vec As VectorMath.DVector3 = New VectorMath.DVector3(axis1)
-            Return vec
+            Return New VectorMath.DVector3(axis1)
         End Function
 
         ''' <summary>
@@ -160,8 +158,7 @@ Partial Public Class Body
         Public Function LAPEJPIHOPMCDFDHBJFCOPHBOCIJPLDKCMFJ() As VectorMath.DVector3
             Dim axis1, axis2, axis3 As MTV3D65.TV_3DVECTOR
             DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.DHBGGOMJOGBCACANFOBBALKPHAMAANKDGKCI(Me.EALFMDGCHBLPJLNLLGNHINMBIOFGCMAEAIPP.FDNOKFPPCMNGGFBFKDLDDELMEPALCOGMMELC).GetBasisVectors(axis1, axis2, axis3)
-            Dim vec As VectorMath.DVector3 = New VectorMath.DVector3(axis3)
-            Return vec
+            Return New VectorMath.DVector3(axis3)
         End Function
 
         Public Function MNIDLEOPABJFNNOBHBNABAOCINAFDDBNKDPO() As VectorMath.DVector3

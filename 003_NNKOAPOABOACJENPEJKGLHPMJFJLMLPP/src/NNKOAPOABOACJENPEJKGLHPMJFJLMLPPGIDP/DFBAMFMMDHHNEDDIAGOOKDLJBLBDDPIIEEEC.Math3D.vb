@@ -285,8 +285,7 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
         ''' a negative ratio gives NaN.
         ''' </summary>
         Public Function NEGJEBJDHJCBDIFOBFAICAGGJNOELDLIJNPF(ByVal a As Double, ByVal t As Double) As Double
-            Dim l As Double = System.Math.Sqrt(2.0 * BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.BOPCDJEKEFALLFOCIAONAMOGANJBPPBIHJBG * a / t)
-            Return l
+            Return System.Math.Sqrt(2.0 * BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.BOPCDJEKEFALLFOCIAONAMOGANJBPPBIHJBG * a / t)
         End Function
         ''' <summary>
         ''' Returns the angle at v0 between the directions to v1 and v2, in degrees. Example: v0 at

@@ -119,8 +119,7 @@ Partial Public Class NKJEBOAIOFJICMNABAIPHHFLFCPEEOEFIDLN
    End Function
 
    Public Function ToVector(ByVal value As MTV3D65.TV_3DVECTOR) As VectorMath.DVector3
-      Dim result As VectorMath.DVector3 = New VectorMath.DVector3(value)
-      Return result
+      Return New VectorMath.DVector3(value)
    End Function
 
    Public Function UnscaleDistancePerTime(ByVal value As MTV3D65.TV_3DVECTOR) As VectorMath.DVector3

@@ -44,8 +44,7 @@ Partial Public Class Util
             ' An empty file and a failed read both give "", so callers cannot tell them apart.
             sr = New StreamReader(s)
             Using sr
-                Dim tx As String = sr.ReadToEnd()
-                Return tx
+                Return sr.ReadToEnd()
             End Using
         Catch ex As Exception
             DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.JKCMOBBIGCHNGJNKKPODGOIJPIENIOHOJENC.LHCFDOMEKBLGPKNLPFFGNHKNFMDDPDMCJKCA(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(24248), ex)
