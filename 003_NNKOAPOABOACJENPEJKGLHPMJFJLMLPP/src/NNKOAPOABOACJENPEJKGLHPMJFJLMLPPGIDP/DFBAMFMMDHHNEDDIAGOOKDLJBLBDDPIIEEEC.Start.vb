@@ -1,4 +1,4 @@
-' Types the global module's objects are declared with and the first commit lacks, written from their callers.
+' Types the global module's objects are declared with, written from their callers.
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 ' The log's frame-rate meter: Util.FrameRateCounter under the names the log calls.
 Public Class IKNPPMCDIIEHMDFJDDGADILAOBAPCJPFGMBH

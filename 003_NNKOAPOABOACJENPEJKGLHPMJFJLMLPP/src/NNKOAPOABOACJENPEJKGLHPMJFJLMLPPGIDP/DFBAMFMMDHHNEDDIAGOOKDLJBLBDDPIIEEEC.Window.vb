@@ -1,4 +1,4 @@
-' Global-module members of the start and main window that the first commit lacks, written from their callers.
+' Global-module members of the start and main window, written from their callers.
 Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
 Partial Public Module DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
     ' Share of the absorbed starlight that the atmosphere keeps from the ground (the one-layer model, as the

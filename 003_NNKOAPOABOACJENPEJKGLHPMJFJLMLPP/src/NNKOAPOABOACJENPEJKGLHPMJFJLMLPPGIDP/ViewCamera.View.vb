@@ -12,7 +12,7 @@ Partial Public Class ViewCamera
 
     Public Sub CNBNJNEDCJGILLEIPCHMIGJGBDONBCFCPBPE(ByVal aim As Boolean)
         If LPDLMBMPMKJIIBDDBHDLDCCCFECFNFGEJLAP Is Nothing Then Return
-        ' The field of view PDKH… moves toward its target here (the first commit's per-frame step, .Update.vb, moves the eight
+        ' The field of view PDKH… moves toward its target here (the per-frame step in .Update.vb moves the eight
         ' others) at the speed and easing NMIEEP…/FBHJMJ… give it, and the frustum takes it as the property's setter hands it.
         PDKHNHAENHKHGDDAJLKBJCPLADHAKMPMEMON.HBDJNKMOJMBFDOLIBLKNOFPEINJPEPLMPPFL()
         If PDKHNHAENHKHGDDAJLKBJCPLADHAKMPMEMON.ADCBLMPKDNHKPPAAPHKDEDNHOPHKNPAGAODE() Then LPDLMBMPMKJIIBDDBHDLDCCCFECFNFGEJLAP.SetViewFrustum(CSng(PDKHNHAENHKHGDDAJLKBJCPLADHAKMPMEMON.GNIOHOMHBCPHEGPGCLDOLFGOAONEAGHIGJCM()), CSng(DBBPFGIGOHHENLIHMFOOIMBIMAKHKCHNMFCB), CSng(HDPBLFPGGKJHCLCFIHDGCFCMAHMCACGBNPNN))

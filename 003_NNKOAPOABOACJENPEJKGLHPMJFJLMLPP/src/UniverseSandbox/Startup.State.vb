@@ -1,4 +1,4 @@
-' What Startup.Initialize needs and the first commit lacks, written from its calls. AppState is the global
+' What Startup.Initialize needs beyond Startup.vb, written from its calls. AppState is the global
 ' module under the names Startup uses: its engine objects are the global module's fields.
 Imports N = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
 Imports MTV3D65

@@ -1,4 +1,4 @@
-' The parts of AA_Initiate's start and draw loop that the first commit lacks, written from its calls; they
+' The parts of AA_Initiate's start and draw loop, written from its calls; they
 ' run the program's own per-frame step, log and main window.
 Imports N = NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP.DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC
 
