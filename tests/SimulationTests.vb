@@ -140,6 +140,16 @@ Public Class SimulationTests
         Assert.Equal(1.0, b(2).Acceleration, 12)
         Assert.Equal(1, b(2).MEMHIBBJPBHDFPDFEDLFDMGIEPFEAKIBHDAP)
     End Sub
+    ' Gravity, simple all-pairs step: the summed pull reaches the body the same way.
+    <Fact> Public Sub SimpleStepAppliesThePull()
+        Dim s = Sim()
+        Dim b = World(0.01)
+        b(2).Mass = 0
+        DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.IEOCIMNGNAFNKJCPNMCMLKPKAKMLAGMOPGHH.NGOILHAIJIPAJOIOBGBBIGGCDAIDKCKMEKHE = True
+        s.DCDFHLFFCINHHKMHPFHHLCKJNDHMJHGAKPFM(False)
+        Assert.Equal(-0.01, b(2).BABPNCGGDJCLNEELDOCKAPLFCFJBCFGLKIKG.X, 12)
+        Assert.Equal(1.0, b(2).Acceleration, 12)
+    End Sub
 
     ' Repulsion option: two equal touching bodies meeting head-on bounce and swap their speeds;
     ' moving apart they are left alone.
