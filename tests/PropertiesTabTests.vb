@@ -83,6 +83,21 @@ Public Class PropertiesTabTests
         Assert.Equal(G.CLCCKLILGLGJECHONBBIEHIIAOCJHPDBJLAB("8", 0), orbit.PKOCAMMEPIKMKEBKOOPGNBCDMFPCHBKPMKOA, 3)
     End Sub
 
+    ' An axis typed for a body moving straight away from its parent describes no orbit (the state comes out NaN):
+    ' the body keeps its place and speed.
+    <Fact> Public Sub TypedAxisWithNoOrbitLeavesTheBody()
+        ToolBarAndHintsTests.StartInterface()
+        TestWorld.AddBody(1000, 1, New V(0, 0, 0))
+        Dim body = TestWorld.AddBody(1, 0.1, New V(5, 0, 0), New V(5, 0, 0))
+        G.BAPGGLCIGHCOKCCAJHMACEBMKIFAHLBKAIEE.MHLNIEPOCIGEEHHCFENHMCBIJFODMGFLBDJB(Array.IndexOf(G.HNJIFMFIBGHKNAOAMPFCJFFFACGPFMMBIIKO, body))
+        Dim box = CType(Selected(body).Section4.oeAxis.GFNLEAANIOAKLFEEKBNHNIBHDCEDEELKNDHM, Squid.TextBox)
+        ToolBarAndHintsTests.Frame(900, 900)
+        box.Focus()
+        Typed(box, "8")
+        Assert.Equal(5.0, body.Position.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM)
+        Assert.Equal(5.0, body.Velocity.FALOFEIFPIEKFINEGAPPKCFOLPBABCMHPPJM)
+    End Sub
+
     ' A body with no parent (none found yet, as in a world loaded paused) has its orbit boxes disabled: a click
     ' does not reach the axis box's text, so no orbit is entered around a missing parent.
     <Fact> Public Sub OrbitBoxesTakeNoClickWithoutParent()
