@@ -195,7 +195,7 @@ Public Class ScaleGrid
                 DrawRing(center, radius, segments, Core.Globals3D.RGBA(1.0F, 1.0F, 1.0F, transparency))
                 radius = Core.Scale.ToRenderDistance(9.46073047258E+20 * factor)
                 DrawRing(center, radius, segments, Core.Globals3D.RGBA(1.0F, 1.0F, 1.0F, transparency))
-            ElseIf zoom < 2.081E-15 Then
+            ElseIf zoom < 2.081E-16 Then
                 Dim origin As DVector3 = Core.Scale.ToRender(New DVector3(0, 0, 0))
                 Dim segments As Integer = 50
                 Dim radius As Single = Core.Scale.ToRenderDistance(2.365182618145E+20)
