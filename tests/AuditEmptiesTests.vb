@@ -45,4 +45,16 @@ Public Class AuditEmptiesTests
         Dim area = CType(GetType(PNBNJKEJCEOJDFFDIMEAPCGHIPFNBJJBBGNB).GetField("targetArea", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(camera), MTV3D65.TVMesh)
         Assert.InRange(Math.Abs(area.GetRotationMatrix().m22), 0, 0.001)
     End Sub
+
+    ' The target area's grid spans -1 to 1 on both flat axes (tiled twice), so the layout step's scale of half the
+    ' area size gives it the ±areaSize/2 its clamp keeps the camera in.
+    <Fact> Public Sub TargetAreaGridSpansMinusOneToOne()
+        NewWorld(0.5)
+        Dim camera = Send(FocusWorld(), 86294, 1)
+        Dim area = CType(GetType(PNBNJKEJCEOJDFFDIMEAPCGHIPFNBJJBBGNB).GetField("targetArea", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(camera), MTV3D65.TVMesh)
+        Dim x0, z0, x5, z5, tu, u, n As Single, c As Integer
+        area.GetVertex(0, x0, n, z0, n, n, n, u, u, u, u, c)
+        area.GetVertex(5, x5, n, z5, n, n, n, tu, u, u, u, c)
+        Assert.Equal({-1.0F, -1.0F, 1.0F, 1.0F, 2.0F}, {x0, z0, x5, z5, tu})
+    End Sub
 End Class

@@ -482,8 +482,8 @@ Namespace NNKOAPOABOACJENPEJKGLHPMJFJLMLPPGIDP
                 targetArea = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.DFHJEAFHPNMAPGFAFHFHENIGNEJFFLAPPJOA.CreateMeshBuilder()
 
 
-                Dim width As Single
-                Dim height As Single
+                Dim width As Single = 512
+                Dim height As Single = 512
                 Dim Scalex As Single
                 Dim Scalez As Single
 
