@@ -57,9 +57,7 @@ Public Class SecureStorage
             zip.Save(eos)
         End Using
 
-        eos.Position = 0
-        Dim eis As New System.IO.StreamReader(eos)
-        Return eis.ReadToEnd()
+        Return Convert.ToBase64String(eos.ToArray())
     End Function
 
     Shared Sub SaveEncrypted(ByVal ctx As String, ByVal filePath As String)
