@@ -117,10 +117,12 @@ Public Class FileLoadAndPasswordTests
         Assert.ThrowsAny(Of Exception)(Function() FCBNCCFDMHFHMMCPBOOJCEOMEALLEDBJNAJG.PKJPEEDDGHFNCHIGBKAJEJAEFLGECGGBEMLP(path, "data.txt", "wrong!!!"))
     End Sub
 
-    ' Zipped text: the text holds every byte of the zip, so the archive and its entry read back.
+    ' Zipped text: the text holds every byte of the zip, so the archive and its entry (encrypted
+    ' with the password) read back.
     <Fact> Public Sub ZippedTextReadsBackAsZip()
         Dim zipped = UniverseSandbox.SecureStorage.ZipToText("data.txt", "secret", "hidden text")
         Using zip = Ionic.Zip.ZipFile.Read(New IO.MemoryStream(Convert.FromBase64String(zipped))), out As New IO.MemoryStream
+            Assert.True(zip("data.txt").UsesEncryption)
             zip("data.txt").ExtractWithPassword(out, "secret")
             out.Position = 0
             Assert.Equal("hidden text", New IO.StreamReader(out).ReadToEnd())

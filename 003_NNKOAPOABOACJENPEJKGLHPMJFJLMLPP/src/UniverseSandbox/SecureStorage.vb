@@ -52,8 +52,8 @@ Public Class SecureStorage
     Shared Function ZipToText(ByVal _directoryName As String, ByVal _password As String, ByRef _content As String) As String
         Dim eos As New System.IO.MemoryStream()
         Using zip As ZipFile = New ZipFile()
-            zip.AddEntry(_directoryName, _content)
             zip.Password = _password
+            zip.AddEntry(_directoryName, _content)
             zip.Save(eos)
         End Using
 
