@@ -136,6 +136,9 @@ Public Class FileLoadAndPasswordTests
         Assert.NotEqual("orbit 42", sealed)
         Assert.Equal("orbit 42", UniverseSandbox.SecureStorage.Decrypt(sealed, "password"))
         Assert.NotEqual("orbit 42", UniverseSandbox.SecureStorage.Decrypt(sealed, "other pw"))
+        Assert.NotEqual(sealed, UniverseSandbox.SecureStorage.Encrypt("orbit 42", "password"))
+        Assert.NotEqual("orbit 42", UniverseSandbox.SecureStorage.Decrypt(UniverseSandbox.SecureStorage.Encrypt("orbit 42", "password 1"), "password 2"))
+        Assert.Equal("orbit 42", UniverseSandbox.SecureStorage.Decrypt("tWuEtXohvsTnIpRprRS9BA==", "password"))
     End Sub
     ' Dust particles keep their place, motion and both colours through their XML form (the text
     ' forms of vectors and colours are read back with the separators they are written with).

@@ -10,21 +10,26 @@ Public Class SecureStorage
         FHIBBHPDKOEPMFOMCGFGDDEIPCDDMKJPJMAO.DPOJCCFPCNBMMNHCOJEOEEBIDKDKCEFFFPNO.FFONPNBGMIJMDAODBAAHICCFNGBDLKAFHBBP()
     End Sub
 
-    Shared Function Encrypt(ByVal plainText As String, ByVal password As String) As String
-        Dim iv As Byte() = {&H12, &H34, &H56, &H78, &H90, &HAB, &HCD, &HEF}
+    ' Text sealed by Encrypt starts with this mark; text without it was sealed with DES and still opens.
+    Private Const AesMark As String = "aes:"
 
+    Shared Function Encrypt(ByVal plainText As String, ByVal password As String) As String
         Try
-            Dim key As Byte() = Encoding.UTF8.GetBytes(Left(password, 8))
+            ' A random salt, stored ahead of the cipher text, gives each text its own key and IV from the whole password.
+            Dim kdf As New Rfc2898DeriveBytes(password, 16, 10000, HashAlgorithmName.SHA256)
+            Dim key As Byte() = kdf.GetBytes(32)
+            Dim iv As Byte() = kdf.GetBytes(16)
             Dim input As Byte() = Encoding.UTF8.GetBytes(plainText)
 
-            Dim des As New DESCryptoServiceProvider()
+            Dim cipher As SymmetricAlgorithm = Aes.Create()
             Dim ms As New MemoryStream()
-            Dim cs As New CryptoStream(ms, des.CreateEncryptor(key, iv), CryptoStreamMode.Write)
+            ms.Write(kdf.Salt, 0, 16)
+            Dim cs As New CryptoStream(ms, cipher.CreateEncryptor(key, iv), CryptoStreamMode.Write)
 
             cs.Write(input, 0, input.Length)
             cs.FlushFinalBlock()
 
-            Return Convert.ToBase64String(ms.ToArray())
+            Return AesMark & Convert.ToBase64String(ms.ToArray())
         Catch ex As Exception
             Return ex.Message
         End Try
@@ -35,11 +40,21 @@ Public Class SecureStorage
         Dim buffer As Byte() = New Byte(cipherText.Length) {}
         Try
             Dim key As Byte() = Encoding.UTF8.GetBytes(Left(password, 8))
-            Dim des As New DESCryptoServiceProvider()
-            buffer = Convert.FromBase64String(cipherText)
+            Dim des As SymmetricAlgorithm = New DESCryptoServiceProvider()
+            Dim start As Integer = 0
+            If cipherText.StartsWith(AesMark) Then
+                buffer = Convert.FromBase64String(cipherText.Substring(AesMark.Length))
+                Dim kdf As New Rfc2898DeriveBytes(password, buffer.Take(16).ToArray(), 10000, HashAlgorithmName.SHA256)
+                key = kdf.GetBytes(32)
+                iv = kdf.GetBytes(16)
+                des = Aes.Create()
+                start = 16
+            Else
+                buffer = Convert.FromBase64String(cipherText)
+            End If
             Dim ms As New MemoryStream()
             Dim cs As New CryptoStream(ms, des.CreateDecryptor(key, iv), CryptoStreamMode.Write)
-            cs.Write(buffer, 0, buffer.Length)
+            cs.Write(buffer, start, buffer.Length - start)
             cs.FlushFinalBlock()
             Dim enc As Encoding = Encoding.UTF8
             Return enc.GetString(ms.ToArray())
