@@ -14,6 +14,13 @@ Public Class FilesTests
         Assert.Equal(v, ObjectSerializer.FromBinary(Of VectorMath.DVector3)(ObjectSerializer.ToBinary(v)))
     End Sub
 
+    ' Binary data names the types it holds: only the type asked for and the types its fields hold are made.
+    <Fact> Public Sub BinaryOfAnotherTypeIsRefused()
+        Dim vs As VectorMath.DVector3() = {New VectorMath.DVector3(1, 2, 3)}
+        Assert.Equal(vs, ObjectSerializer.FromBinary(Of VectorMath.DVector3())(ObjectSerializer.ToBinary(vs)))
+        Assert.Throws(Of Runtime.Serialization.SerializationException)(Function() ObjectSerializer.FromBinary(Of VectorMath.DVector3)(ObjectSerializer.ToBinary(New Collections.ArrayList())))
+    End Sub
+
     <Fact> Public Sub BrokenXmlThrowsAndMissingFileGivesNothing()
         Assert.Throws(Of System.Xml.XmlException)(Function() ObjectSerializer.FromXml(Of Scenario.OffsetVector)(Text.Encoding.UTF8.GetBytes("<OffsetVector><X>1")))
         Assert.Null(ObjectSerializer.FromXml(Of Scenario.OffsetVector)(IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString() & ".xml")))

@@ -70,11 +70,11 @@ Public Class ObjectSerializer
     End Function
 
     Public Shared Function FromBinary(Of T)(ByVal data As Byte()) As T
-        Return DirectCast(LoadBinaryBytes(data), T)
+        Return DirectCast(LoadBinaryBytes(data, GetType(T)), T)
     End Function
 
     Public Shared Function FromBinary(Of T)(ByVal filePath As String) As T
-        Return DirectCast(LoadBinaryFile(filePath), T)
+        Return DirectCast(LoadBinaryFile(filePath, GetType(T)), T)
     End Function
 
     Private Shared Function LoadXmlFile(ByVal filePath As String, ByVal objType As Type) As Object
@@ -123,12 +123,13 @@ Public Class ObjectSerializer
         End Try
     End Function
 
-    Private Shared Function LoadBinaryFile(ByVal filePath As String) As Object
+    Private Shared Function LoadBinaryFile(ByVal filePath As String, ByVal objType As Type) As Object
         If Not IO.File.Exists(filePath) Then
             Return Nothing
         End If
         Try
             Dim formatter As System.Runtime.Serialization.Formatters.Binary.BinaryFormatter = New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter()
+            formatter.Binder = New TypeBinder(objType)
             Using stream As System.IO.FileStream = New FileStream(filePath, FileMode.Open)
                 Dim result As Object = formatter.Deserialize(stream)
 
@@ -139,13 +140,14 @@ Public Class ObjectSerializer
         End Try
     End Function
 
-    Private Shared Function LoadBinaryBytes(ByVal data As Byte()) As Object
+    Private Shared Function LoadBinaryBytes(ByVal data As Byte(), ByVal objType As Type) As Object
         If data Is Nothing Then
             Return Nothing
         End If
         Try
             Dim stream As System.IO.MemoryStream = New MemoryStream(data)
             Dim formatter As System.Runtime.Serialization.Formatters.Binary.BinaryFormatter = New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter()
+            formatter.Binder = New TypeBinder(objType)
             Return formatter.Deserialize(stream)
         Catch ex As System.Exception
             Throw ex
@@ -174,6 +176,40 @@ Public Class ObjectSerializer
             Throw ex
         End Try
     End Sub
+
+    ' Lets the formatter make only the type asked for and the types its fields hold (their element
+    ' and generic argument types too), so data naming any other type is refused before it is made.
+    Private Class TypeBinder
+        Inherits System.Runtime.Serialization.SerializationBinder
+        Private ReadOnly allowed As New List(Of Type)
+
+        Public Sub New(ByVal objType As Type)
+            Allow(objType)
+        End Sub
+
+        Private Sub Allow(ByVal t As Type)
+            If t Is Nothing OrElse allowed.Contains(t) Then Return
+            allowed.Add(t)
+            Allow(t.GetElementType())
+            For Each arg As Type In t.GetGenericArguments()
+                Allow(arg)
+            Next
+            While t IsNot Nothing
+                For Each field As System.Reflection.FieldInfo In t.GetFields(System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.DeclaredOnly)
+                    Allow(field.FieldType)
+                Next
+                t = t.BaseType
+            End While
+        End Sub
+
+        Public Overrides Function BindToType(ByVal assemblyName As String, ByVal typeName As String) As Type
+            Dim t As Type = Type.GetType(typeName & ", " & assemblyName)
+            If t Is Nothing OrElse Not allowed.Contains(t) Then
+                Throw New System.Runtime.Serialization.SerializationException("Type not expected here: " & typeName)
+            End If
+            Return t
+        End Function
+    End Class
 
 End Class
 
