@@ -190,8 +190,10 @@ Public Class ZipHelpers
 
 
                 Dim data() As Byte = buffer.ToArray
+                Dim pin As Runtime.InteropServices.GCHandle = Runtime.InteropServices.GCHandle.Alloc(data, Runtime.InteropServices.GCHandleType.Pinned)
                 Dim address As IntPtr = Runtime.InteropServices.Marshal.UnsafeAddrOfPinnedArrayElement(data, 0)
                 Dim source As String = DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.CFFHFFIOELNALEBNOGEAFGODNOGLPFHOKFBJ.GetDataSourceFromMemory(address.ToInt64(), data.Length)
+                pin.Free()
 
                 Return source
             End If
