@@ -27,6 +27,36 @@ Public Class ArchiveTests
         Dim text = New IO.StreamReader(main).ReadToEnd()
         Assert.Equal(0.25, Xml.XmlConvert.ToDouble(Xml.Linq.XElement.Parse(text).Element("timestep").Value), 12)
         Assert.Null(Z.JJKKGJDJFPGJMEJBLFAEGJLCHICABBKNLFFE(path, T.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(23924).ToLower()))
+        ' The reads leave the file free to be saved over.
+        IO.File.Open(path, IO.FileMode.Open, IO.FileAccess.ReadWrite, IO.FileShare.None).Close()
+    End Sub
+
+    ' A stream saved as an entry gives it only the bytes written, not its spare capacity.
+    <Fact> Public Sub SavedStreamKeepsOnlyItsBytes()
+        NewWorld()
+        Dim path = IO.Path.Combine(Folder, "d.ubox")
+        Dim content As New IO.MemoryStream
+        content.Write(New Byte() {1, 2, 3}, 0, 3)
+        Z.NJNPEPKJLCDAPCDJCKPKLBHAMNJGLNPIBKDB(path, content, "e.bin")
+        Using zip = Ionic.Zip.ZipFile.Read(path)
+            Assert.Equal(3L, zip("e.bin").UncompressedSize)
+        End Using
+    End Sub
+
+    ' An entry is taken by its place among those with the prefix; with none at that place, the
+    ' other entries are given, read from the start.
+    <Fact> Public Sub EntryByIndexFallsBackToTheOthers()
+        Dim path = IO.Path.Combine(Folder, "e.zip")
+        Using zip As New Ionic.Zip.ZipFile
+            zip.AddEntry("pa" & T.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(23098), "first")
+            zip.AddEntry("pb" & T.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(23098), "second")
+            zip.AddEntry("q" & T.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(23110), "other")
+            zip.Save(path)
+        End Using
+        Dim count As Integer
+        Assert.Equal("second", New IO.StreamReader(Z.ADPOAJPBHHNHFMLELMAGDHJIOGNCNGPBMJCK(path, "p", 1, count)).ReadToEnd())
+        Assert.Equal(2, count)
+        Assert.Equal("other", New IO.StreamReader(Z.ADPOAJPBHHNHFMLELMAGDHJIOGNCNGPBMJCK(path, "p", 5, count)).ReadToEnd())
     End Sub
 
     ' A file that is no archive fails the check.

@@ -104,7 +104,8 @@ Public Class FileLoadAndPasswordTests
     End Sub
 
     ' Password zips: an entry is read with the password the bundle is written with (two
-    ' characters shorter than the one given); a wrong password fails, a missing entry gives "".
+    ' characters shorter than the one given); a wrong password fails, a missing entry gives "";
+    ' the reads leave the file free.
     <Fact> Public Sub PasswordZipEntryNeedsItsPassword()
         Dim path = IO.Path.Combine(Folder, "p.zip")
         Using zip As New Ionic.Zip.ZipFile
@@ -115,6 +116,7 @@ Public Class FileLoadAndPasswordTests
         Assert.Equal("hidden text", FCBNCCFDMHFHMMCPBOOJCEOMEALLEDBJNAJG.PKJPEEDDGHFNCHIGBKAJEJAEFLGECGGBEMLP(path, "DATA.txt", "secret!!"))
         Assert.Equal("", FCBNCCFDMHFHMMCPBOOJCEOMEALLEDBJNAJG.PKJPEEDDGHFNCHIGBKAJEJAEFLGECGGBEMLP(path, "none.txt", "secret!!"))
         Assert.ThrowsAny(Of Exception)(Function() FCBNCCFDMHFHMMCPBOOJCEOMEALLEDBJNAJG.PKJPEEDDGHFNCHIGBKAJEJAEFLGECGGBEMLP(path, "data.txt", "wrong!!!"))
+        IO.File.Open(path, IO.FileMode.Open, IO.FileAccess.ReadWrite, IO.FileShare.None).Close()
     End Sub
 
     ' Zipped text: the text holds every byte of the zip, so the archive and its entry (encrypted

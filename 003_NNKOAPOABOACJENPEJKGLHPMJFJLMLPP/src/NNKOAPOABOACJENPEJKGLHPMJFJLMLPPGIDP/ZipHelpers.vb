@@ -76,7 +76,7 @@ Public Class ZipHelpers
     ''' or Nothing if none matches.
     ''' </summary>
     Public Shared Function JJKKGJDJFPGJMEJBLFAEGJLCHICABBKNLFFE(ByVal archivePath As String) As IO.Stream
-        Dim z As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(archivePath)
+        Using z As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(archivePath)
         For Each e As ZipEntry In z
             If (e.FileName.ToLower.EndsWith(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(23066))) And (Not (e.FileName.ToLower.StartsWith(FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(23078)))) Then
                 Dim ms As New IO.MemoryStream
@@ -85,6 +85,7 @@ Public Class ZipHelpers
                 Return ms
             End If
         Next
+        End Using
         Return Nothing
     End Function
 
@@ -95,7 +96,7 @@ Public Class ZipHelpers
     ''' is returned and entryCount is 3.
     ''' </summary>
     Shared Function ADPOAJPBHHNHFMLELMAGDHJIOGNCNGPBMJCK(ByVal archivePath As String, ByVal prefix As String, ByVal index As Integer, ByRef entryCount As Integer) As IO.MemoryStream
-        Dim archive As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(archivePath)
+        Using archive As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(archivePath)
         entryCount = 0
         Dim result As New IO.MemoryStream
 
@@ -118,13 +119,15 @@ Public Class ZipHelpers
                     e.Extract(result)
                 End If
             Next
+            result.Position = 0
         End If
         Return result
+        End Using
     End Function
 
 
     Shared Function JJKKGJDJFPGJMEJBLFAEGJLCHICABBKNLFFE(ByVal archivePath As String, ByVal entryName As String) As IO.Stream
-        Dim archive As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(archivePath)
+        Using archive As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(archivePath)
         For Each e As ZipEntry In archive
             ' Only the entry name is lowercased here, so entryName must already be lowercase to
             ' match.
@@ -139,6 +142,7 @@ Public Class ZipHelpers
                 Return buffer
             End If
         Next
+        End Using
         Return Nothing
     End Function
 
@@ -174,7 +178,7 @@ Public Class ZipHelpers
     End Sub
 
     Public Shared Function LCKOAHEDGKNIBBNHHGJFOMHPNEOOHLNOFDEJ(ByVal entryName As String) As String
-        Dim archive As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(JGNIBCLLDFAPFNEHIGFOOHNLIIMMAHCOBNAI.KOBKALPGAEMCHECNBBILJIKHFPINEPLPGGLC() & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(23308))
+        Using archive As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(JGNIBCLLDFAPFNEHIGFOOHNLIIMMAHCOBNAI.KOBKALPGAEMCHECNBBILJIKHFPINEPLPGGLC() & FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(23308))
         For Each e As ZipEntry In archive
             ' Both sides are lowercased, so this lookup ignores case.
             If (e.FileName.ToLower = entryName.ToLower) Then
@@ -198,6 +202,7 @@ Public Class ZipHelpers
                 Return source
             End If
         Next
+        End Using
         Return ""
     End Function
 
@@ -433,7 +438,7 @@ Public Class ZipHelpers
             If entryName = "" Then entryName = FJBCBPIHPABINGEGJMOOOJNMBEGFOKPNLJOG.NIKDMDCFAHHOPMJLFLFJEMBCEFOCAKLIFLBN.KHKGBNIEPCHFEFFHBPONDNMJPGMNAAIBKEOL(24022)
 
             Dim z As New Ionic.Zip.ZipFile
-            Dim contentEntry As Ionic.Zip.ZipEntry = z.AddEntry(entryName, content.GetBuffer)
+            Dim contentEntry As Ionic.Zip.ZipEntry = z.AddEntry(entryName, content.ToArray)
 
 
             If DFBAMFMMDHHNEDDIAGOOKDLJBLBDDPIIEEEC.NENDDAPMPKDBCDDGHHOLAPACHBPECLCMLHGH.POFEPHJDBHJBHPMKNIIIMHKHINFDAONHBEPC.EAJGJGBEGHKBPNGDOOMJMGMEKIDEGKIKOFEB() > 0 Then

@@ -92,7 +92,7 @@ Public Class SecureStorage
     End Function
 
     Shared Function ReadZipEntry(ByVal zipPath As String, ByVal fileName As String, ByVal pass As String) As String
-        Dim zip As ZipFile = ZipFile.Read(zipPath, New ReadOptions With {.Encoding = System.Text.Encoding.ASCII})
+        Using zip As ZipFile = ZipFile.Read(zipPath, New ReadOptions With {.Encoding = System.Text.Encoding.ASCII})
         For Each file As ZipEntry In zip
             If file.FileName.ToLower() = fileName.ToLower() Then
                 Dim eos As New System.IO.MemoryStream()
@@ -102,6 +102,7 @@ Public Class SecureStorage
                 Return eis.ReadToEnd()
             End If
         Next
+        End Using
         Return ""
     End Function
 
