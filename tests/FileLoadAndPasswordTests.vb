@@ -132,7 +132,7 @@ Public Class FileLoadAndPasswordTests
     End Sub
 
     ' Encrypted text: what is encrypted with a password decrypts with it; another password does not
-    ' give the text back.
+    ' give the text back, and text that is no cipher text gives "".
     <Fact> Public Sub EncryptedTextNeedsItsPassword()
         Dim sealed = UniverseSandbox.SecureStorage.Encrypt("orbit 42", "password")
         Assert.NotEqual("orbit 42", sealed)
@@ -141,6 +141,7 @@ Public Class FileLoadAndPasswordTests
         Assert.NotEqual(sealed, UniverseSandbox.SecureStorage.Encrypt("orbit 42", "password"))
         Assert.NotEqual("orbit 42", UniverseSandbox.SecureStorage.Decrypt(UniverseSandbox.SecureStorage.Encrypt("orbit 42", "password 1"), "password 2"))
         Assert.Equal("orbit 42", UniverseSandbox.SecureStorage.Decrypt("tWuEtXohvsTnIpRprRS9BA==", "password"))
+        Assert.Equal("", UniverseSandbox.SecureStorage.Decrypt("not base64!", "password"))
     End Sub
     ' Dust particles keep their place, motion and both colours through their XML form (the text
     ' forms of vectors and colours are read back with the separators they are written with).

@@ -59,7 +59,7 @@ Public Class SecureStorage
             Dim enc As Encoding = Encoding.UTF8
             Return enc.GetString(ms.ToArray())
         Catch ex As Exception
-            Return ex.Message
+            Return ""
         End Try
     End Function
 
